@@ -1,0 +1,736 @@
+Namespace FenlaRen
+    Partial Public Class DBTreeView
+
+        Public cSize As System.Drawing.Size
+        Private MyDataSet As DataSet        'TreeView dataset
+        Private TargetNodeTag As String
+        Private CBClipPrevious As Integer
+        Private CBClipPreviousType As String
+        Private CopyDataSet As DataSet
+        Private MouseButtonClicked As Integer
+        Private CBClipPreviousText As String
+        Private CBClipPreviousIndex As Integer
+        Public Modified As Boolean
+        Public TreeHasFocus As Boolean
+        Public TopStrings() As String
+        Public TopStringsEdit(,) As String
+        Public FindStrings() As String
+
+        Public Property TreeView() As TreeView
+            Get
+                Return Me.DBtrVw
+            End Get
+            Set(ByVal Value As TreeView)
+
+            End Set
+        End Property
+
+        Public Property DataSet() As DataSet
+            Get
+                Return MyDataSet
+            End Get
+            Set(ByVal Value As DataSet)
+                MyDataSet = Value
+                If Not Value Is Nothing Then
+                    FillTree()
+                End If
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Rebuilds the whole tree from MyDataSet and swallows every error. When TargetNode is
+        ''' given, the node with the same Tag is reselected, because Clear discards the old node
+        ''' objects.
+        ''' </summary>
+        Private Sub FillTree(Optional ByVal TargetNode As TreeNode = Nothing)
+            Try
+                Dim TargetNodeReplacement As TreeNode
+                Dim TargetNodeTag As String
+
+                'Set node Tag variable
+                TargetNodeTag = ""
+                Try
+                    If Not (TargetNode Is Nothing) Then
+                        ' The tag is read now because the node object is gone once the tree is
+                        ' cleared.
+                        TargetNodeTag = TargetNode.Tag()
+                    End If
+                Catch eT As Exception
+                    TargetNode = Nothing
+                End Try
+
+                ' A label of the same size and place covers the tree while it is rebuilt. Refresh
+                ' paints it before the rebuild ties up the UI thread.
+                DBtrVw.Visible = False
+                Me.HideXMLTree.Size = DBtrVw.Size
+                Me.HideXMLTree.Location = DBtrVw.Location
+                Me.HideXMLTree.Visible = True
+                Me.HideXMLTree.Refresh()
+
+                'Clear Treeview
+                DBtrVw.Nodes.Clear()
+                'Add root node
+                DBtrVw.Nodes.Add(New TreeNode(MyDataSet.DataSetName))
+
+                'Build edit item list
+                'Top-level standard nodes (PI, COMMENT, etc.)
+                Try
+                    ' Each TopStrings entry has the form type^1^name^2^value^3^rest. The fourth
+                    ' column of TopStringsEdit is allocated but never filled here. If TopStrings
+                    ' is Nothing, this block throws, no top-level nodes are added, and the tables
+                    ' are still built.
+                    ReDim TopStringsEdit(TopStrings.Length - 1, 3)
+                    Dim ia, ix, iy, iz As Integer
+                    Dim cPart As String
+                    For ia = 0 To TopStrings.Length - 1
+                        'Get node name and value
+                        ix = InStr(TopStrings(ia), "^1^")
+                        iy = InStr(TopStrings(ia), "^2^")
+                        iz = InStr(TopStrings(ia), "^3^")
+                        ' cPart is the text between ^2^ and ^3^. For "X^1^abc^2^ hello ^3^": ix=2,
+                        ' iy=8, iz=18, so cPart is "hello", the name Mid(…, 5, 3) is "abc" and the
+                        ' type Mid(…, 1, 1) is "X".
+                        cPart = Trim(Mid(TopStrings(ia), iy + 3, iz - iy - 3))
+
+                        'Correct contiguous line feeds
+                        While InStr(cPart, Chr(10)) = 1 Or InStr(cPart, Chr(13)) = 1
+                            Try
+                                cPart = Mid(cPart, 2)
+                            Catch eL As Exception
+                            End Try
+                        End While
+
+                        If Mid(TopStrings(ia), 1, ix - 1) = cDocType Then
+                            'Tag and display node based on all three parts
+                            Dim MyNewNode As New TreeNode(cDoc)
+                            DBtrVw.Nodes(0).Nodes.Add(MyNewNode)
+
+                            'DOCTYPE subheader
+                            Dim cDocTmp As String
+                            cDocTmp = Trim(Mid(TopStrings(ia), iz + 3))
+                            If cDocTmp <> "" Then
+                                MyNewNode = New TreeNode(cDocTmp)
+                                MyNewNode.Tag = cDocStartMark & CStr(ia) & "^C!" & CStr(ia) & _
+                                    cDocEndMark & Mid(TopStrings(ia), ix + 3, iy - ix - 3)
+
+                                ' Nodes(ia) is the container added just above. This holds only
+                                ' because each top entry adds exactly one child to the root, in
+                                ' order, before any table rows are added.
+                                DBtrVw.Nodes(0).Nodes(ia).Nodes.Add(MyNewNode)
+                            End If
+
+                            'Element Name
+                            MyNewNode = New TreeNode(cPart)
+                            MyNewNode.Tag = cDocElementStart & CStr(ia) & "^C!" & CStr(ia) & _
+                                cDocElementEnd & CStr(IIf(cDocTmp = "", ": " & Mid(TopStrings(ia), ix + 3, iy - ix - 3), ""))
+                            DBtrVw.Nodes(0).Nodes(ia).Nodes.Add(MyNewNode)
+
+                            'Edit string
+                            TopStringsEdit(ia, 0) = cAdd & Mid(TopStrings(ia), ix + 3, iy - ix - 3) & _
+                                CStr(IIf(cDocTmp <> "", " " & cDocTmp, "")) & " [" & cPart & "]>"
+                            TopStringsEdit(ia, 1) = cDocTmp
+                            TopStringsEdit(ia, 2) = cPart
+                        Else
+                            'Any other top node
+                            Dim MyNewNode As New TreeNode(cPart)
+                            MyNewNode.Tag = Mid(TopStrings(ia), 1, ix - 1) & cStartMark & CStr(ia) & "^C!" & CStr(ia) & _
+                                            "^D!" & Mid(TopStrings(ia), 1, ix - 1) & ": " & Mid(TopStrings(ia), ix + 3, iy - ix - 3)
+                            DBtrVw.Nodes(0).Nodes.Add(MyNewNode)
+
+                            'Node edit string
+                            If Mid(TopStrings(ia), 1, ix - 1) = cComment Then
+                                TopStringsEdit(ia, 0) = cComment & Mid(TopStrings(ia), ix + 3, iy - ix - 3) & " " & cPart & "-->"
+                            ElseIf Mid(TopStrings(ia), 1, ix - 1) = cCData Then
+                                TopStringsEdit(ia, 0) = "<![" & Mid(TopStrings(ia), ix + 3, iy - ix - 3) & " [" & cPart & "]]>"
+                            Else
+                                TopStringsEdit(ia, 0) = "<?" & Mid(TopStrings(ia), ix + 3, iy - ix - 3) & " " & cPart & "?>"
+                            End If
+                        End If
+                    Next ia
+                Catch exT As Exception
+                End Try
+
+                Dim dtable As DataTable
+                For Each dtable In MyDataSet.Tables
+                    ' Only tables with no parent relation start a branch. Child tables are reached
+                    ' through AddChild.
+                    If dtable.ParentRelations.Count = 0 Then
+                        'This kicks off addition of each top-level row, which loops through the rows
+                        'Then the tables with this table as their parent, which kicks off that loop,
+                        'which will in turn call itself with a different child table, etc. etc.
+                        AddNodes(dtable, DBtrVw.Nodes(0))
+                    End If
+                Next
+
+                'Expand all nodes
+                DBtrVw.ExpandAll()
+
+                If Not TargetNode Is Nothing Then
+                    TargetNodeReplacement = DBtrVw.Nodes(0)
+                    Try
+                        ' ExpandAll has made every node visible, so this walk reaches the whole
+                        ' tree in display order. If no tag matches, NextVisibleNode returns
+                        ' Nothing, the Tag access throws, and the catch leaves the selection
+                        ' unset.
+                        While TargetNodeReplacement.Tag <> TargetNodeTag
+                            TargetNodeReplacement = TargetNodeReplacement.NextVisibleNode
+                        End While
+                        DBtrVw.SelectedNode = TargetNodeReplacement
+                    Catch exx As Exception
+                    End Try
+
+                Else
+                    DBtrVw.SelectedNode = DBtrVw.Nodes(0)
+                End If
+
+                ' This must stay last. Any exception above skips it and leaves the cover label up.
+                Me.HideXMLTree.Visible = False
+                DBtrVw.Visible = True
+
+            Catch ex As Exception
+            End Try
+
+        End Sub
+
+        Private Sub AddNodes(ByVal dtable As DataTable, _
+                ByVal tNode As TreeNode)
+
+            'Add this table's rows
+            Dim dRow As DataRow
+            Dim intRow As Integer
+            intRow = 0
+            For Each dRow In dtable.Rows
+                Dim MyNewNode As New TreeNode(dtable.TableName)
+                ' Row tag: start mark, table name, middle mark and the row's index in dtable.Rows.
+                MyNewNode.Tag = cStartMark & dtable.TableName & cMiddleMark & CStr(intRow)
+                tNode.Nodes.Add(MyNewNode)
+                Dim intColumn As Integer
+                For intColumn = 0 To dtable.Columns.Count - 1
+                    ' intColumn counts hidden columns too, so the ^C! number is the index in the
+                    ' full column list.
+                    If dRow.Table.Columns(intColumn).ColumnMapping <> MappingType.Hidden Then
+                        Dim MyNodeComment As New TreeNode(dRow(intColumn).ToString)
+                        ' Leaf tag: table ^A! table ^B! row ^C! column ^D! column name. The text
+                        ' after ^D! becomes the editor label.
+                        MyNodeComment.Tag = dRow.Table.TableName & "^A!" & dRow.Table.TableName & "^B!" & _
+                            CStr(intRow) & "^C!" & CStr(intColumn) & "^D!" & dRow.Table.Columns(intColumn).ColumnName
+                        MyNewNode.Nodes.Add(MyNodeComment)
+                    End If
+                Next intColumn
+
+                AddChild(dtable, dRow, MyNewNode)
+                intRow = intRow + 1
+            Next
+        End Sub
+
+        'Add child row nodes to the specified node
+        Private Sub AddChild(ByVal dtable As DataTable, _
+                            ByVal Rows As DataRow, _
+                            ByVal tNode As TreeNode)
+
+            Try
+                Dim drC As DataRow
+                Dim n, col As Integer
+                Dim dRelation As DataRelation
+                For Each dRelation In dtable.ChildRelations
+                    'Get child rows for this row
+                    Dim ChildRowsArr() As DataRow = Rows.GetChildRows(dRelation)
+                    For Each drC In ChildRowsArr
+                        ' n is the child's position in the child table's whole Rows collection,
+                        ' not among this parent's children. Row tags therefore index the table
+                        ' directly. If the row is not found, n ends equal to Rows.Count.
+                        n = 0
+                        For Each dRowchild As DataRow In dRelation.ChildTable.Rows
+                            If (drC Is dRowchild) Then
+                                Exit For
+                            End If
+                            n = n + 1
+                        Next
+                        Dim MyNewNode As New TreeNode(dRelation.ChildTable.TableName)
+                        MyNewNode.Tag = cStartMark & dRelation.ChildTable.TableName & cMiddleMark & CStr(n)
+                        tNode.Nodes.Add(MyNewNode)
+
+                        For col = 0 To drC.ItemArray.Length - 1
+                            If drC.Table.Columns(col).ColumnMapping <> MappingType.Hidden Then
+                                Dim MyNodeComment As New TreeNode(drC(col).ToString)
+                                ' The first tag part is the relation name, which
+                                ' DataRelation.ToString returns. Top-level rows use the table name
+                                ' there instead.
+                                MyNodeComment.Tag = dRelation.ToString & "^A!" & dRelation.ChildTable.TableName & _
+                                    "^B!" & CStr(n) & "^C!" & CStr(col) & "^D!" & dRelation.ChildTable.Columns(col).ColumnName
+                                MyNewNode.Nodes.Add(MyNodeComment)
+                            End If
+
+                        Next col
+                        AddChild(dRelation.ChildTable, drC, MyNewNode)
+                    Next
+
+                Next
+
+            Catch ex As Exception
+            End Try
+
+        End Sub
+
+        Private Sub DBtrVw_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DBtrVw.KeyDown
+            'Enter to edit selected node, Delete to delete it
+            If e.KeyCode = Keys.Enter Then
+                Try
+                    StartNodeEdit(DBtrVw.SelectedNode)
+                Catch exE As Exception
+                End Try
+            ElseIf e.KeyCode = Keys.Delete Then
+                DeleteXMLNode(DBtrVw.SelectedNode)
+            End If
+        End Sub
+
+        Private Sub AddLeafNodesVer2(ByVal dtable As DataTable, _
+            ByVal drC As DataRow, ByVal dtableCopy As DataTable)
+            Dim dRowchild As DataTable
+            Dim dRelation As DataRelation
+            Dim r() As DataRow
+            Dim c As DataRow
+            Dim i As Integer
+
+            Try
+                For Each dRelation In dtable.ChildRelations
+                    r = drC.GetChildRows(dRelation)
+                    For i = 0 To r.GetUpperBound(0)
+                        'Check for existing target table
+                        If Not CopyDataSet.Tables.Contains(r(i).Table.TableName) Then
+                            ' Clone copies the schema only. The table and its "_Id" relation are
+                            ' created the first time that table is met.
+                            dRowchild = r(i).Table.Clone
+                            CopyDataSet.Tables.Add(dRowchild)
+                            Dim DRel As New DataRelation(dRelation.RelationName, dtableCopy.Columns(dtableCopy.TableName & "_Id"), _
+                                dRowchild.Columns(dtableCopy.TableName & "_Id"))
+                            CopyDataSet.Relations.Add(DRel)
+                        End If
+                        'Copy over source row fields
+                        c = CopyDataSet.Tables(r(i).Table.TableName).NewRow()
+                        For j As Integer = 0 To r(i).Table.Columns.Count - 1
+                            c(j) = CStr(r(i)(j))
+                        Next
+                        CopyDataSet.Tables(r(i).Table.TableName).Rows.Add(c)
+                        'Call this procedure recursively for child rows
+                        AddLeafNodesVer2(r(i).Table, r(i), dRowchild)
+                    Next
+                Next
+            Catch ex As Exception
+            End Try
+
+        End Sub
+
+        'Add child rows of the specified row to the dataset
+        Private Sub AddLeafNodes(ByVal dtable As DataTable, _
+            ByVal drC As DataRow, ByVal drCP As DataRow)
+            Dim dRowchild As DataTable
+            Dim xtable As DataTable
+            Dim dRelation As DataRelation
+            Dim r() As DataRow
+            Dim c As DataRow
+            Dim i As Integer
+
+            Try
+                For Each dRelation In dtable.ChildRelations
+                    r = drC.GetChildRows(dRelation)
+                    For i = 0 To r.GetUpperBound(0)
+                        xtable = r(i).Table
+                        If Not MyDataSet.Tables.Contains(xtable.TableName) Then
+                            dRowchild = xtable.Clone
+                            MyDataSet.Tables.Add(dRowchild)
+                        End If
+                        c = MyDataSet.Tables(xtable.TableName).NewRow()
+                        'Copy over all row column values
+                        For j As Integer = 0 To xtable.Columns.Count - 1
+                            If xtable.Columns(j).ColumnName = dtable.TableName & "_Id" Then
+                                ' The parent key takes the value of the newly added parent copy
+                                ' drCP, so the copied subtree hangs under the copy and not the
+                                ' source.
+                                c(j) = CStr(drCP(dtable.TableName & "_Id"))
+                            ElseIf xtable.Columns(j).ColumnName = xtable.TableName & "_Id" Then
+                                ' The new row's own key is the table's current row count. With 5
+                                ' rows already present it gets 5, which stays unique only while
+                                ' the existing keys run 0 to Count-1.
+                                c(j) = MyDataSet.Tables(xtable.TableName).Rows.Count
+                            Else
+                                c(j) = CStr(r(i)(j))
+                            End If
+                        Next
+                        MyDataSet.Tables(xtable.TableName).Rows.Add(c)
+                        'Call this procedure recursively for child rows
+                        AddLeafNodes(xtable, r(i), c)
+                    Next
+                Next
+            Catch ex As Exception
+            End Try
+
+        End Sub
+
+        ''' <summary>
+        ''' A leaf opens the inline text box near the node. A row node whose tag starts with cTable
+        ''' opens the row dialog. Returns True only for the inline case.
+        ''' </summary>
+        Public Function StartNodeEdit(ByVal eNode As TreeNode) As Boolean
+            Try
+                Dim TextBoxHeight As Integer
+                Dim TextBoxWidth As Integer
+
+                If eNode.GetNodeCount(True) = 0 Then
+                    'Leaf node - edit inline
+                    TargetNodeTag = eNode.Tag
+
+                    TextBoxLabel.Visible = True
+
+                    TextBoxWidth = eNode.Bounds.Width + 10
+
+                    TextBoxHeight = 50
+
+                    With TreeTextBox
+                        'Left
+                        If eNode.Bounds.Left + (eNode.Bounds.Width * 2) + 10 > Me.Width Then
+                            If eNode.Bounds.Left + eNode.Bounds.Width + 10 > Me.Width Then
+                                .Left = eNode.Bounds.Left
+                                TextBoxWidth = Me.Width - .Left
+                            Else
+                                .Left = eNode.Bounds.Left + (Me.Width - TextBoxWidth - eNode.Bounds.Left)
+                            End If
+                        Else
+                            .Left = eNode.Bounds.Left + eNode.Bounds.Width
+                        End If
+
+                        ' The minimum width is applied after Left has been set, so Left is not
+                        ' adjusted for it.
+                        If TextBoxWidth < 100 Then
+                            TextBoxWidth = 100
+                        End If
+
+                        ' One line per LF plus one. Each line takes node height + 2, with 50 as
+                        ' the minimum. Example: 3 lines at node height 16 give 54.
+                        If InStr(eNode.Text, Chr(10)) > 0 Then
+                            Dim g As Integer = 1
+                            Dim strSubp As String = eNode.Text
+
+                            While InStr(strSubp, Chr(10)) > 0
+                                strSubp = Mid(strSubp, InStr(strSubp, Chr(10)) + 1)
+                                g = g + 1
+                            End While
+
+                            TextBoxHeight = (eNode.Bounds.Height + 2) * g
+                            If TextBoxHeight < 50 Then
+                                TextBoxHeight = 50
+                            End If
+
+                        End If
+
+                        'Top
+                        .Top = eNode.Bounds.Bottom + eNode.Bounds.Height - 3
+
+                        TextBoxLabel.Top = eNode.Bounds.Bottom - 4
+
+                        ' If the box would pass the bottom, it flips above the node when there is
+                        ' room above. Otherwise it shrinks to the space left below.
+                        If eNode.Bounds.Bottom + TextBoxHeight - 4 > Me.Height Then
+                            If TextBoxHeight < eNode.Bounds.Bottom Then
+                                .Top = .Top - TextBoxHeight
+                                TextBoxLabel.Top = TextBoxLabel.Top - TextBoxHeight
+                            Else
+                                TextBoxHeight = Me.Height - eNode.Bounds.Bottom - 5
+                                .Top = .Top - 5
+                                TextBoxLabel.Top = TextBoxLabel.Top - 5
+                            End If
+                        End If
+
+                        .Width = TextBoxWidth
+                        .Height = TextBoxHeight
+
+                        .Text = eNode.Text
+                        TextBoxLabel.Left = .Left
+                        TextBoxLabel.Height = eNode.Bounds.Height + 2
+                        TextBoxLabel.Width = .Width
+                        TextBoxLabel.Text = Mid(CStr(eNode.Tag), InStr(CStr(eNode.Tag), "^D!") + 3)
+                        ' The label and box are pushed down so neither starts above the tree.
+                        If TextBoxLabel.Top < DBtrVw.Top Then
+                            TextBoxLabel.Top = DBtrVw.Top
+                            .Top = DBtrVw.Top + TextBoxLabel.Height
+                        End If
+                        .Visible = True
+                        .Show()
+                        .Focus()
+                    End With
+                    StartNodeEdit = True
+                Else 'Non-leaf node
+                    If Mid(CStr(eNode.Tag), 1, 7) = cTable Then
+                        Dim MyNewNode As New frmTreeRowEdit
+                        With MyNewNode
+                            ' The dialog is made at least as wide as this control.
+                            .Width = IIf(Me.Width < .Width, .Width, Me.Width)
+                            .eNode = eNode
+                            .DBDataSet = MyDataSet
+                            .ShowDialog()
+
+                            'Are there any pending changes in the table node edit form?
+                            Modified = .Modified
+                            Common.Modified = .Modified
+                        End With
+                    End If
+                End If
+
+            Catch ex As Exception
+                StartNodeEdit = False
+            End Try
+        End Function
+
+        Private Sub DBtrVw_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DBtrVw.MouseDown
+            'Which button did we click?
+            MouseButtonClicked = e.Button
+        End Sub
+
+        Private Sub DBtrVw_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DBtrVw.DoubleClick
+            'Selected node defined? Put up edit textbox if so
+            Try
+                ' The editor starts only when the selected node's tag equals TargetNodeTag and the
+                ' editor is hidden.
+                If TargetNodeTag = DBtrVw.SelectedNode.Tag And (TreeTextBox.Visible = False) Then
+                    StartNodeEdit(DBtrVw.SelectedNode)
+                End If
+            Catch ex As Exception
+            End Try
+        End Sub
+
+        Private Sub TreeTextBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TreeTextBox.KeyDown
+            'Esc hides the editor
+            If e.KeyCode = Keys.Escape Then
+                TreeTextBox.Visible = False
+                TextBoxLabel.Visible = False
+            End If
+
+        End Sub
+
+        Private Sub MenuItemEdit_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemEdit.Popup
+            SetMenuItems(MenuItemEdit)
+        End Sub
+
+        Private Sub EditMenu_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuEdit.Popup
+            SetMenuItems(menuEdit)
+        End Sub
+
+        Private Sub MenuEditEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditEdit.Click
+            If TreeHasFocus Then
+                StartNodeEdit(DBtrVw.SelectedNode)
+            End If
+        End Sub
+
+        Private Sub MenuEditInsert1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditInsert1.Click
+            PasteXMLNode(DBtrVw.SelectedNode)
+        End Sub
+
+        Private Sub MenuEditCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuEditCut.Click
+            If TreeHasFocus Then
+                ' Copy must run before delete, since delete removes the node that copy reads.
+                CopyXMLNode(DBtrVw.SelectedNode)
+                DeleteXMLNode(DBtrVw.SelectedNode)
+            End If
+        End Sub
+
+        Private Sub MenuEditCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditCopy.Click
+            If TreeHasFocus Then
+                CopyXMLNode(DBtrVw.SelectedNode)
+            End If
+        End Sub
+
+        Private Sub MenuEditPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditPaste.Click
+            'Paste from node menu
+            If TreeHasFocus Then
+                PasteXMLNode(DBtrVw.SelectedNode)
+            End If
+        End Sub
+
+        Private Sub MenuEditDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditDelete.Click
+            If TreeHasFocus Then
+                DeleteXMLNode(DBtrVw.SelectedNode)
+            End If
+        End Sub
+
+        Private Sub MenuEditFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditFind.Click
+            If TreeHasFocus Then
+                FindClick(cFind)
+            End If
+        End Sub
+
+        Private Sub MenuEditReplace_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditReplace.Click
+            If TreeHasFocus Then
+                FindClick(cReplace)
+            End If
+        End Sub
+
+        Public Sub FindClick(ByVal title As String)
+            Dim FindForm As New frmFind
+            FindForm.Text = title
+            FindForm.ShowDialog()
+            If FindForm.Result Then
+                ' A confirmed dialog runs Find Next through the menu item's own handler.
+                MenuEditFindNext.PerformClick()
+            End If
+        End Sub
+
+        Private Sub AddLeafNodesVer2(ByVal dtable As DataTable, _
+            ByVal drC As DataRow)
+            Dim dRowchild As DataRow
+            Dim dRelation As DataRelation
+            Dim r() As DataRow
+            Dim i, n As Integer
+            Dim ix As Integer
+
+            Try
+                For Each dRelation In dtable.ChildRelations
+                    r = drC.GetChildRows(dRelation)
+                    For Each dRowchild In r
+                        ' The position is counted the same way as in AddChild so the result
+                        ' strings match the node tags.
+                        n = 0
+                        For Each drCh As DataRow In dRelation.ChildTable.Rows
+                            If (drCh Is dRowchild) Then
+                                Exit For
+                            End If
+                            n = n + 1
+                        Next
+                        For i = 0 To dRowchild.ItemArray.Length - 1
+                            If dRowchild.Table.Columns(i).ColumnMapping <> MappingType.Hidden Then
+                                ' Matches against the raw field text of rows below drC, skipping
+                                ' hidden columns. The stored string has the same format as the
+                                ' leaf tags built in AddChild, so results can be compared with
+                                ' node tags.
+                                ix = InStr(dRowchild(i).ToString, FindText)
+                                If ix > 0 Then
+                                    ResultFounded = True
+                                    ' FindStrings must already be allocated before this runs.
+                                    ' Otherwise GetUpperBound throws and the catch ends the whole
+                                    ' search.
+                                    ReDim Preserve FindStrings(FindStrings.GetUpperBound(0) + 1)
+                                    FindStrings(FindStrings.GetUpperBound(0)) = dRelation.ToString & _
+                                        "^A!" & dRelation.ChildTable.TableName & _
+                                        "^B!" & CStr(n) & "^C!" & CStr(i) & _
+                                        "^D!" & dRelation.ChildTable.Columns(i).ColumnName
+                                End If
+                            End If
+                        Next i
+                        AddLeafNodesVer2(dRelation.ChildTable, dRowchild)
+                    Next
+                Next
+            Catch ex As Exception
+            End Try
+
+        End Sub
+
+
+        Private Sub MenuEditFont_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditFont.Click
+            DBtrVw.Font = FontClick(cTextBoxFont)
+        End Sub
+
+#Region "Treeview and textbox events"
+
+        Private Sub TreeView_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles DBtrVw.GotFocus
+            'TreeView got focus
+            TreeHasFocus = True
+        End Sub
+
+        Private Sub TreeView_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles DBtrVw.LostFocus
+            'TreeView lost focus
+            TreeHasFocus = False
+        End Sub
+
+        Public Function CanPaste(ByVal currNode As TreeNode) As Boolean
+            Dim indx As Integer
+            ' Zero means nothing is on the clipboard. A row node, whose tag has cMiddleMark,
+            ' accepts only a value of 2. Other table or untagged nodes refuse. Any other node
+            ' accepts only 1 with a non-empty type.
+            If CBClipPrevious = 0 Then
+                CanPaste = False
+            ElseIf Mid(CStr(currNode.Tag), 1, 7) = cTable Or currNode.Tag = "" Then
+                indx = InStr(CStr(currNode.Tag), cMiddleMark)
+                If indx > 0 Then
+                    CanPaste = CBClipPrevious = 2
+                Else
+                    CanPaste = False
+                End If
+            Else
+                CanPaste = (CBClipPrevious = 1 And CBClipPreviousType <> "")
+            End If
+        End Function
+
+#End Region
+
+        ''' <summary>
+        ''' Returns the total row count over all tables as a string, or "" on failure, for example
+        ''' when xmlds is Nothing.
+        ''' </summary>
+        Public Function DataSetRecordsCount(ByVal xmlds As DataSet) As String
+            Try
+                Dim mytable As DataTable
+                Dim rowsCount As Integer = 0
+                For Each mytable In xmlds.Tables
+                    rowsCount = rowsCount + mytable.Rows.Count
+                Next
+                DataSetRecordsCount = CStr(rowsCount)
+            Catch ex As Exception
+                DataSetRecordsCount = ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' This handles the bottom panel's resize and keeps each separator 2 pixels left of its
+        ''' label.
+        ''' </summary>
+        Private Sub DBtrVw_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomPanel.Resize
+            Seprtr1.Left = lblRows.Left - 2
+            Seprtr2.Left = lblRow.Left - 2
+            Seprtr3.Left = lblField.Left - 2
+        End Sub
+
+        Public Function FontClick(Optional ByVal TagName As String = "") As Drawing.Font
+            Try
+                With dlgFont
+                    ' cFont selects the general font settings. Any other tag selects the XML font
+                    ' settings.
+                    If TagName = cFont Then
+                        .Font = New Font(FontName, CInt(FontSize), FontValue(FontStyle))
+                        .ShowDialog()
+                        FontName = .Font.Name
+                        ' The style is stored as the enum text, such as "Bold, Italic", which
+                        ' FontValue parses again.
+                        FontStyle = .Font.Style.ToString
+                        ' Sizes are stored as whole numbers. CInt uses banker's rounding, so 10.5
+                        ' becomes 10.
+                        FontSize = CStr(CInt(.Font.Size))
+                    Else
+                        .Font = New Font(XMLFont, CInt(XMLFontSize), FontValue(XMLFontStyle))
+                        .ShowDialog()
+                        XMLFont = .Font.Name
+                        XMLFontStyle = .Font.Style.ToString
+                        XMLFontSize = CStr(CInt(.Font.Size))
+                    End If
+
+                    Return .Font
+                End With
+            Catch ex As Exception
+            End Try
+        End Function
+
+        Public Function FontValue(ByVal FontName As String) As System.Drawing.FontStyle
+            ' The argument is a style string. It is matched by substring after upper-casing, so
+            ' word order does not matter.
+            If InStr(UCase(FontName), cBold) > 0 And InStr(UCase(FontName), cItalic) > 0 Then
+                Return System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Italic
+            ElseIf InStr(UCase(FontName), cItalic) > 0 Then
+                Return System.Drawing.FontStyle.Italic
+            ElseIf InStr(UCase(FontName), cBold) > 0 Then
+                Return System.Drawing.FontStyle.Bold
+            Else
+                Return System.Drawing.FontStyle.Regular
+            End If
+
+        End Function
+
+    End Class
+End Namespace

@@ -1,0 +1,218 @@
+Namespace FenlaRen
+''' <summary>
+''' Holds a cell matrix, a header array and the colours and fonts taken from a DataGrid for drawing.
+''' </summary>
+Public Class Grid
+
+    'Properties corresponding with those of a DataGrid
+    Public Cells(,) As FenlaRen.Cell
+    Public Headers() As FenlaRen.Header
+    Private prvt_Font As Font
+    Private prvt_HeaderFont As Font
+    Public HeaderBackColor, HeaderForeColor, LineColor, _
+           ForeColor, BackColor, CaptionBackColor, CaptionForeColor, _
+           AlternatingBackColor As Color
+    Public CaptionFont As Font
+    Public CaptionText As String
+    Private prvt_Rows, prvt_Columns As Integer
+    Public BlackWhite As Boolean
+
+#Region "Default Properties"
+
+    ''' <summary>
+    ''' Out-of-range reads return Nothing and out-of-range writes are ignored; Cells must already be
+    ''' allocated.
+    ''' </summary>
+    Default Public Property DefltPrprt(ByVal RowNumber As Integer, ByVal ColumnNumber As Integer) As Cell
+        Get
+            If RowNumber >= 0 AndAlso ColumnNumber >= 0 AndAlso _
+                RowNumber <= Cells.GetUpperBound(0) AndAlso ColumnNumber <= Cells.GetUpperBound(1) Then
+                DefltPrprt = Cells(RowNumber, ColumnNumber)
+            Else : DefltPrprt = Nothing
+            End If
+        End Get
+        Set(ByVal Value As Cell)
+            If RowNumber >= 0 AndAlso ColumnNumber >= 0 AndAlso _
+                RowNumber <= Cells.GetUpperBound(0) AndAlso ColumnNumber <= Cells.GetUpperBound(1) Then
+                Cells(RowNumber, ColumnNumber) = Value
+            End If
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The target slot comes from the passed cell's own row and column and is not bounds-checked.
+    ''' </summary>
+    Default Public WriteOnly Property DefltPrprt(ByVal cell As FenlaRen.Cell) As Cell
+        Set(ByVal Value As Cell)
+            Cells(cell.RowNumber, cell.ColumnNumber) = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Not bounds-checked, unlike the row-and-column indexer.
+    ''' </summary>
+    Default Public ReadOnly Property DefltPrprt(ByVal Column As Integer) As Header
+        Get
+            DefltPrprt = Headers(Column)
+        End Get
+    End Property
+
+#End Region
+
+    Public Property Font() As Font
+        Get
+            Return prvt_Font
+        End Get
+        Set(ByVal Value As Font)
+            prvt_Font = Value
+        End Set
+    End Property
+
+    Public Property HeaderFont() As Font
+        Get
+            Return prvt_HeaderFont
+        End Get
+        Set(ByVal Value As Font)
+            prvt_HeaderFont = Value
+        End Set
+    End Property
+
+
+    Private Sub fill_grid_table_style(ByVal DtGd As DataGrid, ByVal DtTbl As DataTable)
+        Dim Grphcs As System.Drawing.Graphics
+        Dim GrdTblStyl As New DataGridTableStyle
+        Dim clsGlbFnctns As GlobFunctions
+        Dim i As Integer
+
+        Grphcs = DtGd.CreateGraphics
+        clsGlbFnctns = New GlobFunctions
+        Try
+
+            Try
+                ' Cleared first so the new style is the only one, which applylayout reads as
+                ' TableStyles(0).
+                DtGd.TableStyles.Clear()
+                With GrdTblStyl
+                    .MappingName = DtTbl.TableName
+                    .BackColor = clsGlbFnctns.StringToColor(ICWSettings.gc_grid_back_color, False)
+                    .ForeColor = clsGlbFnctns.StringToColor(ICWSettings.gc_grid_fore_color, False)
+                    .GridLineColor = Color.MediumSlateBlue
+                    .HeaderBackColor = clsGlbFnctns.StringToColor(ICWSettings.gc_header_back_color, False)
+                    .HeaderForeColor = clsGlbFnctns.StringToColor(ICWSettings.gc_header_fore_color, False)
+                    ' With alternating rows off, both colours are made equal; applylayout relies
+                    ' on that equality.
+                    If ICWSettings.gc_use_alt_row_color Then
+                        .AlternatingBackColor = clsGlbFnctns.StringToColor(ICWSettings.gc_alt_row_color, False)
+                    Else : .AlternatingBackColor = .BackColor
+                    End If
+                    .RowHeaderWidth = 10
+                End With
+
+                For i = 0 To DtTbl.Columns.Count - 1
+                    ' Hidden columns get no style, so style indexes shift down after any hidden
+                    ' column.
+                    If DtTbl.Columns(i).ColumnMapping <> MappingType.Hidden Then
+                        Dim txtclmnstyle As New DataGridTextBoxColumn
+                        With txtclmnstyle
+                            .HeaderText = DtTbl.Columns(i).ColumnName
+                            .MappingName = DtTbl.Columns(i).ColumnName
+                            .TextBox.Width = DtGd.GetCellBounds(0, i).Width
+                            ' Height is the measured header text plus 10 pixels of padding, e.g.
+                            ' 13.6 rounds to 14, giving 24.
+                            .TextBox.Height = CInt(Grphcs.MeasureString(.HeaderText, DtGd.HeaderFont).Height) + 10
+                        End With
+                        GrdTblStyl.GridColumnStyles.Add(txtclmnstyle)
+                    End If
+                Next
+                ' On any error the style is not added, and the grid keeps no table style because
+                ' it was cleared above.
+                DtGd.TableStyles.Add(GrdTblStyl)
+            Catch ex As Exception
+
+            End Try
+
+        Finally
+            Grphcs.Dispose()
+        End Try
+    End Sub
+
+    Private Sub fill_grid_headers(ByVal DtGd As DataGrid, ByVal DtTbl As DataTable)
+        Try
+            Me.CaptionFont = DtGd.CaptionFont
+            Me.CaptionText = DtGd.CaptionText
+
+            If DtGd.TableStyles.Count > 0 AndAlso DtGd.TableStyles(DtTbl.TableName).GridColumnStyles.Count > 0 Then
+                Dim i As Integer
+                ' The last element of Headers is never filled here.
+                For i = 0 To Me.Headers.Length - 2  'fill header array
+
+                    Dim CllTblStle As DataGridColumnStyle = _
+                        DtGd.TableStyles(DtTbl.TableName).GridColumnStyles.Item(i)
+                    ' With at least two rows, the header takes the first-row cell's position;
+                    ' otherwise it is placed at the origin.
+                    If Me.Cells.GetLength(0) - 1 > 0 Then  'cells available
+                        Me.Headers(i) = New Header(i, DtGd.HeaderFont, _
+                            CllTblStle.Alignment, New RectangleF(Me.Cells(0, i).Location.X, _
+                            Me.Cells(0, i).Location.Y, Me.Cells(0, i).Location.Width, Me.Cells(0, i).Location.Height), _
+                            CllTblStle.HeaderText)
+                    Else
+                        ' CInt rounds the size to whole pixels, e.g. a width of 80.6 becomes 81.
+                        Dim Rct As Rectangle = New Rectangle(0, 0, CInt(Me.Cells(0, i).Location.Width), CInt(Me.Cells(0, i).Location.Height))
+                        Dim rctf As RectangleF = CType(Rct, RectangleF)
+                        Me.Headers(i) = New Header(i, DtGd.HeaderFont, CllTblStle.Alignment, rctf, CllTblStle.HeaderText)
+                    End If
+
+                Next
+            End If
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Requires at least one table style on the grid; this method has no error handling.
+    ''' </summary>
+    Private Sub applylayout(ByVal DtGd As DataGrid)
+
+        If Me.BlackWhite Then
+            Me.HeaderBackColor = Color.FloralWhite
+            Me.HeaderForeColor = Color.Black
+            Me.LineColor = Color.Gray
+            Me.ForeColor = Color.Black
+            Me.BackColor = Color.White
+            Me.CaptionBackColor = Color.GhostWhite
+            Me.CaptionForeColor = Color.Black
+
+            ' Equal colours mean alternating rows are off, so the black-and-white scheme uses
+            ' plain white.
+            If DtGd.TableStyles(0).AlternatingBackColor.Equals(DtGd.TableStyles(0).BackColor) Then
+                Me.AlternatingBackColor = Color.White
+            Else : Me.AlternatingBackColor = Color.LightGray
+            End If
+
+        Else
+            Me.HeaderBackColor = DtGd.TableStyles(0).HeaderBackColor
+            Me.HeaderForeColor = DtGd.TableStyles(0).HeaderForeColor
+            Me.LineColor = DtGd.TableStyles(0).GridLineColor
+            Me.ForeColor = DtGd.TableStyles(0).ForeColor
+            Me.BackColor = DtGd.TableStyles(0).BackColor
+            Me.CaptionBackColor = DtGd.CaptionBackColor
+            Me.CaptionForeColor = DtGd.CaptionForeColor
+            Me.AlternatingBackColor = DtGd.TableStyles(0).AlternatingBackColor
+        End If
+
+    End Sub
+
+    Public ReadOnly Property Rows() As Integer
+        Get
+            Return prvt_Rows
+        End Get
+    End Property
+    Public ReadOnly Property Columns() As Integer
+        Get
+            Return prvt_Columns
+        End Get
+    End Property
+End Class
+End Namespace

@@ -1,0 +1,32 @@
+Namespace FenlaRen
+Public Class frmAd
+    Public Scnds As Integer
+#Region "CloseButtonClick"
+    Private Sub Form3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
+        Me.Close()
+    End Sub
+
+    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
+        NavigateBrowser()
+    End Sub
+
+    Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox3.Click
+        NavigateBrowser(Application.CurrentCulture.TwoLetterISOLanguageName)
+    End Sub
+
+    Private Sub DonateButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox4.Click, PictureBox1.Click, Button1.Click, Label3.Click, Label2.Click
+        NavigateBrowser("")
+    End Sub
+
+    Private Sub NavigateBrowser(Optional ByVal inAddr As String = "")
+        Try
+            System.Diagnostics.Process.Start(ChmURL + inAddr)
+        Catch ex As Exception
+            MessageBox.Show(CannotOpenInetBrowser, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
+        Me.Close()
+    End Sub
+#End Region
+
+End Class
+End Namespace

@@ -1,0 +1,206 @@
+Namespace FenlaRen
+Public Class frmFind
+    Inherits System.Windows.Forms.Form
+
+
+    Private FullValue As New ImagingVariables
+    Public Result As Boolean
+
+    Private Sub frmFind_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            AnchorIndexIF("")
+            AnchorIndexIR("")
+            Me.cbxFind.Text = Common.CFG.sFind
+            Me.cbxReplace.Text = Common.CFG.sReplace
+            Me.chbMatch.Checked = Common.CFG.bMatchin
+            Me.chbUp.Checked = Common.CFG.bUp
+            Me.Top = Common.CFG.nTop
+            Me.Left = Common.CFG.nLeft
+            If Me.Text = FenlaRen.Constants.mlMnuSrcRepl Then
+                Me.Height = Me.btnReplaceAll.Top + Me.btnReplaceAll.Height + 7 + SystemInformation.CaptionHeight + (SystemInformation.Border3DSize.Height * 2)
+                Me.Label2.Visible = False
+                Me.cbxReplace.Visible = False
+                Me.btnReplace.Image = FullValue.StringImage(FullValue.ReplGif)
+                Me.btnReplaceAll.Visible = False
+                Me.btnClose.Top = Me.btnReplace.Top + Me.btnReplace.Height + 7
+            Else
+                Me.Height = Me.btnClose.Top + Me.btnClose.Height + 7 + SystemInformation.CaptionHeight + (SystemInformation.Border3DSize.Height * 2)
+            End If
+        Catch ee As Exception
+        End Try
+    End Sub
+
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        Me.Close()
+    End Sub
+
+    Private Sub btnReplace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReplace.Click
+        Try
+            If Me.Text = FenlaRen.Constants.mlMnuSrcRepl Then
+                Me.Text = FenlaRen.Constants.mlTitleReplace
+                Me.Height = Me.btnClose.Top + Me.btnClose.Height * 2 + 14 + SystemInformation.CaptionHeight + (SystemInformation.Border3DSize.Height * 2)
+                Me.Label2.Visible = True
+                Me.btnReplace.Image = Nothing
+                Me.cbxReplace.Visible = True
+                Me.btnReplaceAll.Visible = True
+                Me.btnReplaceAll.Top = Me.btnReplace.Top + Me.btnReplace.Height + 7
+                Me.btnClose.Top = Me.btnReplace.Top + (Me.btnReplace.Height + 7) * 2
+            Else
+                Common.CFG.nCurItem = SearchReplace.wfOne
+                If Common.CFG.sFind <> Me.cbxFind.Text Then AnchorIndexIF(Common.CFG.sFind) : Common.CFG.bRegIsF = False
+                Common.CFG.sFind = Me.cbxFind.Text
+                If Common.CFG.sReplace <> Me.cbxReplace.Text Then AnchorIndexIR(Common.CFG.sReplace)
+                Common.CFG.sReplace = Me.cbxReplace.Text
+                Common.CFG.nTop = Me.Top : Common.CFG.nLeft = Me.Left
+                Result = False
+                If Common.CFG.sFind <> String.Empty Then
+                    Result = True
+                    Me.Close()
+                End If
+                Common.CFG.bFindDlg = True
+            End If
+        Catch ee As Exception
+        End Try
+    End Sub
+
+    Private Sub btnReplaceAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReplaceAll.Click
+        Try
+            Common.CFG.nCurItem = SearchReplace.wfAll
+            If Common.CFG.sFind <> Me.cbxFind.Text Then AnchorIndexIF(Common.CFG.sFind) : Common.CFG.bRegIsF = False
+            Common.CFG.sFind = Me.cbxFind.Text
+            If Common.CFG.sReplace <> Me.cbxReplace.Text Then AnchorIndexIR(Common.CFG.sReplace)
+            Common.CFG.sReplace = Me.cbxReplace.Text
+            Common.CFG.nTop = Me.Top : Common.CFG.nLeft = Me.Left
+            Result = False
+            If Common.CFG.sFind <> String.Empty Then
+                Result = True
+                Me.Close()
+            End If
+            Common.CFG.bFindDlg = True
+        Catch ee As Exception
+        End Try
+    End Sub
+
+    Public Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
+        Try
+            Common.CFG.nCurItem = SearchReplace.wfFird
+            If Common.CFG.sFind <> Me.cbxFind.Text Then AnchorIndexIF(Common.CFG.sFind) : Common.CFG.bRegIsF = False
+            Common.CFG.sFind = Me.cbxFind.Text
+            Common.CFG.nTop = Me.Top : Common.CFG.nLeft = Me.Left
+            Result = False
+            If Common.CFG.sFind <> String.Empty Then
+                Result = True
+                Me.Close()
+            End If
+            Common.CFG.bFindDlg = True
+        Catch ee As Exception
+        End Try
+    End Sub
+
+    Private Sub cbxFind_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cbxFind.KeyDown
+        Try
+            If e.KeyCode = Keys.Enter Then Me.btnFind.PerformClick()
+            If e.KeyCode = Keys.Escape Then Me.btnClose.PerformClick()
+        Catch ee As Exception
+        End Try
+    End Sub
+
+    Private Sub cbxReplace_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cbxReplace.KeyDown
+        Try
+            If e.KeyCode = Keys.Enter Then Me.btnReplace.PerformClick()
+            If e.KeyCode = Keys.Escape Then Me.btnClose.PerformClick()
+        Catch ee As Exception
+        End Try
+    End Sub
+
+    Private Sub chbMatch_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbMatch.CheckStateChanged
+        Common.CFG.bMatchin = Me.chbMatch.Checked
+    End Sub
+
+    Private Sub chbUp_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbUp.CheckStateChanged
+        Common.CFG.bUp = Me.chbUp.Checked
+    End Sub
+
+    Private Function AnchorIndexIF(Optional ByVal sValue As String = "")
+        Dim sPrev As Boolean = False
+
+        Try
+            If sValue <> String.Empty Then
+                sPrev = InStr(Common.CFG.sSearch, sValue & " ^" & FenlaRen.Constants.msEvenMarker) > 0
+
+                If Not sPrev Then
+                    Common.CFG.sSearch = sValue & " ^" & FenlaRen.Constants.sRn & Common.CFG.sSearch
+
+                    Dim nAnchorF As Integer = 1
+                    Dim nAnchor As Integer = 1
+
+                    While True
+                        nAnchorF = InStr(nAnchorF + 3, Common.CFG.sSearch, "^", CompareMethod.Binary)
+                        nAnchor = nAnchor + 1
+                        If nAnchorF = 0 Or nAnchor > 15 Then Exit While
+                    End While
+
+                    If nAnchorF > 0 And nAnchor = 16 Then
+                        Common.CFG.sSearch = Mid(Common.CFG.sSearch, 1, nAnchorF + 3)
+                    End If
+                End If
+            End If
+            'Update combo box
+            Me.cbxFind.Items.Clear()
+            Me.cbxFind.BeginUpdate()
+            Dim nAnchorL As Integer = -2
+            Dim nAnchorG As Integer = 0
+            Do
+                nAnchorG = nAnchorL + 3
+                nAnchorL = InStr(nAnchorG, Common.CFG.sSearch, vbLf, CompareMethod.Binary)
+                If nAnchorL = 0 Then Exit Do
+                Me.cbxFind.Items.Add(Mid(Common.CFG.sSearch, nAnchorG, nAnchorL - nAnchorG))
+            Loop
+            Me.cbxFind.EndUpdate()
+
+        Catch ee As Exception
+        End Try
+    End Function
+
+    Private Function AnchorIndexIR(Optional ByVal sValue As String = "")
+        Dim sPrev As Boolean = False
+
+        Try
+            If sValue <> String.Empty Then
+                sPrev = InStr(Common.CFG.sReplc, sValue & " ^" & FenlaRen.Constants.msOddMarker) > 0
+
+                If Not sPrev Then
+                    Common.CFG.sReplc = sValue & " ^" & FenlaRen.Constants.sRn & Common.CFG.sReplc
+
+                    Dim nAnchorF As Integer = 1
+                    Dim nAnchor As Integer = 1
+
+                    While True
+                        nAnchorF = InStr(nAnchorF + 3, Common.CFG.sReplc, "^", CompareMethod.Binary)
+                        nAnchor = nAnchor + 1
+                        If nAnchorF = 0 Or nAnchor > 15 Then Exit While
+                    End While
+
+                    If nAnchorF > 0 And nAnchor = 16 Then
+                        Common.CFG.sReplc = Mid(Common.CFG.sReplc, 1, nAnchorF + 3)
+                    End If
+                End If
+            End If
+            'Update combo box
+            Me.cbxReplace.Items.Clear()
+            Me.cbxReplace.BeginUpdate()
+            Dim nAnchorL As Integer = -2
+            Dim nAnchorG As Integer = 0
+            Do
+                nAnchorG = nAnchorL + 3
+                nAnchorL = InStr(nAnchorG, Common.CFG.sReplc, vbLf, CompareMethod.Binary)
+                If nAnchorL = 0 Then Exit Do
+                Me.cbxReplace.Items.Add(Mid(Common.CFG.sReplc, nAnchorG, nAnchorL - nAnchorG))
+            Loop
+            Me.cbxReplace.EndUpdate()
+
+        Catch ee As Exception
+        End Try
+    End Function
+End Class
+End Namespace

@@ -1,0 +1,72 @@
+Namespace FenlaRen
+Public Class frmNewTable
+
+    Inherits System.Windows.Forms.Form
+    Public DBDataSet As DataSet
+    Public tblName As String
+    Public Relation As String
+    Public fromRelations As String
+    Public Result As Boolean
+
+    Private Sub frmNewTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim tbl As DataTable
+        Dim tnode As TreeNode, x As Exception
+        If fromRelations = String.Empty Then
+            Try
+                tnode = New TreeNode(msg.oRoot)
+                TreeView1.Nodes.Add(tnode)
+                For Each tbl In DBDataSet.Tables
+                    If tbl.ParentRelations.Count = 0 Then
+                        tnode = New TreeNode(tbl.TableName)
+                        TreeView1.Nodes(0).Nodes.Add(tnode)
+                        AddChildNode(tbl, tnode)
+                    End If
+                Next
+                TreeView1.ExpandAll()
+            Catch x
+            End Try
+        Else
+            TreeView1.Visible = False
+            Label2.ForeColor = Color.DarkBlue
+            Label2.Height = 40
+            Label2.Text = msg.Lang + fromRelations + msg.Lang2 + _
+                IIf(fromRelations = msg.One2One, "", msg.Lang3) + msg.MS + _
+                IIf(fromRelations = msg.OneMany, msg.Lang5, "")
+            With Label2
+                .Top -= 10
+            End With
+            With btnOk
+                .Top -= 110
+            End With
+            With btnCancel
+                .Top -= 110
+            End With
+            With btnHelp
+                .Top -= 110
+            End With
+            Me.Height -= 110
+            With Panel1
+                .Height -= 110
+            End With
+        End If
+    End Sub
+
+    Private Sub AddChildNode(ByVal tbl As DataTable, ByVal tnode As TreeNode)
+        'Addision children node to the current node
+        Dim dr As DataRelation, tn As TreeNode, x As Exception
+        Try
+            For Each dr In tbl.ChildRelations
+                tn = New TreeNode(dr.ChildTable.TableName)
+                tnode.Nodes.Add(tn)
+                AddChildNode(dr.ChildTable, tn)
+            Next
+        Catch x
+        End Try
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+
+End Class
+End Namespace

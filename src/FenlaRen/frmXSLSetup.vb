@@ -1,0 +1,688 @@
+Option Strict Off
+Option Explicit On
+Imports VB = Microsoft.VisualBasic
+Namespace FenlaRen
+Public Class frmXSLSetup
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        ' These three buttons are wired here instead of with Handles clauses. Adding a Handles
+        ' clause to the same handlers as well would run them twice per click. The calls must
+        ' follow InitializeComponent, because the controls are created there and AddHandler on a
+        ' control that is still Nothing throws.
+        AddHandler btnHelp.Click, AddressOf btnHelp_Click
+        AddHandler btnOk.Click, AddressOf btnOk_Click
+        AddHandler btnView.Click, AddressOf btnView_Click
+    End Sub
+
+    Public DBDataSet As System.Data.DataSet
+    Public XMLfileName As String
+    Public XSLfileName As String
+    Private GlobF As GlobFunctions
+    Private FldrPaths As String(,)
+    Private FldrCnts As Integer()
+    Private FNavFurther As Integer
+
+    Private Sub frmXSLSetup_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        ' Each stored colour is converted in its own Try, so one value that cannot be parsed
+        ' leaves only that swatch at its designer colour while the rest still load.
+        Try
+            pnlTitleFClr.BackColor = GlobF.StringToColor(clsDisplay.TitleFClr, True)
+        Catch
+
+        End Try
+        Try
+            pnlTitleBClr.BackColor = GlobF.StringToColor(clsDisplay.TitleBClr, True)
+        Catch
+
+        End Try
+        Try
+            pnlOddFClr.BackColor = GlobF.StringToColor(clsDisplay.OddRowFClr, True)
+        Catch
+
+        End Try
+        Try
+            pnlOddBClr.BackColor = GlobF.StringToColor(clsDisplay.OddRowBClr, True)
+        Catch
+
+        End Try
+        Try
+            pnlEvenFClr.BackColor = GlobF.StringToColor(clsDisplay.EvenRowFClr, True)
+        Catch
+
+        End Try
+        Try
+            pnlEvenBClr.BackColor = GlobF.StringToColor(clsDisplay.EvenRowBClr, True)
+        Catch
+
+        End Try
+        Try
+            pnlBorderClr.BackColor = GlobF.StringToColor(clsDisplay.BorderClr, True)
+        Catch
+
+        End Try
+        Try
+            pnlBgClr.BackColor = GlobF.StringToColor(clsDisplay.BgClr, True)
+        Catch
+
+        End Try
+        Try
+            pnlBorderClrLgt.BackColor = GlobF.StringToColor(clsDisplay.BorderLgtClr, True)
+        Catch
+
+        End Try
+        Try
+            pnlBorderClrDrk.BackColor = GlobF.StringToColor(clsDisplay.BorderDrkClr, True)
+        Catch
+
+        End Try
+        ' The text boxes are filled from clsDisplay whether or not the matching swatch conversion
+        ' above succeeded, so a box can show a value its swatch does not reflect.
+        txtbxTitleFont.Text = clsDisplay.TitleFont
+        txtbxTitleFClr.Text = clsDisplay.TitleFClr
+        txtbxTitleBClr.Text = clsDisplay.TitleBClr
+        txtbxTitleStyle.Text = clsDisplay.TitleStyle
+        txtbxTitleSize.Text = clsDisplay.TitleSize
+        txtbxOddFont.Text = clsDisplay.OddRowFont
+        txtbxOddFClr.Text = clsDisplay.OddRowFClr
+        txtbxOddBClr.Text = clsDisplay.OddRowBClr
+        txtbxOddStyle.Text = clsDisplay.OddRowStyle
+        txtbxOddSize.Text = clsDisplay.OddRowSize
+        txtbxEvenFont.Text = clsDisplay.EvenRowFont
+        txtbxEvenFClr.Text = clsDisplay.EvenRowFClr
+        txtbxEvenBClr.Text = clsDisplay.EvenRowBClr
+        txtbxEvenStyle.Text = clsDisplay.EvenRowStyle
+        txtbxEvenSize.Text = clsDisplay.EvenRowSize
+        txtbxBgClr.Text = clsDisplay.BgClr
+        txtbxBorderClr.Text = clsDisplay.BorderClr
+        txtbxBorderClrLgt.Text = clsDisplay.BorderLgtClr
+        txtbxBorderClrDrk.Text = clsDisplay.BorderDrkClr
+        txtbxBorder.Text = clsDisplay.BorderSize
+        txtbxCellP.Text = clsDisplay.CellPadding
+        txtbxCellS.Text = clsDisplay.CellSpacing
+        chbx.Checked = clsDisplay.ImgResize
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+
+    Private Sub Button1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button1.Click
+        ' The size box must hold a number. An empty or non-numeric text throws from CInt before
+        ' the dialog opens. The current box values seed the dialog, so it opens on the present
+        ' choice.
+        dlgFont.Font = New System.Drawing.Font(txtbxTitleFont.Text, CInt(txtbxTitleSize.Text), GetStyle(txtbxTitleStyle.Text))
+        ' The dialog result is not checked. On Cancel, dlgFont.Font stays as seeded above, so the
+        ' boxes get back their own values. The size is still rounded by CInt, for example 10.5
+        ' becomes 10 and 11.5 becomes 12.
+        dlgFont.ShowDialog()
+        txtbxTitleFont.Text = dlgFont.Font.Name
+        ' FontStyle.ToString gives names like "Bold" or "Bold, Italic". GetStyle reads this box
+        ' back by searching for those words, case-insensitively.
+        txtbxTitleStyle.Text = dlgFont.Font.Style.ToString()
+        txtbxTitleSize.Text = CStr(CInt(dlgFont.Font.Size))
+    End Sub
+
+    Private Sub Button2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button2.Click, pnlTitleFClr.Click
+        ' This handler serves both the button and the colour swatch, so clicking the swatch opens
+        ' the same picker. On Cancel, both the text and the swatch stay unchanged.
+        Dim dialogResult = dlgColor.ShowDialog()
+        If dialogResult = Windows.Forms.DialogResult.OK Then
+            ' Color.Name gives the known name for named colours, such as "Red", and lowercase ARGB
+            ' hex for the rest. Mid is 1-based, so an opaque custom colour named "ff336699" is
+            ' stored as "336699" with the alpha byte dropped. A named colour is stored unchanged.
+            ' The same conversion is repeated in every colour handler below.
+            txtbxTitleFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+            pnlTitleFClr.BackColor = dlgColor.Color
+        End If
+    End Sub
+
+    Private Sub Button3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button3.Click, pnlTitleBClr.Click
+        Dim dialogResult = dlgColor.ShowDialog()
+        If dialogResult = Windows.Forms.DialogResult.OK Then
+            txtbxTitleBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+            pnlTitleBClr.BackColor = dlgColor.Color
+        End If
+    End Sub
+
+    Private Sub ButtonO1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO1.Click
+        dlgFont.Font = New System.Drawing.Font(txtbxOddFont.Text, CInt(txtbxOddSize.Text), GetStyle(txtbxOddStyle.Text))
+        dlgFont.ShowDialog()
+        txtbxOddFont.Text = dlgFont.Font.Name
+        txtbxOddStyle.Text = dlgFont.Font.Style.ToString()
+        txtbxOddSize.Text = CStr(CInt(dlgFont.Font.Size))
+    End Sub
+
+    Private Sub ButtonO2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO2.Click, pnlOddFClr.Click
+        Dim dialogResult = dlgColor.ShowDialog()
+        If dialogResult = Windows.Forms.DialogResult.OK Then
+            txtbxOddFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+            pnlOddFClr.BackColor = dlgColor.Color
+        End If
+    End Sub
+
+    Private Sub ButtonO3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO3.Click, pnlOddBClr.Click
+        Dim dialogResult = dlgColor.ShowDialog()
+        If dialogResult = Windows.Forms.DialogResult.OK Then
+            txtbxOddBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+            pnlOddBClr.BackColor = dlgColor.Color
+        End If
+    End Sub
+
+    Private Sub ButtonE1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE1.Click
+        dlgFont.Font = New System.Drawing.Font(txtbxEvenFont.Text, CInt(txtbxEvenSize.Text), GetStyle(txtbxEvenStyle.Text))
+        dlgFont.ShowDialog()
+        txtbxEvenFont.Text = dlgFont.Font.Name
+        txtbxEvenStyle.Text = dlgFont.Font.Style.ToString()
+        txtbxEvenSize.Text = CStr(CInt(dlgFont.Font.Size))
+    End Sub
+
+    Private Sub ButtonE2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE2.Click, pnlEvenFClr.Click
+        Dim dialogResult = dlgColor.ShowDialog()
+        If dialogResult = Windows.Forms.DialogResult.OK Then
+            txtbxEvenFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+            pnlEvenFClr.BackColor = dlgColor.Color
+        End If
+    End Sub
+
+    Private Sub ButtonE3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE3.Click, pnlEvenBClr.Click
+        Dim dialogResult = dlgColor.ShowDialog()
+        If dialogResult = Windows.Forms.DialogResult.OK Then
+            txtbxEvenBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+            pnlEvenBClr.BackColor = dlgColor.Color
+        End If
+    End Sub
+
+    Private Sub ButtonT1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT1.Click, pnlBgClr.Click
+        Dim dialogResult = dlgColor.ShowDialog()
+        If dialogResult = Windows.Forms.DialogResult.OK Then
+            txtbxBgClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+            pnlBgClr.BackColor = dlgColor.Color
+        End If
+    End Sub
+
+    Private Sub ButtonT2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT2.Click, pnlBorderClr.Click
+        Dim dialogResult = dlgColor.ShowDialog()
+        If dialogResult = Windows.Forms.DialogResult.OK Then
+            txtbxBorderClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+            pnlBorderClr.BackColor = dlgColor.Color
+        End If
+    End Sub
+
+    Private Sub ButtonT3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT3.Click, pnlBorderClrLgt.Click
+        Dim dialogResult = dlgColor.ShowDialog()
+        If dialogResult = Windows.Forms.DialogResult.OK Then
+            txtbxBorderClrLgt.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+            pnlBorderClrLgt.BackColor = dlgColor.Color
+        End If
+    End Sub
+
+    Private Sub ButtonT4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT4.Click, pnlBorderClrDrk.Click
+        Dim dialogResult = dlgColor.ShowDialog()
+        If dialogResult = Windows.Forms.DialogResult.OK Then
+            txtbxBorderClrDrk.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+            pnlBorderClrDrk.BackColor = dlgColor.Color
+        End If
+    End Sub
+
+    Private Sub txtbxTitleFont_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxTitleFont.Enter
+        ' eventSender is typed Object, so .Name is resolved late. This only compiles because
+        ' Option Strict is Off at the top of the file.
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+
+    Private Sub txtbxTitleFClr_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxTitleFClr.Enter
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+
+    Private Sub txtbxTitleBClr_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxTitleBClr.Enter
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+
+    Private Sub txtbxOddFont_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxOddFont.Enter
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+
+    Private Sub txtbxOddFClr_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxOddFClr.Enter
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+
+    Private Sub txtbxOddBClr_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxOddBClr.Enter
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+
+    Private Sub txtbxEvenFont_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxEvenFont.Enter
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+
+    Private Sub txtbxEvenFClr_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxEvenFClr.Enter
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+
+    Private Sub txtbxEvenBClr_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxEvenBClr.Enter
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+
+    Private Sub txtbxBorderClr_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxBorderClr.Enter
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+
+    Private Sub txtbxBorderClrLgt_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxBorderClrLgt.Enter
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+
+    Private Sub txtbxBorderClrDrk_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxBorderClrDrk.Enter
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+
+    Private Sub txtbxBgClr_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtbxBgClr.Enter
+        txtbxEnter(CStr(eventSender.Name))
+    End Sub
+    Private Function GetStyle(ByVal myStyle As String) As System.Drawing.FontStyle
+        If InStr(UCase(myStyle), "BOLD") > 0 And InStr(UCase(myStyle), "ITALIC") > 0 Then
+            GetStyle = Drawing.FontStyle.Italic
+        ElseIf InStr(UCase(myStyle), "BOLD") > 0 Then
+            GetStyle = Drawing.FontStyle.Italic
+        ElseIf InStr(UCase(myStyle), "ITALIC") > 0 Then
+            GetStyle = Drawing.FontStyle.Bold
+        Else
+            GetStyle = Drawing.FontStyle.Regular
+        End If
+    End Function
+
+    Private Sub txtbxTitleFont_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxTitleFont.KeyDown
+        ' Every field's KeyDown handler below repeats this mapping: F1 clicks Help, Escape closes
+        ' the form, Enter clicks OK. Each event carries one KeyCode, so at most one branch runs.
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            ' Escape closes the form directly without going through btnCancel.
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            ' Enter goes through btnOk.PerformClick, so it runs the same handler a mouse click on
+            ' OK would.
+            btnOk.PerformClick()
+        End If
+    End Sub
+    Private Sub txtbxTitleFClr_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxTitleFClr.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxTitleStyle_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxTitleStyle.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxTitleSize_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxTitleSize.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxTitleBClr_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxTitleBClr.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxOddFont_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxOddFont.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxOddFClr_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxOddFClr.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxOddBClr_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxOddBClr.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxOddStyle_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxOddStyle.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxOddSize_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxOddSize.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxEvenFont_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxEvenFont.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxEvenFClr_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxEvenFClr.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxEvenBClr_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxEvenBClr.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxEvenStyle_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxEvenStyle.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxEvenSize_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxEvenSize.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxBorderClr_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxBorderClr.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxBorderClrLgt_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxBorderClrLgt.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxBorderClrDrk_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxBorderClrDrk.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxBgClr_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxBgClr.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxBorder_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxBorder.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxCellP_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxCellP.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbxCellS_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtbxCellS.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub chbx_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles chbx.KeyDown
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub txtbx_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+            btnHelp.PerformClick()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Escape Then
+            Me.Close()
+        End If
+        If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
+            btnOk.PerformClick()
+        End If
+    End Sub
+
+    Private Sub dlgSave_FileOk(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles dlgSave.FileOk
+        Dim fn As Integer
+
+        Try
+            fn = FreeFile()
+
+            Try
+                ' Kill throws when the chosen file does not exist yet, which is the normal case
+                ' for a new name. This inner Catch lets the save go on in that case.
+                Kill(Me.dlgSave.FileName)
+            Catch ex As Exception
+
+            End Try
+
+            fn = FreeFile()
+            ' FileOpen in Binary mode does not truncate an existing file, so the Kill above must
+            ' come first. Without it, a stylesheet shorter than the old file would leave the old
+            ' file's tail bytes after the new text.
+            FileOpen(fn, dlgSave.FileName, OpenMode.Binary)
+            ' In Binary mode a plain string is written as its characters only, without a length
+            ' prefix, so the file holds just the stylesheet text produced by ExtXSL.
+            FilePut(fn, ExtXSL())
+
+            FileClose(fn)
+            ' This is set only after FileClose has run, so a failure while opening or writing
+            ' leaves XSLfileName holding the previous path.
+            XSLfileName = dlgSave.FileName
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Builds one row of FldrPaths for each root table, meaning a table with no parent relation.
+    ''' The row holds the root's visible column names followed by those of its child tables, depth
+    ''' first. FldrCnts gets the column count for that row. Example: a root "order" with columns id
+    ''' and date, and a child "item" with name and qty, gives the row id, date, name, qty and a
+    ''' count of 4.
+    ''' </summary>
+    Private Sub ProvideDrillArray()
+        Dim dtTbl As Data.DataTable
+        Dim dcCol As Data.DataColumn
+        Dim FldrCntr, ColCntr As Integer
+        Dim excp As Exception
+        Try
+            FldrCntr = 0
+            ' FldrPaths and FldrCnts must already be sized for the number of root tables and the
+            ' widest flattened row. An index out of range throws. The Catch then ends the whole
+            ' walk and leaves earlier rows filled and later rows untouched.
+            For Each dtTbl In DBDataSet.Tables
+                If dtTbl.ParentRelations.Count = 0 Then
+                    ColCntr = 0
+                    For Each dcCol In dtTbl.Columns
+                        ' Hidden columns are skipped and take no slot, so the row only lists
+                        ' columns whose mapping is not Hidden.
+                        If dcCol.ColumnMapping <> System.Data.MappingType.Hidden Then
+                            FldrPaths(FldrCntr, ColCntr) = dcCol.ColumnName
+                            ColCntr += 1
+                        End If
+                    Next dcCol
+                    ' Only roots advance FldrCntr. Child tables are folded into their root's row
+                    ' by GetDrillArray and never get a row of their own.
+                    FldrCnts(FldrCntr) = GetDrillArray(dtTbl, ColCntr, FldrCntr)
+                    FldrCntr += 1
+                End If
+            Next dtTbl
+        Catch excp
+
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Appends the visible columns of every child table of parTbl to row fldrCntr, starting at slot
+    ''' colCntr. It returns the next free slot. colCntr is passed ByVal, so the caller only sees the
+    ''' advance through the return value.
+    ''' </summary>
+    Private Function GetDrillArray(ByVal parTbl As Data.DataTable, ByVal colCntr As Integer, ByVal fldrCntr As Integer) As Integer
+        Dim dtRel As DataRelation
+        Dim dcCol As Data.DataColumn
+        Dim excp As Exception
+        Try
+            For Each dtRel In parTbl.ChildRelations
+                For Each dcCol In dtRel.ChildTable.Columns
+                    If dcCol.ColumnMapping <> System.Data.MappingType.Hidden Then
+                        FldrPaths(fldrCntr, colCntr) = dcCol.ColumnName
+                        colCntr += 1
+                    End If
+                Next dcCol
+                ' The recursion runs before the next sibling relation, so grandchild columns sit
+                ' directly after their parent child table's columns. For example, order → item →
+                ' part gives item's columns, then part's columns, then any second child of order.
+                colCntr = GetDrillArray(dtRel.ChildTable, colCntr, fldrCntr)
+            Next dtRel
+            ' If an exception is caught before this line, the function returns its default value
+            ' of 0.
+            GetDrillArray = colCntr
+        Catch excp
+
+        End Try
+    End Function
+End Class
+End Namespace

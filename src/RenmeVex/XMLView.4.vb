@@ -1,0 +1,86 @@
+Option Strict Off
+Option Explicit On
+
+Imports System
+Imports System.Data
+Imports System.Windows.Forms
+Imports System.Drawing
+Imports System.ComponentModel
+Imports Microsoft.VisualBasic
+Imports System.Xml.XPath
+Imports System.Data.OleDb
+
+Namespace RenmeVex
+Partial Public Class XMLView
+    Inherits System.Windows.Forms.UserControl
+
+#Region " Windows Form Designer generated code "
+
+    Friend WithEvents MenuGridFilter As System.Windows.Forms.ToolStripMenuItem
+    Public ds As DataSet
+
+
+#End Region
+
+    Dim ys As Integer
+    Dim yt As Integer
+    Dim yu As Integer
+    Dim yv As String
+    Dim zk As ImagingVariables
+
+    Private Sub DGXML_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+
+            ys = DGXML.CurrentCell.RowNumber
+            yt = DGXML.CurrentCell.ColumnNumber
+
+            ' An empty DataMember means no table is shown, so every toolbar icon takes its "0"
+            ' image and no cell value is kept.
+            If DGXML.DataMember = "" Then
+                btnTblDesign.Image = zk.StringImage(zk.gifTblDesign0)
+                btnPrintGrid.Image = zk.StringImage(zk.gifPrint0)
+                btnFilter.Image = zk.StringImage(zk.gifFilter0)
+                btnFontGrid.Image = zk.StringImage(zk.gifFont0)
+                btnConvert.Image = zk.StringImage(zk.gifConvert0)
+                btnDropdn.Image = zk.StringImage(zk.gifDropdn0)
+                btnBetterView.Image = zk.StringImage(zk.gifEye0)
+                yv = Nothing
+                yu = ys
+            Else
+                btnTblDesign.Image = zk.StringImage(zk.gifTblDesign)
+                btnPrintGrid.Image = zk.StringImage(zk.gifPrint)
+                ' The button image, and the menu item's image and text below, all follow
+                ' bFiltered; the menu item is only updated while a table is shown.
+                btnFilter.Image = zk.StringImage(IIf(bFiltered, zk.gifFltDsc, zk.gifFilter))
+                MenuGridFilter.Image = zk.StringImage(IIf(bFiltered, zk.gifFltDsc, zk.gifFilter)) '-6.6.1
+                MenuGridFilter.Text = IIf(bFiltered, "Discard Filter", "Filter records") '-6.6.1
+                btnFontGrid.Image = zk.StringImage(zk.gifFont)
+                btnConvert.Image = zk.StringImage(zk.gifConvert)
+                btnDropdn.Image = zk.StringImage(zk.gifDropdn)
+                btnBetterView.Image = zk.StringImage(zk.gifEye)
+                If ds.Tables(0).Rows.Count = 0 Then
+                    yv = Nothing
+                    yu = ys
+                Else
+                    ' A database null is stored as Nothing, the same as for an unbound or empty
+                    ' grid; yu keeps its earlier value on this path.
+                    If IsDBNull(DGXML.Item(ys, yt)) Then
+                        yv = Nothing
+                    Else
+                        ' Option Strict Off lets the cell value convert to String implicitly.
+                        yv = DGXML.Item(ys, yt)
+                    End If
+                End If
+            End If
+        Catch ex As Exception
+            ' Any failure while reading the cell resets the position to row 0, column 0 and clears
+            ' the value, so position and value are reset together.
+            ys = 0
+            yt = 0
+            yv = Nothing
+            yu = ys
+        End Try
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,242 @@
+Imports System.Reflection.Assembly
+Imports System.Windows.Forms.DockStyle
+Imports System.Windows.Forms.AnchorStyles
+Imports System.Xml.Schema
+Imports System.Xml.XPath
+Imports System.Data.OleDb
+Imports System.IO
+
+Namespace RenmeVex
+Partial Public Class XMLView
+    Inherits System.Windows.Forms.UserControl
+
+
+    Private schema As XmlSchema
+    Private imodel As Integer
+    Private bMoved As Boolean
+    Private pnlLastRight As Integer
+    Public pnlLWidth As Integer
+    Dim bSelectChanged As Boolean
+    Dim bRchChanged As Boolean
+    Dim imgv As ImagingVariables
+    Dim gFrmProp As frmProperties
+
+    Friend WithEvents TabXML As System.Windows.Forms.TabControl
+    Friend WithEvents pnlSchemaStat As System.Windows.Forms.Panel
+    Friend WithEvents pcbToolBar As System.Windows.Forms.PictureBox
+    Friend WithEvents pcbClose As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlToolBar As System.Windows.Forms.Panel
+    Friend WithEvents spltrCenter As System.Windows.Forms.PictureBox
+    Friend WithEvents lstbxHints As System.Windows.Forms.ListBox
+
+    Private Sub splCManns(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        bMoved = False
+        ' Keeps the splitter at least 20 pixels from either edge.
+        If spltrCenter.Left + 20 > Me.Width Then spltrCenter.Left = Me.Width - 20
+        If spltrCenter.Left - 20 < 0 Then spltrCenter.Left = 20
+        ' The tree ends one pixel left of the splitter and the tabs fill the rest. A width of 800
+        ' with the splitter at 300 gives a tree of 299 and tabs at 302 that are 496 wide.
+        tvSchema.Width = spltrCenter.Left - 1
+        pnlSchemaStat.Width = tvSchema.Width
+        TabXML.Width = Me.Width - tvSchema.Width - 5
+        TabXML.Left = tvSchema.Width + 3
+        ' Leaves 18 pixels, plus 5 more for each digit of the line count past the first, plus 7
+        ' more. With 250 lines that is 18 + 10 + 7 = 35 pixels less than TabXML.
+        rchTextBox.Width = TabXML.Width - (18 + IIf(rchTextBox.Lines.Length > 9, 5 * (Len(CStr(rchTextBox.Lines.Length)) - 1), 0)) - 7
+        lstbxHints.Visible = False
+        pnlLastRight = Me.Width
+        pnlLWidth = tvSchema.Width
+        XMLTrVw.DBtrVw.Width = XMLTrVw.Width
+    End Sub
+
+
+    Private Sub toolbarover(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.pcbToolBar.Image = imgv.StringImage(imgv.gifDTOtool4)
+
+    End Sub
+
+    Private Sub toolbarout(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.pcbToolBar.Image = imgv.StringImage(imgv.gifDTOtool2)
+
+    End Sub
+
+    Private Sub toolbarclick(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        ' The toolbar tab and the panel are shown in turn, and the close click reverses this.
+        pcbToolBar.Visible = False
+
+        pcbClose.Image = imgv.StringImage(imgv.gifDTOtool1)
+        With DGXML
+            ' Buttons show their "0" image while the grid has no DataMember. The relationship
+            ' button always gets the same image.
+            btnTblDesign.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifTblDesign0, imgv.gifTblDesign))
+            btnPrintGrid.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifPrint0, imgv.gifPrint))
+            btnFilter.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifFilter0, IIf(bFiltered, imgv.gifFltDsc, imgv.gifFilter)))
+            btnFontGrid.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifFont0, imgv.gifFont))
+            btnConvert.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifConvert0, imgv.gifConvert))
+            btnDropdn.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifDropdn0, imgv.gifDropdn))
+            btnRship.Image = imgv.StringImage(imgv.gifRship)
+            btnBetterView.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifEye0, imgv.gifEye))
+        End With
+        pnlToolBar.Top = 0
+        ' Centres the close button; with a panel 200 wide and a button 16 wide, Left is 92.
+        pcbClose.Left = pnlToolBar.Width / 2 - pcbClose.Width / 2
+        pnlToolBar.Visible = True
+    End Sub
+
+
+    Private Sub pcbCloseOver(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        Me.pcbClose.Image = imgv.StringImage(imgv.gifDTOtool3)
+
+    End Sub
+
+    Private Sub pcbCloseOut(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.pcbClose.Image = imgv.StringImage(imgv.gifDTOtool1)
+    End Sub
+
+    Private Sub pcbCloseClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        pcbToolBar.Visible = True
+
+        pnlToolBar.Visible = False
+    End Sub
+
+
+    Private Sub tvSchema_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+        lstbxHints.Visible = False
+    End Sub
+
+    Private Sub rchTxtBx_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+        lstbxHints.Visible = False
+    End Sub
+
+    Private Sub rchTxtBx_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        lstbxHints.Visible = False
+        ' And does not short-circuit, so gFrmProp is read even when imodel is not 1.
+        If gFrmProp.SchemaChanged And imodel = 1 Then
+            Try
+                schema.Compile(AddressOf ValidationCallBack)
+                Dim sw As New StringWriter
+                schema.Write(sw)
+                rchTextBox.Text = sw.ToString
+                rchTextBox.Refresh()
+            Catch omhg As Exception
+            End Try
+            ' Cleared even when compiling or writing fails, so a bad schema is not recompiled on
+            ' every click.
+            gFrmProp.SchemaChanged = False
+            ShowValidation(True)
+            ValidateXML(False)
+            ShowValidation(False)
+        End If
+    End Sub
+
+    Private Sub rchTxtBx_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+        If gFrmProp.SchemaChanged And imodel = 1 Then
+            Try
+                schema.Compile(AddressOf ValidationCallBack)
+                Dim sw As New StringWriter
+                schema.Write(sw)
+                rchTextBox.Text = sw.ToString
+                rchTextBox.Refresh()
+            Catch omhg As Exception
+            End Try
+            gFrmProp.SchemaChanged = False
+            ShowValidation(True)
+            ValidateXML(False)
+            ShowValidation(False)
+        End If
+        ' Skipped while the selection is locked. With no selected node, or a tag that is not a
+        ' schema object, the sub exits.
+        If imodel = 1 And Glob.bSyncTreeToText And bSelectChanged And Not Glob.bLockSelChanged Then
+            Try
+                Dim tmpAnnot As XmlSchemaObject
+                Try
+                    tmpAnnot = DirectCast(tvSchema.SelectedNode.Tag, XmlSchemaObject)
+                Catch omhg As Exception
+                    Exit Sub
+                End Try
+                Dim tmpSchObjAsString As XmlSchemaObjectAsString = New XmlSchemaObjectAsString(tmpAnnot, rchTextBox)
+                tmpSchObjAsString.Highlight(True)
+            Catch omhg As Exception
+
+            End Try
+        End If
+    End Sub
+
+    Private Sub rchTxtBx_MouseMove(ByVal sender As Object, ByVal e As System.EventArgs)
+        If rchTextBox.Modified And imodel = 1 Then HasXMLSchChanged(True)
+        ' bRchChanged is only true between the pointer entering and leaving the text box, so
+        ' text-to-tree sync runs only while the pointer is over it.
+        If imodel = 1 And Glob.bSyncTextToTree And bRchChanged Then
+            Try
+                With tvSchema
+                    Dim j As Integer = 0
+                    Dim tmpNode As TreeNode = .SelectedNode
+                    ' The walk begins at the top visible node, so only nodes below it are
+                    ' compared.
+                    .SelectedNode = .TopNode
+                    Dim iLine As Integer = 1
+                    Dim tmpRichString As String = Mid(rchTextBox.Text, 1, rchTextBox.SelectionStart)
+                    Do While True
+                        If InStr(tmpRichString, vbLf) > 0 Then
+                            tmpRichString = Mid(tmpRichString, InStr(tmpRichString, vbLf) + 1)
+                            iLine += 1
+                        Else
+                            Exit Do
+                        End If
+                    Loop
+                    Do While True
+                        Try
+                            ' Past the last visible node, or on a node whose tag gives no line
+                            ' number, this throws and the catch restores the node that was
+                            ' selected before.
+                            Dim tmpNode1 As TreeNode = .SelectedNode.NextVisibleNode
+                            .SelectedNode = tmpNode1
+                            Dim tmpAnnot As XmlSchemaObject
+                            Try
+                                tmpAnnot = DirectCast(tmpNode1.Tag, XmlSchemaObject)
+                            Catch omhg As Exception
+
+                            End Try
+                            ' Stops on an exact line match. On the first node whose line passes
+                            ' the caret line, while the last line seen was still below it, steps
+                            ' back one visible node.
+                            If tmpAnnot.LineNumber = iLine Then
+                                Exit Do
+                            ElseIf tmpAnnot.LineNumber > iLine And j < iLine Then
+                                tmpNode1 = .SelectedNode.PrevVisibleNode
+                                .SelectedNode = tmpNode1
+                                Exit Do
+                            Else
+                                j = tmpAnnot.LineNumber
+                            End If
+
+                        Catch omhg As Exception
+                            .SelectedNode = tmpNode
+                            Exit Do
+                        End Try
+                    Loop
+                    .Focus()
+                End With
+            Catch omhg As Exception
+
+            End Try
+        End If
+
+    End Sub
+
+    Private Sub tvSchema_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+        Glob.bTreeMouseIn = True
+    End Sub
+
+    Private Sub rchTxtBx_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+        bRchChanged = True
+    End Sub
+
+    Private Sub rchTxtBx_MouseLeave1(ByVal sender As Object, ByVal e As System.EventArgs)
+        bRchChanged = False
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,681 @@
+Imports System.Xml
+Imports System.Data
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports Scripting
+Imports System.IO
+Imports System.Text
+Imports System.util
+Imports System.Xml.Schema
+Imports System.Xml.XPath
+Imports System.Xml.Xsl
+
+Namespace RenmeVex
+Partial Public Class XMLView
+    Inherits System.Windows.Forms.UserControl
+
+    ''' <summary>
+    ''' Fills the views for one file. XML gets every page, the data grid and a derived schema. XSD
+    ''' gets the browser, text and schema tree, with its comments turned into annotations. Any other
+    ''' file gets the text page only. Errors go to BottomPanelActivate and are not rethrown.
+    ''' </summary>
+    Public Sub PopulateTabs(ByVal filename As String, Optional ByVal Except As Integer = 0, Optional ByVal FileExtn As String = "")
+        Except = 0
+        Dim myfile As StreamReader = Nothing
+        Try
+            OpenProgressDeactivate()
+            OpenProgressActivate()
+            OpenProgress.Width = BottomPanel.Width
+            OpenProgress.Value = 10
+            ' Loading runs on the UI thread, so Refresh repaints the progress bar between steps.
+            Me.Refresh()
+            
+            ' A non-empty FileExtn means filename carries document text, not a path. The text is
+            ' written to TempFile.<FileExtn> in the temp folder, and filename then names that
+            ' file, so its extension picks the branch below.
+            If FileExtn <> "" Then
+                Dim e As String = Glob.TempFolder & "TempFile." & FileExtn
+                Try
+                    ' FileOpen in Binary mode does not truncate an existing file, so the old temp
+                    ' file is deleted first. Otherwise a shorter new text would leave the tail of
+                    ' the previous one behind. A failed delete is ignored.
+                    Kill(e)
+                Catch ex As Exception
+                End Try
+                Try
+                    Dim filenumber As Integer
+                    filenumber = FreeFile()
+                    FileOpen(filenumber, e, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+                    FilePut(filenumber, filename, -1)
+                    FileClose(filenumber)
+                    filename = e
+                Catch ex As Exception
+                    BottomPanelActivate(ex.Message, 0, 0)
+                End Try
+            End If
+            OpenProgress.Value = 20
+            Me.Refresh()
+            XMLTrVw.Visible = False
+
+            If Except = 0 Then
+                DGXML.Visible = False
+                Panel1.Visible = False
+                TabXML.SelectedTab = TabXML.TabPages.Item(Glob.StartTab)
+                XMLTrVw.DBtrVw.Nodes.Clear()
+                XMLTrVw.TopStrings = New String(0) {}
+                XMLTrVw.TopStringsEdit = New String(0, 3) {}
+                Dim sf1 As Font
+                sf1 = New Font(Glob.TextFontName, CInt(Glob.TextFontSize), XMLTrVw.FontValue(Glob.TextFontStyle))
+                rchTextBox.Font = sf1
+                sf1 = New Font(Glob.TreeFontName, CInt(Glob.TreeFontSize), XMLTrVw.FontValue(Glob.TreeFontStyle))
+                XMLTrVw.DBtrVw.Font = sf1
+            End If
+
+            lblLineNumber.Text = "Ln 1"
+            lblColNumber.Text = "Col 0"
+            lblAscii.Text = "ASCII"
+            lblRowsCount.Text = "Rows 0"
+
+            OpenProgress.Value = 30
+            btnOpenTo.Visible = False
+            btnAssignTo.Visible = False
+            btnAssignFrom.Visible = False
+            btnUtf.Visible = False
+            Me.Refresh()
+
+
+            ' A trimmed, case-insensitive test of the last four characters: "Data.xml " takes the
+            ' XML branch, and anything not .XML or .XSD gets only the text page.
+            If Strings.Right(UCase(Trim(filename)), 4) = ".XML" Then
+
+                '---------------  BEGIN OF XML ------------------------------------------
+                Try
+                    Form1.ToolStripMenuItemExport.Enabled = Not Glob.HideGridPage
+                    Form1.ToolStripMenuItemExport.ToolTipText = IIf(Form1.ToolStripMenuItemExport.Enabled, _
+                        "To convert XML to another data format", _
+                    "To Enable Go To: Tools -> Options and uncheck 'Hide Grid Page'")
+                Catch ex As Exception
+                End Try
+                btnAssignTo.Visible = True
+                btnOpenTo.Visible = True
+                btnOpenTo.Image = AppImages.StringImage(AppImages.gifOpenTo)
+                BtnTips.SetToolTip(btnOpenTo, "Open XSD in separate window")
+                btnAssignFrom.Visible = True
+                btnUtf.Visible = True
+
+                ValChars = 0
+
+                Try
+                    ' The Else branch of this single-line If holds a nested If, so a hidden page
+                    ' is removed and a shown page is added only when absent. Add appends, so a
+                    ' page shown again lands after the pages already present.
+                    If Glob.HideBrowserPage Then TabXML.Controls.Remove(Tab1) Else If Not TabXML.Controls.Contains(Tab1) Then TabXML.Controls.Add(Tab1)
+                Catch ex As Exception
+                End Try
+
+                Try
+                    If Glob.HideTextPage Then TabXML.Controls.Remove(Tab2) Else If Not TabXML.Controls.Contains(Tab2) Then TabXML.Controls.Add(Tab2)
+                Catch ex As Exception
+                End Try
+
+                Try
+                    If Glob.HideTreePage Then TabXML.Controls.Remove(Tab3) Else If Not TabXML.Controls.Contains(Tab3) Then TabXML.Controls.Add(Tab3)
+                Catch ex As Exception
+                End Try
+
+                Try
+                    If Glob.HideGridPage Then TabXML.Controls.Remove(Tab4) Else If Not TabXML.Controls.Contains(Tab4) Then TabXML.Controls.Add(Tab4)
+                Catch ex As Exception
+                End Try
+
+                Try
+                    If Not Glob.HideBrowserPage Then
+                        Try
+                            ' The page is looked up by Name, so Tab1's Name must stay "Tab1".
+                            TabXML.Controls.Item("Tab1").Enabled = True
+                            TabXML.Controls.Item("Tab1").Visible = True
+                            IEXMLBrowser.Navigate(filename)
+                        Catch ex As Exception
+                            BottomPanelActivate(ex.Message, 0, 0)
+                        End Try
+                    End If
+                    btnValidate.Enabled = True
+                    ValidateLeft = True
+                    Panel1.Visible = True
+                    ' Adding XMLTrVw to Panel1 moves it from any previous parent, since a control
+                    ' has only one parent.
+                    Panel1.Controls.Add(XMLTrVw)
+                    XMLTrVw.cSize = Panel1.Size
+                    If Not Glob.HideSchemaTree Then tvSchema.Visible = True
+                Catch ex As Exception
+                    BottomPanelActivate(ex.Message, 0, 0)
+                End Try
+                OpenProgress.Value = 40
+                Me.Refresh()
+
+                Dim sa(0) As Object
+                Dim xmlReader As System.Xml.XmlTextReader = Nothing
+                Try
+
+                    Dim xmlDoc As New System.Xml.XmlDocument
+                    ' With no resolver, the document's external DTDs and entities are not fetched;
+                    ' the reader below gets the same setting.
+                    xmlDoc.XmlResolver = Nothing
+                    xmlDoc.Load(filename)
+
+                    If xmlDoc.FirstChild.NodeType = XmlNodeType.XmlDeclaration Then
+                        Dim xnode As Object = DirectCast((xmlDoc.FirstChild), XmlDeclaration)
+                        Glob.Encod = xnode.Encoding().ToString
+                        ' XmlDeclaration gives an empty string for an omitted encoding or
+                        ' standalone attribute, and these defaults fill them in. Without a
+                        ' declaration, Glob.Encod and Glob.Standalone keep the previous file's
+                        ' values, and isUTF16 below is derived from them.
+                        If Glob.Encod = String.Empty Then Glob.Encod = "UTF-8"
+                        Glob.Standalone = xnode.Standalone().ToString
+                        If Glob.Standalone = String.Empty Then Glob.Standalone = "yes"
+                    End If
+                    '--------------------------------------------------------------------------
+                    isUTF16 = (UCase(Glob.Encod) = "UTF-16")
+
+                    xmlReader = New System.Xml.XmlTextReader(filename)
+                    xmlReader.XmlResolver = Nothing
+
+                    Dim c As Integer = 0
+                    Do While xmlReader.Read
+
+                        Select Case xmlReader.NodeType
+                            Case XmlNodeType.Element, _
+                                 XmlNodeType.Attribute, _
+                                 XmlNodeType.Entity
+                                Glob.NodeTyp = xmlReader.LocalName
+                                Exit Do
+
+                            Case XmlNodeType.Whitespace
+                                Exit Select
+                            Case Else
+                                ' sa starts with one empty slot and grows by one slot per stored
+                                ' node, so a file with no prolog nodes still yields a TopStrings
+                                ' array of length 1.
+                                ReDim Preserve sa(c)
+                                ' Each node before the first element is stored as
+                                ' NodeType^1^Name^2^Value^3^; a comment " hi " gives Comment^1^^2^
+                                ' hi ^3^. Whitespace is skipped and the loop stops at the first
+                                ' element, so only the prolog is collected.
+                                sa(c) = xmlReader.NodeType.ToString & "^1^" & xmlReader.Name.ToString & "^2^" & xmlReader.Value & "^3^"
+                                If xmlReader.NodeType = XmlNodeType.DocumentType _
+                               And xmlReader.HasAttributes Then
+
+                                    Try
+                                        ' GetAttribute returns Nothing for a missing identifier,
+                                        ' so .ToString throws and the fallbacks try SYSTEM alone,
+                                        ' then PUBLIC alone. Replacing a pair of adjacent quotes
+                                        ' drops an empty quoted value. Example: PUBLIC "-//A"
+                                        ' SYSTEM "a.dtd" appends PUBLIC "-//A", a line break, then
+                                        ' "a.dtd".
+                                        sa(c) += "PUBLIC " & Replace("""" & xmlReader.GetAttribute("PUBLIC").ToString & """" & vbCrLf & """" & xmlReader.GetAttribute("SYSTEM").ToString & """", """""", "")
+
+                                    Catch ex As Exception
+                                        Try
+                                            sa(c) += "SYSTEM " & Replace("""" & xmlReader.GetAttribute("SYSTEM").ToString & """", """""", "")
+
+                                        Catch exc As Exception
+                                            sa(c) += "PUBLIC " & Replace("""" & xmlReader.GetAttribute("PUBLIC").ToString & """", """""", "")
+                                        End Try
+
+                                    End Try
+                                ElseIf xmlReader.NodeType = XmlNodeType.ProcessingInstruction Then
+
+                                    Dim p As Integer = InStr(UCase(xmlReader.Value), "HREF")
+
+                                    If p > 0 Then
+
+                                        Dim r As Integer = InStr(UCase(xmlReader.Value), ".XSL")
+                                        If r > 0 Then
+
+                                            ' Takes the processing instruction's text after "HREF"
+                                            ' up to the first ".XSL", then strips =, quotes,
+                                            ' spaces and apostrophes. Example: for type="text/xsl"
+                                            ' href="style.xsl", p = 17 and r = 28, so Mid(value,
+                                            ' 21, 11) gives ="style.xsl" and the result is
+                                            ' style.xsl.
+                                            Dim xslFilename As String = Replace(Replace(Replace(Replace(Mid(xmlReader.Value, p + 4, r - p), "=", ""), """", ""), " ", ""), "'", "")
+                                            ' The stylesheet beside the source file is copied into
+                                            ' the temp folder only when the two paths differ, so a
+                                            ' file already opened from the temp folder is not
+                                            ' copied onto itself. IsInsideFolder rejects a name
+                                            ' such as ..\x.xsl, which would resolve outside the
+                                            ' temp folder.
+                                            If Replace(filename, Dir(filename), xslFilename) <> Glob.TempFolder & xslFilename _
+                                               AndAlso IsInsideFolder(Glob.TempFolder, Glob.TempFolder & xslFilename) Then
+                                                Try
+                                                    FileCopy(Replace(filename, Dir(filename), xslFilename), Glob.TempFolder & xslFilename)
+                                                Catch ex As Exception
+                                                    BottomPanelActivate(ex.Message, 0, 0)
+                                                End Try
+                                            End If
+                                        End If
+                                    End If
+                                End If
+
+                                c = c + 1
+                        End Select
+                    Loop
+                    XMLTrVw.TopStrings = New String(sa.Length() - 1) {}
+                    sa.CopyTo(XMLTrVw.TopStrings, 0)
+                Catch exc As Exception
+                    BottomPanelActivate(exc.Message, 0, 0)
+                Finally
+                    Try
+                        ' xmlReader is still Nothing when Load failed before it was created; the
+                        ' surrounding Try absorbs that.
+                        xmlReader.Close()
+                    Catch ex As Exception
+                    End Try
+                End Try
+
+                OpenProgress.Value = 50
+                Me.Refresh()
+                ' UTF-16 text is loaded as Unicode; its first character is kept in Glob.Im1 and
+                ' removed from the editor text.
+                If Not isUTF16 Then
+                    rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
+                Else
+                    rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)
+                    Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
+                    rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
+                End If
+                rchTextBox.Modified = False
+
+                ds = New DataSet()
+                ds.DataSetName = XMLfileName
+
+                OpenProgress.Value = 60
+                Me.Refresh()
+                Dim myFileStream As FileStream
+                myFileStream = New FileStream(filename, FileMode.Open, FileAccess.Read)
+
+                Try
+                    Try
+                        ' A failed read may have consumed part of the stream, so the retry reads
+                        ' again from the path.
+                        ds.ReadXml(myFileStream)
+                    Catch exb As Exception
+                        ds.ReadXml(filename)
+                    End Try
+                    If Not Except = 2 Then XMLTrVw.DataSet = ds
+                Catch ex As Exception
+                    BottomPanelActivate(ex.Message, 0, 0)
+                Finally
+                    Try
+                        myFileStream.Close()
+                    Catch exc As Exception
+                    End Try
+                End Try
+
+                OpenProgress.Value = 70
+                Me.Refresh()
+
+                If Not Glob.HideGridPage Then
+                    ' DGXM_ gets the same styling as DGXML but stays hidden.
+                    With Me.DGXM_
+                        .Visible = False
+                        .BackgroundColor = Color.Lavender
+                        .CaptionBackColor = Color.SlateBlue
+                        .CaptionForeColor = Color.LemonChiffon
+                        .ParentRowsBackColor = Color.Lavender
+                        .ParentRowsForeColor = Color.SlateBlue
+                        .BackColor = ColorTools.StringToColor(Glob.DataBackColor, False)
+                        .ForeColor = ColorTools.StringToColor(Glob.DataForeColor, False)
+                        .GridLineColor = Color.MediumSlateBlue
+                        .HeaderBackColor = ColorTools.StringToColor(Glob.GridColumnsBackColor, False)
+                        .HeaderForeColor = ColorTools.StringToColor(Glob.GridColumnsForeColor, False)
+                        If Glob.GridAltRows Then .AlternatingBackColor = ColorTools.StringToColor(Glob.GridAltRowBackColor, False) Else .AlternatingBackColor = .BackColor
+                        .Font = New Font(Glob.GridFontName, CInt(Glob.GridFontSize), XMLTrVw.FontValue(Glob.GridFontStyle))
+                    End With
+
+                    With Me.DGXML
+                        .Visible = True
+                        ' Clearing DataSource first drops the bindings to the previous DataSet
+                        ' before the new one is attached.
+                        .DataSource = Nothing
+                        .DataSource = ds
+                        .BackgroundColor = Color.Lavender
+                        .CaptionBackColor = Color.SlateBlue
+                        .CaptionForeColor = Color.LemonChiffon
+                        .ParentRowsBackColor = Color.Lavender
+                        .ParentRowsForeColor = Color.SlateBlue
+                        .BackColor = ColorTools.StringToColor(Glob.DataBackColor, False)
+                        .ForeColor = ColorTools.StringToColor(Glob.DataForeColor, False)
+                        .GridLineColor = Color.MediumSlateBlue
+                        .HeaderBackColor = ColorTools.StringToColor(Glob.GridColumnsBackColor, False)
+                        .HeaderForeColor = ColorTools.StringToColor(Glob.GridColumnsForeColor, False)
+                        If Glob.GridAltRows Then .AlternatingBackColor = ColorTools.StringToColor(Glob.GridAltRowBackColor, False) Else .AlternatingBackColor = .BackColor
+                        .Font = New Font(Glob.GridFontName, CInt(Glob.GridFontSize), XMLTrVw.FontValue(Glob.GridFontStyle))
+                        .Expand(0)
+                        Glob.LevelDepth = 0
+                    End With
+
+                    With pnlToolBar
+                        .Top = SystemInformation.Border3DSize.Height
+                        ' Places the hidden toolbar near the grid's top-right corner, 50 pixels in
+                        ' from its right edge.
+                        .Left = SystemInformation.Border3DSize.Width + DGXML.Width - .Width - 50
+                        .Visible = False
+                    End With
+                    pcbToolBar.Image = AppImages.StringImage(AppImages.gifDTOtool2)
+                    pcbToolBar.Visible = True
+                End If
+
+                OpenProgress.Value = 80
+                Me.Refresh()
+                Dim ds1 As DataSet = New DataSet()
+
+                ' The schema derived by ReadXmlSchema is written to TempXSD.xsd and read back as
+                ' the XmlSchema shown in the schema tree.
+                Dim tempFileXSD As String = Glob.TempFolder & "TempXSD.xsd"
+
+                myFileStream = New FileStream(filename, FileMode.Open, FileAccess.Read)
+                Try
+                    Try
+                        ds1.ReadXmlSchema(myFileStream)
+                    Catch ex As Exception
+                        ds1.ReadXmlSchema(filename)
+                    End Try
+                Catch exc As Exception
+                    BottomPanelActivate(exc.Message, 0, 0)
+                Finally
+                    Try
+                        myFileStream.Close()
+                    Catch ex As Exception
+                    End Try
+                End Try
+                Try : Kill(tempFileXSD) : Catch ex As Exception : End Try
+
+                ds1.WriteXmlSchema(tempFileXSD)
+                ds1.Dispose()
+
+                OpenProgress.Value = 90
+                Me.Refresh()
+                ' Load the XSD file into an XmlSchema instance.
+                myfile = New StreamReader(tempFileXSD, System.Text.Encoding.UTF8)
+                Dim myValidationEventHandler As New ValidationEventHandler(AddressOf ValidationCallbackOne)
+                myCachedSchema = System.Xml.Schema.XmlSchema.Read(myfile, myValidationEventHandler)
+
+                ShowXSD2(False)
+
+            ElseIf Strings.Right(UCase(Trim(filename)), 4) = ".XSD" Then
+                '---------------  BEGIN OF XSD ------------------------------------------
+                Try
+                    Form1.ToolStripMenuItemExport.Enabled = False
+                    Form1.ToolStripMenuItemExport.ToolTipText = IIf(Form1.ToolStripMenuItemExport.Enabled, _
+                        "To convert XML to another data format", _
+                    "To Enable Go To: Tools -> Options and uncheck 'Hide Grid Page'")
+                Catch ex As Exception
+                End Try
+                btnOpenTo.Image = AppImages.StringImage(AppImages.gifxsdxml)
+                BtnTips.SetToolTip(btnOpenTo, "Create an empty XML from the XSD")
+                btnOpenTo.Visible = True
+                ' ValChars marks the kind of file: 0 for XML, 1 for XSD, 2 for any other.
+                ValChars = 1
+
+                Try
+                    If Glob.HideBrowserPage Then TabXML.Controls.Remove(Tab1) Else If Not TabXML.Controls.Contains(Tab1) Then TabXML.Controls.Add(Tab1)
+                Catch ex As Exception
+                End Try
+                Try
+                    If Glob.HideTextPage Then TabXML.Controls.Remove(Tab2) Else If Not TabXML.Controls.Contains(Tab2) Then TabXML.Controls.Add(Tab2)
+                Catch ex As Exception
+                End Try
+                If TabXML.Controls.Contains(Tab3) Then TabXML.Controls.Remove(Tab3)
+                If TabXML.Controls.Contains(Tab4) Then TabXML.Controls.Remove(Tab4)
+
+                OpenProgress.Value = 50
+                Me.Refresh()
+
+                If Not Glob.HideBrowserPage Then
+                    Try
+                        TabXML.Controls.Item("Tab1").Enabled = True
+                        TabXML.Controls.Item("Tab1").Visible = True
+                        IEXMLBrowser.Navigate(filename)
+                    Catch ex As Exception
+                        BottomPanelActivate(ex.Message, 0, 0)
+                    End Try
+                End If
+                Try
+                    btnValidate.Enabled = True
+                    ValidateLeft = True
+                    If Not Glob.HideSchemaTree Then tvSchema.Visible = True
+
+                    ' The name comes from the time of day with ':' and '.' removed:
+                    ' 14:05:09.1234567 gives Temp1405091234567.xsd. Each open gets a different
+                    ' file unless two opens share the same tick.
+                    Dim tempFileXSD As String = Glob.TempFolder & "Temp" & Replace(Replace(Now.TimeOfDay.ToString, ":", ""), ".", "") & ".xsd"
+                    Try
+                        Dim fn As Integer = FreeFile()
+                        FileOpen(fn, filename, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+                        ' The buffer holds one character per byte of the file, so FileGet reads
+                        ' the whole file into it.
+                        Dim xsdText As String = New String(" ", FileLen(filename))
+                        FileGet(fn, xsdText)
+                        FileClose(fn)
+
+                        If InStr(xsdText, ":schema ") > 0 Then
+                            ' The prefix is the text between the last "<" before ":schema " and
+                            ' the colon. For "<xs:schema ..." u = 4 and w = 1, so NameSpaceName is
+                            ' "xs". Only a prefixed schema tag followed by a space is found.
+                            Dim u As Integer = InStr(xsdText, ":schema ")
+                            Dim w As Integer = InStrRev(Strings.Mid(xsdText, 1, u), "<") ' Pointer to "<"
+                            NameSpaceName = Strings.Mid(xsdText, w + 1, u - w - 1)
+
+                            If InStr(xsdText, "<!--") > 0 Then
+                                ' Comments become annotation and documentation elements under the
+                                ' schema's own prefix. The spaced forms are replaced first so the
+                                ' padding spaces stay out of the documentation text. Example:
+                                ' "<!-- note -->" becomes "<xs:annotation>",
+                                ' "<xs:documentation>note</xs:documentation>" and
+                                ' "</xs:annotation>" on separate lines.
+                                xsdText = Replace(Replace(xsdText, "<!-- ", "<" & NameSpaceName & ":annotation>" & Chr(10) & "<" & NameSpaceName & ":documentation>"), " -->", "</" & NameSpaceName & ":documentation>" & Chr(10) & "</" & NameSpaceName & ":annotation>")
+                                xsdText = Replace(Replace(xsdText, "<!--", "<" & NameSpaceName & ":annotation>" & Chr(10) & "<" & NameSpaceName & ":documentation>"), "-->", "</" & NameSpaceName & ":documentation>" & Chr(10) & "</" & NameSpaceName & ":annotation>")
+                                FileOpen(fn, tempFileXSD, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+                                FilePut(fn, xsdText, -1)
+                                FileClose(fn)
+                            Else
+                                ' Without comments, the original file is read directly and no temp
+                                ' file is written.
+                                tempFileXSD = filename
+                            End If
+                        End If
+                    Catch ex As Exception
+                        ' Any read or write failure falls back to reading the original file
+                        ' unchanged.
+                        tempFileXSD = filename
+                    End Try
+
+                    ' Load the XSD file into an XmlSchema instance.
+                    myfile = New StreamReader(tempFileXSD, System.Text.Encoding.UTF8)
+                    OpenProgress.Value = 75
+                    Me.Refresh()
+                    Dim myValidationEventHandler As New ValidationEventHandler(AddressOf ValidationCallbackOne)
+                    myCachedSchema = System.Xml.Schema.XmlSchema.Read(myfile, myValidationEventHandler)
+
+                    ShowXSD2(True)
+                    ProcSchema(True)
+
+                    ValidateXML(False)
+                    ProcSchema(False)
+
+                Catch err As Exception
+                    ' The progress bar is closed here because Exit Sub leaves before the call at
+                    ' the end of the method; the Finally still closes myfile. The raw text is
+                    ' loaded so the file stays editable when its schema cannot be read.
+                    OpenProgressDeactivate()
+                    If Not Glob.HideSchemaTree Then
+                        tvSchema.Nodes().Clear()
+                        tvSchema.Refresh()
+                    End If
+                    ' isUTF16 is set only while opening an XML file, so here it carries the value
+                    ' left by the last XML file opened.
+                    If Not isUTF16 Then
+                        rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
+                    Else
+                        rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)
+                        Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
+                        rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
+                    End If
+                    BottomPanelActivate(err.Message, 0, 0)
+                    Exit Sub
+                End Try
+
+                '---------------  END OF XSD ------------------------------------------
+            Else
+                '---------------  BEGIN OF ALL OTHER FILES ------------------------------------------
+                Try
+                    Form1.ToolStripMenuItemExport.Enabled = False
+                    Form1.ToolStripMenuItemExport.ToolTipText = IIf(Form1.ToolStripMenuItemExport.Enabled, _
+                        "To convert XML to another data format", _
+                    "To Enable Go To: Tools -> Options and uncheck 'Hide Grid Page'")
+                Catch ex As Exception
+                End Try
+                btnAssignTo.Visible = False
+                ValChars = 2
+
+                If TabXML.Controls.Contains(Tab1) Then TabXML.Controls.Remove(Tab1)
+                If Not TabXML.Controls.Contains(Tab2) Then TabXML.Controls.Add(Tab2)
+                If TabXML.Controls.Contains(Tab3) Then TabXML.Controls.Remove(Tab3)
+                If TabXML.Controls.Contains(Tab4) Then TabXML.Controls.Remove(Tab4)
+                OpenProgress.Value = 50
+                Me.Refresh()
+                btnValidate.Enabled = False
+                tvSchema.Visible = False
+                If Not isUTF16 Then
+                    rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
+                Else
+                    rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)
+                    Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
+                    rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
+                End If
+                OpenProgress.Value = 75
+                Me.Refresh()
+                ValidateLeft = False
+                pnlLWidth = 1
+                Me.Width += 1
+                ' Other files stop here. The progress bar is closed explicitly because Exit Sub
+                ' skips the call after the Try, and the toolbar reset and schema tree steps below
+                ' do not run.
+                OpenProgressDeactivate()
+                XMLTrVw.Visible = True
+                Exit Sub
+
+            End If
+            '---------------  END OF ALL OTHER FILES --------------------------------------
+
+            OpenProgress.Value = 95
+            Me.Refresh()
+            XMLTrVw.Visible = True
+
+            UnmodifTxt = rchTextBox.Text
+            ModifiedTxt = rchTextBox.Text
+            UnmodifTxtLine = 1
+            ModifiedTxtLine = 1
+            ProcTypes()
+            OpenProgress.Value = 97
+
+            If Not Glob.HideSchemaTree Then
+                ' Item(0) throws when tvSchema has no nodes. The outer handler then reports it,
+                ' and the toolbar setup below is skipped.
+                ShowNextNodes(myCachedSchema, tvSchema.Nodes.Item(0))
+                tvSchema.ExpandAll()
+            End If
+
+            ' myfile is closed again in the Finally; that second close sits inside its own Try.
+            myfile.Close()
+
+            OpenProgress.Value = 100
+            btnListMbrs.Image = AppImages.StringImage(AppImages.gif1)
+            btnListMbrs.Tag = "1"
+            btnComplTag.Image = AppImages.StringImage(AppImages.gif2)
+            btnComplTag.Tag = "1"
+            btnDecrIntd.Image = AppImages.StringImage(AppImages.gif3)
+            btnDecrIntd.Tag = "1"
+            btnIncrIntd.Image = AppImages.StringImage(AppImages.gif4)
+            btnIncrIntd.Tag = "1"
+            btnCut.Image = AppImages.StringImage(AppImages.gifCut0)
+            btnCut.Tag = ""
+            btnCopy.Image = AppImages.StringImage(AppImages.gifCopy0)
+            btnCopy.Tag = ""
+            btnPaste.Image = AppImages.StringImage(AppImages.gifPaste0)
+            btnPaste.Tag = ""
+
+            btnSchmCut.Image = AppImages.StringImage(AppImages.gifCut0)
+            btnSchmCopy.Image = AppImages.StringImage(AppImages.gifCopy0)
+            btnSchmPaste.Image = AppImages.StringImage(AppImages.gifPaste0)
+            btnSchmPrprt.Image = AppImages.StringImage(AppImages.PrprtGif0)
+            btnUndo.Image = AppImages.StringImage(AppImages.gifUndo0)
+            btnUndo.Tag = ""
+            btnFind.Image = AppImages.StringImage(AppImages.gifFind)
+            btnFind.Tag = "1"
+            btnReplace.Image = AppImages.StringImage(AppImages.gifReplace)
+            btnReplace.Tag = "1"
+            btnFont.Image = AppImages.StringImage(AppImages.gifFont)
+            btnFont.Tag = "1"
+
+            btnTreeCut.Image = AppImages.StringImage(AppImages.gifCut0)
+            btnTreeCopy.Image = AppImages.StringImage(AppImages.gifCopy0)
+            btnTreePaste.Image = AppImages.StringImage(AppImages.gifPaste0)
+            btnTreeEdit.Image = AppImages.StringImage(AppImages.TreeEdit)
+            btnTreeFind.Image = AppImages.StringImage(AppImages.gifFind)
+
+            btnNewTbl.Image = AppImages.StringImage(AppImages.gifNewTbl)
+            btnTblDesign.Image = AppImages.StringImage(AppImages.gifTblDesign0)
+            btnPrintGrid.Image = AppImages.StringImage(AppImages.gifPrint0)
+            btnFilter.Image = AppImages.StringImage(AppImages.gifFilter0)
+            bFiltered = False
+            btnFontGrid.Image = AppImages.StringImage(AppImages.gifFont0)
+            btnConvert.Image = AppImages.StringImage(AppImages.gifConvert0)
+            btnDropdn.Image = AppImages.StringImage(AppImages.gifDropdn0)
+            btnRship.Image = AppImages.StringImage(AppImages.gifRship)
+            btnBetterView.Image = AppImages.StringImage(AppImages.gifEye0)
+
+            btnTreeFind.Tag = "1"
+            btnTreeReplace.Image = AppImages.StringImage(AppImages.gifReplace)
+            btnTreeReplace.Tag = "1"
+            btnTreeFont.Image = AppImages.StringImage(AppImages.gifFont)
+            btnTreeFont.Tag = "1"
+            btnTreeXSL.Image = AppImages.StringImage(AppImages.gifXSL)
+
+            lblRowsCount.Text = "Rows " & XMLTrVw.DataSetRecordsCount(ds)
+            XMLTrVw.lblRows.Text = lblRowsCount.Text
+        Catch ey As Exception
+            BottomPanelActivate(ey.Message, 0, 0)
+        Finally
+            Try
+                myfile.Close()
+                myfile.Dispose()
+            Catch eyy As Exception
+            End Try
+        End Try
+        OpenProgressDeactivate()
+    End Sub
+
+    ''' <summary>
+    ''' True when target resolves to a path under baseFolder. An empty baseFolder means the current
+    ''' directory, and any path error returns False.
+    ''' </summary>
+    Private Function IsInsideFolder(ByVal baseFolder As String, ByVal target As String) As Boolean
+        Try
+            Dim baseFull As String = Path.GetFullPath(If(baseFolder = "", ".", baseFolder))
+            ' The trailing separator keeps a sibling such as C:\Temp2\a.xsl from passing as inside
+            ' C:\Temp.
+            If Not baseFull.EndsWith(Path.DirectorySeparatorChar.ToString) AndAlso Not baseFull.EndsWith(Path.AltDirectorySeparatorChar.ToString) Then
+                baseFull &= Path.DirectorySeparatorChar
+            End If
+            Dim targetFull As String = Path.GetFullPath(target)
+            ' Case is ignored, matching Windows file names.
+            Return targetFull.StartsWith(baseFull, StringComparison.OrdinalIgnoreCase)
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+End Class
+End Namespace

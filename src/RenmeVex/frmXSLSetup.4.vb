@@ -1,0 +1,205 @@
+Imports System.Xml
+Imports System.Text
+
+Namespace RenmeVex
+Partial Public Class frmXSLSetup
+    Inherits System.Windows.Forms.Form
+
+    Public DBDataSet As DataSet
+#Region " Windows Form Designer generated code "
+
+    Private vi(,) As String
+    Private vj() As Integer
+    '-----------------------------------------
+    Private vk As Integer
+    '-----------------------------------------
+
+#End Region
+
+#Region " Xsl Svc "
+
+    ''' <summary>
+    ''' Builds the whole report stylesheet as one string. Any exception returns an empty string, so
+    ''' callers must treat "" as failure.
+    ''' </summary>
+    Private Function wt() As String
+        Dim e As Integer
+        Dim value As String
+        Try
+            Call wv()
+            value = "<xsl:stylesheet version=""1.0"" xmlns:xsl=""http://www.w3.org/1999/XSL/Transform"">" & vbNewLine
+            value += "<xsl:output method=""html"" version=""1.0"" encoding=""UTF-8"" indent=""yes""/>" & vbNewLine
+            value += "<xsl:template match=""/"">" & vbNewLine
+            value += "<html>" & vbNewLine
+            value += "<head>" & vbNewLine
+            value += "<title>DrareRen FenlaRen Report</title>" & vbNewLine
+            value += "<style>" & vbNewLine
+            value += ".tableTitle{font-family: " & Glob.ᡍ & ";font-size: " & Glob.ᡏ & "pt;background-color: " & Glob.ᡉ & ";color: " & Glob.ᡋ & ";}" & vbNewLine
+            ' td1 styles odd data rows and td0 even ones, because each cell's class is built as
+            ' td{$RowPos} and RowPos is position() mod 2.
+            value += ".td1{font-family: " & Glob.ᠡ & ";font-size: " & Glob.ᠣ & "pt;background-color: " & Glob.bp & ";color: " & Glob.bo & ";}" & vbNewLine
+            value += ".td0{font-family: " + Glob.bq + ";font-size: " + Glob.bu + "pt;background-color: " + Glob.bs + ";color: " + Glob.br + ";}" + vbNewLine
+            value += "</style>" & vbNewLine
+            value += "</head>" & vbNewLine
+            value += "<body>" & vbNewLine
+            '------------------------------------------------------
+            value += vbNewLine
+            value += "<center>" & vbNewLine
+            value += "<table  bgcolor=""" & Glob.bv & """ border=""" & Glob.ᝧ & """ bordercolor=""" & Glob.ᝡ & """ bordercolorlight=""" & Glob.ᝥ & """ bordercolordark=""" & Glob.ᝣ & """ cellpadding=""" & Glob.ᝯ & """ cellspacing=""" & Glob.bw & """>" & vbNewLine
+            '------------------------------------------------------
+            For Each dt As DataTable In DBDataSet.Tables
+                ' Only tables with no parent relation get their own row loop. e still advances for
+                ' the other tables, so it keeps matching the table's index in DBDataSet.Tables and
+                ' in vi and vj.
+                If dt.ParentRelations.Count = 0 Then
+                    '------------------------------------------
+                    value += "<xsl:for-each select=""" + IIf(e = 0 And Not Glob.ᡵ = dt.TableName, Glob.ᡵ & "/", "") + dt.TableName + """>" + vbNewLine
+                    value += vbTab & "<tr>" & vbNewLine
+                    value += vbTab & "<xsl:variable name=""RowPos"" select=""position() mod 2""/>" & vbNewLine
+                    '------------------------------------------
+                    value += vbTab & "<xsl:choose>" & vbNewLine
+                    ' The header row is written once, when the current node's position equals e +
+                    ' 1. For table 0 that is before the first row.
+                    value += vbTab & vbTab & "<xsl:when test=""position() = " & e + 1 & """>" & vbNewLine
+                    '------------------------------------------
+                    value += vbTab & "<tr vAlign=""top"" align=""left"">" & vbNewLine
+                    ' vj(e) is the header cell count and vi(e, i) the header text, so both must
+                    ' have entries for index e.
+                    For i = 0 To vj(e) - 1
+                        value += vbTab & vbTab & "<td class=""tableTitle""> " & vbNewLine
+                        '------------------------------------------
+                        value += IIf(InStr(UCase(Glob.ᡑ), "BOLD") > 0, "<B>", "") + IIf(InStr(UCase(Glob.ᡑ), "ITALIC") > 0, "<I>", "") + vi(e, i) + IIf(InStr(UCase(Glob.ᡑ), "ITALIC") > 0, "</I>", "") + IIf(InStr(UCase(Glob.ᡑ), "BOLD") > 0, "</B>", "")
+                        '------------------------------------------
+                        value += vbTab & vbTab & "</td>" & vbNewLine
+                    Next
+                    '------------------------------------------
+                    value += vbTab & "</tr>" & vbNewLine
+                    '------------------------------------------
+                    value += vbTab & vbTab & "</xsl:when>" & vbNewLine
+                    value += vbTab & "</xsl:choose>" & vbNewLine
+                    '------------------------------------------
+                    vk = 0
+                    value += vbTab & "<xsl:choose>" & vbNewLine
+                    ' Pass j = 1 writes the cells for odd rows (RowPos 1) using Glob.ᠥ. Pass j = 2
+                    ' writes even rows (RowPos 0) using Glob.bt.
+                    For j = 1 To 2
+                        value += vbTab & "<xsl:when test=""$RowPos = " + IIf(j = 1, "1", "0") + """>" + vbNewLine
+                        '------------------------------------------
+                        For Each x As DataColumn In dt.Columns
+                            '------------------------------------------
+                            If Not x.ColumnMapping = MappingType.Hidden Then
+                                ' Attribute columns need the "@" axis. EncodeName makes the name
+                                ' match element names that XML serialisation encodes, for example
+                                ' a space becomes _x0020_.
+                                Dim colName As String = IIf(x.ColumnMapping = MappingType.Attribute, "@", "") + _
+                                    XmlConvert.EncodeName(x.ColumnName)
+                                '------------------------------------------
+                                value += vbTab & vbTab & "<td vAlign=""top"" align=""left"" class=""td{$RowPos}""> " & vbNewLine
+                                '------------------------------------------
+                                value += IIf(InStr(UCase(IIf(j = 1, Glob.ᠥ, Glob.bt)), "ITALIC") > 0, "<I>", "") + IIf(InStr(UCase(IIf(j = 1, Glob.ᠥ, Glob.bt)), "BOLD") > 0, "<B>", "")
+                                '------------------------------------------
+                                If Glob.bx Then
+                                    ' When decoding is on, only values containing "_x0" go through
+                                    ' the template. The xsl:otherwise opened here is closed after
+                                    ' the plain value-of below.
+                                    value += vbTab & vbTab & "<xsl:choose>" & vbNewLine
+                                    value += vbTab & vbTab & "<xsl:when test=""contains(" & colName & ",'_x0')"">" & vbNewLine
+                                    value += vbTab & vbTab & "<xsl:call-template name=""ReplaceChrMnemCode"">" & vbNewLine
+                                    value += vbTab & vbTab & "<xsl:with-param name=""String"" select=""" & colName & """/>" & vbNewLine
+                                    value += vbTab & vbTab & "<xsl:with-param name=""Str-1"" select=""''""/>" & vbNewLine
+                                    value += vbTab & vbTab & "</xsl:call-template>" & vbNewLine
+                                    value += vbTab & vbTab & "</xsl:when>" & vbNewLine
+                                    value += vbTab & vbTab & "<xsl:otherwise>" & vbNewLine
+                                End If
+                                '------------------------------------------
+                                value += vbTab & vbTab & "<xsl:value-of select=""" & colName & """/>" & vbNewLine
+                                '------------------------------------------
+                                If Glob.bx Then
+                                    value += vbTab & vbTab & "</xsl:otherwise>" & vbNewLine
+                                    value += vbTab & vbTab & "</xsl:choose>" & vbNewLine
+                                End If
+                                '------------------------------------------
+                                value += IIf(InStr(UCase(IIf(j = 1, Glob.ᠥ, Glob.bt)), "BOLD") > 0, "</B>", "") + IIf(InStr(UCase(IIf(j = 1, Glob.ᠥ, Glob.bt)), "ITALIC") > 0, "</I>", "")
+                                '------------------------------------------
+                                value += vbTab & vbTab & "</td>" & vbNewLine
+                                '------------------------------------------
+                                vk += (j - 1)
+                            End If
+                            '------------------------------------------
+                        Next
+                        '------------------------------------------
+                        value += vbTab & "</xsl:when>" & vbNewLine
+                    Next
+                    value += vbTab & "</xsl:choose>" & vbNewLine
+                    '------------------------------------------
+                    value = wu(dt, value, e)
+                    value += "</tr>" & vbNewLine
+                    '------------------------------------------
+                    value += "</xsl:for-each>" & vbNewLine
+                    '------------------------------------------
+                End If
+                e += 1
+            Next
+            '------------------------------------------------------
+            value += "</table>" & vbNewLine
+            value += "</center>" & vbNewLine
+            '------------------------------------------------------
+            value += "</body>" & vbNewLine
+            value += "</html>" & vbNewLine
+            value += "</xsl:template>" & vbNewLine & vbNewLine
+            If Glob.bx Then
+                ' This template is recursive and walks the string one character at a time. Str-1
+                ' carries the previous character forward so it is written before the next step.
+                value += "<xsl:template name=""ReplaceChrMnemCode"">"
+                value += "<xsl:param name=""String""/>"
+                value += "<xsl:param name=""Str-1""/>"
+                value += "<xsl:choose>"
+                value += "<xsl:when test=""contains($String, '_x0')"">"
+                value += "<xsl:choose>"
+                value += "<xsl:when test=""starts-with($String, '_x0')"">"
+                ' A code is taken as the 7 characters starting at "_x0", for example "_x0020_".
+                value += "<xsl:variable name=""MnemCode"" select=""substring($String, 1, 7)""/>"
+                value += "<xsl:value-of select=""$Str-1""/>"
+                value += "<xsl:value-of select=""substring-before($String, $MnemCode)""/>"
+                value += "<xsl:choose>"
+                ' e is reused as the loop counter; the table loop has finished, so its count is no
+                ' longer needed.
+                For e = 1 To 243
+                    value += "<xsl:when test=""contains($MnemCode, '" & CStr(e).PadLeft(4, "0"c) & "')"">"
+                    ' Digits d are written as character d + 12. For example "0020" gives &#32;. A
+                    ' code whose digits match none of 0001 to 0243 writes nothing.
+                    value += "&#" & Trim(CStr(e + 12)) & ";"
+                    value += "</xsl:when>"
+                Next
+                value += "</xsl:choose>"
+                value += "<xsl:call-template name=""ReplaceChrMnemCode"">"
+                value += "<xsl:with-param name=""String"" select=""substring-after($String, $MnemCode)""/>"
+                value += "</xsl:call-template>"
+                value += "</xsl:when>"
+                value += "<xsl:otherwise>"
+                value += "<xsl:value-of select=""$Str-1""/>"
+                value += "<xsl:call-template name=""ReplaceChrMnemCode"">"
+                value += "<xsl:with-param name=""String"" select=""substring($String, 2)""/>"
+                value += "<xsl:with-param name=""Str-1"" select=""substring($String,1, 1)""/>"
+                value += "</xsl:call-template>"
+                value += "</xsl:otherwise>"
+                value += "</xsl:choose>"
+                value += "</xsl:when>"
+                value += "<xsl:otherwise>"
+                value += "<xsl:value-of select=""$String""/>"
+                value += "</xsl:otherwise>"
+                value += "</xsl:choose>"
+                value += "</xsl:template>"
+            End If
+            '------------------------------------------------------
+            value += "</xsl:stylesheet>"
+            Return value
+        Catch ex As Exception
+            Return ""
+        End Try
+    End Function
+
+#End Region
+
+End Class
+End Namespace
