@@ -1,5 +1,45 @@
 Namespace FenlaRen
 Public Class GlobFunctions
+    ''' <summary>Major part of the program's version.</summary>
+    Public Shared ReadOnly Property MajorVersion() As Integer
+        Get
+            Return GetType(GlobFunctions).Assembly.GetName().Version.Major
+        End Get
+    End Property
+
+    ''' <summary>Minor part of the program's version.</summary>
+    Public Shared ReadOnly Property VBMinorVersion() As Integer
+        Get
+            Return GetType(GlobFunctions).Assembly.GetName().Version.Minor
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Code of a column's type, named without "System.": below 2 text (String 0, Char 1),
+    ''' 2 DateTime, 3 Decimal, 4 TimeSpan, 5 Boolean, above 5 the other numbers. An unknown
+    ''' type counts as text.
+    ''' </summary>
+    Public Function ColumnDataType(ByVal TypeName As String) As Integer
+        Select Case TypeName
+            Case "Char" : Return 1
+            Case "DateTime" : Return 2
+            Case "Decimal" : Return 3
+            Case "TimeSpan" : Return 4
+            Case "Boolean" : Return 5
+            Case "Double" : Return 6
+            Case "Single" : Return 7
+            Case "Int64" : Return 8
+            Case "Int32" : Return 9
+            Case "Int16" : Return 10
+            Case "Byte" : Return 11
+            Case "SByte" : Return 12
+            Case "UInt16" : Return 13
+            Case "UInt32" : Return 14
+            Case "UInt64" : Return 15
+            Case Else : Return 0
+        End Select
+    End Function
+
     Public Function RightFieldName(ByVal StrName As String) As String
         Dim Res As String = ""
         Dim i1, i2 As Integer

@@ -15,6 +15,8 @@ Partial Public Class XPButton
         Top
         Bottom
         Right
+        MiddleLeft = Left
+        VCenterHLeft = Left
     End Enum
     ''' <summary>
     ''' Clicked means the left button is held down or Enter was pressed.
@@ -67,6 +69,57 @@ Partial Public Class XPButton
     Private clickedOverlayInnerTopPen, clickedOverlayBottomOuterPen As Pen
 
 #End Region
+
+    Public Sub New()
+        MyBase.New()
+        SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer, True)
+        Button_ToolTip = New TipTextMark
+        InitColors()
+    End Sub
+
+    ''' <summary>
+    ''' Builds the pens and brushes OnPaint draws with; the gradients follow the current size.
+    ''' </summary>
+    Private Sub InitColors()
+        Dim h As Integer = Math.Max(Height, 8)
+        Dim full As New Rectangle(0, 0, Math.Max(Width, 1), h)
+        ButtonBackGroundBrush1 = New LinearGradientBrush(full, Color.FromArgb(255, 255, 255), Color.FromArgb(240, 240, 234), LinearGradientMode.Vertical)
+        bottomBrush = New LinearGradientBrush(full, Color.FromArgb(255, 255, 255), Color.FromArgb(214, 208, 197), LinearGradientMode.Vertical)
+        OverlayBrush = New LinearGradientBrush(full, Color.FromArgb(206, 231, 255), Color.FromArgb(105, 130, 238), LinearGradientMode.Vertical)
+        overlayInnerBrush = New LinearGradientBrush(full, Color.FromArgb(255, 240, 207), Color.FromArgb(229, 151, 0), LinearGradientMode.Vertical)
+        clickedOverlayBrush = New LinearGradientBrush(full, Color.FromArgb(229, 228, 221), Color.FromArgb(226, 226, 218), LinearGradientMode.Vertical)
+        clickedOverlayInnerBrush = clickedOverlayBrush
+        _disabledInnerBrush = New LinearGradientBrush(full, Color.FromArgb(245, 244, 234), Color.FromArgb(245, 244, 234), LinearGradientMode.Vertical)
+        textBrush = New SolidBrush(Color.Black)
+        dimmedTextBrush = New SolidBrush(Color.FromArgb(122, 149, 168))
+        _colorBrush = New SolidBrush(Color.FromArgb(0, 60, 116))
+        disabledBrush = New SolidBrush(Color.FromArgb(245, 244, 234))
+        _disabledtextbrush = New SolidBrush(Color.FromArgb(201, 199, 186))
+        topPen = New Pen(Color.FromArgb(206, 231, 255))
+        _toppen = New Pen(Color.FromArgb(188, 212, 246))
+        bottomPen = New Pen(Color.FromArgb(226, 223, 214))
+        _bottompen = New Pen(Color.FromArgb(214, 208, 197))
+        _borderPen = New Pen(Color.FromArgb(0, 60, 116))
+        _DimmedTextpen = New Pen(Color.FromArgb(122, 149, 168))
+        _DimmedTextPen2 = New Pen(Color.FromArgb(0, 60, 116))
+        _disabledpen = New Pen(Color.FromArgb(216, 213, 199))
+        _disabledpeninner = New Pen(Color.FromArgb(201, 199, 186))
+        highTopPen = New Pen(Color.FromArgb(255, 240, 207))
+        highBottomPen = New Pen(Color.FromArgb(202, 199, 184))
+        highLeftPen = New Pen(Color.FromArgb(253, 216, 137))
+        highRightPen = New Pen(Color.FromArgb(226, 223, 214))
+        highInnerRightPen = New Pen(Color.FromArgb(214, 208, 197))
+        bottomOverlayLeftHigh = New Pen(Color.FromArgb(137, 173, 228))
+        _bottomOverlayLeft = New Pen(Color.FromArgb(105, 130, 238))
+        mouseOnBottomPen = New Pen(Color.FromArgb(248, 179, 48))
+        mouseOnBottomOuterPen = New Pen(Color.FromArgb(229, 151, 0))
+        clickedOverlayTopPen = New Pen(Color.FromArgb(209, 204, 193))
+        clickedOverlayInnerTopPen = New Pen(Color.FromArgb(220, 216, 207))
+        clickedOverlayLeftPen = New Pen(Color.FromArgb(216, 212, 203))
+        clickedOverlayLeftHighPen = New Pen(Color.FromArgb(209, 204, 193))
+        clickedOverlayBottomPen = New Pen(Color.FromArgb(234, 233, 227))
+        clickedOverlayBottomOuterPen = New Pen(Color.FromArgb(242, 241, 238))
+    End Sub
 
 #Region " Properties "
 
@@ -223,8 +276,6 @@ Partial Public Class XPButton
 
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-
-        Dim smooth As Boolean = Theme.UseGdiPlusTextRendering
 
         Dim w As Integer = Me.Width
         Dim h As Integer = Me.Height

@@ -1,10 +1,22 @@
 Namespace RenmeVex
 Partial Public Class ImagingVariables
 
+    ''' <summary>
+    ''' Every image field starts as the one blank placeholder picture that the program embeds.
+    ''' </summary>
+    Public Sub New()
+        Dim blank As Byte()
+        Using s As IO.Stream = GetType(ImagingVariables).Assembly.GetManifestResourceStream("placeholder.png")
+            ReDim blank(CInt(s.Length) - 1)
+            s.Read(blank, 0, blank.Length)
+        End Using
+        For Each f As Reflection.FieldInfo In GetType(ImagingVariables).GetFields()
+            If f.FieldType Is GetType(Byte()) Then f.SetValue(Me, blank)
+        Next
+    End Sub
 
     ''' <summary>
-    ''' Every field here is an instance field with no initializer, so each one holds Nothing until
-    ''' it is assigned. Code that builds an image from one of them must handle Nothing first. Each
+    ''' Every field here is an instance field that Sub New sets to the placeholder picture. Each
     ''' instance of the class carries its own set of references.
     ''' </summary>
     Public gif As Byte()
