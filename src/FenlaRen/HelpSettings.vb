@@ -22,3 +22,10 @@ Public NotInheritable Class AppPaths
     End Property
 End Class
 End Namespace
+
+Namespace RenmeVex
+''' <summary>The help system under the name that the XSL setup calls.</summary>
+Public Class HelpSystem
+    Inherits FenlaRen.HelpSystem
+End Class
+End Namespace

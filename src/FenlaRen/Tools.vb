@@ -67,7 +67,8 @@ Public Class HelpSystem
             ' Any open help viewer is closed first, so only one help window stays open.
             Close()
             ' An empty htm adds no "::" topic part, so the help file opens at its default page.
-            Start(golbl.helpce, AppPaths.xmlf + golbl.hp2 + IIf(htm = "", "", "::" + htm + golbl.HT2))
+            ' The quotes keep a path with spaces or backslashes one argument.
+            Start(golbl.helpce, """" + AppPaths.xmlf + golbl.hp2 + IIf(htm = "", "", "::" + htm + golbl.HT2) + """")
         Catch ex As Exception
 
         End Try

@@ -3,11 +3,103 @@ Public Class frmPreferences
 
     Private GlobFunc As New FenlaRen.GlobFunctions
 
+    ' The grid colours that Reset brings back: the defaults of Form1_Load.
+    Private Const AltBckColor As String = "-2894893"
+    Private Const AltForColor As String = "-8689426"
+    Private Const FrmColor As String = "-12042869"
+    Private Const TitleBckColor As String = "-1644806"
+
     Public Sub New()
         MyBase.New()
         InitializeComponent()
         AddHandler btnOk.Click, AddressOf btnOk_Click
         AddHandler chbXSDvalid.CheckedChanged, AddressOf chbXSDvalid_CheckedChanged
+    End Sub
+
+    Private Sub frmPreferences_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        chbTree.Checked = glbLcSh
+        chbScript.Checked = glbLcSc
+        TextBox1.Text = glbNmspcStr
+        chbXSDvalid.Checked = glbXSDAtch
+        chbXSDinside.Checked = glbXSDIn
+        cbxUnicode.Text = glbXMLEncd
+        ComboBox1.Text = glbXMLstndl
+        txbxFirstTable.Text = glbXMLFrstTbl
+        txbxFirstField.Text = glbXMLFrstFld
+        ComboBox2.Text = glbXMLFldMp
+        txbxValue.Text = glbXMLFldV
+        chbFormat.Checked = glbFrmtVld
+        chbFormat_CheckedChanged(chbFormat, e)
+        txbxDTDlmt.Text = glbDTDelim
+        lstbDateTime.SelectedIndex = glbDTFrmt
+        btnBackColor.BackColor = GlobFunc.StringToColor(glbDGBackColor, False)
+        btnForeColor.BackColor = GlobFunc.StringToColor(glbDGForeColor, False)
+        btnTtlBackColor.BackColor = GlobFunc.StringToColor(glbDGTtlBackColor, False)
+        btnAltForeColor.BackColor = GlobFunc.StringToColor(glbDGTtlForeColor, False)
+        btnAltBackColor.BackColor = GlobFunc.StringToColor(glbDGAltBackColor, False)
+        chbAlter.Checked = glbDGAlternColors
+        chbAlter_CheckedChanged(chbAlter, e)
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the edited values and saves them under the keys that Form1_Load reads.
+    ''' </summary>
+    Private Sub btnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        glbLcSh = chbTree.Checked
+        glbLcSc = chbScript.Checked
+        glbNmspcStr = TextBox1.Text
+        glbXSDAtch = chbXSDvalid.Checked
+        glbXSDIn = chbXSDinside.Checked
+        glbXMLEncd = cbxUnicode.Text
+        glbXMLstndl = ComboBox1.Text
+        glbXMLFrstTbl = txbxFirstTable.Text
+        glbXMLFrstFld = txbxFirstField.Text
+        glbXMLFldMp = ComboBox2.Text
+        glbXMLFldV = txbxValue.Text
+        glbFrmtVld = chbFormat.Checked
+        If chbFormat.Checked Then DTDErrMsg = chbErrMsg.Checked
+        glbDTDelim = txbxDTDlmt.Text
+        glbDTFrmt = lstbDateTime.SelectedIndex
+        glbDGBackColor = GlobFunc.ColorToString(btnBackColor.BackColor)
+        glbDGForeColor = GlobFunc.ColorToString(btnForeColor.BackColor)
+        glbDGTtlBackColor = GlobFunc.ColorToString(btnTtlBackColor.BackColor)
+        glbDGTtlForeColor = GlobFunc.ColorToString(btnAltForeColor.BackColor)
+        glbDGAltBackColor = GlobFunc.ColorToString(btnAltBackColor.BackColor)
+        glbDGAlternColors = chbAlter.Checked
+
+        SaveSetting("RenmeVex", "Schema", "LocateSchema", IIf(glbLcSh, "1", "0"))
+        SaveSetting("RenmeVex", "Schema", "LocateScript", IIf(glbLcSc, "1", "0"))
+        SaveSetting("RenmeVex", "Schema", "NamespaceName", glbNmspcStr)
+        SaveSetting("RenmeVex", "Schema", "XSDvalid", IIf(glbXSDAtch, "1", "0"))
+        SaveSetting("RenmeVex", "Schema", "XSDinside", IIf(glbXSDIn, "1", "0"))
+        SaveSetting("RenmeVex", "XMLDeclaration", "XMLEncoding", glbXMLEncd)
+        SaveSetting("RenmeVex", "XMLDeclaration", "XMLStandalone", glbXMLstndl)
+        SaveSetting("RenmeVex", "XMLDeclaration", "XMLFirstTable", glbXMLFrstTbl)
+        SaveSetting("RenmeVex", "XMLDeclaration", "XMLFirstField", glbXMLFrstFld)
+        SaveSetting("RenmeVex", "XMLDeclaration", "XMLFieldMapp", glbXMLFldMp)
+        SaveSetting("RenmeVex", "XMLDeclaration", "XMLFieldValue", glbXMLFldV)
+        SaveSetting("RenmeVex", "Options", "FormatValidation", IIf(glbFrmtVld, "1", "0"))
+        SaveSetting("RenmeVex", "Options", "FormatErrMsg", IIf(glbFrmtVMsg, "1", "0"))
+        SaveSetting("RenmeVex", "Options", "DTDelimiter", glbDTDelim)
+        SaveSetting("RenmeVex", "Options", "DateTimeFormat", CStr(glbDTFrmt))
+        SaveSetting("RenmeVex", "Options", "DataGridBackColor", glbDGBackColor)
+        SaveSetting("RenmeVex", "Options", "DataGridForeColor", glbDGForeColor)
+        SaveSetting("RenmeVex", "Options", "DataGridTtlBackColor", glbDGTtlBackColor)
+        SaveSetting("RenmeVex", "Options", "DataGridTtlForeColor", glbDGTtlForeColor)
+        SaveSetting("RenmeVex", "Options", "DataGridAltBackColor", glbDGAltBackColor)
+        SaveSetting("RenmeVex", "Options", "AlternateColors", IIf(glbDGAlternColors, "1", "0"))
+        SaveSetting("RenmeVex", "XSLSetup", "GridFont", DTDFont)
+        SaveSetting("RenmeVex", "XSLSetup", "GridFontStyle", DTDFntStyl)
+        SaveSetting("RenmeVex", "XSLSetup", "GridFontSize", DTDFntSz)
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' A demo copy does not validate against the schema (Form1_Load keeps it off), so there the
+    ''' box cannot be checked.
+    ''' </summary>
+    Private Sub chbXSDvalid_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If glbDemo Then chbXSDvalid.Checked = False
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
@@ -31,9 +123,9 @@ Public Class frmPreferences
     End Sub
 
     Private Sub btnTtlBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackColor.Click, btnTtlBackColor.Click, btnForeColor.Click, btnAltForeColor.Click, btnAltBackColor.Click
-        ColorDialog1.Color = sender.Color
+        ColorDialog1.Color = sender.BackColor
         If ColorDialog1.ShowDialog = DialogResult.OK Then
-            sender.Color = ColorDialog1.Color
+            sender.BackColor = ColorDialog1.Color
         Else : Exit Sub
         End If
     End Sub
