@@ -18,7 +18,7 @@ Public Class Form1
     ''' The one editor control hosted in Panel1; all opening, saving and printing of text goes
     ''' through it.
     ''' </summary>
-    Private WithEvents atn As New ucEdit
+    Private WithEvents atn As New XMLView
 
     ''' <summary>
     ''' Print offset into the editor text, reset at the start of each print job.
@@ -571,16 +571,24 @@ Public Class Form1
 
         Panel1.Controls.Add(atn)
         atn.Size = Panel1.Size
+        atn.Dock = DockStyle.Fill
 
         ' Each added menu is moved to Index 1, so later additions push earlier ones right.
         ' Starting from File, Help, the final bar is File, XSLT help, HTML colour help, Edit,
         ' Help: the reverse of the order added.
-        MainMenu1.MenuItems.AddRange(New MenuItem() {atn.Editor.MenuItemEdit})
+        MainMenu1.MenuItems.AddRange(New MenuItem() {atn.XMLTrVw.MenuItemEdit})
         MainMenu1.MenuItems(MainMenu1.MenuItems.Count - 1).Index = 1
         MainMenu1.MenuItems.AddRange(New MenuItem() {atn.MenuItemHlpHTMLColr})
         MainMenu1.MenuItems(MainMenu1.MenuItems.Count - 1).Index = 1
         MainMenu1.MenuItems.AddRange(New MenuItem() {atn.MenuItemHlpXSLT})
         MainMenu1.MenuItems(MainMenu1.MenuItems.Count - 1).Index = 1
+
+        ' The editor's own New, Open, Save and Print buttons do what the File menu does.
+        AddHandler atn.btnNewXML.Click, AddressOf MenuItem20_Click
+        AddHandler atn.btnNewXSD.Click, AddressOf MenuItem21_Click
+        AddHandler atn.btnOpen.Click, AddressOf MenuItem2_Click
+        AddHandler atn.btnSave.Click, AddressOf MenuItem3_Click
+        AddHandler atn.btnPrint.Click, AddressOf MenuItem10_Click
 
         ' The stored integer is cast to FormWindowState, and the default "0" is Normal.
         Me.WindowState = frmWind
@@ -593,7 +601,7 @@ Public Class Form1
         ' last used in the Open dialog.
         If glb1stXMLFile.Length > 0 Then
             blnNewFrm = False
-            atn.FileTitle = Dir(glb1stXMLFile)
+            atn.XMLfileName = Dir(glb1stXMLFile)
             atn.PopulateTabs(glb1stXMLFile, 0, "")
             strCurrentFile = glb1stXMLFile
             ' Freshly loaded content counts as unchanged, so the next open or close does not ask
@@ -609,7 +617,7 @@ Public Class Form1
     End Sub
 
     Public Sub OpenFile()
-        Dim xx As ucEdit
+        Dim xx As XMLView
         Dim response As DialogResult
 
         ' A False result means the user cancelled, so nothing is opened.
@@ -618,28 +626,28 @@ Public Class Form1
         xx = atn
 
         With xx
-            .atf.DefaultExt = "xml"
-            .atf.CheckFileExists = True
-            .atf.FilterIndex = glbFiltInd
-            .atf.Filter = "XML Files (*.xml)|*.xml|XSD Files (*.xsd)|*.xsd|All Files (*.*)|*.*"
+            .openDialog.DefaultExt = "xml"
+            .openDialog.CheckFileExists = True
+            .openDialog.FilterIndex = glbFiltInd
+            .openDialog.Filter = "XML Files (*.xml)|*.xml|XSD Files (*.xsd)|*.xsd|All Files (*.*)|*.*"
 
-            response = .atf.ShowDialog()
-            .atf.Dispose()
+            response = .openDialog.ShowDialog()
+            .openDialog.Dispose()
 
             If response = DialogResult.OK Then
                 ' This runs before strCurrentFile is replaced, so the file being left goes into
                 ' the recent list, not the one about to be opened.
                 AddRecentsMenu()
-                strCurrentFile = .atf.FileName
+                strCurrentFile = .openDialog.FileName
                 blnNewFrm = False
                 Me.Text = IIf(strCurrentFile.Length > 0, Dir(strCurrentFile) & " - ", "") & "RenmeVex" & IIf(glbPrjctNm, " - " & IIf(glbDemo, "Demo", "Evaluation") & " version", "")
-                .FileTitle = Dir(strCurrentFile)
+                .XMLfileName = Dir(strCurrentFile)
                 .PopulateTabs(strCurrentFile, 0, "")
 
                 ' The filter is stored only when it changed, so the next Open dialog starts on the
                 ' same file type.
-                If .atf.FilterIndex <> glbFiltInd Then
-                    glbFiltInd = .atf.FilterIndex
+                If .openDialog.FilterIndex <> glbFiltInd Then
+                    glbFiltInd = .openDialog.FilterIndex
                     SaveSetting("RenmeVex", "Positions", "OpenFiltIn", CStr(glbFiltInd))
                 End If
                 glbFlSvd = False
@@ -654,7 +662,7 @@ Public Class Form1
 
     Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
         dlgSave.Title = "Save As"
-        dlgSave.FileName = Dir(atn.FileTitle)
+        dlgSave.FileName = Dir(atn.XMLfileName)
         dlgSave.Filter = "XML Files (*.xml)|*.xml|XSD Files (*.xsd)|*.xsd|All Files (*.*)|*.*"
         ' Anything not ending in .XML, including files opened under All Files, gets the XSD
         ' filter. This also changes the stored global index.
@@ -669,6 +677,66 @@ Public Class Form1
     Private Sub dlgSave_FileOk(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles dlgSave.FileOk
         atn.Save(dlgSave.FileName)
         blnNewFrm = False
+        SetCurrentFile(dlgSave.FileName)
+        glbFlSvd = False
+    End Sub
+
+    ''' <summary>
+    ''' Saves the document to its file. A new document, never saved, goes through Save As.
+    ''' </summary>
+    Private Sub SaveFile()
+        If blnNewFrm Then
+            MenuItem7.PerformClick()
+        Else
+            atn.Save(strCurrentFile)
+            glbFlSvd = False
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Makes a new document from the template settings: 2 an XSD schema with the namespace
+    ''' prefix glbNmspcStr, otherwise an XML document with its declaration and a first table and
+    ''' field. It is written as New.xml or New.xsd in the Temp folder, which the recent list skips.
+    ''' </summary>
+    Private Sub createNewFile(ByVal FilterIndex As Integer)
+        Dim doc As String
+        Dim flNm As String
+        Dim ns As String = glbNmspcStr & ":"
+        If CheckFileModified() = False Then Exit Sub
+
+        doc = "<?xml version=""" & glbXMLVer & """ encoding=""" & glbXMLEncd & """"
+        If FilterIndex = 2 Then
+            flNm = glbPath & "Temp\New.xsd"
+            doc &= "?>" & vbCrLf & "<" & ns & "schema xmlns:" & glbNmspcStr & "=""http://www.w3.org/2001/XMLSchema"">" & vbCrLf & _
+                "  <" & ns & "element name=""" & glbXMLFrstTbl & """>" & vbCrLf & _
+                "    <" & ns & "complexType>" & vbCrLf & "      <" & ns & "sequence>" & vbCrLf & _
+                "        <" & ns & "element name=""" & glbXMLFrstFld & """ type=""" & ns & "string"" />" & vbCrLf & _
+                "      </" & ns & "sequence>" & vbCrLf & "    </" & ns & "complexType>" & vbCrLf & _
+                "  </" & ns & "element>" & vbCrLf & "</" & ns & "schema>" & vbCrLf
+        Else
+            flNm = glbPath & "Temp\New.xml"
+            doc &= " standalone=""" & glbXMLstndl & """?>" & vbCrLf
+            If glbXMLFldMp = "Attribute" Then
+                doc &= "<" & glbXMLFrstTbl & " " & glbXMLFrstFld & "=""" & glbXMLFldV & """ />" & vbCrLf
+            Else
+                doc &= "<" & glbXMLFrstTbl & ">" & vbCrLf & "  <" & glbXMLFrstFld & ">" & glbXMLFldV & "</" & glbXMLFrstFld & ">" & vbCrLf & "</" & glbXMLFrstTbl & ">" & vbCrLf
+            End If
+        End If
+        IO.File.WriteAllText(flNm, doc, System.Text.Encoding.GetEncoding(glbXMLEncd))
+
+        SetCurrentFile(flNm)
+        atn.PopulateTabs(flNm, 0, "")
+        blnNewFrm = True
+        glbFlSvd = False
+    End Sub
+
+    ''' <summary>
+    ''' Names the document's file in strCurrentFile, in the editor and in the title.
+    ''' </summary>
+    Private Sub SetCurrentFile(ByVal FlNm As String)
+        strCurrentFile = FlNm
+        atn.XMLfileName = Dir(FlNm)
+        Me.Text = Dir(FlNm) & " - RenmeVex" & IIf(glbPrjctNm, " - " & IIf(glbDemo, "Demo", "Evaluation") & " version", "")
     End Sub
 
     Private Sub MenuItem20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem20.Click
@@ -715,7 +783,7 @@ Public Class Form1
                 strCurrentFile = FlNm
                 Me.Text = IIf(strCurrentFile.Length > 0, Dir(strCurrentFile) & " - ", "") & "RenmeVex" & IIf(glbPrjctNm, " - " & IIf(glbDemo, "Demo", "Evaluation") & " version", "")
 
-                atn.FileTitle = Dir(strCurrentFile)
+                atn.XMLfileName = Dir(strCurrentFile)
                 atn.PopulateTabs(strCurrentFile, 0, "")
                 blnNewFrm = False
                 ' The filter index is taken from the extension: 1 for .xml, 2 for anything else.
@@ -771,8 +839,32 @@ Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' Asks about unsaved changes, then keeps the window place and the fonts for the next start
+    ''' under the keys that Form1_Load reads.
+    ''' </summary>
+    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        If CheckFileModified() = False Then
+            e.Cancel = True
+            Exit Sub
+        End If
+        SaveSetting("RenmeVex", "Positions", "WindState", CStr(CInt(Me.WindowState)))
+        If Me.WindowState = FormWindowState.Normal Then
+            SaveSetting("RenmeVex", "Positions", "WindTop", CStr(Me.Top))
+            SaveSetting("RenmeVex", "Positions", "Windleft", CStr(Me.Left))
+            SaveSetting("RenmeVex", "Positions", "frmHeight", CStr(Me.Height))
+            SaveSetting("RenmeVex", "Positions", "frmWidth", CStr(Me.Width))
+        End If
+        SaveSetting("RenmeVex", "ScriptFont", "EditFont", glbFntNm)
+        SaveSetting("RenmeVex", "ScriptFont", "EditStyle", glbFntStl)
+        SaveSetting("RenmeVex", "ScriptFont", "EditSize", glbFntSz)
+        SaveSetting("RenmeVex", "TreeFont", "TreeFont", glbTreeFont)
+        SaveSetting("RenmeVex", "TreeFont", "TreeFontStyle", glbTreeFontStyle)
+        SaveSetting("RenmeVex", "TreeFont", "TreeFontSize", glbTreeFontSize)
+    End Sub
+
     Private Sub MenuItem18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem18.Click
-        Dim abt As New frmAbtApp
+        Dim abt As New frmAbout
         abt.Show()
     End Sub
 
@@ -840,7 +932,8 @@ Public Class Form1
             oKey = oKey2.GetSubKeyNames
             gotKey = True
             For indx = 0 To oKey.Length - 1
-                If oKey(indx) = "RenmeVex" Then gotKey = False : Exit For
+                ' Key names compare without case, as in the registry (Mono lists them in lower case).
+                If StrComp(oKey(indx), "RenmeVex", CompareMethod.Text) = 0 Then gotKey = False : Exit For
             Next indx
             ' The association prompt appears only while .xml\OpenWithList has no RenmeVex
             ' entry. Choosing Cancel leaves the whole Sub, so no xmlfile or .xsd keys are written
@@ -1088,8 +1181,8 @@ Public Class Form1
         ' ctm1 is the character offset where the next page starts. Print is given that offset and
         ' its result becomes the start of the following page, so pages continue until the offset
         ' reaches TextLength.
-        ctm1 = atn.asg.Print(ctm1, atn.asg.TextLength, e)
-        If ctm1 < atn.asg.TextLength Then
+        ctm1 = atn.rchTextBox.Print(ctm1, atn.rchTextBox.TextLength, e)
+        If ctm1 < atn.rchTextBox.TextLength Then
             e.HasMorePages = True
         Else
             e.HasMorePages = False
@@ -1174,7 +1267,7 @@ Public Class Form1
         pref.ShowDialog()
 
         Dim gf As New FenlaRen.GlobFunctions
-        With atn.grdTitle
+        With atn.DGXM_
             .BackColor = gf.StringToColor(glbDGBackColor, False)
             .ForeColor = gf.StringToColor(glbDGForeColor, False)
             .HeaderBackColor = gf.StringToColor(glbDGTtlBackColor, False)
@@ -1185,11 +1278,11 @@ Public Class Form1
                 ' With alternating colours off, both row kinds share the back colour.
                 .AlternatingBackColor = .BackColor
             End If
-            .Font = New Font(glbXslGfont, CInt(glbXslGfontSize), atn.Editor.FontValue(glbXslGfontStyle))
+            .Font = New Font(glbXslGfont, CInt(glbXslGfontSize), atn.XMLTrVw.FontValue(glbXslGfontStyle))
             .Refresh()
         End With
 
-        With atn.grd
+        With atn.DGXML
             .BackColor = gf.StringToColor(glbDGBackColor, False)
             .ForeColor = gf.StringToColor(glbDGForeColor, False)
             .HeaderBackColor = gf.StringToColor(glbDGTtlBackColor, False)
@@ -1199,7 +1292,7 @@ Public Class Form1
             Else
                 .AlternatingBackColor = .BackColor
             End If
-            .Font = New Font(glbXslGfont, CInt(glbXslGfontSize), atn.Editor.FontValue(glbXslGfontStyle))
+            .Font = New Font(glbXslGfont, CInt(glbXslGfontSize), atn.XMLTrVw.FontValue(glbXslGfontStyle))
             .Refresh()
         End With
     End Sub
