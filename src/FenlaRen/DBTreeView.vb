@@ -15,6 +15,95 @@ Namespace FenlaRen
         Public TopStrings() As String
         Public TopStringsEdit(,) As String
         Public FindStrings() As String
+        ''' <summary>The string that Find Next looks for, and whether its last run found it.</summary>
+        Public FindText As String
+        Public ResultFounded As Boolean
+
+        ' A row node's tag is cStartMark & table & cMiddleMark & row index, and cTable is the first 7
+        ' characters of cStartMark. A field's tag is table^A!table^B!row^C!column^D!column name.
+        Friend Const cStartMark As String = "^Table^"
+        Friend Const cMiddleMark As String = "^Row^"
+        Friend Const cTable As String = "^Table^"
+        ' Tags of the DOCTYPE node's children; the text after ^D! is the editor's label.
+        Private Const cDocStartMark As String = "^DocId^"
+        Private Const cDocEndMark As String = "^D!DOCTYPE "
+        Private Const cDocElementStart As String = "^DocSub^"
+        Private Const cDocElementEnd As String = "^D!Internal subset"
+        Private Const cDoc As String = "DOCTYPE"
+        Private Const cAdd As String = "<!DOCTYPE "
+        ' The XmlNodeType names that start the TopStrings entries.
+        Private Const cDocType As String = "DocumentType"
+        Private Const cComment As String = "Comment"
+        Private Const cCData As String = "CDATA"
+        Private Const cFind As String = Constants.mlMnuSrcRepl
+        Private Const cReplace As String = Constants.mlTitleReplace
+        ' FontClick's argument for the tree font; any other argument selects the text font.
+        Private Const cFont As String = "Tree"
+        Private Const cTextBoxFont As String = cFont
+        Private Const cBold As String = "BOLD"
+        Private Const cItalic As String = "ITALIC"
+
+        Public Sub New()
+            MyBase.New()
+            InitializeComponent()
+            ' The tree's context menu gets copies of the Edit menu's items, with their handlers.
+            menuEdit.MergeMenu(MenuItemEdit)
+        End Sub
+
+        ' The tree font is the saved setting glbTreeFont*, the text font glbFnt*.
+        Private Property FontName() As String
+            Get
+                Return glbTreeFont
+            End Get
+            Set(ByVal Value As String)
+                glbTreeFont = Value
+            End Set
+        End Property
+
+        Private Property FontSize() As String
+            Get
+                Return glbTreeFontSize
+            End Get
+            Set(ByVal Value As String)
+                glbTreeFontSize = Value
+            End Set
+        End Property
+
+        Private Property FontStyle() As String
+            Get
+                Return glbTreeFontStyle
+            End Get
+            Set(ByVal Value As String)
+                glbTreeFontStyle = Value
+            End Set
+        End Property
+
+        Private Property XMLFont() As String
+            Get
+                Return glbFntNm
+            End Get
+            Set(ByVal Value As String)
+                glbFntNm = Value
+            End Set
+        End Property
+
+        Private Property XMLFontSize() As String
+            Get
+                Return glbFntSz
+            End Get
+            Set(ByVal Value As String)
+                glbFntSz = Value
+            End Set
+        End Property
+
+        Private Property XMLFontStyle() As String
+            Get
+                Return glbFntStl
+            End Get
+            Set(ByVal Value As String)
+                glbFntStl = Value
+            End Set
+        End Property
 
         Public Property TreeView() As TreeView
             Get
@@ -309,11 +398,11 @@ Namespace FenlaRen
                         'Copy over source row fields
                         c = CopyDataSet.Tables(r(i).Table.TableName).NewRow()
                         For j As Integer = 0 To r(i).Table.Columns.Count - 1
-                            c(j) = CStr(r(i)(j))
+                            c(j) = r(i)(j)
                         Next
                         CopyDataSet.Tables(r(i).Table.TableName).Rows.Add(c)
                         'Call this procedure recursively for child rows
-                        AddLeafNodesVer2(r(i).Table, r(i), dRowchild)
+                        AddLeafNodesVer2(r(i).Table, r(i), CopyDataSet.Tables(r(i).Table.TableName))
                     Next
                 Next
             Catch ex As Exception
@@ -349,12 +438,9 @@ Namespace FenlaRen
                                 ' source.
                                 c(j) = CStr(drCP(dtable.TableName & "_Id"))
                             ElseIf xtable.Columns(j).ColumnName = xtable.TableName & "_Id" Then
-                                ' The new row's own key is the table's current row count. With 5
-                                ' rows already present it gets 5, which stays unique only while
-                                ' the existing keys run 0 to Count-1.
-                                c(j) = MyDataSet.Tables(xtable.TableName).Rows.Count
+                                ' The new row's own key keeps the next number that NewRow gave it.
                             Else
-                                c(j) = CStr(r(i)(j))
+                                c(j) = r(i)(j)
                             End If
                         Next
                         MyDataSet.Tables(xtable.TableName).Rows.Add(c)
@@ -472,6 +558,7 @@ Namespace FenlaRen
                             'Are there any pending changes in the table node edit form?
                             Modified = .Modified
                             Common.Modified = .Modified
+                            If .Modified Then FillTree(eNode)
                         End With
                     End If
                 End If
@@ -503,6 +590,10 @@ Namespace FenlaRen
             If e.KeyCode = Keys.Escape Then
                 TreeTextBox.Visible = False
                 TextBoxLabel.Visible = False
+            ElseIf e.KeyCode = Keys.Enter And Not e.Shift Then
+                ' Enter keeps the value; Shift+Enter starts a new line in it
+                e.SuppressKeyPress = True
+                CommitNodeEdit()
             End If
 
         End Sub
@@ -601,7 +692,7 @@ Namespace FenlaRen
                                 ' hidden columns. The stored string has the same format as the
                                 ' leaf tags built in AddChild, so results can be compared with
                                 ' node tags.
-                                ix = InStr(dRowchild(i).ToString, FindText)
+                                ix = InStr(1, dRowchild(i).ToString, FindText, FindCompare)
                                 If ix > 0 Then
                                     ResultFounded = True
                                     ' FindStrings must already be allocated before this runs.
@@ -717,7 +808,7 @@ Namespace FenlaRen
             End Try
         End Function
 
-        Public Function FontValue(ByVal FontName As String) As System.Drawing.FontStyle
+        Public Shared Function FontValue(ByVal FontName As String) As System.Drawing.FontStyle
             ' The argument is a style string. It is matched by substring after upper-casing, so
             ' word order does not matter.
             If InStr(UCase(FontName), cBold) > 0 And InStr(UCase(FontName), cItalic) > 0 Then
@@ -731,6 +822,241 @@ Namespace FenlaRen
             End If
 
         End Function
+
+
+        ''' <summary>
+        ''' Splits a row tag or a field tag into table, row index, column index and column name; the
+        ''' parts that a tag does not have are "". Row indexes are positions in the table's Rows.
+        ''' </summary>
+        Private Function TagParts(ByVal tag As String) As String()
+            Dim parts() As String = {"", "", "", ""}
+            If Mid(tag, 1, 7) = cTable Then
+                Dim m As Integer = InStr(tag, cMiddleMark)
+                parts(0) = Mid(tag, Len(cStartMark) + 1, m - Len(cStartMark) - 1)
+                parts(1) = Mid(tag, m + Len(cMiddleMark))
+            ElseIf InStr(tag, "^A!") > 0 Then
+                Dim a As Integer = InStr(tag, "^A!"), b As Integer = InStr(tag, "^B!")
+                Dim c As Integer = InStr(tag, "^C!"), d As Integer = InStr(tag, "^D!")
+                parts(0) = Mid(tag, a + 3, b - a - 3)
+                parts(1) = Mid(tag, b + 3, c - b - 3)
+                parts(2) = Mid(tag, c + 3, d - c - 3)
+                parts(3) = Mid(tag, d + 3)
+            End If
+            Return parts
+        End Function
+
+        Private Sub DBtrVw_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles DBtrVw.AfterSelect
+            ' The selected node is the one a double-click edits; the status shows its table, field and row.
+            TargetNodeTag = CStr(e.Node.Tag)
+            Dim parts() As String = TagParts(TargetNodeTag)
+            lblTable.Text = "Table: " & parts(0)
+            lblField.Text = "Field: " & parts(3)
+            lblRow.Text = "Row: " & IIf(parts(1) = "", "", Val(parts(1)) + 1)
+        End Sub
+
+        ''' <summary>
+        ''' Writes the inline editor's text into the DataSet field that the edited node shows, and
+        ''' hides the editor. A value that the column's type refuses leaves the field and the editor as
+        ''' they are.
+        ''' </summary>
+        Private Sub CommitNodeEdit()
+            Dim parts() As String = TagParts(TargetNodeTag)
+            Try
+                If parts(3) <> "" Then
+                    MyDataSet.Tables(parts(0)).Rows(CInt(parts(1)))(CInt(parts(2))) = TreeTextBox.Text
+                    DBtrVw.SelectedNode.Text = TreeTextBox.Text
+                    Modified = True
+                    Common.Modified = True
+                End If
+                TreeTextBox.Visible = False
+                TextBoxLabel.Visible = False
+                DBtrVw.Focus()
+            Catch ex As Exception
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Deletes the row of a row node, with its child rows, and rebuilds the tree with the parent
+        ''' node selected. Other nodes are left as they are.
+        ''' </summary>
+        Public Sub DeleteXMLNode(ByVal node As TreeNode)
+            Try
+                Dim parts() As String = TagParts(CStr(node.Tag))
+                If Mid(CStr(node.Tag), 1, 7) <> cTable Then Exit Sub
+                MyDataSet.Tables(parts(0)).Rows(CInt(parts(1))).Delete()
+                ' Accepting the deletion takes the rows out, so the indexes in the tags stay positions.
+                MyDataSet.AcceptChanges()
+                Modified = True
+                Common.Modified = True
+                FillTree(node.Parent)
+            Catch ex As Exception
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Copies a row node's row and all its child rows into CopyDataSet (clipboard kind 2), or a
+        ''' field's value and column type (kind 1).
+        ''' </summary>
+        Public Sub CopyXMLNode(ByVal node As TreeNode)
+            Try
+                Dim parts() As String = TagParts(CStr(node.Tag))
+                If parts(0) = "" Then Exit Sub
+                Dim source As DataTable = MyDataSet.Tables(parts(0))
+                Dim row As DataRow = source.Rows(CInt(parts(1)))
+                If parts(3) = "" Then
+                    CopyDataSet = New DataSet
+                    Dim copy As DataTable = source.Clone
+                    CopyDataSet.Tables.Add(copy)
+                    copy.ImportRow(row)
+                    AddLeafNodesVer2(source, row, copy)
+                    CBClipPrevious = 2
+                Else
+                    CBClipPreviousText = node.Text
+                    CBClipPreviousType = source.Columns(CInt(parts(2))).DataType.Name
+                    CBClipPrevious = 1
+                End If
+            Catch ex As Exception
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Pastes the copied row with its child rows before or after a row node of the same table, as
+        ''' frmPasteMsg asks, or the copied value into a field node. The pasted rows get new keys, and
+        ''' the tree is rebuilt.
+        ''' </summary>
+        Public Sub PasteXMLNode(ByVal node As TreeNode)
+            Try
+                If Not CanPaste(node) Then Exit Sub
+                Dim parts() As String = TagParts(CStr(node.Tag))
+                Dim target As DataTable = MyDataSet.Tables(parts(0))
+                Dim row As DataRow = target.Rows(CInt(parts(1)))
+                If CBClipPrevious = 1 Then
+                    row(CInt(parts(2))) = CBClipPreviousText
+                Else
+                    Dim source As DataRow = CopyDataSet.Tables(0).Rows(0)
+                    If source.Table.TableName <> target.TableName Then Exit Sub
+                    Dim ask As New frmPasteMsg
+                    ask.ShowDialog()
+                    If ask.Result <> 1 And ask.Result <> 2 Then Exit Sub
+                    Dim pasted As DataRow = target.NewRow()
+                    ' The row's own key keeps the number NewRow gave it; its parent keys are the
+                    ' target row's, so the copy becomes the target's sibling.
+                    For Each col As DataColumn In target.Columns
+                        If Not col.AutoIncrement Then pasted(col) = source(col.ColumnName)
+                    Next
+                    For Each rel As DataRelation In target.ParentRelations
+                        For Each col As DataColumn In rel.ChildColumns
+                            pasted(col) = row(col)
+                        Next
+                    Next
+                    target.Rows.InsertAt(pasted, CInt(parts(1)) + ask.Result - 1)
+                    AddLeafNodes(source.Table, source, pasted)
+                End If
+                Modified = True
+                Common.Modified = True
+                FillTree(node)
+            Catch ex As Exception
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Enables the Edit menu's items (or their copies in the context menu), in the order
+        ''' InitializeComponent gives them, for the selected node while the tree has the focus.
+        ''' </summary>
+        Public Sub SetMenuItems(ByVal menu As Menu)
+            Dim node As TreeNode = DBtrVw.SelectedNode
+            Dim isRow, isField, hasData As Boolean
+            If Not node Is Nothing Then
+                isRow = Mid(CStr(node.Tag), 1, 7) = cTable
+                isField = TagParts(CStr(node.Tag))(3) <> ""
+            End If
+            hasData = TreeHasFocus And Not MyDataSet Is Nothing
+            With menu.MenuItems
+                .Item(0).Enabled = TreeHasFocus And (isRow Or isField)
+                .Item(1).Enabled = TreeHasFocus And isRow And CanPaste(node)
+                .Item(3).Enabled = TreeHasFocus And isRow
+                .Item(4).Enabled = TreeHasFocus And (isRow Or isField)
+                .Item(5).Enabled = TreeHasFocus And (isRow Or isField) AndAlso CanPaste(node)
+                .Item(6).Enabled = TreeHasFocus And isRow
+                .Item(8).Enabled = hasData
+                .Item(9).Enabled = hasData And Common.CFG.sFind <> ""
+                .Item(10).Enabled = hasData
+            End With
+        End Sub
+
+        ''' <summary>
+        ''' Find Next: selects the next field node after the selected one (before it when searching
+        ''' up, going round at the end) whose value holds Common.CFG.sFind. After a confirmed Replace
+        ''' that value is replaced; after Replace All every match is, and the tree is rebuilt.
+        ''' </summary>
+        Private Sub MenuEditFindNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditFindNext.Click
+            FindText = Common.CFG.sFind
+            ResultFounded = False
+            If FindText = "" Or MyDataSet Is Nothing Then Exit Sub
+            FindStrings = New String() {}
+            For Each dtable As DataTable In MyDataSet.Tables
+                If dtable.ParentRelations.Count = 0 Then
+                    For r As Integer = 0 To dtable.Rows.Count - 1
+                        For c As Integer = 0 To dtable.Columns.Count - 1
+                            If dtable.Columns(c).ColumnMapping <> MappingType.Hidden AndAlso _
+                                    InStr(1, dtable.Rows(r)(c).ToString, FindText, FindCompare) > 0 Then
+                                ResultFounded = True
+                                ReDim Preserve FindStrings(FindStrings.Length)
+                                FindStrings(FindStrings.Length - 1) = dtable.TableName & "^A!" & dtable.TableName & _
+                                    "^B!" & CStr(r) & "^C!" & CStr(c) & "^D!" & dtable.Columns(c).ColumnName
+                            End If
+                        Next
+                        AddLeafNodesVer2(dtable, dtable.Rows(r))
+                    Next
+                End If
+            Next
+            If Not ResultFounded Then Exit Sub
+            If Common.CFG.nCurItem = SearchReplace.wfAll Then
+                For Each tag As String In FindStrings
+                    ReplaceInField(tag)
+                Next
+                FillTree(DBtrVw.SelectedNode)
+                Exit Sub
+            End If
+            Dim nodes As New ArrayList
+            ListNodes(DBtrVw.Nodes, nodes)
+            Dim start As Integer = nodes.IndexOf(DBtrVw.SelectedNode)
+            For k As Integer = 1 To nodes.Count
+                Dim node As TreeNode = nodes((start + IIf(Common.CFG.bUp, -k, k) + nodes.Count * 2) Mod nodes.Count)
+                If Array.IndexOf(FindStrings, CStr(node.Tag)) >= 0 Then
+                    DBtrVw.SelectedNode = node
+                    If Common.CFG.nCurItem = SearchReplace.wfOne Then node.Text = ReplaceInField(CStr(node.Tag))
+                    Exit For
+                End If
+            Next
+        End Sub
+
+        Private ReadOnly Property FindCompare() As CompareMethod
+            Get
+                Return IIf(Common.CFG.bMatchin, CompareMethod.Binary, CompareMethod.Text)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Replaces FindText with Common.CFG.sReplace in the field that a tag names, returns the new
+        ''' value, and leaves the next F3 a plain find.
+        ''' </summary>
+        Private Function ReplaceInField(ByVal tag As String) As String
+            Dim parts() As String = TagParts(tag)
+            Dim row As DataRow = MyDataSet.Tables(parts(0)).Rows(CInt(parts(1)))
+            row(CInt(parts(2))) = Replace(row(CInt(parts(2))).ToString, FindText, Common.CFG.sReplace, 1, -1, FindCompare)
+            Modified = True
+            Common.Modified = True
+            Common.CFG.nCurItem = SearchReplace.wfFird
+            Return row(CInt(parts(2))).ToString
+        End Function
+
+        Private Sub ListNodes(ByVal nodes As TreeNodeCollection, ByVal list As ArrayList)
+            For Each node As TreeNode In nodes
+                list.Add(node)
+                ListNodes(node.Nodes, list)
+            Next
+        End Sub
 
     End Class
 End Namespace

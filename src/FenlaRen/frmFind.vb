@@ -3,8 +3,13 @@ Public Class frmFind
     Inherits System.Windows.Forms.Form
 
 
-    Private FullValue As New ImagingVariables
+    Private FullValue As ImagingVariables = AppImages
     Public Result As Boolean
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
 
     Private Sub frmFind_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -154,7 +159,7 @@ Public Class frmFind
                 nAnchorG = nAnchorL + 3
                 nAnchorL = InStr(nAnchorG, Common.CFG.sSearch, vbLf, CompareMethod.Binary)
                 If nAnchorL = 0 Then Exit Do
-                Me.cbxFind.Items.Add(Mid(Common.CFG.sSearch, nAnchorG, nAnchorL - nAnchorG))
+                Me.cbxFind.Items.Add(Mid(Common.CFG.sSearch, nAnchorG, nAnchorL - nAnchorG - 2))
             Loop
             Me.cbxFind.EndUpdate()
 
@@ -195,7 +200,7 @@ Public Class frmFind
                 nAnchorG = nAnchorL + 3
                 nAnchorL = InStr(nAnchorG, Common.CFG.sReplc, vbLf, CompareMethod.Binary)
                 If nAnchorL = 0 Then Exit Do
-                Me.cbxReplace.Items.Add(Mid(Common.CFG.sReplc, nAnchorG, nAnchorL - nAnchorG))
+                Me.cbxReplace.Items.Add(Mid(Common.CFG.sReplc, nAnchorG, nAnchorL - nAnchorG - 2))
             Loop
             Me.cbxReplace.EndUpdate()
 
