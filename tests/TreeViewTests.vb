@@ -28,7 +28,7 @@ Public Class TreeViewTests
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms
-                                       If test(f) Then
+                                       If f.Visible AndAlso test(f) Then
                                            timer.Stop()
                                            act(f)
                                            Exit For
@@ -56,5 +56,198 @@ Public Class TreeViewTests
         tree.TopStrings = Nothing
         tree.DataSet = tree.DataSet
         Assert.Equal("customer", tree.DBtrVw.Nodes(0).Nodes(0).Text)
+    End Sub
+    <Fact>
+    Public Sub EditsAValueInPlaceIntoTheDataSet()
+        Dim tree As DBTreeView = NewTree()
+        Dim keyDown As Reflection.MethodInfo = GetType(DBTreeView).GetMethod("TreeTextBox_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim field As TreeNode = RowNode(tree, 1).Nodes(1)
+        tree.DBtrVw.SelectedNode = field
+        Assert.True(tree.StartNodeEdit(field))
+        Assert.Equal("city", tree.TextBoxLabel.Text)
+
+        ' Esc drops a mistyped value
+        tree.TreeTextBox.Text = "Rom"
+        keyDown.Invoke(tree, New Object() {tree.TreeTextBox, New KeyEventArgs(Keys.Escape)})
+        Assert.False(tree.TreeTextBox.Visible)
+        Assert.Equal("Rome", tree.DataSet.Tables("customer").Rows(1)("city"))
+
+        tree.StartNodeEdit(field)
+        tree.TreeTextBox.Text = "Milan"
+        keyDown.Invoke(tree, New Object() {tree.TreeTextBox, New KeyEventArgs(Keys.Enter)})
+        Assert.Equal("Milan", tree.DataSet.Tables("customer").Rows(1)("city"))
+        Assert.Equal("Milan", field.Text)
+        Assert.True(tree.Modified)
+        Assert.False(tree.TreeTextBox.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub EditsAWholeRowInTheRowDialog()
+        Dim tree As DBTreeView = NewTree()
+        Dim isRowEdit As Func(Of Form, Boolean) = Function(f) TypeOf f Is frmTreeRowEdit
+        ' Closed without Ok, the dialog changes nothing
+        WhenOpen(isRowEdit, Sub(f) CType(f, frmTreeRowEdit).btnClose.PerformClick())
+        tree.StartNodeEdit(RowNode(tree, 0))
+        Assert.False(tree.Modified)
+
+        Dim shown As String = ""
+        WhenOpen(isRowEdit, Sub(f)
+                                Dim dialog As frmTreeRowEdit = CType(f, frmTreeRowEdit)
+                                Dim row As DataRow = CType(dialog.DataGrid1.DataSource, DataTable).Rows(0)
+                                shown = String.Join(",", row.ItemArray)
+                                row("city") = "Bergen"
+                                dialog.btnOk.PerformClick()
+                            End Sub)
+        tree.StartNodeEdit(RowNode(tree, 0))
+        Assert.Equal("Ann,Oslo,Tea", shown)
+        Assert.True(tree.Modified)
+        Assert.Equal("Bergen", tree.DataSet.Tables("customer").Rows(0)("city"))
+        Assert.Equal("Bergen", RowNode(tree, 0).Nodes(1).Text)
+    End Sub
+
+    <Fact>
+    Public Sub CopiesPastesCutsAndDeletesRowsWithTheirChildRows()
+        Dim tree As DBTreeView = NewTree()
+        Dim customers As DataTable = tree.DataSet.Tables("customer")
+        ' Nothing copied yet: paste does nothing
+        tree.PasteXMLNode(RowNode(tree, 1))
+        Assert.Equal(2, customers.Rows.Count)
+
+        tree.DBtrVw.SelectedNode = RowNode(tree, 0)
+        tree.MenuEditCopy.PerformClick()
+        tree.DBtrVw.SelectedNode = RowNode(tree, 1)
+        WhenOpen(Function(f) TypeOf f Is frmPasteMsg, Sub(f) CType(f, frmPasteMsg).Button2.PerformClick())
+        tree.MenuEditPaste.PerformClick()
+        Assert.Equal(3, customers.Rows.Count)
+        Assert.Equal("Ann", customers.Rows(2)("name"))
+        Assert.Equal("Tea", RowNode(tree, 2).Nodes(2).Nodes(0).Text)
+        Assert.Equal(2, tree.DataSet.Tables("order").Rows.Count)
+
+        tree.DBtrVw.SelectedNode = RowNode(tree, 0)
+        tree.TreeHasFocus = True ' the user is back in the tree after the dialog
+        tree.MenuEditCut.PerformClick()
+        Assert.Equal(New String() {"Bob", "Ann"}, (From r As DataRow In customers.Rows Select CStr(r("name"))).ToArray)
+        Assert.Equal(1, tree.DataSet.Tables("order").Rows.Count)
+        Assert.Equal("Bob", RowNode(tree, 0).Nodes(0).Text)
+
+        tree.DBtrVw.SelectedNode = RowNode(tree, 1)
+        tree.MenuEditDelete.PerformClick()
+        Assert.Equal(1, customers.Rows.Count)
+        Assert.Equal(0, tree.DataSet.Tables("order").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub FindsAndReplacesValuesThroughTheFindDialog()
+        Dim tree As DBTreeView = NewTree()
+        Dim isFind As Func(Of Form, Boolean) = Function(f) TypeOf f Is frmFind
+        Common.CFG.sFind = ""
+        ' An empty find string is refused and the dialog stays open until closed
+        Dim dialog As frmFind = Nothing
+        Dim stayed As Boolean
+        WhenOpen(isFind, Sub(f)
+                             dialog = CType(f, frmFind)
+                             dialog.btnFind.PerformClick()
+                             stayed = dialog.Visible
+                             dialog.btnClose.PerformClick()
+                         End Sub)
+        tree.FindClick("Find")
+        Assert.True(stayed)
+        Assert.False(tree.ResultFounded)
+
+        WhenOpen(isFind, Sub(f)
+                             dialog = CType(f, frmFind)
+                             dialog.cbxFind.Text = "tea"
+                             dialog.btnFind.PerformClick()
+                         End Sub)
+        tree.FindClick("Find")
+        Assert.Same(RowNode(tree, 0).Nodes(2).Nodes(0), tree.DBtrVw.SelectedNode)
+
+        WhenOpen(isFind, Sub(f)
+                             dialog = CType(f, frmFind)
+                             dialog.cbxFind.Text = "o"
+                             dialog.cbxReplace.Text = "0"
+                             dialog.btnReplaceAll.PerformClick()
+                         End Sub)
+        tree.FindClick("Replace")
+        Assert.Equal(New String() {"0sl0", "R0me"}, (From r As DataRow In tree.DataSet.Tables("customer").Rows Select CStr(r("city"))).ToArray)
+        Assert.Equal("B0b", RowNode(tree, 1).Nodes(0).Text)
+        Assert.True(Common.Modified)
+        ' The earlier find string went into the saved history and the dialog's list
+        Assert.Contains("tea", glbQckFnd)
+        Assert.Equal("tea", dialog.cbxFind.Items(0))
+    End Sub
+
+    <Fact>
+    Public Sub ChangesTheTreeFontAndItsSavedSettings()
+        Dim tree As DBTreeView = NewTree()
+        Dim saved() As String = {glbTreeFont, glbTreeFontSize, glbTreeFontStyle}
+        Try
+            WhenOpen(Function(f) f.Text = "Font", Sub(f)
+                                                      tree.dlgFont.Font = New Font(tree.DBtrVw.Font.FontFamily, 14, FontStyle.Bold Or FontStyle.Italic)
+                                                      f.AcceptButton.PerformClick()
+                                                  End Sub)
+            tree.MenuEditFont.PerformClick()
+            Assert.Equal(14, tree.DBtrVw.Font.Size)
+            Assert.Equal(FontStyle.Bold Or FontStyle.Italic, tree.DBtrVw.Font.Style)
+            Assert.Equal("14", glbTreeFontSize)
+            Assert.Equal(FontStyle.Bold Or FontStyle.Italic, DBTreeView.FontValue(glbTreeFontStyle))
+        Finally
+            glbTreeFont = saved(0) : glbTreeFontSize = saved(1) : glbTreeFontStyle = saved(2)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheEditMenuFollowsTheSelection()
+        Dim tree As DBTreeView = NewTree()
+        Dim menu As Menu = tree.DBtrVw.ContextMenu
+        Common.CFG.sFind = ""
+        Dim enabled As Func(Of Menu, String) = Function(m) String.Join(",", (From i As MenuItem In m.MenuItems Where i.Enabled And i.Text <> "-" Select i.Text.Replace("&", "")).ToArray)
+        tree.DBtrVw.SelectedNode = RowNode(tree, 0).Nodes(0)
+        tree.SetMenuItems(tree.MenuItemEdit)
+        Assert.Equal("Edit Node,Copy,Find...,Replace...,Font...", enabled(tree.MenuItemEdit))
+
+        tree.DBtrVw.SelectedNode = RowNode(tree, 0)
+        tree.MenuEditCopy.PerformClick()
+        tree.DBtrVw.SelectedNode = RowNode(tree, 1)
+        tree.SetMenuItems(menu)
+        Assert.Equal(13, menu.MenuItems.Count)
+        Assert.Equal("Edit Node,Insert,Cut,Copy,Paste,Delete,Find...,Replace...,Font...", enabled(menu))
+
+        ' The context menu's copies run the same handlers
+        menu.MenuItems(6).PerformClick()
+        Assert.Equal(1, tree.DataSet.Tables("customer").Rows.Count)
+
+        ' Without the focus the tree offers nothing
+        tree.TreeHasFocus = False
+        tree.SetMenuItems(tree.MenuItemEdit)
+        Assert.Equal("Font...", enabled(tree.MenuItemEdit))
+    End Sub
+End Class
+
+Public Class TextPrintTests
+    ''' <summary>
+    ''' Prints the box page by page as Form1's PrintPage does, on a bitmap's page since there is no
+    ''' printer here, and returns the page count, stopping at 100.
+    ''' </summary>
+    Private Shared Function PrintedPages(ByVal box As RSRichTextBox) As Integer
+        Dim pages, printed As Integer
+        Using page As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(page)
+            Do
+                printed = box.Print(printed, box.TextLength, New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing))
+                pages += 1
+            Loop While printed < box.TextLength And pages < 100
+        End Using
+        Return pages
+    End Function
+
+    <Fact>
+    Public Sub PrintsTheTextOnPagesThatEndWithIt()
+        Dim box As New RSRichTextBox
+        box.Text = String.Join(vbLf, Enumerable.Range(1, 150).Select(Function(i) "<line n=""" & i & """>" & New String("x"c, i Mod 60) & "</line>"))
+        Dim pages As Integer = PrintedPages(box)
+        Assert.InRange(pages, 2, 10)
+        ' An empty text prints one empty page
+        box.Text = ""
+        Assert.Equal(1, PrintedPages(box))
     End Sub
 End Class

@@ -150,6 +150,7 @@ Namespace FenlaRen
 
                 ' A label of the same size and place covers the tree while it is rebuilt. Refresh
                 ' paints it before the rebuild ties up the UI thread.
+                Dim hadFocus As Boolean = TreeHasFocus
                 DBtrVw.Visible = False
                 Me.HideXMLTree.Size = DBtrVw.Size
                 Me.HideXMLTree.Location = DBtrVw.Location
@@ -275,6 +276,7 @@ Namespace FenlaRen
                 ' This must stay last. Any exception above skips it and leaves the cover label up.
                 Me.HideXMLTree.Visible = False
                 DBtrVw.Visible = True
+                If hadFocus Then DBtrVw.Focus()
 
             Catch ex As Exception
             End Try

@@ -53,6 +53,7 @@ Public Class RSRichTextBox
     ''' character that did not fit. The caller passes that index as charFrom for the next page.
     ''' </summary>
     Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As System.Drawing.Printing.PrintPageEventArgs) As Integer
+        If Not Type.GetType("Mono.Runtime") Is Nothing Then Return PrintLines(charFrom, charTo, e)
 
         Dim cr As _CharStruct
         cr.cpMin = charFrom
@@ -102,6 +103,29 @@ Public Class RSRichTextBox
 
         Print = intres.ToInt32
 
+    End Function
+
+    ''' <summary>
+    ''' Draws as many whole lines of charFrom to charTo as the margin bounds hold, wrapped at the
+    ''' margins, and returns the index of the first character not drawn (charTo once the text
+    ''' ends). Mono's text box takes no EM_FORMATRANGE, so Print uses this there.
+    ''' </summary>
+    Private Function PrintLines(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As System.Drawing.Printing.PrintPageEventArgs) As Integer
+        Dim lineCount As Integer = Math.Max(1, CInt(Math.Floor(e.MarginBounds.Height / Font.GetHeight(e.Graphics))))
+        ' At most one page of text lines is measured, so long texts are not measured whole.
+        Dim pageText As String = Text.Substring(charFrom, charTo - charFrom)
+        Dim lineEnd As Integer = -1
+        For i As Integer = 1 To lineCount
+            lineEnd = pageText.IndexOf(vbLf, lineEnd + 1)
+            If lineEnd < 0 Then Exit For
+        Next
+        If lineEnd >= 0 Then pageText = pageText.Substring(0, lineEnd + 1)
+        Dim fitted, lines As Integer
+        Dim format As New StringFormat(StringFormatFlags.LineLimit)
+        e.Graphics.MeasureString(pageText, Font, e.MarginBounds.Size, format, fitted, lines)
+        If fitted = 0 Then fitted = pageText.Length
+        e.Graphics.DrawString(pageText.Substring(0, fitted), Font, Brushes.Black, e.MarginBounds, format)
+        Return charFrom + fitted
     End Function
 
     Public Sub FindHighlight(ByVal SearchText As String, _

@@ -49,7 +49,7 @@ Partial Class frmPasteMsg
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(70, 32)
         Me.Button1.TabIndex = 0
-        Me.Button1.Text = ""
+        Me.Button1.Text = "Before"
         '
         'Button2
         '
@@ -60,7 +60,7 @@ Partial Class frmPasteMsg
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(70, 32)
         Me.Button2.TabIndex = 1
-        Me.Button2.Text = ""
+        Me.Button2.Text = "After"
         '
         'btnCancel
         '
