@@ -96,6 +96,13 @@ Public Class TreeViewTests
                                 Dim row As DataRow = CType(dialog.DataGrid1.DataSource, DataTable).Rows(0)
                                 shown = String.Join(",", row.ItemArray)
                                 row("city") = "Bergen"
+                                ' The child row's button column opens the child row in a dialog of its own
+                                WhenOpen(Function(g) isRowEdit(g) And g IsNot f, Sub(g)
+                                                                                     CType(CType(g, frmTreeRowEdit).DataGrid1.DataSource, DataTable).Rows(0)("item") = "Coffee"
+                                                                                     CType(g, frmTreeRowEdit).btnOk.PerformClick()
+                                                                                 End Sub)
+                                Dim orders As DataGridColumnStyle = dialog.DataGrid1.TableStyles(0).GridColumnStyles(2)
+                                GetType(frmTreeRowEdit).GetMethod("InitDatagrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dialog, New Object() {orders, orders.MappingName, "Tea"})
                                 dialog.btnOk.PerformClick()
                             End Sub)
         tree.StartNodeEdit(RowNode(tree, 0))
@@ -103,6 +110,7 @@ Public Class TreeViewTests
         Assert.True(tree.Modified)
         Assert.Equal("Bergen", tree.DataSet.Tables("customer").Rows(0)("city"))
         Assert.Equal("Bergen", RowNode(tree, 0).Nodes(1).Text)
+        Assert.Equal("Coffee", RowNode(tree, 0).Nodes(2).Nodes(0).Text)
     End Sub
 
     <Fact>
@@ -180,19 +188,36 @@ Public Class TreeViewTests
     <Fact>
     Public Sub ChangesTheTreeFontAndItsSavedSettings()
         Dim tree As DBTreeView = NewTree()
-        Dim saved() As String = {glbTreeFont, glbTreeFontSize, glbTreeFontStyle}
+        Dim saved() As String = {glbTreeFont, glbTreeFontSize, glbTreeFontStyle, glbFntNm, glbFntSz, glbFntStl}
+        Dim isFontDialog As Func(Of Form, Boolean) = Function(f) f.Text = "Font"
         Try
-            WhenOpen(Function(f) f.Text = "Font", Sub(f)
-                                                      tree.dlgFont.Font = New Font(tree.DBtrVw.Font.FontFamily, 14, FontStyle.Bold Or FontStyle.Italic)
-                                                      f.AcceptButton.PerformClick()
-                                                  End Sub)
+            glbTreeFontSize = "9"
+            ' A cancelled dialog keeps the font
+            WhenOpen(isFontDialog, Sub(f) f.CancelButton.PerformClick())
+            tree.MenuEditFont.PerformClick()
+            Assert.Equal(9, tree.DBtrVw.Font.Size)
+
+            WhenOpen(isFontDialog, Sub(f)
+                                       tree.dlgFont.Font = New Font(tree.DBtrVw.Font.FontFamily, 14, FontStyle.Bold Or FontStyle.Italic)
+                                       f.AcceptButton.PerformClick()
+                                   End Sub)
             tree.MenuEditFont.PerformClick()
             Assert.Equal(14, tree.DBtrVw.Font.Size)
             Assert.Equal(FontStyle.Bold Or FontStyle.Italic, tree.DBtrVw.Font.Style)
             Assert.Equal("14", glbTreeFontSize)
             Assert.Equal(FontStyle.Bold Or FontStyle.Italic, DBTreeView.FontValue(glbTreeFontStyle))
+
+            ' Any other argument is the text page's font
+            WhenOpen(isFontDialog, Sub(f)
+                                       tree.dlgFont.Font = New Font(tree.DBtrVw.Font.FontFamily, 12)
+                                       f.AcceptButton.PerformClick()
+                                   End Sub)
+            Assert.Equal(12, tree.FontClick("").Size)
+            Assert.Equal("12", glbFntSz)
+            Assert.Equal("14", glbTreeFontSize)
         Finally
             glbTreeFont = saved(0) : glbTreeFontSize = saved(1) : glbTreeFontStyle = saved(2)
+            glbFntNm = saved(3) : glbFntSz = saved(4) : glbFntStl = saved(5)
         End Try
     End Sub
 
