@@ -20,7 +20,7 @@ Partial Public Class DateTimeBox
         AMPM.Text = IIf(AMPM.Text = "AM", "PM", "AM")
     End Sub
 
-    Private Sub box_KeyDown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub box_KeyDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles box.KeyDown
         Try
             If debounceKeys <> "" Then
                 Dim debounceSubject As DataGrid

@@ -4,6 +4,11 @@ Partial Class NumericBox
 
     Public WithEvents box As NumericTextBox
 
+    Public Sub New()
+        MyBase.New()
+        myInitializeComponent()
+    End Sub
+
 #Region " Windows Form Designer generated code "
 
     'UserControl1 overrides dispose to clean up the component list.

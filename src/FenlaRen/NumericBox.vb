@@ -143,7 +143,7 @@ Public Class NumericBox
     ''' Target cell is worked out from the current cell. For example, "UP" at row 5, column 2 gives
     ''' (4, 2), and "END" keeps the row and picks the last visible column.
     ''' </summary>
-    Private Sub ControlLostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ControlLostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles box.LostFocus
         'STRAT HERE
         Try
 

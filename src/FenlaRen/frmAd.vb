@@ -1,6 +1,9 @@
 Namespace FenlaRen
 Public Class frmAd
     Public Scnds As Integer
+    ' The program's web site (as Form1 names it) and the message when no browser starts.
+    Private Const ChmURL As String = "http://www.drareren.example/"
+    Private Const CannotOpenInetBrowser As String = "Cannot open the Internet browser."
 #Region "CloseButtonClick"
     Private Sub Form3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
         Me.Close()

@@ -302,11 +302,4 @@ End Sub
         End If
     End Sub
 End Class
-Public Class RSCombo
-    Inherits ComboBox
-    Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        If m.Msg = 257 Then Exit Sub
-        MyBase.WndProc(m)
-    End Sub
-End Class
 End Namespace
