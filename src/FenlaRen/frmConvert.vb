@@ -1,13 +1,17 @@
 Imports System.Data.SqlClient
 
-Namespace FenlaRen
+Namespace RenmeVex
 Public Class frmConvert
 
     Public DBDataSet As DataSet                                                     'Вихідна база даних
     Public DBView As DataView                                                       'Вихідні дані
     Dim TnList(,) As String                                                         'Масив назв полів таблиць бази даних (без вкладених таблиць)
     Dim TrLine() As Object                                                          'Кількість полів кожної основної таблиці
-    Dim G As GlobFunctions
+    Dim G As New GlobFunctions
+    ''' <summary>The Access version picked in frmAccessFormats: 95, 97, 00 or 03.</summary>
+    Dim AccessFormat As String
+    ''' <summary>1 writes the HTML export as rows of CSS cells, any other value as a table.</summary>
+    Public HTMLtype As Integer
 
     Public Sub New()
         InitializeComponent()
@@ -17,242 +21,6 @@ Public Class frmConvert
         AddHandler ListView1.DoubleClick, AddressOf btnOk_Click
         AddHandler dlgSave.FileOk, AddressOf dlgSave_FileOk
     End Sub
-
-#Region "Конвертация в SQL"
-
-    '==========================================================================
-    'Процедура Convert_To_SQL
-    'Призначення :  Конвертація бази даних у формат SQL
-    '==========================================================================
-    Private Sub Convert_To_SQL(ByVal dtCurr As DataTable, ByVal Cnn As System.Data.OleDb.OleDbConnection)
-
-        Dim Cmd As System.Data.OleDb.OleDbCommand, dbCol As DataColumn            'Команда SQL, Колонка бази
-        Dim FieldCaption As String, FT As String                                    'Поля таблиці
-        Dim SqlF As String, SqlV As String, BS As String                            'Частини SQL-виразу
-
-        Try
-            For Each Rl As DataRelation In dtCurr.ChildRelations                        'Проходимо по всих вкладених зв'язках
-                With Rl.ChildTable                                                      'Вибираємо таблицю-нашадок
-                    SqlF = LANG.CreateTable & ProcessTableName(.TableName, True) & "_ ("    'Починаємо будувати SQL-вираз для створення таблиці
-                    SqlV = LANG.InsertInto & ProcessTableName(.TableName, True) & "_ ("     'Починаємо будувати SQL-вираз для вставки значень
-
-                    For Each dbCol In .Columns                                          'Проходимо по всіх полях вложених таблиць
-
-                        FieldCaption = ProcessTableName(dbCol.ColumnName, False) & "_"     'Даємо полю назву Таблиця_Поле
-                        Select Case G.ColumnDataType(Mid(dbCol.DataType.ToString, 8))
-                            Case Is < 2
-                                FT = LANG.DataTypeText
-                            Case 2
-                                FT = LANG.DataTypeNumeric
-                            Case 5
-                                FT = LANG.DataTypeLogic
-                            Case Else
-                                FT = LANG.DataTypeDateTime
-                        End Select
-
-                        SqlV = SqlV & FieldCaption & " " & FT & _
-                        Iif((dbCol.ColumnMapping = MappingType.Hidden) And dbCol.ColumnName <> Rl.ChildColumns(0).ColumnName, ", " & LANG.AddKey & ProcessTableName(.TableName, True) & "_" & FieldCaption & ")", "") & ", "
-
-                        SqlF = SqlF & FieldCaption & ", "
-                    Next
-                    SqlV = Microsoft.VisualBasic.Mid(SqlV, 1, Microsoft.VisualBasic.Len(SqlV) - 2) & ")"
-                    SqlF = Microsoft.VisualBasic.Mid(SqlF, 1, Microsoft.VisualBasic.Len(SqlF) - 2) & LANG.BraceClose
-
-                    Try
-                        Cmd = New System.Data.OleDb.OleDbCommand(SqlV, Cnn)                     'Формуємо команду
-                        Cmd.ExecuteNonQuery()                                                   'Виконуємо команду
-                        Cmd.Cancel()                                                            'Відміняємо команду
-                    Catch objError As System.Data.OleDb.OleDbException
-                        Try
-                            SqlF = LANG.AlterTable & ProcessTableName(.TableName, True) & "_ ("
-                            SqlV = LANG.AlterTable & ProcessTableName(.TableName, True) & "_ ("
-
-                            For Each dbCol In .Columns                                          'Проходимо по всіх полях вложених таблиць до створенної
-
-                                FieldCaption = ProcessTableName(dbCol.ColumnName, False) & "_"     'Даємо полю назву Таблиця_Поле
-                                Select Case G.ColumnDataType(Mid(dbCol.DataType.ToString, 8))
-                                    Case Is < 2
-                                        FT = LANG.AddColumnText
-                                    Case 2
-                                        FT = LANG.AddColumnNumeric
-                                    Case 5
-                                        FT = LANG.AddColumnLogic
-                                    Case Else
-                                        FT = LANG.AddColumnDateTime
-                                End Select
-                                SqlV = SqlV & FieldCaption & " " & FT & _
-                                Iif((dbCol.ColumnMapping = MappingType.Hidden) And dbCol.ColumnName <> Rl.ChildColumns(0).ColumnName, ", " & LANG.AddKey & ProcessTableName(.TableName, True) & "_" & FieldCaption & ")", "") & ", "
-                                SqlF = SqlF & FieldCaption & ", "
-                            Next
-
-                            SqlV = Microsoft.VisualBasic.Mid(SqlV, 1, Microsoft.VisualBasic.Len(SqlV) - 2) & ")"
-                            SqlF = Microsoft.VisualBasic.Mid(SqlF, 1, Microsoft.VisualBasic.Len(SqlF) - 2) & LANG.End1
-
-                            Cmd = New System.Data.OleDb.OleDbCommand(SqlV, Cnn)
-                            Cmd.ExecuteNonQuery()
-                            Cmd.Cancel()
-                        Catch myException As Exception
-                            MessageBox.Show(LANG.ErrText, LANG.Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                            Cnn.Close()
-                            Me.btnOk.Enabled = True
-                            Exit Sub
-                        End Try
-                    End Try
-
-                    SqlV = LANG.AlterTable & ProcessTableName(.TableName, True) & "_ " & LANG.Add & Rl.RelationName & _
-                           LANG.ForeighnKey & Rl.ChildColumns(0).ColumnName & LANG.References & ProcessTableName(Rl.ParentTable.TableName, True) & "_ (" & Rl.ParentColumns(0).ColumnName & "_)"
-
-                    Try
-                        Cmd = New System.Data.OleDb.OleDbCommand(SqlV, Cnn)
-                        Cmd.ExecuteNonQuery()
-                        Cmd.Cancel()
-                    Catch myException As Exception
-                        Cnn.Close()
-                        Me.btnOk.Enabled = True
-                        Exit Sub
-                    End Try
-
-                    For Each dr As DataRow In .Rows
-                        BS = SqlF
-                        Cmd = New System.Data.OleDb.OleDbCommand(String.Empty, Cnn)
-                        For Each dbCol In .Columns
-                            Dim CellValue As Object
-                            Select Case G.ColumnDataType(Mid(dbCol.DataType.ToString, 8))
-                                Case Is < 2
-                                    If dr(dbCol).ToString = String.Empty Then
-                                        CellValue = String.Empty
-                                    Else
-                                        CellValue = Replace(dr(dbCol).ToString, "'", " ")
-                                    End If
-                                Case Else
-                                    If dr(dbCol).ToString = String.Empty Then
-                                        CellValue = DBNull.Value
-                                    Else
-                                        CellValue = dr(dbCol)
-                                    End If
-                            End Select
-                            Cmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("@p" & Cmd.Parameters.Count.ToString, CellValue))
-                            BS = BS & "?,"
-                        Next
-
-                        BS = Microsoft.VisualBasic.Mid(BS, 1, Microsoft.VisualBasic.Len(BS) - 1) & ")"
-
-                        Try
-                            Cmd.CommandText = BS
-                            Cmd.ExecuteNonQuery()
-                            Cmd.Cancel()
-                        Catch myException As Exception
-                        End Try
-                    Next
-                    Convert_To_SQL(Rl.ChildTable, Cnn)
-
-                End With
-            Next
-        Catch myException As Exception
-        End Try
-    End Sub
-
-#End Region
-
-#Region "Размещение в таблицах"
-
-    '==========================================================================
-    'Процедура Rozmischaemo
-    'Призначення :  Розміщення полів основних таблиць бази у клітинках файла Excel
-    'Вхідні змінні : T - файл Excel
-    '==========================================================================
-    Private Sub Rozmischaemo(ByVal T As ExcelWriter.ExcelFile)
-
-        Dim CellFormat As Long                                                      'Формат клітинки
-        Try
-            With T
-                Dim Count As Integer = 0
-
-                For Each DT As DataTable In DBDataSet.Tables
-                    If DT.ParentRelations.Count = 0 Then                            'Якщо таблиця є основною
-
-                        For I As Integer = 0 To TrLine(Count) - 1                   'Записуємо назви полів у перший рядок
-                            .WriteValue(ExcelWriter.ExcelFile.ValueTypes.Text, ExcelWriter.ExcelFile.CellFont.Font1, ExcelWriter.ExcelFile.CellAlignment.GeneralAlign, ExcelWriter.ExcelFile.CellHiddenLocked.Normal, 1, I + 1, TnList(Count, I), CellFormat)
-                        Next
-
-                        Dim RowCount As Integer = 2
-                        Dim ColCount As Integer
-                        Dim VT As ExcelWriter.ExcelFile.ValueTypes                  'Тип значення клітинки
-                        For Each DR As DataRow In DT.Rows                           'проходимо по всіх рядках таблиці
-                            ColCount = 1                                            'починаємо з першого стовпця
-
-                            For Each DC As DataColumn In DT.Columns                 'проходимо по всіх стовпцях таблиці
-                                If DC.ColumnMapping <> MappingType.Hidden Then      'якщо не вкладена таблиця
-                                    If IsNumeric(Trim(DR(DC).ToString)) Then
-                                        VT = ExcelWriter.ExcelFile.ValueTypes.Number
-                                    Else
-                                        VT = ExcelWriter.ExcelFile.ValueTypes.Text
-                                    End If
-                                    .WriteValue(VT, ExcelWriter.ExcelFile.CellFont.Font0, ExcelWriter.ExcelFile.CellAlignment.GeneralAlign, ExcelWriter.ExcelFile.CellHiddenLocked.Normal, RowCount, ColCount, DR(DC).ToString, CellFormat)
-                                    ColCount = ColCount + 1                         'збільшуємо кількість стовбців
-                                End If
-                            Next
-
-                            RowCount = RowCount + 1                                 'збільшуємо кількість рядків
-                            RowCount = Rozmischaemo_NextRow(DT, DR, T, RowCount, 1)
-                        Next
-                        Count = Count + 1
-                    End If
-
-                Next
-            End With
-        Catch myException As Exception
-        End Try
-
-    End Sub
-
-    '==========================================================================
-    'Функція Rozmischaemo_NextRow
-    'Призначення :  Розміщення полів у клітинках файла Excel для всіх вкладених таблиць
-    'Вхідні змінні : DT - таблиця бази
-    '                DR - рядок таблиці
-    '                T - файл Excel
-    '                RowCount - поточний рядок файла
-    '                Step2 - стовпець, з якого починаються поля вкладеної таблиці
-    'Вихідні змінні : наступний рядок файла
-    '==========================================================================
-    Private Function Rozmischaemo_NextRow(ByVal DT As DataTable, ByVal DR As DataRow, ByVal T As ExcelWriter.ExcelFile, ByVal RowCount As Integer, ByVal Step2 As Integer) As Integer
-
-        Dim CellFormat As Long                                                                      'Формат клітинки
-        Try
-            With T
-                Dim dbRelation2 As DataRelation
-                For Each dbRelation2 In DT.ChildRelations                                           'Вибираємо елемент бази даних
-                    Dim Fields() As DataRow
-                    Fields = DR.GetChildRows(dbRelation2)                                           'Вибираємо всі вкладені таблиці
-
-                    For Each drw As DataRow In Fields                                               'Проходимо по всіх записах таблиці
-                        Dim ColCount As Integer = Step2                                             'Лічильник стовпців
-                        Dim VT As ExcelWriter.ExcelFile.ValueTypes                                  'Тип значення клітинки
-                        For J As Integer = 0 To drw.ItemArray.Length - 1                            'Проходимо по всіх стовпцях таблиці
-                            If drw.Table.Columns(J).ColumnMapping <> MappingType.Hidden Then        'Якщо не вкладена таблиця
-                                If IsNumeric(Trim(drw(J).ToString)) Then
-                                    VT = ExcelWriter.ExcelFile.ValueTypes.Number
-                                Else
-                                    VT = ExcelWriter.ExcelFile.ValueTypes.Text
-                                End If
-                                .WriteValue(VT, ExcelWriter.ExcelFile.CellFont.Font0, ExcelWriter.ExcelFile.CellAlignment.GeneralAlign, ExcelWriter.ExcelFile.CellHiddenLocked.Normal, RowCount, ColCount, drw(J).ToString, CellFormat)
-                                ColCount = ColCount + 1
-                            End If
-                        Next
-                        RowCount = RowCount + 1                                                     'Переходимо на наступний рядок
-
-                        RowCount = Rozmischaemo_NextRow(dbRelation2.ChildTable, drw, T, RowCount, Step2 + 1)
-                    Next
-                Next
-            End With
-            Rozmischaemo_NextRow = RowCount
-        Catch myException As Exception
-        End Try
-
-    End Function
-
-#End Region
 
 
     Private Sub rb2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -279,82 +47,305 @@ Public Class frmConvert
         End If
     End Sub
 
-    '==========================================================================
-    'Функція Convert_To_Text
-    'Призначення :  Формування тексту з записів усіх вкладених таблиць
-    'Вхідні змінні : 
-    '           - dbCol, RW   : поточна таблиця і рядок
-    '           - s           : вже сформований текст
-    '           - ValueCount  : рівень вкладеності
-    '           - Type        : формат тексту (txt, csv, htm)
-    'Вихідні змінні : сформований текст
-    '==========================================================================
-    Private Function Convert_To_Text(ByVal dbCol As DataTable, ByVal RW As DataRow, ByVal s As String, ByVal ValueCount As Integer, ByVal Type As String) As String
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        btnOk.Enabled = ListView1.SelectedItems.Count > 0
+        ' Only the Excel export can write the grid's current table alone.
+        GroupBox1.Enabled = btnOk.Enabled AndAlso ListView1.SelectedItems(0).Tag = "xls"
+    End Sub
 
-        Dim Indent As String                        'відступ відповідно до рівня вкладеності
+    Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim RH As New HelpSystem
+        RH.Activate("ConvertXML")
+    End Sub
+
+    ''' <summary>
+    ''' Asks where the chosen format goes: the Access version and then the file, the SQL Server
+    ''' connection, or the file of any other format. dlgSave_FileOk writes it.
+    ''' </summary>
+    Private Sub btnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If ListView1.SelectedItems.Count = 0 Then Exit Sub
+        Dim FileExt As String = ListView1.SelectedItems(0).Tag
+        Select Case FileExt
+            Case "sql"
+                Dim sConnection As String = InputBox("OLE DB connection string of the SQL Server database:", Glob.MsgTitle, "Provider=SQLOLEDB;Data Source=(local);Integrated Security=SSPI;Initial Catalog=" & DBDataSet.DataSetName)
+                If sConnection = "" Then Exit Sub
+                Glob.nDatabaseType = 1
+                ExportToDatabase(sConnection)
+                Me.Close()
+                Exit Sub
+            Case "mdb"
+                Dim frm As New frmAccessFormats
+                frm.ShowDialog()
+                If Not frm.Result Then Exit Sub
+                AccessFormat = frm.format
+        End Select
+        dlgSave.Filter = ListView1.SelectedItems(0).Text & " (*." & FileExt & ")|*." & FileExt
+        dlgSave.DefaultExt = FileExt
+        dlgSave.FileName = IO.Path.GetFileNameWithoutExtension(DBDataSet.DataSetName) & "." & FileExt
+        If dlgSave.ShowDialog() = DialogResult.OK Then Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Writes the data set in the chosen format to the file the user picked. The text formats
+    ''' are prepared in TempFile.txt, which is then copied, set on PDF pages or packed as a Word
+    ''' document.
+    ''' </summary>
+    Private Sub dlgSave_FileOk(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+        Dim ext As String = Mid(ListView1.SelectedItems(0).Tag, 1, 3)
+        btnOk.Enabled = False
         Try
-            For CN As Integer = 1 To ValueCount
-                Select Case Type
-                    Case "txt"
-                        Indent = Indent + ControlChars.Tab
-                    Case "csv"
-                        Indent = Indent + ","
-                    Case "htm"
-                        Indent = Indent + vbCrLf
-                End Select
-            Next
-
-            For Each Rl As DataRelation In dbCol.ChildRelations
-                For Each drw As DataRow In RW.GetChildRows(Rl)
-                    Dim Count As Boolean = False            'ознака, щоб не ставити зайвий відступ
-                    For ColCount As Integer = 0 To drw.ItemArray.Length - 1
-                        If drw.Table.Columns(ColCount).ColumnMapping <> MappingType.Hidden Then
-                            If Not Count Then
-                                If Type = "htm" Then
-                                    s = s + "<tr>"
-                                End If
-                                s = s + Indent
-                                Count = True
-                            End If
-
-                            Select Case Type
-                                Case "txt"
-                                    s = s + drw(ColCount).ToString & _
-                                        IIf(ColCount = drw.ItemArray.Length - 1, "", ControlChars.Tab)
-                                Case "csv"
-                                    s = s + Replace(drw(ColCount).ToString, ",", ".") & _
-                                        IIf(ColCount = drw.ItemArray.Length - 1, "", ",")
-                                Case "htm"
-                                    s = s & "<td>" & Replace(Replace(Replace(drw(ColCount).ToString, ">", "|"), "<", "|"), """", "''") & "</td>"
-                            End Select
-                        End If
-                    Next
-                    If Count Then
-                        If Type = "htm" Then
-                            s = s + "</tr>"
-                        End If
-                        s = s + vbCrLf
+            Select Case ext
+                Case "xls"
+                    WriteExcelFile(rb1.Checked)
+                Case "mdb"
+                    ' Access 95 and 97 files are Jet 3 databases (engine type 4), 2000 and 2003
+                    ' files Jet 4 ones (engine type 5).
+                    Dim sConnection As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dlgSave.FileName
+                    If IO.File.Exists(dlgSave.FileName) Then Kill(dlgSave.FileName)
+                    CreateObject("ADOX.Catalog").Create(sConnection & ";Jet OLEDB:Engine Type=" & IIf(AccessFormat = "95" Or AccessFormat = "97", "4", "5"))
+                    Glob.nDatabaseType = 0
+                    ExportToDatabase(sConnection)
+                Case Else
+                    Dim TempPath As String = PrepareTextFile(ext)
+                    If TempPath = "" Then
+                        MessageBox.Show("The data could not be prepared in " & Mypath & ".", Glob.MsgTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        e.Cancel = True
+                    ElseIf ext = "pdf" Then
+                        WritePdfFile(TempPath)
+                    ElseIf ext = "doc" Then
+                        WriteWordFile(TempPath)
+                    Else
+                        IO.File.Copy(TempPath, dlgSave.FileName, True)
                     End If
-                    s = Convert_To_Text(Rl.ChildTable, drw, s, ValueCount + 1, Type)
-                Next
-            Next
-            Convert_To_Text = s
-        Catch myException As Exception
-            Convert_To_Text = ""
+            End Select
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Glob.MsgTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            e.Cancel = True
         End Try
+        btnOk.Enabled = True
+    End Sub
 
+    ''' <summary>
+    ''' Creates and fills each root table in the database behind the connection; AlterRelations
+    ''' then adds their descendants. The first hidden column of a root table is its key.
+    ''' </summary>
+    Private Sub ExportToDatabase(ByVal sConnection As String)
+        Dim dbConn As New OleDb.OleDbConnection(sConnection)
+        Try
+            dbConn.Open()
+            For Each dt As DataTable In DBDataSet.Tables
+                If dt.ParentRelations.Count = 0 Then
+                    Dim sCT As String = "Create table " + EncloseWithBrackets(dt.TableName, True) + "_ ("
+                    Dim sCS As String = "Insert into " + EncloseWithBrackets(dt.TableName, True) + "_ ("
+                    Dim sValues As String = ""
+                    Dim bKey As Boolean = False
+                    For Each dc As DataColumn In dt.Columns
+                        Dim sCulName As String = EncloseWithBrackets(dc.ColumnName, False) + "_"
+                        Dim sCulType As String
+                        Dim lDataType As Integer = G.ColumnDataType(Mid(dc.DataType.ToString, 8))
+                        If lDataType < 2 Then sCulType = IIf(Glob.nDatabaseType = 0, "Memo", "varchar(255)") Else If lDataType = 2 Then sCulType = "DateTime" Else If lDataType = 5 Then sCulType = IIf(Glob.nDatabaseType = 0, "Logical", "numeric") Else sCulType = IIf(Glob.nDatabaseType = 0, "Double", "numeric")
+                        sCT += sCulName + " " + sCulType + IIf(dc.ColumnMapping = MappingType.Hidden And Not bKey, " CONSTRAINT " + EncloseWithBrackets(dt.TableName, True) + "_" + sCulName + " PRIMARY KEY", "") + ", "
+                        bKey = bKey Or dc.ColumnMapping = MappingType.Hidden
+                        sCS += sCulName + ", "
+                        sValues += "?,"
+                    Next
+                    Dim DbCommand As New OleDb.OleDbCommand(Mid(sCT, 1, Len(sCT) - 2) + ")", dbConn)
+                    DbCommand.ExecuteNonQuery()
+                    sCS = Mid(sCS, 1, Len(sCS) - 2) + ") values (" + Mid(sValues, 1, Len(sValues) - 1) + ")"
+                    ' As in AlterRelations, the demo edition replaces the text of every second row.
+                    Dim i As Integer = 1
+                    For Each DRt As DataRow In dt.Rows
+                        DbCommand = New OleDb.OleDbCommand(sCS, dbConn)
+                        For Each dc As DataColumn In dt.Columns
+                            Dim oValue As Object = IIf(DRt(dc).ToString = String.Empty, DBNull.Value, DRt(dc))
+                            If Glob.bIsDemoVersion And i Mod 2 = 0 And G.ColumnDataType(Mid(dc.DataType.ToString, 8)) < 2 Then oValue = "DEMO Version"
+                            DbCommand.Parameters.AddWithValue("@p" & DbCommand.Parameters.Count, oValue)
+                        Next
+                        DbCommand.ExecuteNonQuery()
+                        i = i + 1
+                    Next
+                    AlterRelations(dt, dbConn)
+                End If
+            Next
+            dbConn.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Glob.MsgTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Packs the prepared WordprocessingML paragraphs as the smallest document Word opens: the
+    ''' content types, the package relationship and the document part.
+    ''' </summary>
+    Private Sub WriteWordFile(ByVal TempPath As String)
+        Dim W As String = "http://schemas.openxmlformats.org/"
+        Dim Parts() As String = { _
+            "[Content_Types].xml", "<Types xmlns=""" & W & "package/2006/content-types""><Default Extension=""rels"" ContentType=""application/vnd.openxmlformats-package.relationships+xml""/><Default Extension=""xml"" ContentType=""application/xml""/><Override PartName=""/word/document.xml"" ContentType=""application/vnd.openxmlformats-officedocument.wordprocessingml.document.main+xml""/></Types>", _
+            "_rels/.rels", "<Relationships xmlns=""" & W & "package/2006/relationships""><Relationship Id=""rId1"" Type=""" & W & "officeDocument/2006/relationships/officeDocument"" Target=""word/document.xml""/></Relationships>", _
+            "word/document.xml", "<w:document xmlns:w=""" & W & "wordprocessingml/2006/main""><w:body><w:p>" & IO.File.ReadAllText(TempPath) & "</w:p></w:body></w:document>"}
+        Using zip As New IO.Compression.ZipArchive(New IO.FileStream(dlgSave.FileName, IO.FileMode.Create), IO.Compression.ZipArchiveMode.Create)
+            For i As Integer = 0 To Parts.Length - 1 Step 2
+                Using sw As New IO.StreamWriter(zip.CreateEntry(Parts(i)).Open())
+                    sw.Write("<?xml version=""1.0"" encoding=""UTF-8"" standalone=""yes""?>" & Parts(i + 1))
+                End Using
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Sets the prepared tab-separated lines on PDF pages: the cells of a line at even steps
+    ''' across the page, the title on top of each page, a new page when its lines are used up.
+    ''' </summary>
+    Private Sub WritePdfFile(ByVal TempPath As String)
+        Dim us As UserSettings
+        us.font = pdfFont.Helvetica
+        us.fontSize = 9
+        us.FirstRowIsHeaders = Glob.ShowConvertFields And Glob.ShowConvertFieldsFirstRow
+        us.HeadersFont = pdfFont.Helvetica_Bold
+        us.Title = IO.Path.GetFileNameWithoutExtension(DBDataSet.DataSetName)
+        us.TitleFont = pdfFont.Helvetica_Bold
+        us.TitleFontSize = 12
+        us.pageMarginLeft = 40 : us.pageMarginRight = 40 : us.pageMarginTop = 40
+        us.pageWidth = 595 : us.pageHeight = 842 : us.pageLinesCount = 60
+        us.docTitle = us.Title
+        us.author = Glob.MsgTitle
+        ' Where none of the named fonts is installed, the fonts that come with the package serve.
+        If PdfSharp.Fonts.GlobalFontSettings.FallbackFontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FallbackFontResolver = New PdfSharp.Snippets.Font.FailsafeFontResolver()
+        Dim doc As New PdfSharp.Pdf.PdfDocument()
+        doc.Info.Title = us.docTitle
+        doc.Info.Author = us.author
+        Dim Lines() As String = IO.File.ReadAllLines(TempPath)
+        Dim nCols As Integer = 1
+        For Each sLine As String In Lines
+            nCols = Math.Max(nCols, Split(sLine, vbTab).Length)
+        Next
+        Dim ColWidth As Double = (us.pageWidth - us.pageMarginLeft - us.pageMarginRight) / nCols
+        Dim gfx As PdfSharp.Drawing.XGraphics = Nothing
+        Dim y As Double
+        For i As Integer = 0 To Lines.Length - 1
+            If i Mod us.pageLinesCount = 0 Then
+                Dim page As PdfSharp.Pdf.PdfPage = doc.AddPage()
+                page.Width = PdfSharp.Drawing.XUnit.FromPoint(us.pageWidth)
+                page.Height = PdfSharp.Drawing.XUnit.FromPoint(us.pageHeight)
+                gfx = PdfSharp.Drawing.XGraphics.FromPdfPage(page)
+                gfx.DrawString(us.Title, PdfXFont(us.TitleFont, us.TitleFontSize), PdfSharp.Drawing.XBrushes.Black, us.pageMarginLeft, us.pageMarginTop)
+                y = us.pageMarginTop + us.TitleFontSize * 2
+            End If
+            Dim Cells() As String = Split(Lines(i), vbTab)
+            Dim fnt As PdfSharp.Drawing.XFont = PdfXFont(IIf(i = 0 And us.FirstRowIsHeaders, us.HeadersFont, us.font), us.fontSize)
+            For c As Integer = 0 To Cells.Length - 1
+                If Cells(c) <> "" Then gfx.DrawString(Cells(c), fnt, PdfSharp.Drawing.XBrushes.Black, us.pageMarginLeft + c * ColWidth, y)
+            Next
+            y += us.fontSize * 1.4
+        Next
+        If doc.PageCount = 0 Then doc.AddPage()
+        doc.Save(dlgSave.FileName)
+    End Sub
+
+    ''' <summary>A standard PDF font as the nearest family and style among the fonts on hand.</summary>
+    Private Function PdfXFont(ByVal f As pdfFont, ByVal nSize As Integer) As PdfSharp.Drawing.XFont
+        Dim sName As String = f.ToString
+        Dim nStyle As PdfSharp.Drawing.XFontStyleEx = IIf(InStr(sName, "Bold") > 0, PdfSharp.Drawing.XFontStyleEx.Bold, 0) Or IIf(InStr(sName, "Oblique") + InStr(sName, "Italic") > 0, PdfSharp.Drawing.XFontStyleEx.Italic, 0)
+        Return New PdfSharp.Drawing.XFont(IIf(sName.StartsWith("Courier"), "Courier New", IIf(sName.StartsWith("Times"), "Times New Roman", "Arial")), nSize, nStyle)
+    End Function
+
+    ''' <summary>A value as it may stand between JSON quotes.</summary>
+    Private Function JsonText(ByVal v As String) As String
+        Return Replace(Replace(Replace(Replace(Replace(v, "\", "\\"), """", "\"""), vbCr, "\r"), vbLf, "\n"), vbTab, "\t")
     End Function
 
     '==========================================================================
-    'Функція ProcessTableName
+    'Процедура PopHtml
+    'Призначення :  Запис у файл рядків усіх вкладених таблиць рядка RW
+    'Вхідні змінні : 
+    '           - dbCol, RW   : поточна таблиця і рядок
+    '           - s           : файл, у який пишемо
+    '           - ValueCount  : рівень вкладеності
+    '           - Type        : формат тексту (txt, pdf, csv, htm, doc, jso)
+    '==========================================================================
+    Private Sub PopHtml(ByVal dbCol As DataTable, ByVal RW As DataRow, ByVal s As System.IO.StreamWriter, ByVal ValueCount As Integer, ByVal Type As String)
+
+        Dim Indent As String = ""                   'відступ відповідно до рівня вкладеності
+        Dim nRel As Integer = 0
+        For CN As Integer = 1 To ValueCount
+            Select Case Type
+                Case "txt", "pdf"
+                    Indent = Indent + ControlChars.Tab
+                Case "csv"
+                    Indent = Indent + ","
+                Case "htm"
+                    Indent = Indent + IIf(HTMLtype = 1, "<div class=""divCell""></div>", "<TD></TD>")
+                Case "doc"
+                    Indent = Indent + "<w:r><w:tab /></w:r>"
+                Case "jso"
+                    Indent = Indent + "    "
+            End Select
+        Next
+
+        For Each Rl As DataRelation In dbCol.ChildRelations
+            Dim Rows() As DataRow = RW.GetChildRows(Rl)
+            nRel += 1
+            If Type = "jso" Then s.WriteLine(Indent + "  """ + JsonText(Rl.ChildTable.TableName) + """: [")
+            ' Row 0 is the heading of the relation's rows, written when each table has its own.
+            Dim bField As Boolean = Glob.ShowConvertFields And Not Glob.ShowConvertFieldsFirstRow And Rows.Length > 0 And Type <> "jso"
+            For nRow As Integer = IIf(bField, 0, 1) To Rows.Length
+                Dim drw As DataRow = Rows(Math.Max(nRow - 1, 0))
+                Dim Count As Boolean = False            'ознака, щоб не ставити зайвий відступ
+                If Type = "jso" Then s.Write(Indent + "    {")
+                For ColCount As Integer = 0 To drw.ItemArray.Length - 1
+                    If drw.Table.Columns(ColCount).ColumnMapping <> MappingType.Hidden Then
+                        Dim v As String = IIf(nRow = 0, drw.Table.Columns(ColCount).ColumnName, drw(ColCount).ToString)
+                        If Not Count And Type <> "jso" Then
+                            s.Write(IIf(Type = "htm", IIf(HTMLtype = 1, "<div class=""divRow"">", "<TR>"), "") + Indent)
+                        End If
+
+                        Select Case Type
+                            Case "txt", "pdf"
+                                s.Write(IIf(Count, ControlChars.Tab, "") + v)
+                            Case "csv"
+                                s.Write(IIf(Count, ",", "") + Replace(v, ",", "."))
+                            Case "htm"
+                                v = Replace(Replace(Replace(v, ">", "|"), "<", "|"), """", "&quot;")
+                                If nRow = 0 Then v = "<B>" + v + "</B>"
+                                s.Write(IIf(HTMLtype = 1, "<div class=""divCell"">" + v + "</div>", "<TD>" + v + "</TD>"))
+                            Case "doc"
+                                s.Write("<w:r>" + IIf(nRow = 0, "<w:rPr><w:b /></w:rPr>", "") + IIf(Count, "<w:tab />", "") + "<w:t>" + Security.SecurityElement.Escape(v) + "</w:t></w:r>")
+                            Case "jso"
+                                s.Write(IIf(Count, ", ", "") + """" + JsonText(drw.Table.Columns(ColCount).ColumnName) + """: """ + JsonText(v.Trim()) + """")
+                        End Select
+                        Count = True
+                    End If
+                Next
+                If Type = "jso" Then
+                    ' A row whose table has children holds their arrays after its own values.
+                    If Rl.ChildTable.ChildRelations.Count > 0 Then
+                        s.WriteLine(IIf(Count, ",", ""))
+                        PopHtml(Rl.ChildTable, drw, s, ValueCount + 1, Type)
+                        s.Write(Indent + "    ")
+                    End If
+                    s.WriteLine("}" + IIf(nRow < Rows.Length, ",", ""))
+                Else
+                    If Count Then
+                        s.WriteLine(IIf(Type = "htm", IIf(HTMLtype = 1, "</div>", "</TR>"), IIf(Type = "doc", "</w:p><w:p w:rsidR='00B1463D' w:rsidRDefault='00B1463D'>", "")))
+                    End If
+                    If nRow > 0 Then PopHtml(Rl.ChildTable, drw, s, ValueCount + 1, Type)
+                End If
+            Next
+            If Type = "jso" Then s.WriteLine(Indent + "  ]" + IIf(nRel < dbCol.ChildRelations.Count, ",", ""))
+        Next
+
+    End Sub
+
+    '==========================================================================
+    'Функція EncloseWithBrackets
     'Призначення :  Формуємо назву таблиці бази без недопустимих символів
     'Вхідні змінні : 
     '           - ST, String   : Назва таблиці MDB
     '           - Rec, Boolean : призначення для рядків
     'Вихідні змінні : перетворена назва таблиці
     '==========================================================================
-    Private Function ProcessTableName(ByVal ST As String, Optional ByVal Rec As Boolean = False) As String
-        ProcessTableName = ""
+    Private Function EncloseWithBrackets(ByVal ST As String, Optional ByVal Rec As Boolean = False) As String
+        EncloseWithBrackets = ""
         Dim StrIn As String, StrOut As String                                       'Назва поля, символ
         Dim CharCount As Integer, ASCII_Ti As Integer                               'Лічильник символів, код символа
         ST = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(ST), 1, 63)       'Видаляємо з поля пусті символи на початку та вкінці поля й обрізаємо назву до 63 символів
@@ -368,10 +359,10 @@ Public Class frmConvert
                     StrIn = "_"                                                         'то його код переводимо в "_"
                 End If
             End If
-            ProcessTableName = ProcessTableName & StrIn                             'Формуємо назву поля проходячи по всіх символах рядка
+            EncloseWithBrackets = EncloseWithBrackets & StrIn                             'Формуємо назву поля проходячи по всіх символах рядка
         Next
-        StrOut = Iif(Rec, LANG.RecordNumeration, "") & Microsoft.VisualBasic.Mid(ProcessTableName, 1, 63)      'Обрізаємо назву до 63-х символів
-        ProcessTableName = StrOut                                                                           'Повертаємо сформовану назву
+        StrOut = Microsoft.VisualBasic.Mid(EncloseWithBrackets, 1, 63)      'Обрізаємо назву до 63-х символів
+        EncloseWithBrackets = StrOut                                                                           'Повертаємо сформовану назву
     End Function
 
 #Region "Init DataTable & array Columns by final database"
@@ -430,5 +421,11 @@ Public Class frmConvert
 
 #End Region
 
+End Class
+
+''' <summary>The texts the Excel export puts before the program's name and the year.</summary>
+Public NotInheritable Class AppStrings
+    Public Const ExcelHeader As String = "Created with "
+    Public Const ExcelFooter As String = "Created in "
 End Class
 End Namespace

@@ -25,7 +25,7 @@ Partial Public Class frmConvert
             Try
                 If ext = "htm" Then
                     objWriter.WriteLine("<HTML><HEAD>")
-                    objWriter.WriteLine("<!-- Created with " + CompTitle + " -->")
+                    objWriter.WriteLine("<!-- Created with " + Glob.MsgTitle + " -->")
                     ' HTMLtype 1 selects the CSS div layout and any other value selects a plain
                     ' TABLE. The closing tags written at the end must follow the same choice.
                     If HTMLtype = 1 Then
@@ -55,7 +55,7 @@ Partial Public Class frmConvert
                         objWriter.WriteLine("<div class=""divTableBody"">")
                     Else
                         objWriter.WriteLine(
-                            "<META http-equiv=Content-Type content=""text/html; charset=windows-1252"">")
+                            "<META http-equiv=Content-Type content=""text/html; charset=utf-8"">")
                         objWriter.WriteLine(
                             "<META content=""MSHTML 6.00.2800.1479"" name=GENERATOR></HEAD>")
                         objWriter.WriteLine("<BODY bgColor=#ffffff>")
@@ -75,7 +75,7 @@ Partial Public Class frmConvert
                 ' In first-row mode, one header row lists the visible columns of every table,
                 ' child tables included. firsttime is not reset between tables, so separators run
                 ' on across table boundaries.
-                If ShowConvertFields And ShowConvertFieldsFirstRow Then
+                If Glob.ShowConvertFields And Glob.ShowConvertFieldsFirstRow Then
                     cont = 0
 
                     For Each MyTable As DataTable In DBDataSet.Tables
@@ -132,12 +132,11 @@ Partial Public Class frmConvert
                         objWriter.WriteLine("</row>")
                     End If
                 End If
-                ' The root key is the main form's title up to ".xml -", so "orders.xml - Viewer"
-                ' gives "orders". If the title lacks that text, InStr returns 0, Mid gets a
-                ' negative length and raises, and the whole export returns Nothing.
+                ' The root key is the open document's name without its extension, so
+                ' "orders.xml" gives "orders".
                 If ext = "jso" Then
                     objWriter.WriteLine("{" + vbCrLf + "  """ +
-                                        Mid(Form1.Text, 1, InStr(Form1.Text.ToLower, ".xml -") - 1) + """: {")
+                                        IO.Path.GetFileNameWithoutExtension(DBDataSet.DataSetName) + """: {")
                 End If
 
                 ' This counts the top-level tables so the last JSON array can be written without a
@@ -153,7 +152,7 @@ Partial Public Class frmConvert
                     ' appear only through PopHtml under their parent row.
                     If MyTable.ParentRelations.Count = 0 Then
                         firsttime = True
-                        If ShowConvertFields And Not ShowConvertFieldsFirstRow Then
+                        If Glob.ShowConvertFields And Not Glob.ShowConvertFieldsFirstRow Then
                             If ext = "htm" Then Temp += IIf(HTMLtype = 1, "<div class=""divRow"">", "<TR>") + vbCrLf
                             For Each col As DataColumn In MyTable.Columns
                                 If col.ColumnMapping <> MappingType.Hidden Then
@@ -204,8 +203,8 @@ Partial Public Class frmConvert
                                     ' xls cells. The txt, pdf, jso, csv and htm branches read
                                     ' dr.Item(col) directly.
                                     Dim SaveStr As String = dr.Item(col).ToString()
-                                    SaveStr = Replace(SaveStr, Chr(34), "&quot;")
                                     SaveStr = Replace(SaveStr, "&", "&amp;")
+                                    SaveStr = Replace(SaveStr, Chr(34), "&quot;")
                                     SaveStr = Replace(SaveStr, "<", "&lt;")
                                     SaveStr = Replace(SaveStr, ">", "&gt;")
 
@@ -248,7 +247,7 @@ Partial Public Class frmConvert
                                             ' Every value, numbers included, is written as a
                                             ' quoted string.
                                             Temp += "      """ + col.ColumnName + """" + ": " + """" +
-                                                    dr.Item(col).ToString().Trim() + """" +
+                                                    JsonText(dr.Item(col).ToString().Trim()) + """" +
                                                     IIf(col.Ordinal = MyTable.Columns.Count - 1, "", "," + vbCrLf)
                                         Case "csv"
                                             ' CSV fields are never quoted, so commas inside a

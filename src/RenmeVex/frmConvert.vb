@@ -3,11 +3,6 @@ Imports System.Data.OleDb
 Namespace RenmeVex
 Partial Public Class frmConvert
     Inherits System.Windows.Forms.Form
-    Public DBDataSet As DataSet
-    Public DBView As DataView
-    Dim g As GlobFunctions
-    Friend WithEvents btnOk As System.Windows.Forms.Button
-    Friend WithEvents dlgSave As System.Windows.Forms.SaveFileDialog
 
     ''' <summary>
     ''' Creates one table per child relation of dt, named after the child table plus "_", with every
@@ -106,7 +101,7 @@ Partial Public Class frmConvert
                 ' Only the first column pair of the relation is used for the foreign key, and the
                 ' parent table must already exist, which holds because the caller creates it
                 ' before recursing here.
-                sCT = "ALTER TABLE " + EncloseWithBrackets(dbt.TableName, True) + "_ ADD CONSTRAINT " + DR.RelationName + " FOREIGN KEY (" + DR.ChildColumns(0).ColumnName + "_) REFERENCES " + EncloseWithBrackets(DR.ParentTable.TableName, True) + "_ (" + DR.ParentColumns(0).ColumnName + "_)"
+                sCT = "ALTER TABLE " + EncloseWithBrackets(dbt.TableName, True) + "_ ADD CONSTRAINT " + DR.RelationName + " FOREIGN KEY (" + EncloseWithBrackets(DR.ChildColumns(0).ColumnName, False) + "_) REFERENCES " + EncloseWithBrackets(DR.ParentTable.TableName, True) + "_ (" + EncloseWithBrackets(DR.ParentColumns(0).ColumnName, False) + "_)"
                 Try
                     DbCommand = New OleDbCommand(sCT, dbConnType)
                     DbCommand.ExecuteNonQuery()
@@ -190,7 +185,7 @@ Partial Public Class frmConvert
                 xFile = New System.IO.FileInfo(dlgSave.FileName)
                 If xFile.Exists Then
                     i = 1
-                    Do While xFile.Exists
+                    Do While xFile.Exists And i < 100
                         xFile = New System.IO.FileInfo(dlgSave.FileName)
                         i = i + 1
                     Loop
