@@ -3,6 +3,8 @@ Public Class frmInstall
 
     Inherits System.Windows.Forms.Form
     Public curAppName As String
+    Public frmNumber As String
+    Public frmHeight As Integer
     Public CellV As String
     Public CellT As String
     Public CellN As String
@@ -37,5 +39,10 @@ Public Class frmInstall
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.Close()
     End Sub
+End Class
+
+''' <summary>The text NumToBull puts after the digits it codes.</summary>
+Partial Public NotInheritable Class msg
+    Public Const Encode As String = ""
 End Class
 End Namespace

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
-Namespace FenlaRen
+Namespace RenmeVex
 Public Class frmXSLSetup
     Public Sub New()
         MyBase.New()
@@ -21,7 +21,7 @@ Public Class frmXSLSetup
     Public DBDataSet As System.Data.DataSet
     Public XMLfileName As String
     Public XSLfileName As String
-    Private GlobF As GlobFunctions
+    Private GlobF As New GlobFunctions
     Private FldrPaths As String(,)
     Private FldrCnts As Integer()
     Private FNavFurther As Integer
@@ -104,6 +104,197 @@ Public Class frmXSLSetup
         txtbxCellP.Text = clsDisplay.CellPadding
         txtbxCellS.Text = clsDisplay.CellSpacing
         chbx.Checked = clsDisplay.ImgResize
+    End Sub
+
+    'OK
+    Private Sub btnOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim FrmRegister1 As frmInstall
+        ' When RE is set, the form closes without copying any field back into the globals.
+        If RE Then
+            FrmRegister1 = New frmInstall()
+            With FrmRegister1
+                .curAppName = gAppName
+                .frmNumber = "73567"
+                .frmHeight = 1024
+                .ShowDialog()
+                .Dispose()
+            End With
+            Me.Close()
+        Else
+
+            ' The globals are written before the save dialog is shown, so the new settings are
+            ' kept even if that dialog fails or is cancelled.
+            gTitleFont = Me.txtbxTitleFont.Text
+            gTitleFClr = txtbxTitleFClr.Text
+            gTitleBClr = txtbxTitleBClr.Text
+            gTitleStyle = txtbxTitleStyle.Text
+            gTitleSize = txtbxTitleSize.Text
+            gOddFont = txtbxOddFont.Text
+            gOddFClr = txtbxOddFClr.Text
+            gOddBClr = txtbxOddBClr.Text
+            gOddStyle = txtbxOddStyle.Text
+            gOddSize = txtbxOddSize.Text
+            gEvenFont = txtbxEvenFont.Text
+            gEvenFClr = txtbxEvenFClr.Text
+            gEvenBClr = txtbxEvenBClr.Text
+            gEvenStyle = txtbxEvenStyle.Text
+            gEvenSize = txtbxEvenSize.Text
+
+            gBgClr = txtbxBgClr.Text
+            gBorderClr = txtbxBorderClr.Text
+            gBorderClrLgt = txtbxBorderClrLgt.Text
+            gBorderClrDrk = txtbxBorderClrDrk.Text
+            gBorder = txtbxBorder.Text
+            gCellP = txtbxCellP.Text
+            gCellS = txtbxCellS.Text
+            gBulkIns = chbx.Checked
+            ' Kept under the keys Form1_Load reads the style from at the next start.
+            Dim SettingKeys() As String = {"TitleFont", "TitleFClr", "TitleBClr", "TitleStyle", "TitleSize", "OddFont", "OddFClr", "OddBClr", "OddStyle", "OddSize", "EvenFont", "EvenFClr", "EvenBClr", "EvenStyle", "EvenSize", "BgClr", "BorderClr", "BorderClrLgt", "BorderClrDrk", "BorderW", "CellP", "CellS"}
+            Dim SettingBoxes() As TextBox = {txtbxTitleFont, txtbxTitleFClr, txtbxTitleBClr, txtbxTitleStyle, txtbxTitleSize, txtbxOddFont, txtbxOddFClr, txtbxOddBClr, txtbxOddStyle, txtbxOddSize, txtbxEvenFont, txtbxEvenFClr, txtbxEvenBClr, txtbxEvenStyle, txtbxEvenSize, txtbxBgClr, txtbxBorderClr, txtbxBorderClrLgt, txtbxBorderClrDrk, txtbxBorder, txtbxCellP, txtbxCellS}
+            For i As Integer = 0 To SettingKeys.Length - 1
+                SaveSetting("RenmeVex", "XSLSetup", SettingKeys(i), SettingBoxes(i).Text)
+            Next
+            SaveSetting("RenmeVex", "XSLSetup", "bReplaceChrMnemCode", IIf(chbx.Checked, "1", "0"))
+            ' Any exception from building the file name or showing the dialog is swallowed, and
+            ' the form still closes.
+            Try
+
+                With dlgSave
+                    .Title = "Save XML Stylesheet"
+                    ' Drops the last three characters of XMLfileName and appends "xsl", so
+                    ' "orders.xml" becomes "orders.xsl". gWorkDir is joined without a separator
+                    ' and must already end with one. A name shorter than three characters gives
+                    ' Mid$ a negative length, which throws, so no save dialog appears.
+                    .FileName = gWorkDir & Mid$(XMLfileName, 1, Len(XMLfileName) - 3) & "xsl"
+                    .Filter = "XML Stylesheet (*.xsl)|*.xsl"
+                    .ShowDialog()
+                End With
+            Catch ex As Exception
+
+            End Try
+            Me.Close()
+        End If
+
+
+    End Sub
+    'Help
+    Private Sub btnHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Try
+            ' Any failure to open help is ignored so the dialog stays usable.
+            Dim RH As New HelpSystem
+            RH.Activate("XSLdesignerinterface")
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    'Preview
+    Private Sub btnView_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim intFile As Integer
+        Dim intRow As Integer, intCol As Integer
+        Dim intSeqn As Integer
+        ' gWorkDir is concatenated directly, so it must end with a path separator.
+        Dim strHTM As String = gWorkDir & "XSLView.htm"
+        ' FreeFile returns a file number not currently open.
+        intFile = FreeFile()
+
+
+
+        ' FileOpen below uses Append, so the old preview must be deleted first or each preview
+        ' would add another document to the same file. Kill throws when the file is missing, which
+        ' is ignored.
+        Try : Kill(strHTM) : Catch ex As Exception : End Try
+        'Generate HTML that reflects display
+
+        Try
+            FileOpen(intFile, strHTM, OpenMode.Append)
+
+            PrintLine(intFile, "<HTML>")
+            PrintLine(intFile, "<center>")
+            ' Field values go into the attributes exactly as typed, so the preview shows what the
+            ' stored settings would produce.
+            PrintLine(intFile, "<table  bgcolor=" & Chr(34) & txtbxBgClr.Text & Chr(34) & _
+                                " border=" & Chr(34) & txtbxBorder.Text & Chr(34) & _
+                                " bordercolor=" & Chr(34) & txtbxBorderClr.Text & Chr(34) & _
+                                " bordercolorlight=" & Chr(34) & txtbxBorderClrLgt.Text & Chr(34) & _
+                                " bordercolordark=" & Chr(34) & txtbxBorderClrDrk.Text & Chr(34) & _
+                                " cellpadding=" & Chr(34) & txtbxCellP.Text & Chr(34) & _
+                                " cellspacing=" & Chr(34) & txtbxCellS.Text & Chr(34) & ">")
+            PrintLine(intFile, "<tr>")
+            ' The header row always has three cells, labelled First, Second and Third.
+            For intCol = 1 To 3
+                PrintLine(intFile, "<td vAlign=" & Chr(34) & "top" & Chr(34) _
+                                   & " align=" & Chr(34) & "left" & Chr(34) _
+                                   & " STYLE=" & Chr(34) & "font-family: " & txtbxTitleFont.Text & _
+                                     "; font-size: " & txtbxTitleSize.Text & "pt; background-color: " & txtbxTitleBClr.Text & "; color: " _
+                                      & txtbxTitleFClr.Text & Chr(34) & ">")
+                ' The style text is matched case-insensitively, so "Bold, Italic" from the font
+                ' dialog turns on both. Tags close in reverse order of opening so they stay
+                ' nested.
+                PrintLine(intFile, (IIf(InStr(UCase(txtbxTitleStyle.Text), "BOLD") > 0, "<B>", "")) _
+                        + (IIf(InStr(UCase(txtbxTitleStyle.Text), "ITALIC") > 0, "<I>", "")) _
+                        + (IIf(intCol = 1, "First", (IIf(intCol = 2, "Second", "Third")))) _
+                        + (IIf(InStr(UCase(txtbxTitleStyle.Text), "ITALIC") > 0, "</I>", "")) _
+                        + (IIf(InStr(UCase(txtbxTitleStyle.Text), "BOLD") > 0, "</B>", "")))
+                PrintLine(intFile, "</td>")
+            Next
+            PrintLine(intFile, "</tr>")
+            ' Ten sample rows, so both odd and even styling appear five times.
+            For intRow = 1 To 10
+                ' intSeqn is 1 for rows 1, 3, 5, 7 and 9, which take the odd settings, and 0 for
+                ' the even rows.
+                intSeqn = intRow Mod 2
+                PrintLine(intFile, "<tr>")
+                For intCol = 1 To 3
+                    PrintLine(intFile, "<td vAlign=" + Chr(34) + "top" + Chr(34) _
+                              + " align=" + Chr(34) + "left" + Chr(34) _
+                              + " STYLE=" + Chr(34) + "font-family: " + IIf(intSeqn = 1, txtbxOddFont.Text, txtbxEvenFont.Text) _
+                              + "; font-size: " + IIf(intSeqn = 1, txtbxOddSize.Text, txtbxEvenSize.Text) _
+                              + "pt; background-color: " + IIf(intSeqn = 1, (txtbxOddBClr.Text & "; color: " & txtbxOddFClr.Text), (txtbxEvenBClr.Text & "; color: " & txtbxEvenFClr.Text)) _
+                              + Chr(34) + ">")
+                    PrintLine(intFile, (IIf(InStr(UCase(IIf(intSeqn = 1, txtbxOddStyle.Text, txtbxEvenStyle.Text)), "ITALIC") > 0, "<I>", "")) _
+                             + (IIf(InStr(UCase(IIf(intSeqn = 1, txtbxOddStyle.Text, txtbxEvenStyle.Text)), "BOLD") > 0, "<B>", "")))
+                    PrintLine(intFile, (IIf(intCol = 1, "1AaAaAaAaAaA", (IIf(intCol = 2, "2BbBbBbBbBbBb", "3cCcCcCCccc")))))
+                    PrintLine(intFile, (IIf(InStr(UCase(IIf(intSeqn = 1, txtbxOddStyle.Text, txtbxEvenStyle.Text)), "BOLD") > 0, "</B>", "")) _
+                             + (IIf(InStr(UCase(IIf(intSeqn = 1, txtbxOddStyle.Text, txtbxEvenStyle.Text)), "ITALIC") > 0, "</I>", "")))
+                    PrintLine(intFile, "</td>")
+                Next
+
+                PrintLine(intFile, "</tr>")
+            Next
+            PrintLine(intFile, "</table>")
+            PrintLine(intFile, "</center>")
+            PrintLine(intFile, "</HTML>")
+            FileClose(intFile)
+        Catch ex As Exception
+            ' On any write failure the file number is released and the browser is not started.
+            FileClose(intFile)
+            Exit Sub
+        End Try
+
+        'this is where the generated HTML is viewed
+        Process.Start("file:///" + strHTM)
+
+    End Sub
+
+    ''' <summary>
+    ''' The textbox name is compared as an exact string, so renaming a textbox without updating this
+    ''' list leaves its button hidden forever. Any name not listed hides every button.
+    ''' </summary>
+    Private Sub txtbxEnter(ByVal btn As String)
+        'show only a single button - not multiple ones - for each text field
+        Button1.Visible = (btn = "txtbxTitleFont")
+        Button2.Visible = (btn = "txtbxTitleFClr")
+        Button3.Visible = (btn = "txtbxTitleBClr")
+        ButtonO1.Visible = (btn = "txtbxOddFont")
+        ButtonO2.Visible = (btn = "txtbxOddFClr")
+        ButtonO3.Visible = (btn = "txtbxOddBClr")
+        ButtonE1.Visible = (btn = "txtbxEvenFont")
+        ButtonE2.Visible = (btn = "txtbxEvenFClr")
+        ButtonE3.Visible = (btn = "txtbxEvenBClr")
+        ButtonT1.Visible = (btn = "txtbxBgClr")
+        ButtonT2.Visible = (btn = "txtbxBorderClr")
+        ButtonT3.Visible = (btn = "txtbxBorderClrLgt")
+        ButtonT4.Visible = (btn = "txtbxBorderClrDrk")
     End Sub
 
     Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click

@@ -85,26 +85,6 @@ Partial Public Class frmXSLSetup
     End Sub
 
 
-    ''' <summary>
-    ''' The textbox name is compared as an exact string, so renaming a textbox without updating this
-    ''' list leaves its button hidden forever. Any name not listed hides every button.
-    ''' </summary>
-    Private Sub showbutton(ByVal btn As String)
-        'show only a single button - not multiple ones - for each text field
-        Button1.Visible = (btn = "txtbxTitleFont")
-        Button2.Visible = (btn = "txtbxTitleFClr")
-        Button3.Visible = (btn = "txtbxTitleBClr")
-        ButtonO1.Visible = (btn = "txtbxOddFont")
-        ButtonO2.Visible = (btn = "txtbxOddFClr")
-        ButtonO3.Visible = (btn = "txtbxOddBClr")
-        ButtonE1.Visible = (btn = "txtbxEvenFont")
-        ButtonE2.Visible = (btn = "txtbxEvenFClr")
-        ButtonE3.Visible = (btn = "txtbxEvenBClr")
-        ButtonT1.Visible = (btn = "txtbxBgClr")
-        ButtonT2.Visible = (btn = "txtbxBorderClr")
-        ButtonT3.Visible = (btn = "txtbxBorderClrLgt")
-        ButtonT4.Visible = (btn = "txtbxBorderClrDrk")
-    End Sub
 
 
     Private Function mStyle(ByVal cFontName As String) As FontStyle

@@ -5,16 +5,6 @@ Namespace RenmeVex
 Partial Public Class frmXSLSetup
     Inherits System.Windows.Forms.Form
 
-    Public DBDataSet As DataSet
-#Region " Windows Form Designer generated code "
-
-    Private vi(,) As String
-    Private vj() As Integer
-    '-----------------------------------------
-    Private vk As Integer
-    '-----------------------------------------
-
-#End Region
 
 #Region " Xsl Svc "
 
@@ -22,11 +12,18 @@ Partial Public Class frmXSLSetup
     ''' Builds the whole report stylesheet as one string. Any exception returns an empty string, so
     ''' callers must treat "" as failure.
     ''' </summary>
-    Private Function wt() As String
+    Private Function ExtXSL() As String
         Dim e As Integer
         Dim value As String
         Try
-            Call wv()
+            ' One row of column names a root table, as wide as all the columns of the data set.
+            Dim nCols As Integer = 0
+            For Each dt As DataTable In DBDataSet.Tables
+                nCols += dt.Columns.Count
+            Next
+            ReDim arColNames(DBDataSet.Tables.Count, nCols)
+            ReDim arColCount(DBDataSet.Tables.Count)
+            Call FillColumnNames()
             value = "<xsl:stylesheet version=""1.0"" xmlns:xsl=""http://www.w3.org/1999/XSL/Transform"">" & vbNewLine
             value += "<xsl:output method=""html"" version=""1.0"" encoding=""UTF-8"" indent=""yes""/>" & vbNewLine
             value += "<xsl:template match=""/"">" & vbNewLine
@@ -48,27 +45,23 @@ Partial Public Class frmXSLSetup
             value += "<table  bgcolor=""" & Glob.bv & """ border=""" & Glob.ᝧ & """ bordercolor=""" & Glob.ᝡ & """ bordercolorlight=""" & Glob.ᝥ & """ bordercolordark=""" & Glob.ᝣ & """ cellpadding=""" & Glob.ᝯ & """ cellspacing=""" & Glob.bw & """>" & vbNewLine
             '------------------------------------------------------
             For Each dt As DataTable In DBDataSet.Tables
-                ' Only tables with no parent relation get their own row loop. e still advances for
-                ' the other tables, so it keeps matching the table's index in DBDataSet.Tables and
-                ' in vi and vj.
+                ' Only tables with no parent relation get their own row loop; e counts them, as
+                ' FillColumnNames does for arColNames and arColCount.
                 If dt.ParentRelations.Count = 0 Then
                     '------------------------------------------
-                    value += "<xsl:for-each select=""" + IIf(e = 0 And Not Glob.ᡵ = dt.TableName, Glob.ᡵ & "/", "") + dt.TableName + """>" + vbNewLine
-                    value += vbTab & "<tr>" & vbNewLine
+                    value += "<xsl:for-each select=""" + IIf(Not Glob.ᡵ = dt.TableName, Glob.ᡵ & "/", "") + dt.TableName + """>" + vbNewLine
                     value += vbTab & "<xsl:variable name=""RowPos"" select=""position() mod 2""/>" & vbNewLine
                     '------------------------------------------
                     value += vbTab & "<xsl:choose>" & vbNewLine
-                    ' The header row is written once, when the current node's position equals e +
-                    ' 1. For table 0 that is before the first row.
-                    value += vbTab & vbTab & "<xsl:when test=""position() = " & e + 1 & """>" & vbNewLine
+                    ' The header row is written once, before the table's first row.
+                    value += vbTab & vbTab & "<xsl:when test=""position() = 1"">" & vbNewLine
                     '------------------------------------------
                     value += vbTab & "<tr vAlign=""top"" align=""left"">" & vbNewLine
-                    ' vj(e) is the header cell count and vi(e, i) the header text, so both must
-                    ' have entries for index e.
-                    For i = 0 To vj(e) - 1
+                    ' arColCount(e) is the header cell count and arColNames(e, i) the header text.
+                    For i = 0 To arColCount(e) - 1
                         value += vbTab & vbTab & "<td class=""tableTitle""> " & vbNewLine
                         '------------------------------------------
-                        value += IIf(InStr(UCase(Glob.ᡑ), "BOLD") > 0, "<B>", "") + IIf(InStr(UCase(Glob.ᡑ), "ITALIC") > 0, "<I>", "") + vi(e, i) + IIf(InStr(UCase(Glob.ᡑ), "ITALIC") > 0, "</I>", "") + IIf(InStr(UCase(Glob.ᡑ), "BOLD") > 0, "</B>", "")
+                        value += IIf(InStr(UCase(Glob.ᡑ), "BOLD") > 0, "<B>", "") + IIf(InStr(UCase(Glob.ᡑ), "ITALIC") > 0, "<I>", "") + arColNames(e, i) + IIf(InStr(UCase(Glob.ᡑ), "ITALIC") > 0, "</I>", "") + IIf(InStr(UCase(Glob.ᡑ), "BOLD") > 0, "</B>", "")
                         '------------------------------------------
                         value += vbTab & vbTab & "</td>" & vbNewLine
                     Next
@@ -77,8 +70,9 @@ Partial Public Class frmXSLSetup
                     '------------------------------------------
                     value += vbTab & vbTab & "</xsl:when>" & vbNewLine
                     value += vbTab & "</xsl:choose>" & vbNewLine
+                    value += vbTab & "<tr>" & vbNewLine
                     '------------------------------------------
-                    vk = 0
+                    nColOffset = 0
                     value += vbTab & "<xsl:choose>" & vbNewLine
                     ' Pass j = 1 writes the cells for odd rows (RowPos 1) using Glob.ᠥ. Pass j = 2
                     ' writes even rows (RowPos 0) using Glob.bt.
@@ -123,7 +117,7 @@ Partial Public Class frmXSLSetup
                                 '------------------------------------------
                                 value += vbTab & vbTab & "</td>" & vbNewLine
                                 '------------------------------------------
-                                vk += (j - 1)
+                                nColOffset += (j - 1)
                             End If
                             '------------------------------------------
                         Next
@@ -132,13 +126,13 @@ Partial Public Class frmXSLSetup
                     Next
                     value += vbTab & "</xsl:choose>" & vbNewLine
                     '------------------------------------------
-                    value = wu(dt, value, e)
                     value += "</tr>" & vbNewLine
+                    value = BuildChildRowsXsl(dt, value, e)
                     '------------------------------------------
                     value += "</xsl:for-each>" & vbNewLine
                     '------------------------------------------
+                    e += 1
                 End If
-                e += 1
             Next
             '------------------------------------------------------
             value += "</table>" & vbNewLine

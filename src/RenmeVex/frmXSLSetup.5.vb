@@ -82,8 +82,9 @@ Partial Public Class frmXSLSetup
                 ' and nesting levels.
                 nColOffset += nColCount
 
+                sXML = sXML & "</tr>" & vbCrLf
                 sXML = BuildChildRowsXsl(drChild.ChildTable, sXML, nIndex)
-                sXML = sXML & "</tr>" & vbCrLf & "</xsl:for-each>" & vbCrLf
+                sXML = sXML & "</xsl:for-each>" & vbCrLf
             Next
             BuildChildRowsXsl = sXML
         Catch ex As Exception
