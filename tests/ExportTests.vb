@@ -24,8 +24,8 @@ Public Class ExportTests
         Dim f As New frmConvert
         f.DBDataSet = ds
         f.DBView = ds.Tables(0).DefaultView
-        f.Show()
         f.ListView1.Items(n).Selected = True
+        f.Show()
         f.dlgSave.FileName = dir & "out." & f.ListView1.Items(n).Tag
         If File.Exists(f.dlgSave.FileName) Then File.Delete(f.dlgSave.FileName)
         GetType(FileDialog).GetMethod("OnFileOk", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.dlgSave, {New ComponentModel.CancelEventArgs})

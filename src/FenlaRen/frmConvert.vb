@@ -10,8 +10,6 @@ Public Class frmConvert
     Dim G As New GlobFunctions
     ''' <summary>The Access version picked in frmAccessFormats: 95, 97, 00 or 03.</summary>
     Dim AccessFormat As String
-    ''' <summary>1 writes the HTML export as rows of CSS cells, any other value as a table.</summary>
-    Public HTMLtype As Integer
 
     Public Sub New()
         InitializeComponent()

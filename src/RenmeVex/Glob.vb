@@ -477,6 +477,9 @@ Public Module EditorSettings
         End Get
     End Property
 
+    ''' <summary>1 writes the HTML export as rows of CSS cells, any other value as a table.</summary>
+    Public HTMLtype As Integer
+
     Public ReadOnly Property gAppName() As String
         Get
             Return Application.ProductName
