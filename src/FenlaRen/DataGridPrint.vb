@@ -11,16 +11,29 @@ Public Class DataGridPrint
     Private _DrawingPosX As Single
     Private _DrawingPosY As Single
     ''' <summary>
-    ''' Index of the next row to print; it only ever increases in this class.
+    ''' Index of the next row to print; each print job starts it again at 0.
     ''' </summary>
     Private _DrawingRow As Integer
     Private _PrintTitle As Boolean
     Private _Title As String
 
     ''' <summary>
-    ''' PrintPage increments this once per page, and nothing in this class resets it.
+    ''' PrintPage increments this once per page; each print job starts it again at 0.
     ''' </summary>
     Public PageCounter As Integer
+
+    Public Sub New(ByVal Document As System.Drawing.Printing.PrintDocument, ByVal DataGrid As Grid, _
+        Optional ByVal RightToLeft As Boolean = False)
+        _Document = Document
+        _DataGrid = DataGrid
+        _RightToLeft = RightToLeft
+        AddHandler _Document.BeginPrint, AddressOf Document_BeginPrint
+    End Sub
+
+    Private Sub Document_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs)
+        _DrawingRow = 0
+        PageCounter = 0
+    End Sub
 
 #Region "Properties"
 

@@ -125,6 +125,10 @@ Public Class DateTimeTextBox
     Private components As System.ComponentModel.Container
     Private Block1 As BlockTB
     Private Block2 As BlockTB
+    Public Sub New()
+        MyBase.New()
+        DateTimeTextBox_MyToolTip()
+    End Sub
     Private Sub DateTimeTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.TextChanged
         Try
             ' MinLength is the full length of the stencil with delimiters: 10 for MM/DD/YYYY, 8

@@ -78,6 +78,37 @@ Public Class Grid
     End Property
 
 
+    ''' <summary>
+    ''' Takes the rows that the grid shows (with its filter and sort), gives the grid a column style
+    ''' from the shared grid settings and takes its colours; BlackWhite prints in plain colours.
+    ''' </summary>
+    Public Sub New(ByVal DtGd As DataGrid, Optional ByVal BlackWhite As Boolean = False)
+        Me.BlackWhite = BlackWhite
+        Dim cm As CurrencyManager = CType(DtGd.BindingContext(DtGd.DataSource, DtGd.DataMember), CurrencyManager)
+        Dim DtTbl As DataTable = CType(cm.List, DataView).Table
+        fill_grid_table_style(DtGd, DtTbl)
+        Dim Styles As GridColumnStylesCollection = DtGd.TableStyles(0).GridColumnStyles
+        prvt_Rows = cm.Count
+        prvt_Columns = Styles.Count
+        Font = DtGd.Font
+        HeaderFont = DtGd.HeaderFont
+        ReDim Cells(prvt_Rows - 1, prvt_Columns - 1)
+        ReDim Headers(prvt_Columns)
+        Dim r, c As Integer, x As Single
+        For r = 0 To prvt_Rows - 1
+            x = 0
+            For c = 0 To prvt_Columns - 1
+                With CType(Styles(c), DataGridTextBoxColumn)
+                    Cells(r, c) = New Cell(r, c, Font, .Alignment, New RectangleF(x, r * .TextBox.Height, .TextBox.Width, .TextBox.Height), _
+                        CType(cm.List(r), DataRowView)(.MappingName).ToString)
+                    x += .TextBox.Width
+                End With
+            Next
+        Next
+        fill_grid_headers(DtGd, DtTbl)
+        applylayout(DtGd)
+    End Sub
+
     Private Sub fill_grid_table_style(ByVal DtGd As DataGrid, ByVal DtTbl As DataTable)
         Dim Grphcs As System.Drawing.Graphics
         Dim GrdTblStyl As New DataGridTableStyle
@@ -116,7 +147,7 @@ Public Class Grid
                         With txtclmnstyle
                             .HeaderText = DtTbl.Columns(i).ColumnName
                             .MappingName = DtTbl.Columns(i).ColumnName
-                            .TextBox.Width = DtGd.GetCellBounds(0, i).Width
+                            .TextBox.Width = DtGd.GetCellBounds(0, GrdTblStyl.GridColumnStyles.Count).Width
                             ' Height is the measured header text plus 10 pixels of padding, e.g.
                             ' 13.6 rounds to 14, giving 24.
                             .TextBox.Height = CInt(Grphcs.MeasureString(.HeaderText, DtGd.HeaderFont).Height) + 10

@@ -8,6 +8,11 @@ Namespace FenlaRen
 ''' limit is broken.
 ''' </summary>
 Public Class NumericTextBox
+    Public Sub New()
+        MyBase.New()
+        myInitializeComponent()
+    End Sub
+
     Public forNavigation As Boolean     'Tengo que dejarlo publico
     ''' <summary>
     ''' Replaced by "." before every CDbl conversion. For example, with "," the text "3,5" is read

@@ -13,6 +13,54 @@ Public Class frmFilter
   Public tblGrid, tbl, tblXtra As DataTable
   Public strCondition As String
 
+  Private Sub frmFilter_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    'строим однострочные таблицы условий по видимым столбцам таблицы грида
+    Dim glb As New GlobFunctions
+    Dim distinct As New DataTableDistinct
+    Dim style As New DataGridTableStyle
+    Dim column As DataColumn
+    If Title <> "" Then Text = Title
+    GroupBox1.Text = tableName
+    tbl = New DataTable(tblGrid.TableName)
+    tblXtra = New DataTable(tblGrid.TableName)
+    style.MappingName = tbl.TableName
+    For Each column In tblGrid.Columns
+      If column.ColumnMapping <> MappingType.Hidden Then
+        tbl.Columns.Add(column.ColumnName, column.DataType)
+        tblXtra.Columns.Add(column.ColumnName, GetType(String))
+        Dim colStyle As DataGridTextBoxColumn = Nothing
+        Select Case glb.ColumnDataType(column.DataType.Name)
+          Case 2
+            Dim dateColumn As New DataGridXPButtonColumn
+            AddHandler dateColumn.Click, AddressOf XPButtonColumn1_Click
+            colStyle = dateColumn
+          Case 4, 5
+          Case Else
+            Dim comboColumn As New DataGridComboBoxColumn
+            For Each value As DataRow In distinct.SelectDistinct(tblGrid, column.ColumnName).Rows
+              If Not IsDBNull(value(0)) Then comboColumn.Items.Add(value(0))
+            Next
+            If glb.ColumnDataType(column.DataType.Name) < 2 Then
+              AddHandler comboColumn.Click, AddressOf ComboBoxColumn_Click
+            Else
+              AddHandler comboColumn.Click, AddressOf NumericColumn_Click
+            End If
+            colStyle = comboColumn
+        End Select
+        If Not colStyle Is Nothing Then
+          colStyle.MappingName = column.ColumnName
+          colStyle.HeaderText = column.ColumnName
+          colStyle.Width = 110
+          style.GridColumnStyles.Add(colStyle)
+        End If
+      End If
+    Next
+    tbl.Rows.Add(tbl.NewRow)
+    tblXtra.Rows.Add(tblXtra.NewRow)
+    DataGrid1.TableStyles.Add(style)
+    DataGrid1.DataSource = tbl
+  End Sub
+
   Private Sub ComboBoxColumn_Click(ByVal sender As Object, ByVal e As EventArgs)
     'процедура - обработчик нажатия кнопки выбора условия фильтрации
     'выводит форму для задания фильтрации по столбцу
@@ -143,7 +191,7 @@ Public Class frmFilter
             strColumn = column.ColumnName & " = "
             Select Case glb.ColumnDataType(Mid(dt.Rows(0).Item(column).GetType.ToString, 8))
               Case Is < 2   '' строковые
-                strColumn = strColumn & "'" & Replace(dt.Rows(0).Item(column), "'", """") & "'"
+                strColumn = strColumn & "'" & Replace(dt.Rows(0).Item(column), "'", "''") & "'"
               Case 2      '' дата
                 ' 11/27/02
                 With CDate(dt.Rows(0).Item(column))
@@ -176,7 +224,7 @@ Public Class frmFilter
             Else
               str = tblXtra.Rows(0).Item(column).ToString
             End If
-            strColumn2 = column.ColumnName & Replace(Replace(str, "^|^", " "), "UK", "Ukraine" & column.ColumnName & " ")
+            strColumn2 = column.ColumnName & Replace(Replace(str, "^|^", " "), AppText.Literals.ConditionJoiner, " AND " & column.ColumnName & " ")
             strSQL = strSQL & strColumn2 & " AND "
           End If
         End If

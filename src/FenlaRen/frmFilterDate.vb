@@ -15,31 +15,53 @@ Public Class frmFilterDate
         ComboBox1.Items.Add("<=")
         ComboBox1.Items.Add(">")
         ComboBox1.Items.Add(">=")
-        ComboBox1.Items.Add("!=")
+        ComboBox1.Items.Add("<>")
         ComboBox2.Items.Add("=")
         ComboBox2.Items.Add("<")
         ComboBox2.Items.Add("<=")
         ComboBox2.Items.Add(">")
         ComboBox2.Items.Add(">=")
-        ComboBox2.Items.Add("!=")
+        ComboBox2.Items.Add("<>")
         If Xpresn <> "" Then
             'processa expressão passada para o form
             Dim xtmp As String
-            If InStr(Xpresn, "n3kd iwb") > 0 Then
-                xtmp = Mid(Xpresn, 1, InStr(Xpresn, "wjkld") - 1)
+            If InStr(Xpresn, AppText.Literals.JoinCheckFirst) > 0 Then
+                xtmp = Mid(Xpresn, 1, InStr(Xpresn, AppText.Literals.JoinCutFirst) - 1)
             Else
                 xtmp = Xpresn
             End If
             ComboBox1.Text = Mid(xtmp, 1, InStr(xtmp, "^|^") - 1)
             TextBox1.Text = Replace(Mid(xtmp, InStr(xtmp, "^|^") + 3), "'", "")
-            If InStr(Xpresn, "wjkld") > 0 Then
-                xtmp = Mid(Xpresn, InStr(Xpresn, "3.34.32") + 5)
+            If InStr(Xpresn, AppText.Literals.JoinCheckSecond) > 0 Then
+                xtmp = Mid(Xpresn, InStr(Xpresn, AppText.Literals.JoinSkipSecond) + 5)
                 ComboBox2.Text = Mid(xtmp, 1, InStr(xtmp, "^|^") - 1)
                 TextBox2.Text = Replace(Mid(xtmp, InStr(xtmp, "^|^") + 3), "'", "")
             End If
         End If
     End Sub
 
+    Private Sub Button_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Select Case DirectCast(sender, XPButton).Name
+            Case AppText.Literals.CloseButtonName
+                Close()
+
+            Case AppText.Literals.ClearButtonName
+                ComboBox1.Text = ""
+                TextBox1.Text = ""
+                ComboBox2.Text = ""
+                TextBox2.Text = ""
+
+            Case AppText.Literals.FilterButtonName
+                Xpresn = ""
+                If ComboBox1.Text <> "" AndAlso TextBox1.Text <> "" Then
+                    Xpresn = ComboBox1.Text & "^|^'" & TextBox1.Text & "'"
+                    If ComboBox2.Text <> "" AndAlso TextBox2.Text <> "" Then
+                        Xpresn = Xpresn & AppText.Literals.ConditionJoiner & ComboBox2.Text & "^|^'" & TextBox2.Text & "'"
+                    End If
+                End If
+                Close()
+        End Select
+    End Sub
 
 End Class
 End Namespace

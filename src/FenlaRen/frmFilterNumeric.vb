@@ -12,14 +12,14 @@ Public Class frmFilterNumeric
         ComboBox1.Items.Add("<=")
         ComboBox1.Items.Add(">")
         ComboBox1.Items.Add(">=")
-        ComboBox1.Items.Add("!=")
+        ComboBox1.Items.Add("<>")
 
         ComboBox2.Items.Add("=")
         ComboBox2.Items.Add("<")
         ComboBox2.Items.Add("<=")
         ComboBox2.Items.Add(">")
         ComboBox2.Items.Add(">=")
-        ComboBox2.Items.Add("!=")
+        ComboBox2.Items.Add("<>")
 
         If Xpresn <> "" Then
 

@@ -64,6 +64,28 @@ Public Class frmNewTable
         End Try
     End Sub
 
+    Private Sub btnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOk.Click
+        Dim name As String = Trim(txbTblName.Text)
+        If name = "" Then
+            MessageBox.Show(msg.NoName, glbQstn, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        ElseIf DBDataSet.Tables.Contains(name) Then
+            MessageBox.Show(msg.TableExists & name, glbQstn, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Else
+            tblName = name
+            'the root node stands for the data set itself: the new table gets no parent
+            If Not TreeView1.SelectedNode Is Nothing AndAlso Not TreeView1.SelectedNode Is TreeView1.Nodes(0) Then
+                Relation = TreeView1.SelectedNode.Text
+            End If
+            Result = True
+            Me.Close()
+        End If
+    End Sub
+
+    Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelp.Click
+        Dim oHelp As New HelpSystem
+        oHelp.Activate(CreateNewTable)
+    End Sub
+
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub

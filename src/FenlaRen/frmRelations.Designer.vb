@@ -24,5 +24,79 @@ Partial Class frmRelations
     Friend WithEvents btnOk As FenlaRen.XPButton
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents btnHelp As FenlaRen.XPButton
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
+    Private Sub InitializeComponent()
+        Me.menuTree = New System.Windows.Forms.ContextMenu()
+        Me.menuTreeDesign = New System.Windows.Forms.MenuItem()
+        Me.menuTreeAdd = New System.Windows.Forms.MenuItem()
+        Me.menuTreeItem = New System.Windows.Forms.MenuItem()
+        Me.menuTreeDelete = New System.Windows.Forms.MenuItem()
+        Me.TreeView1 = New System.Windows.Forms.TreeView()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.btnOk = New FenlaRen.XPButton()
+        Me.btnHelp = New FenlaRen.XPButton()
+        Me.Panel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'menuTree
+        '
+        Me.menuTree.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.menuTreeDesign, Me.menuTreeAdd, Me.menuTreeItem, Me.menuTreeDelete})
+        Me.menuTreeDesign.Index = 0
+        Me.menuTreeDesign.Text = "Design table"
+        Me.menuTreeAdd.Index = 1
+        Me.menuTreeAdd.Text = "Add child table"
+        Me.menuTreeItem.Index = 2
+        Me.menuTreeItem.Text = "-"
+        Me.menuTreeDelete.Index = 3
+        Me.menuTreeDelete.Text = "Delete table"
+        '
+        'TreeView1
+        '
+        Me.TreeView1.ContextMenu = Me.menuTree
+        Me.TreeView1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TreeView1.HideSelection = False
+        Me.TreeView1.Name = "TreeView1"
+        Me.TreeView1.TabIndex = 0
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnOk, Me.btnHelp})
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(300, 44)
+        '
+        'btnOk
+        '
+        Me.btnOk.Location = New System.Drawing.Point(40, 8)
+        Me.btnOk.Name = "btnOk"
+        Me.btnOk.Size = New System.Drawing.Size(80, 28)
+        Me.btnOk.TabIndex = 1
+        Me.btnOk.Text = "OK"
+        '
+        'btnHelp
+        '
+        Me.btnHelp.Location = New System.Drawing.Point(180, 8)
+        Me.btnHelp.Name = "btnHelp"
+        Me.btnHelp.Size = New System.Drawing.Size(80, 28)
+        Me.btnHelp.TabIndex = 2
+        Me.btnHelp.Text = "Help"
+        '
+        'frmRelations
+        '
+        Me.ClientSize = New System.Drawing.Size(300, 320)
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.TreeView1, Me.Panel1})
+        Me.MinimizeBox = False
+        Me.Name = "frmRelations"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Relationships"
+        Me.Panel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+    End Sub
 End Class
 End Namespace

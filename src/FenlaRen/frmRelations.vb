@@ -5,6 +5,10 @@ Public Class frmRelations
     Public Updated As Boolean
     Public AssignXSD2XML As Boolean
 
+    Private Sub frmRelations_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        FillTreeView()
+    End Sub
+
     Private Sub FillTreeView()
         Try
             TreeView1.Nodes.Clear()
@@ -63,7 +67,7 @@ Public Class frmRelations
             Exit Sub
         End Try
 
-        If TreeView1.SelectedNode Is TreeView1.TopNode Then Exit Sub
+        If TreeView1.SelectedNode Is TreeView1.Nodes(0) Then Exit Sub
         Try
             Dim frmEdit As New frmTableDesign
             With frmEdit

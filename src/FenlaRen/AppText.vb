@@ -1,0 +1,61 @@
+Namespace FenlaRen
+''' <summary>
+''' Fixed texts of the grid page's dialogs.
+''' </summary>
+Public NotInheritable Class AppText
+    ''' <summary>
+    ''' The button names that the filter dialogs compare, and the marker that joins the two
+    ''' conditions of one column in a filter expression. The readers skip the marker with + 5, so it
+    ''' is 5 characters long, and frmFilter turns it into " AND " and the column's name.
+    ''' </summary>
+    Public NotInheritable Class Literals
+        Public Const CloseButtonName As String = "btnClose"
+        Public Const ClearButtonName As String = "btnClear"
+        Public Const FilterButtonName As String = "btnFilter"
+        Public Const ConditionJoiner As String = "^and^"
+        Public Const JoinCheckFirst As String = ConditionJoiner
+        Public Const JoinCutFirst As String = ConditionJoiner
+        Public Const JoinCheckSecond As String = ConditionJoiner
+        Public Const JoinSkipSecond As String = ConditionJoiner
+    End Class
+End Class
+
+''' <summary>
+''' Texts of the new-table dialog.
+''' </summary>
+Public NotInheritable Class msg
+    Public Const oRoot As String = "Tables"
+    Public Const Lang As String = "The new table becomes a child of the table "
+    Public Const Lang2 As String = "."
+    Public Const Lang3 As String = " Each of its rows holds"
+    Public Const Lang5 As String = " one row of the new table."
+    Public Const MS As String = " many rows of the new table."
+    Public Const One2One As String = "One to one"
+    Public Const OneMany As String = "One to many"
+    Public Const TableExists As String = "A table of this name already exists: "
+    Public Const NoName As String = "Type a name for the new table."
+End Class
+
+''' <summary>
+''' Texts of the relations dialog.
+''' </summary>
+Public NotInheritable Class ln
+    Public Const Dataset As String = "DataSet"
+    Public Const HelpFileLn As String = "Relations"
+End Class
+
+Public Module GridDialogTexts
+    ''' <summary>Help topics.</summary>
+    Public Const TB_FILTER As String = "Filter"
+    Public Const CreateNewTable As String = "CreateNewTable"
+    ''' <summary>The message of the demo restriction box.</summary>
+    Public Const str077 As String = "Filtering records is not available in the demo version."
+
+    ''' <summary>The program's name and version, the title of the restriction box.</summary>
+    Public ReadOnly Property Version() As String
+        Get
+            Return glbQstn & " " & GlobFunctions.MajorVersion & "." & GlobFunctions.VBMinorVersion
+        End Get
+    End Property
+End Module
+End Namespace

@@ -1,0 +1,138 @@
+Public Class FilterTests
+    Private Shared Function Sales() As DataTable
+        Dim t As New DataTable("sale")
+        t.Columns.Add("customer", GetType(String))
+        t.Columns.Add("amount", GetType(Integer))
+        t.Columns.Add("day", GetType(DateTime))
+        t.Rows.Add("Ann", 3, #1/15/2020#)
+        t.Rows.Add("O'Hara", 8, #3/2/2021#)
+        t.Rows.Add("Bob", 12, #7/9/2021#)
+        Return t
+    End Function
+
+    ''' <summary>Opens the filter on the table the way XMLView's filter button does.</summary>
+    Private Shared Function Filter(ByVal t As DataTable) As frmFilter
+        Dim oFilter As New frmFilter
+        With oFilter
+            .Title = "Filter records"
+            .tableName = t.TableName
+            .dGrid = New DataGrid
+            .tblGrid = t
+            .ShowDialog()
+        End With
+        Return oFilter
+    End Function
+
+    Private Shared Function Shown(ByVal t As DataTable, ByVal condition As String) As Integer
+        Return New DataView(t, condition, "", DataViewRowState.CurrentRows).Count
+    End Function
+
+    ''' <summary>Makes a cell of the criteria row current and presses the button it shows.</summary>
+    Private Shared Sub PressColumnButton(ByVal f As frmFilter, ByVal column As Integer)
+        Dim grid As DataGrid = DialogDriver.Find(Of DataGrid)(f, "DataGrid1")
+        grid.CurrentCell = New DataGridCell(0, column)
+        grid.Controls.OfType(Of XPButton).First(Function(b) b.Visible).PerformClick()
+    End Sub
+
+    Private Shared Sub SetConditions(ByVal f As Form, ByVal op1 As String, ByVal value1 As String, ByVal op2 As String, ByVal value2 As String)
+        DialogDriver.Find(Of ComboBox)(f, "ComboBox1").Text = op1
+        DialogDriver.Find(Of TextBox)(f, "TextBox1").Text = value1
+        DialogDriver.Find(Of ComboBox)(f, "ComboBox2").Text = op2
+        DialogDriver.Find(Of TextBox)(f, "TextBox2").Text = value2
+        DialogDriver.Click(f, "btnFilter")
+    End Sub
+
+    <Fact>
+    Public Sub TextTypedInTheCriteriaRowFiltersEqualValues()
+        Dim t As DataTable = Sales()
+        Using driver As New DialogDriver
+            driver.On(Of frmFilter)(Sub(f)
+                                        CType(DialogDriver.Find(Of DataGrid)(f, "DataGrid1").DataSource, DataTable).Rows(0)("customer") = "O'Hara"
+                                        DialogDriver.Click(f, "btnFilter")
+                                    End Sub)
+            Dim oFilter As frmFilter = Filter(t)
+            Assert.True(oFilter.Filtered)
+            Assert.Equal(1, Shown(t, oFilter.strCondition))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NumericRangeFiltersAndClearingItDiscardsTheFilter()
+        Dim t As DataTable = Sales()
+        Using driver As New DialogDriver
+            driver.On(Of frmFilter)(Sub(f)
+                                        PressColumnButton(f, 1)
+                                        Assert.Equal(2, Shown(t, DialogDriver.Find(Of RichTextBox)(f, "RichTextBox1").Text))
+                                        PressColumnButton(f, 1)
+                                        DialogDriver.Click(f, "btnFilter")
+                                    End Sub)
+            driver.On(Of frmFilterNumeric)(Sub(f) SetConditions(f, ">=", "5", "<=", "12"))
+            driver.On(Of frmFilterNumeric)(Sub(f)
+                                               Assert.Equal("<=", DialogDriver.Find(Of ComboBox)(f, "ComboBox2").Text)
+                                               Assert.Equal("12", DialogDriver.Find(Of TextBox)(f, "TextBox2").Text)
+                                               DialogDriver.Click(f, "btnClear")
+                                               DialogDriver.Click(f, "btnFilter")
+                                           End Sub)
+            Dim oFilter As frmFilter = Filter(t)
+            Assert.False(oFilter.Filtered)
+            Assert.Equal(3, Shown(t, oFilter.strCondition))
+            Assert.True(driver.Done)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DateRangeFilters()
+        Dim t As DataTable = Sales()
+        Using driver As New DialogDriver
+            driver.On(Of frmFilter)(Sub(f)
+                                        PressColumnButton(f, 2)
+                                        DialogDriver.Click(f, "btnFilter")
+                                    End Sub)
+            driver.On(Of frmFilterDate)(Sub(f) SetConditions(f, ">=", "01/01/2021", "<", "06/30/2021"))
+            Dim oFilter As frmFilter = Filter(t)
+            Assert.True(oFilter.Filtered)
+            Assert.Equal(1, Shown(t, oFilter.strCondition))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DemoVersionShowsTheRestrictionInsteadOfFiltering()
+        Dim t As DataTable = Sales()
+        glbDemo = True
+        Try
+            Using driver As New DialogDriver
+                driver.On(Of frmFilter)(Sub(f) DialogDriver.Click(f, "btnFilter"))
+                driver.On(Of frmAbout)(Sub(f)
+                                           Assert.Equal(GridDialogTexts.Version, f.Text)
+                                           Assert.Equal(str077, DialogDriver.Find(Of Label)(f, "Label4").Text)
+                                           DialogDriver.Click(f, "Button1")
+                                       End Sub)
+                Assert.False(Filter(t).Filtered)
+                Assert.True(driver.Done)
+            End Using
+        Finally
+            glbDemo = False
+        End Try
+    End Sub
+
+    Private Class TypedDate
+        Inherits DateTimeTextBox
+        Public Sub KeyReleased()
+            OnKeyUp(New KeyEventArgs(Keys.D3))
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub DateBoxWarnsOfAThirteenthMonthWithItsMessage()
+        Using form As New Form, box As New TypedDate
+            form.Controls.Add(box)
+            form.Show()
+            box.ErrMessageVisible = True
+            box.Text = "13/01/2021"
+            box.KeyReleased()
+            Dim tip As ToolTip = GetType(DateTimeTextBox).GetField("ToolTipDate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+            Assert.Equal(FenlaRen.Resources.gs_DateTimeTextBox_ErrMessageMaxMonths0, tip.GetToolTip(box))
+            Assert.Contains("month", tip.GetToolTip(box))
+        End Using
+    End Sub
+End Class
