@@ -43,13 +43,41 @@ Public Class FilterTests
     End Sub
 
     <Fact>
-    Public Sub TextTypedInTheCriteriaRowFiltersEqualValues()
+    Public Sub QuotesInAValueTypedInTheCriteriaRowAreKept()
         Dim t As DataTable = Sales()
         Using driver As New DialogDriver
             driver.On(Of frmFilter)(Sub(f)
                                         CType(DialogDriver.Find(Of DataGrid)(f, "DataGrid1").DataSource, DataTable).Rows(0)("customer") = "O'Hara"
                                         DialogDriver.Click(f, "btnFilter")
                                     End Sub)
+            Dim oFilter As frmFilter = Filter(t)
+            Assert.True(oFilter.Filtered)
+            Assert.Equal(1, Shown(t, oFilter.strCondition))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TextConditionFiltersAndReopensAsItWasSet()
+        Dim t As DataTable = Sales()
+        Using driver As New DialogDriver
+            driver.On(Of frmFilter)(Sub(f)
+                                        PressColumnButton(f, 0)
+                                        Assert.Equal(2, Shown(t, DialogDriver.Find(Of RichTextBox)(f, "RichTextBox1").Text))
+                                        PressColumnButton(f, 0)
+                                        DialogDriver.Click(f, "btnFilter")
+                                    End Sub)
+            driver.On(Of frmFilterString)(Sub(f)
+                                              DialogDriver.Find(Of ComboBox)(f, "ComboBox1").Text = "<>"
+                                              DialogDriver.Find(Of TextBox)(f, "TextBox1").Text = "Bob"
+                                              DialogDriver.Click(f, "btnFilter")
+                                          End Sub)
+            driver.On(Of frmFilterString)(Sub(f)
+                                              Assert.Equal("<>", DialogDriver.Find(Of ComboBox)(f, "ComboBox1").Text)
+                                              Assert.Equal("Bob", DialogDriver.Find(Of TextBox)(f, "TextBox1").Text)
+                                              DialogDriver.Find(Of ComboBox)(f, "ComboBox1").Text = "="
+                                              DialogDriver.Find(Of TextBox)(f, "TextBox1").Text = "O'Hara"
+                                              DialogDriver.Click(f, "btnFilter")
+                                          End Sub)
             Dim oFilter As frmFilter = Filter(t)
             Assert.True(oFilter.Filtered)
             Assert.Equal(1, Shown(t, oFilter.strCondition))
