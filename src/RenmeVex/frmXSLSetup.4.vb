@@ -5,7 +5,6 @@ Namespace RenmeVex
 Partial Public Class frmXSLSetup
     Inherits System.Windows.Forms.Form
 
-
 #Region " Xsl Svc "
 
     ''' <summary>
