@@ -16,13 +16,16 @@ Public Class XSLSetupTests
         Dim oXSL As New frmXSLSetup
         oXSL.DBDataSet = ds
         oXSL.XMLfileName = "orders.xml"
-        ' The save dialog is open on the offered name: accept it.
+        ' Once the save dialog is open on the offered name, it is accepted.
         Dim accept As New Timer With {.Interval = 50}
         AddHandler accept.Tick, Sub()
-                                    accept.Stop()
-                                    GetType(FileDialog).GetMethod("OnFileOk", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oXSL.dlgSave, {New ComponentModel.CancelEventArgs})
                                     For Each f As Form In Application.OpenForms
-                                        If f IsNot oXSL Then f.Close() : Exit For
+                                        If f.Modal AndAlso f IsNot oXSL Then
+                                            accept.Stop()
+                                            GetType(FileDialog).GetMethod("OnFileOk", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oXSL.dlgSave, {New ComponentModel.CancelEventArgs})
+                                            f.Close()
+                                            Exit For
+                                        End If
                                     Next
                                 End Sub
         AddHandler oXSL.Shown, Sub()
