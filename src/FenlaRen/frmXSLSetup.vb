@@ -305,7 +305,7 @@ Public Class frmXSLSetup
         ' The size box must hold a number. An empty or non-numeric text throws from CInt before
         ' the dialog opens. The current box values seed the dialog, so it opens on the present
         ' choice.
-        dlgFont.Font = New System.Drawing.Font(txtbxTitleFont.Text, CInt(txtbxTitleSize.Text), GetStyle(txtbxTitleStyle.Text))
+        dlgFont.Font = New System.Drawing.Font(txtbxTitleFont.Text, CInt(txtbxTitleSize.Text), DBTreeView.FontValue(txtbxTitleStyle.Text))
         ' The dialog result is not checked. On Cancel, dlgFont.Font stays as seeded above, so the
         ' boxes get back their own values. The size is still rounded by CInt, for example 10.5
         ' becomes 10 and 11.5 becomes 12.
@@ -340,7 +340,7 @@ Public Class frmXSLSetup
     End Sub
 
     Private Sub ButtonO1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO1.Click
-        dlgFont.Font = New System.Drawing.Font(txtbxOddFont.Text, CInt(txtbxOddSize.Text), GetStyle(txtbxOddStyle.Text))
+        dlgFont.Font = New System.Drawing.Font(txtbxOddFont.Text, CInt(txtbxOddSize.Text), DBTreeView.FontValue(txtbxOddStyle.Text))
         dlgFont.ShowDialog()
         txtbxOddFont.Text = dlgFont.Font.Name
         txtbxOddStyle.Text = dlgFont.Font.Style.ToString()
@@ -364,7 +364,7 @@ Public Class frmXSLSetup
     End Sub
 
     Private Sub ButtonE1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE1.Click
-        dlgFont.Font = New System.Drawing.Font(txtbxEvenFont.Text, CInt(txtbxEvenSize.Text), GetStyle(txtbxEvenStyle.Text))
+        dlgFont.Font = New System.Drawing.Font(txtbxEvenFont.Text, CInt(txtbxEvenSize.Text), DBTreeView.FontValue(txtbxEvenStyle.Text))
         dlgFont.ShowDialog()
         txtbxEvenFont.Text = dlgFont.Font.Name
         txtbxEvenStyle.Text = dlgFont.Font.Style.ToString()
