@@ -103,16 +103,6 @@ Public Class RSRichTextBox
 
         Print = intres.ToInt32
 
-        ' Where the control renders nothing (EM_FORMATRANGE is a Windows message; Mono answers 0),
-        ' the range is drawn here, as much of it as fits the margins.
-        If Print <= charFrom And charFrom < charTo Then
-            Dim fitted, lines As Integer
-            Dim part As String = Text.Substring(charFrom, charTo - charFrom)
-            e.Graphics.MeasureString(part, Font, e.MarginBounds.Size, StringFormat.GenericDefault, fitted, lines)
-            e.Graphics.DrawString(part.Substring(0, fitted), Font, Brushes.Black, e.MarginBounds, StringFormat.GenericDefault)
-            Print = charFrom + fitted
-        End If
-
     End Function
 
     ''' <summary>
