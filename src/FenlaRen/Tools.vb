@@ -15,6 +15,51 @@ Public Class XmlSchemaObjectAsString
     Dim XSDTextBox As RichTextBox
     Sub ValidationCO(ByVal sender As Object, ByVal args As ValidationEventArgs)
     End Sub
+    Public Sub New()
+    End Sub
+    ''' <summary>
+    ''' Finds the text of a schema object read from box's text. Start is the 1-based position of
+    ''' its "&lt;" (the same number is the 0-based index of its name), Length runs to the end of
+    ''' its closing tag, FirstStringLength from the name to the "&gt;" of its opening tag. An object
+    ''' that cannot be found keeps Length 0.
+    ''' </summary>
+    Public Sub New(ByVal o As XmlSchemaObject, ByVal box As RichTextBox)
+        XSDTextBox = box
+        Dim s As String = box.Text
+        Dim i, p, q As Integer
+        For i = 2 To o.LineNumber
+            p = InStr(p + 1, s, vbLf)
+            If p = 0 Then Exit Sub
+        Next
+        ' LinePosition points at the name, one past the "<".
+        Start = p + o.LinePosition - 1
+        If Start < 1 OrElse Mid(s, Start, 1) <> "<" Then Exit Sub
+        q = InStr(Start, s, ">")
+        If q = 0 Then Exit Sub
+        TagName = Split(Trim(Replace(Replace(Mid(s, Start + 1, q - Start - 1), vbLf, " "), vbTab, " ")) & " ", " ")(0)
+        If TagName.EndsWith("/") Then TagName = TagName.TrimEnd("/"c)
+        FirstStringLength = q - Start
+        If Mid(s, q - 1, 1) = "/" Then
+            Length = q - Start + 1
+            Exit Sub
+        End If
+        ' Nested elements of the same name are counted, so the matching closing tag is found.
+        Dim depth As Integer = 1
+        Dim nOpen, nClose As Integer
+        Do While depth > 0
+            nClose = InStr(q + 1, s, "</" & TagName & ">")
+            If nClose = 0 Then Exit Sub
+            nOpen = InStr(q + 1, s, "<" & TagName)
+            If nOpen > 0 And nOpen < nClose AndAlso InStr(" >/" & vbCr & vbLf & vbTab, Mid(s, nOpen + Len(TagName) + 1, 1)) > 0 Then
+                q = InStr(nOpen, s, ">")
+                If Mid(s, q - 1, 1) <> "/" Then depth += 1
+            Else
+                q = nClose + Len(TagName) + 2
+                depth -= 1
+            End If
+        Loop
+        Length = q - Start + 1
+    End Sub
     ''' <summary>
     ''' Highlight given xsd object
     ''' </summary>

@@ -10,6 +10,17 @@ Public Class frmProperties
     Public PrevDataType As String
     Public NameSpaceName As String
     Public TypeNameIndex As Integer
+    Private isDirty As Boolean
+    Private Const XML_SCHEMA_NAMESPACE As String = System.Xml.Schema.XmlSchema.Namespace
+
+    ''' <summary>
+    ''' Fills the type list with the names XMLView offers (built-in types with the schema's prefix,
+    ''' then the schema's own named types).
+    ''' </summary>
+    Public Sub RewriteDataTypes(ByVal DataTypes As String())
+        cbTypes.Items.Clear()
+        If Not DataTypes Is Nothing Then cbTypes.Items.AddRange(DataTypes)
+    End Sub
 
     Private Sub frmProperties_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         With Me
@@ -25,7 +36,7 @@ Public Class frmProperties
         isDirty = True
     End Sub
 
-    Private Sub frmProperties_Activated_1(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmProperties_Activated_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
 
         SchemaChanged = isDirty
     End Sub
@@ -45,21 +56,21 @@ Public Class frmProperties
 
             If TypeNameIndex = 0 Then
                 If InStr(cbTypes.SelectedItem, NameSpaceName & ":") > 0 Then
-                    PrprtGrid.SelectedObject.Type = New System.Xml.XmlQualifiedName(Replace(cbTypes.SelectedItem, NameSpaceName & ":", ""), XML_SCHEMA_NAMESPACE)
+                    PrprtGrid.SelectedObject.SchemaTypeName = New System.Xml.XmlQualifiedName(Replace(cbTypes.SelectedItem, NameSpaceName & ":", ""), XML_SCHEMA_NAMESPACE)
                 Else
-                    PrprtGrid.SelectedObject.Type = New System.Xml.XmlQualifiedName(cbTypes.SelectedItem)
+                    PrprtGrid.SelectedObject.SchemaTypeName = New System.Xml.XmlQualifiedName(cbTypes.SelectedItem)
                 End If
             ElseIf TypeNameIndex = 1 Then
                 If InStr(cbTypes.SelectedItem, NameSpaceName & ":") > 0 Then
-                    PrprtGrid.SelectedObject.itemType = New System.Xml.XmlQualifiedName(Replace(cbTypes.SelectedItem, NameSpaceName & ":", ""), XML_SCHEMA_NAMESPACE)
+                    PrprtGrid.SelectedObject.BaseTypeName = New System.Xml.XmlQualifiedName(Replace(cbTypes.SelectedItem, NameSpaceName & ":", ""), XML_SCHEMA_NAMESPACE)
                 Else
-                    PrprtGrid.SelectedObject.ItemType = New System.Xml.XmlQualifiedName(cbTypes.SelectedItem)
+                    PrprtGrid.SelectedObject.BaseTypeName = New System.Xml.XmlQualifiedName(cbTypes.SelectedItem)
                 End If
             ElseIf TypeNameIndex = 2 Then
                 If InStr(cbTypes.SelectedItem, NameSpaceName & ":") > 0 Then
-                    PrprtGrid.SelectedObject.BaseType = New System.Xml.XmlQualifiedName(Replace(cbTypes.SelectedItem, NameSpaceName & ":", ""), XML_SCHEMA_NAMESPACE)
+                    PrprtGrid.SelectedObject.ItemTypeName = New System.Xml.XmlQualifiedName(Replace(cbTypes.SelectedItem, NameSpaceName & ":", ""), XML_SCHEMA_NAMESPACE)
                 Else
-                    PrprtGrid.SelectedObject.BaseType = New System.Xml.XmlQualifiedName(cbTypes.SelectedItem)
+                    PrprtGrid.SelectedObject.ItemTypeName = New System.Xml.XmlQualifiedName(cbTypes.SelectedItem)
                 End If
             End If
         Catch ex

@@ -12,6 +12,12 @@ Partial Public Class frmUTFConvert
         AddHandler btnOk.Click, AddressOf btnOk_Click
     End Sub
 
+    Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        newEncoding = ComboBox1.Text
+        Result = newEncoding <> ""
+        Me.Close()
+    End Sub
+
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
