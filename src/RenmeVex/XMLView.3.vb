@@ -40,7 +40,11 @@ Partial Public Class XMLView
 #End Region
 
 #Region "Variables"
-    Dim xsd As XmlSchema
+    Private ReadOnly Property xsd() As XmlSchema
+        Get
+            Return myCachedSchema
+        End Get
+    End Property
     Public WithEvents XMLTrVw As DBTreeView
     Friend WithEvents tvSchema As System.Windows.Forms.TreeView
     ''' <summary>
@@ -64,14 +68,14 @@ Partial Public Class XMLView
     ''' needs it to be set.
     ''' </summary>
     Dim ClickOn As Boolean
-    Dim ImgVars As ImagingVariables
-    Dim frmPrprty As frmProperties
+    Dim ImgVars As ImagingVariables = AppImages
+    Dim frmPrprty As New frmProperties
 
     Public bFiltered As Boolean
 
 #End Region
 
-    Private Sub SchemaFill(ByVal parentXsdObject As Object, ByVal parentNode As TreeNode)
+    Private Sub ReadXMLSchemaAttributeList(ByVal parentXsdObject As Object, ByVal parentNode As TreeNode)
         Try
             Dim ImportAnnotation, Annotation As XmlSchemaAnnotation
             ' Annotation and Particle are read late-bound from an Object. If the object has no
@@ -79,7 +83,7 @@ Partial Public Class XMLView
             ' silently, leaving the node without children.
             ImportAnnotation = parentXsdObject.Annotation
             If Not ImportAnnotation Is Nothing Then
-                DisplayAnnotations(ImportAnnotation, parentNode, "")
+                ReadXMLSchema(ImportAnnotation, parentNode, "")
             End If
 
             ' AnyAttribute has its own handler because many schema objects lack that member, and
@@ -88,7 +92,7 @@ Partial Public Class XMLView
                 Dim AnyAttribute As XmlSchemaAnyAttribute
                 AnyAttribute = parentXsdObject.AnyAttribute
                 If Not AnyAttribute Is Nothing Then
-                    DisplayAnnotations(AnyAttribute, parentNode, "")
+                    ReadXMLSchema(AnyAttribute, parentNode, "")
                 End If
             Catch ee As Exception
             End Try
@@ -128,12 +132,12 @@ Partial Public Class XMLView
 
                 Annotation = Parentsequence.Annotation
                 If Not Annotation Is Nothing Then
-                    DisplayAnnotations(Annotation, parentSequencenode, "")
+                    ReadXMLSchema(Annotation, parentSequencenode, "")
                 End If
 
                 For Each item As XmlSchemaObject In Parentsequence.Items
                     ' A group reference gets its own node (image 12) and shows only its
-                    ' annotation. Every other item is passed on to DisplayAnnotations.
+                    ' annotation. Every other item is passed on to ReadXMLSchema.
                     If InStr(item.GetType.ToString, "XmlSchemaGroupRef") > 0 Then
                         Dim parentGroupREFnode As New TreeNode("GroupRef")
                         parentGroupREFnode.Tag = item
@@ -143,11 +147,11 @@ Partial Public Class XMLView
 
                         Annotation = CObj(item).Annotation
                         If Not Annotation Is Nothing Then
-                            DisplayAnnotations(Annotation, parentGroupREFnode, "")
+                            ReadXMLSchema(Annotation, parentGroupREFnode, "")
                         End If
 
                     Else
-                        DisplayAnnotations(item, parentSequencenode, "")
+                        ReadXMLSchema(item, parentSequencenode, "")
                     End If
                 Next
             Else
@@ -161,7 +165,7 @@ Partial Public Class XMLView
 
                     Annotation = Parentchoice.Annotation
                     If Not Annotation Is Nothing Then
-                        DisplayAnnotations(Annotation, parentChoicenode, "")
+                        ReadXMLSchema(Annotation, parentChoicenode, "")
                     End If
 
                     For Each item As XmlSchemaObject In Parentchoice.Items
@@ -176,11 +180,11 @@ Partial Public Class XMLView
 
                             Annotation = CObj(item).Annotation
                             If Not Annotation Is Nothing Then
-                                DisplayAnnotations(Annotation, parentGroupREFnode, "")
+                                ReadXMLSchema(Annotation, parentGroupREFnode, "")
                             End If
                         Else
 
-                            DisplayAnnotations(item, parentChoicenode, "")
+                            ReadXMLSchema(item, parentChoicenode, "")
 
                         End If
                     Next
@@ -193,12 +197,12 @@ Partial Public Class XMLView
                         parentNode.Nodes.Add(parentallnode)
                         Annotation = parentall.Annotation
                         If Not Annotation Is Nothing Then
-                            DisplayAnnotations(Annotation, parentallnode, "")
+                            ReadXMLSchema(Annotation, parentallnode, "")
                         End If
                         ' Items of an "all" group are passed on directly, with no group reference
                         ' check.
                         For Each item As XmlSchemaObject In parentall.Items
-                            DisplayAnnotations(item, parentallnode, "")
+                            ReadXMLSchema(item, parentallnode, "")
                         Next
 
                     Else
@@ -214,7 +218,7 @@ Partial Public Class XMLView
 
                             Annotation = CObj(ParentgroupRef).Annotation
                             If Not Annotation Is Nothing Then
-                                DisplayAnnotations(Annotation, parentGroupREFnode, "")
+                                ReadXMLSchema(Annotation, parentGroupREFnode, "")
                             End If
                         End If
 
@@ -228,19 +232,20 @@ Partial Public Class XMLView
 
 #Region "Schemas"
 
-    Private Sub tvSchema_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub tvSchema_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvSchema.AfterSelect
         Dim o As XmlSchemaObject
+        bSelectChanged = True
         If SchmGridButton = 1 Then
             btnSchmCut.Image = ImgVars.StringImage(ImgVars.gifCut)
             btnSchmCopy.Image = ImgVars.StringImage(ImgVars.gifCopy)
             btnSchmPaste.Image = ImgVars.StringImage(ImgVars.gifPaste)
             ' Pending edits from the property window are written back before the new selection is
-            ' shown. The schema is recompiled, with errors going to ValidationHandler, and its
+            ' shown. The schema is recompiled, with errors going to ValidationCallbackOne, and its
             ' text is put in the editor. The flag is cleared even when compiling or writing fails,
             ' so a failed change is not retried on the next selection.
             If frmPrprty.SchemaChanged Then
                 Try
-                    xsd.Compile(AddressOf ValidationHandler)
+                    xsd.Compile(AddressOf ValidationCallbackOne)
                     Dim writer As New StringWriter
                     xsd.Write(writer)
                     rchTextBox.Text = writer.ToString
@@ -264,7 +269,7 @@ Partial Public Class XMLView
         End Try
     End Sub
 
-    Private Sub tvSchema_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub tvSchema_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tvSchema.KeyDown
         Dim o As XmlSchemaObject
         If e.KeyCode = Keys.Enter And SchmGridButton = 1 Then
             Try
@@ -391,8 +396,8 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub DeleteFromStructure()
-        ' Deletion runs only after the structure tree was opened through btnHideStructureTree
-        ' (ClickOn), only while SchmGridButton is at most 1, and never for the TopNode.
+        ' Deletion runs only after a click in the schema tree (btnHideStructureTree_Click sets
+        ' ClickOn), only while SchmGridButton is at most 1, and never for the TopNode.
         If Not ClickOn Or SchmGridButton > 1 Or tvSchema.SelectedNode Is tvSchema.TopNode Then Exit Sub
         Try
             Dim o As XmlSchemaObject
@@ -440,10 +445,10 @@ Partial Public Class XMLView
 
     End Sub
 
-    Private Sub tvSchema_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub tvSchema_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tvSchema.MouseDown
         MouseButton = e.Button
     End Sub
-    Private Sub tvSchema_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tvSchema_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvSchema.MouseUp
         Try
             ' &H100000 is MouseButtons.Right. Releasing the right button sends Enter, so the
             ' KeyDown handler opens the property window for the selected node.
@@ -452,26 +457,22 @@ Partial Public Class XMLView
         End Try
     End Sub
 
-    Private Sub tvSchema_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tvSchema_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvSchema.GotFocus
     End Sub
 
 #End Region
 
 #Region "Hide/Show Schema Treeview"
 
-    Private Sub btnHideStructureTree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHideStructureTree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tvSchema.Click
         ClickOn = True
         XMLTrVw.TreeTextBox.Visible = False
         XMLTrVw.TextBoxLabel.Visible = False
     End Sub
 
-    Private Sub btnTblDesign_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ClickOn = False
-    End Sub
-
 #End Region
 
-    Private Sub btnShowStructureTree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnShowStructureTree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.Click
         Try
             ' Setting bf stops SchemaScreen from hiding or showing the schema tree from now on.
             bf = True
@@ -484,16 +485,16 @@ Partial Public Class XMLView
         End Try
     End Sub
 
-    Private Sub btnHideStructureTree_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHideStructureTree_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.MouseEnter
         btnHideStructureTree.Image = ImgVars.StringImage(ImgVars.gifCloseTree1)
     End Sub
 
-    Private Sub btnHideStructureTree_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHideStructureTree_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.MouseLeave
         btnHideStructureTree.Image = ImgVars.StringImage(ImgVars.gifCloseTree)
     End Sub
 
 #Region "Views"
-    Private Sub ChangeViewImages(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChangeViewImages(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DGXML.CurrentCellChanged
         Try
             Dim vwXML As Boolean
             Dim dgx As DataGrid = DGXML
@@ -540,10 +541,11 @@ Partial Public Class XMLView
                     vwXML = SchmCellValue <> d
                 End If
             End If
-            ' A detected edit only sets XMLMode and au. It never clears them.
+            ' A detected edit only sets XMLMode, au and the host's unsaved flag. It never clears them.
             If vwXML Then
                 XMLMode = True
                 au = True
+                glbFlSvd = True
             End If
             ' The current cell and its value become the baseline for the next call.
             SchmRow = CurRow

@@ -26,9 +26,9 @@ Partial Public Class XMLView
     Dim yt As Integer
     Dim yu As Integer
     Dim yv As String
-    Dim zk As ImagingVariables
+    Dim zk As ImagingVariables = AppImages
 
-    Private Sub DGXML_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DGXML_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGXML.MouseUp
         Try
 
             ys = DGXML.CurrentCell.RowNumber

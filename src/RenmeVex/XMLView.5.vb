@@ -11,15 +11,27 @@ Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl
 
 
-    Private schema As XmlSchema
-    Private imodel As Integer
+    Private ReadOnly Property schema() As XmlSchema
+        Get
+            Return myCachedSchema
+        End Get
+    End Property
+    Private ReadOnly Property imodel() As Integer
+        Get
+            Return SchmGridButton
+        End Get
+    End Property
     Private bMoved As Boolean
     Private pnlLastRight As Integer
     Public pnlLWidth As Integer
     Dim bSelectChanged As Boolean
     Dim bRchChanged As Boolean
-    Dim imgv As ImagingVariables
-    Dim gFrmProp As frmProperties
+    Dim imgv As ImagingVariables = AppImages
+    Private ReadOnly Property gFrmProp() As frmProperties
+        Get
+            Return frmPrprty
+        End Get
+    End Property
 
     Friend WithEvents TabXML As System.Windows.Forms.TabControl
     Friend WithEvents pnlSchemaStat As System.Windows.Forms.Panel
@@ -29,7 +41,7 @@ Partial Public Class XMLView
     Friend WithEvents spltrCenter As System.Windows.Forms.PictureBox
     Friend WithEvents lstbxHints As System.Windows.Forms.ListBox
 
-    Private Sub splCManns(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub splCManns(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles spltrCenter.MouseUp
         bMoved = False
         ' Keeps the splitter at least 20 pixels from either edge.
         If spltrCenter.Left + 20 > Me.Width Then spltrCenter.Left = Me.Width - 20
@@ -50,17 +62,17 @@ Partial Public Class XMLView
     End Sub
 
 
-    Private Sub toolbarover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub toolbarover(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbToolBar.MouseEnter
         Me.pcbToolBar.Image = imgv.StringImage(imgv.gifDTOtool4)
 
     End Sub
 
-    Private Sub toolbarout(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub toolbarout(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbToolBar.MouseLeave
         Me.pcbToolBar.Image = imgv.StringImage(imgv.gifDTOtool2)
 
     End Sub
 
-    Private Sub toolbarclick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub toolbarclick(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbToolBar.Click
 
         ' The toolbar tab and the panel are shown in turn, and the close click reverses this.
         pcbToolBar.Visible = False
@@ -85,37 +97,37 @@ Partial Public Class XMLView
     End Sub
 
 
-    Private Sub pcbCloseOver(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pcbCloseOver(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbClose.MouseEnter
 
         Me.pcbClose.Image = imgv.StringImage(imgv.gifDTOtool3)
 
     End Sub
 
-    Private Sub pcbCloseOut(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pcbCloseOut(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbClose.MouseLeave
         Me.pcbClose.Image = imgv.StringImage(imgv.gifDTOtool1)
     End Sub
 
-    Private Sub pcbCloseClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pcbCloseClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbClose.Click
         pcbToolBar.Visible = True
 
         pnlToolBar.Visible = False
     End Sub
 
 
-    Private Sub tvSchema_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tvSchema_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvSchema.Leave
         lstbxHints.Visible = False
     End Sub
 
-    Private Sub rchTxtBx_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rchTxtBx_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.Leave
         lstbxHints.Visible = False
     End Sub
 
-    Private Sub rchTxtBx_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub rchTxtBx_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rchTextBox.MouseClick
         lstbxHints.Visible = False
         ' And does not short-circuit, so gFrmProp is read even when imodel is not 1.
         If gFrmProp.SchemaChanged And imodel = 1 Then
             Try
-                schema.Compile(AddressOf ValidationCallBack)
+                schema.Compile(AddressOf ValidationCallbackOne)
                 Dim sw As New StringWriter
                 schema.Write(sw)
                 rchTextBox.Text = sw.ToString
@@ -125,16 +137,16 @@ Partial Public Class XMLView
             ' Cleared even when compiling or writing fails, so a bad schema is not recompiled on
             ' every click.
             gFrmProp.SchemaChanged = False
-            ShowValidation(True)
+            SchemaScreen(True)
             ValidateXML(False)
-            ShowValidation(False)
+            SchemaScreen(False)
         End If
     End Sub
 
-    Private Sub rchTxtBx_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rchTxtBx_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.MouseLeave
         If gFrmProp.SchemaChanged And imodel = 1 Then
             Try
-                schema.Compile(AddressOf ValidationCallBack)
+                schema.Compile(AddressOf ValidationCallbackOne)
                 Dim sw As New StringWriter
                 schema.Write(sw)
                 rchTextBox.Text = sw.ToString
@@ -142,9 +154,9 @@ Partial Public Class XMLView
             Catch omhg As Exception
             End Try
             gFrmProp.SchemaChanged = False
-            ShowValidation(True)
+            SchemaScreen(True)
             ValidateXML(False)
-            ShowValidation(False)
+            SchemaScreen(False)
         End If
         ' Skipped while the selection is locked. With no selected node, or a tag that is not a
         ' schema object, the sub exits.
@@ -164,7 +176,7 @@ Partial Public Class XMLView
         End If
     End Sub
 
-    Private Sub rchTxtBx_MouseMove(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rchTxtBx_MouseMove(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.MouseMove
         If rchTextBox.Modified And imodel = 1 Then HasXMLSchChanged(True)
         ' bRchChanged is only true between the pointer entering and leaving the text box, so
         ' text-to-tree sync runs only while the pointer is over it.
@@ -226,15 +238,15 @@ Partial Public Class XMLView
 
     End Sub
 
-    Private Sub tvSchema_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tvSchema_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvSchema.MouseEnter
         Glob.bTreeMouseIn = True
     End Sub
 
-    Private Sub rchTxtBx_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rchTxtBx_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.MouseEnter
         bRchChanged = True
     End Sub
 
-    Private Sub rchTxtBx_MouseLeave1(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rchTxtBx_MouseLeave1(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.MouseLeave
         bRchChanged = False
     End Sub
 

@@ -5,7 +5,11 @@ Namespace RenmeVex
 Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl
 
-    Private zj As Boolean
+    Private ReadOnly Property zj() As Boolean
+        Get
+            Return FileOpen
+        End Get
+    End Property
 
     ''' <summary>
     ''' Its Tag works as a switch: only the value "1" lets aco show the list and lets acp and acq
@@ -349,7 +353,7 @@ Partial Public Class XMLView
     ''' <summary>
     ''' Shows the drop-down for the tag being typed on the caret's line.
     ''' </summary>
-    Private Sub acn(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub acn(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.Click
 
         Dim ix As Integer, iNewl As Integer
         Dim str2 As String
@@ -432,14 +436,14 @@ Partial Public Class XMLView
 
     End Sub
 
-    Private Sub acp(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub acp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseEnter
 
         If btnListMbrs.Tag = "1" Then btnListMbrs.Image = zk.StringImage(zk.gif11)
         If Not zj Then rchTextBox.Focus()
 
     End Sub
 
-    Private Sub acq(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub acq(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseLeave
 
         If btnListMbrs.Tag = "1" Then btnListMbrs.Image = zk.StringImage(zk.gif1)
 
@@ -447,7 +451,7 @@ Partial Public Class XMLView
 
     Private Sub acr( _
         ByVal sender As System.Object, _
-        ByVal e As System.Windows.Forms.KeyEventArgs)
+        ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstbxHints.KeyDown
 
         With lstbxHints
             ' Enter inserts the selection. Escape hides the list without touching the text, and
@@ -462,7 +466,7 @@ Partial Public Class XMLView
 
     End Sub
 
-    Private Sub acs(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub acs(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstbxHints.DoubleClick
 
         ' This inserts the current selection exactly as Enter does in acr.
         act()
@@ -510,7 +514,7 @@ Partial Public Class XMLView
     ''' </summary>
     Private Sub acu( _
         ByVal sender As System.Object, _
-        ByVal e As System.Windows.Forms.KeyEventArgs)
+        ByVal e As System.Windows.Forms.KeyEventArgs) Handles rchTextBox.KeyUp
 
         If e.Control Then
             If e.KeyCode = Keys.Space Then

@@ -27,7 +27,7 @@ Partial Public Class XMLView
     ''' complete tag and decrease indent do nothing.
     ''' </summary>
     Dim FileOpen As Boolean
-    Dim Imaging As ImagingVariables
+    Dim Imaging As ImagingVariables = AppImages
 
 #Region " XMLView controls "
 
@@ -655,8 +655,9 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub btnTblDesign_Click(ByVal sender As System.Object, _
-            ByVal e As System.EventArgs) Handles btnTblDesign.Click
+            ByVal e As System.EventArgs) Handles btnTblDesign.Click, MenuGridDesign.Click
 
+        ClickOn = False
         ' IIf returns Object and evaluates both images, hence the CType to Byte(). The image
         ' ending in 0 shows while the grid has no DataMember.
         btnTblDesign.Image = _
@@ -727,7 +728,7 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub btnNewTable_Click(ByVal sender As System.Object, _
-            ByVal e As System.EventArgs) Handles btnNewTbl.Click
+            ByVal e As System.EventArgs) Handles btnNewTbl.Click, MenuGridAdd.Click
 
         Dim oNewTblDlg As frmNewTable
         Dim oTableDDlg As frmTableDesign

@@ -9,7 +9,6 @@ Imports System.Drawing.Printing
 Imports System.Drawing.Drawing2D
 Imports System.Windows.Forms.ToolTip
 Imports System.Security.Cryptography
-Imports System.EventHandler
 Imports SC = System.Collections
 Imports IO = System.IO
 Imports SD = System.Drawing
@@ -26,6 +25,20 @@ Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl
 
 #Region "Declarations"
+    ''' <summary>1 while the schema may be edited (an XSD document): SchmGridButton.</summary>
+    Private ReadOnly Property miSchemaMode() As Integer
+        Get
+            Return SchmGridButton
+        End Get
+    End Property
+    Private mbSchemaLoaded As Boolean
+    ''' <summary>Text of the schema object last copied or cut.</summary>
+    Private msSchemaClipboard As String = ""
+
+    ''' <summary>True when the object can take an annotation: it has none yet.</summary>
+    Private Function CanCutSchemaObject(ByVal o As SXS.XmlSchemaObject) As Boolean
+        Return TypeOf o Is SXS.XmlSchemaAnnotated AndAlso CType(o, SXS.XmlSchemaAnnotated).Annotation Is Nothing
+    End Function
 #End Region
 
 #Region "Xml Schema Functions"
@@ -37,7 +50,7 @@ Partial Public Class XMLView
     ''' opening the menu never fails, but an error part way through leaves later items as they were.
     ''' </summary>
     Private Sub UpdateSchemaMenu(ByVal sender As System.Object, _
-                    ByVal e As System.EventArgs)
+                    ByVal e As System.EventArgs) Handles menuSchm.Opening
 
         Try
             With Me.tvSchema

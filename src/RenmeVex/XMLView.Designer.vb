@@ -2,6 +2,63 @@ Namespace RenmeVex
 Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl
 
+    Friend WithEvents BtnTips As System.Windows.Forms.ToolTip
+    Friend WithEvents openDialog As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents Tab2, Tab3 As System.Windows.Forms.TabPage
+    Friend WithEvents pnlTabXML, TopPanel, BottomPanel, Panel1, SeprtrA, SeprtrB, SeprtrC, Seprtr1,
+        Seprtr2, Seprtr3, Seprtr4, Seprtr5, Seprtr6, Seprtr7, Seprtr8, Seprtr9, Seprtr0,
+        SeprtrD As System.Windows.Forms.Panel
+    Friend WithEvents btnValidate, btnLegend As System.Windows.Forms.Button
+    Friend WithEvents btnAssignFrom, btnUtf, btnTreeCut, btnTreeCopy, btnTreePaste, btnTreeEdit,
+        btnNewXML, btnNewXSD, btnOpen, btnSave, btnPrint, btnSchmPrprt, btnOpenTo,
+        btnAssignTo As System.Windows.Forms.PictureBox
+    Friend WithEvents lblColNumber, lblLineNumber, lblAscii, lblRowsCount As System.Windows.Forms.Label
+    Friend WithEvents lineNumbersForRichText1 As LineNumbersControlForRichTextBox.LineNumbersForRichText
+    Friend WithEvents DGXM_ As System.Windows.Forms.DataGrid
+    Friend WithEvents MenuEditUndo, MenuEditCut, MenuEditCopy, MenuEditPaste, MenuEditFind,
+        MenuEditFindNext, MenuEditReplace, MenuEditFont, MenuEditSelectAll, MenuEditValidate,
+        MenuSchmPrpt, MenuSchmAdd, MenuSchmAdd1, MenuSchmAdd2, MenuSchmAdd3, MenuSchmAdd4,
+        MenuSchmAdd5, MenuSchmAdd6, MenuSchmAddFacets, MenuSchmAddFacet1, MenuSchmAddFacet2,
+        MenuSchmAddFacet3, MenuSchmAddFacet4, MenuSchmAddFacet5, MenuSchmAddFacet6, MenuSchmAddFacet7,
+        MenuSchmAddFacet8, MenuSchmAddFacet9, MenuSchmAddFacet10, MenuSchmAddFacet11,
+        MenuSchmAddFacet12, MenuSchmAdd8, MenuSchmAdd9, MenuSchmAdd10, MenuSchmAdd11, MenuSchmAdd12,
+        MenuSchmAdd13, MenuSchmAdd14, MenuSchmAdd15, MenuSchmAdd16, MenuSchmAdd17, MenuSchmAdd18,
+        MenuSchmAdd19, MenuSchmAdd20, MenuSchmAdd21, MenuSchmAdd22, MenuSchmAdd23, MenuSchmAdd24,
+        MenuSchmAdd25, MenuSchmAdd26, MenuSchmAdd27, MenuSchmAdd28, MenuSchmAdd29, MenuSchmAdd30,
+        MenuSchmAdd31, MenuSchmAdd32, MenuSchmCut, MenuSchmCopy, MenuSchmPaste, MenuSchmDelete,
+        MenuSchmMoveUp, MenuSchmMoveDn, MenuGridAdd, MenuGridDesign, MenuGridDelete, MenuGridPrint,
+        MenuGridFont, MenuGridConvert, MenuGridConvert1, MenuGridConvert2, MenuGridConvert3,
+        MenuGridConvert4, MenuGridConvert5, MenuGridConvert6, MenuGridConvert7, MenuGridConvert8,
+        MenuGridConvert9, MenuGridRelations, MenuBetterView, toolConvert1, toolConvert2, toolConvert3,
+        toolConvert4, toolConvert5, toolConvert6, toolConvert7, toolConvert8,
+        toolConvert9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuEdit_1, MenuEdit_2, MenuEdit_3, MenuEdit_4, MenuEdit_5, MenuSchm_1,
+        MenuSchmAdd_1, MenuSchm_2, MenuGrid_1, MenuGrid_2,
+        MenuGrid_3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents PrintPreviewDialog1 As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
+    Friend WithEvents dialogFont1 As System.Windows.Forms.FontDialog
+    Friend WithEvents ErrorListBox As System.Windows.Forms.ListBox
+    Friend WithEvents OpenProgress As System.Windows.Forms.ProgressBar
+    Friend WithEvents SchmImgList As System.Windows.Forms.ImageList
+    Friend WithEvents IEXMLBrowser As System.Windows.Forms.WebBrowser
+    Friend WithEvents menuEdit, menuSchm, menuGrid, menuTool As New System.Windows.Forms.ContextMenuStrip
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+        XMLTrVw = New DBTreeView
+        XMLTrVw.SetBounds(0, 25, Panel1.Width, Panel1.Height - 25)
+        XMLTrVw.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
+        Panel1.Controls.Add(XMLTrVw)
+        rchTextBox.ContextMenuStrip = menuEdit
+        tvSchema.ContextMenuStrip = menuSchm
+        DGXML.ContextMenuStrip = menuGrid
+        pnlLWidth = tvSchema.Width
+    End Sub
+
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
@@ -43,7 +100,7 @@ Partial Public Class XMLView
         Me.lblAscii = New System.Windows.Forms.Label()
         Me.lblRowsCount = New System.Windows.Forms.Label()
         Me.lblSchmLine = New System.Windows.Forms.Label()
-        Me.rchTextBox = New RenmeVex.RSRichTextBox()
+        Me.rchTextBox = New RSRichTextBox()
         Me.lineNumbersForRichText1 = New LineNumbersControlForRichTextBox.LineNumbersForRichText()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.DGXML = New System.Windows.Forms.DataGrid()

@@ -45,7 +45,7 @@ Partial Public Class XMLView
                 Try
                     Dim filenumber As Integer
                     filenumber = FreeFile()
-                    FileOpen(filenumber, e, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+                    FileSystem.FileOpen(filenumber, e, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
                     FilePut(filenumber, filename, -1)
                     FileClose(filenumber)
                     filename = e
@@ -53,6 +53,8 @@ Partial Public Class XMLView
                     BottomPanelActivate(ex.Message, 0, 0)
                 End Try
             End If
+            DocFile = filename
+            Modified = False : au = False : XMLMode = False : XMLTrVw.Modified = False
             OpenProgress.Value = 20
             Me.Refresh()
             XMLTrVw.Visible = False
@@ -60,7 +62,7 @@ Partial Public Class XMLView
             If Except = 0 Then
                 DGXML.Visible = False
                 Panel1.Visible = False
-                TabXML.SelectedTab = TabXML.TabPages.Item(Glob.StartTab)
+                If Glob.StartTab < TabXML.TabPages.Count Then TabXML.SelectedTab = TabXML.TabPages.Item(Glob.StartTab)
                 XMLTrVw.DBtrVw.Nodes.Clear()
                 XMLTrVw.TopStrings = New String(0) {}
                 XMLTrVw.TopStringsEdit = New String(0, 3) {}
@@ -452,7 +454,7 @@ Partial Public Class XMLView
                     Dim tempFileXSD As String = Glob.TempFolder & "Temp" & Replace(Replace(Now.TimeOfDay.ToString, ":", ""), ".", "") & ".xsd"
                     Try
                         Dim fn As Integer = FreeFile()
-                        FileOpen(fn, filename, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+                        FileSystem.FileOpen(fn, filename, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
                         ' The buffer holds one character per byte of the file, so FileGet reads
                         ' the whole file into it.
                         Dim xsdText As String = New String(" ", FileLen(filename))
@@ -476,7 +478,7 @@ Partial Public Class XMLView
                                 ' "</xs:annotation>" on separate lines.
                                 xsdText = Replace(Replace(xsdText, "<!-- ", "<" & NameSpaceName & ":annotation>" & Chr(10) & "<" & NameSpaceName & ":documentation>"), " -->", "</" & NameSpaceName & ":documentation>" & Chr(10) & "</" & NameSpaceName & ":annotation>")
                                 xsdText = Replace(Replace(xsdText, "<!--", "<" & NameSpaceName & ":annotation>" & Chr(10) & "<" & NameSpaceName & ":documentation>"), "-->", "</" & NameSpaceName & ":documentation>" & Chr(10) & "</" & NameSpaceName & ":annotation>")
-                                FileOpen(fn, tempFileXSD, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+                                FileSystem.FileOpen(fn, tempFileXSD, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
                                 FilePut(fn, xsdText, -1)
                                 FileClose(fn)
                             Else
@@ -492,6 +494,7 @@ Partial Public Class XMLView
                     End Try
 
                     ' Load the XSD file into an XmlSchema instance.
+                    SchemaFile = tempFileXSD
                     myfile = New StreamReader(tempFileXSD, System.Text.Encoding.UTF8)
                     OpenProgress.Value = 75
                     Me.Refresh()
@@ -499,10 +502,10 @@ Partial Public Class XMLView
                     myCachedSchema = System.Xml.Schema.XmlSchema.Read(myfile, myValidationEventHandler)
 
                     ShowXSD2(True)
-                    ProcSchema(True)
+                    SchemaScreen(True)
 
                     ValidateXML(False)
-                    ProcSchema(False)
+                    SchemaScreen(False)
 
                 Catch err As Exception
                     ' The progress bar is closed here because Exit Sub leaves before the call at
@@ -676,6 +679,485 @@ Partial Public Class XMLView
             Return False
         End Try
     End Function
+
+#Region "Document state, loading and saving"
+
+    ''' <summary>Indexes of the schema tree's icons in SchmImgList (0 is the schema, 4 a group).</summary>
+    Private Enum ImageType
+        ComplexType = 1
+        Group = 2
+        Annotation = 3
+        Content = 5
+        Restriction = 6
+        AppInfo = 7
+        Attribute = 8
+        [Function] = 9
+        Element = 10
+        SimpleType = 11
+        Documentation = 12
+    End Enum
+
+    ''' <summary>The schema of the document: the XSD itself, or the one derived from the XML.</summary>
+    Dim myCachedSchema As XmlSchema
+    ''' <summary>0 for an XML document, 1 for an XSD, 2 for any other file.</summary>
+    Dim ValChars As Integer
+    Dim ValidateLeft As Boolean
+    Dim isUTF16 As Boolean
+    ''' <summary>
+    ''' UnmodifTxt is the text the schema tree was read from; ModifiedTxt the text after the last
+    ''' change, which the next change keeps for Undo.
+    ''' </summary>
+    Dim UnmodifTxt, ModifiedTxt As String
+    Dim UnmodifTxtLine, ModifiedTxtLine As Integer
+    ''' <summary>bf and bg: the user hid the schema tree.</summary>
+    Dim bf, bg As Boolean
+    ''' <summary>au: a grid cell was edited, so the text must be written anew from the data.</summary>
+    Dim au As Boolean
+    Dim bOpenQuery As Boolean
+    Dim sTablIndex As Integer
+    ''' <summary>The open document's file, and the file its schema tree was read from.</summary>
+    Dim DocFile, SchemaFile As String
+
+    Friend WithEvents MenuItemHlpHTMLColr As New MenuItem("&HTML Colors")
+    Friend WithEvents MenuItemHlpXSLT As New MenuItem("&XSLT")
+
+    ''' <summary>
+    ''' Writes the document to FileName. After an edit in the grid or the tree, the text is first
+    ''' written anew from the data, after the prolog kept at load. UTF-16 text gets back the first
+    ''' character that the loader took off; XML and XSD are written in the encoding their
+    ''' declaration names.
+    ''' </summary>
+    Public Sub Save(ByVal FileName As String)
+        Try
+            If Modified Or au Or XMLTrVw.Modified Then
+                Dim sw As New StringWriter
+                For i As Integer = 0 To XMLTrVw.TopStringsEdit.GetUpperBound(0)
+                    If XMLTrVw.TopStringsEdit(i, 0) <> "" Then sw.WriteLine(XMLTrVw.TopStringsEdit(i, 0))
+                Next
+                XMLTrVw.DataSet.WriteXml(sw)
+                rchTextBox.Text = sw.ToString
+            End If
+            Dim decl As RegularExpressions.Match = RegularExpressions.Regex.Match(rchTextBox.Text, "^<\?xml[^>]*encoding\s*=\s*[""']([^""']+)")
+            If isUTF16 Then
+                File.WriteAllText(FileName, Glob.Im1 & rchTextBox.Text, New UnicodeEncoding(False, False))
+            ElseIf ValChars < 2 Then
+                File.WriteAllText(FileName, rchTextBox.Text, If(decl.Success AndAlso UCase(decl.Groups(1).Value) <> "UTF-8", Encoding.GetEncoding(decl.Groups(1).Value), New UTF8Encoding(False)))
+            Else
+                rchTextBox.SaveFile(FileName, RichTextBoxStreamType.PlainText)
+            End If
+            Modified = False : au = False : XMLMode = False : XMLTrVw.Modified = False
+            rchTextBox.Modified = False
+            glbFlSvd = False
+        Catch ex As Exception
+            BottomPanelActivate(ex.Message, 0, 0)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Lists a message in the bottom panel, with its place in the text when one is given.
+    ''' </summary>
+    Private Sub BottomPanelActivate(ByVal msg As String, ByVal line As Integer, ByVal pos As Integer)
+        ErrorListBox.Items.Add(IIf(line > 0, "Ln " & line & ", Col " & pos & ": ", "") & msg)
+        If BottomPanel.Height < 60 Then BottomPanel.Height = 60
+    End Sub
+
+    ''' <summary>
+    ''' Shows the progress bar while a file loads; the document counts as open (FileOpen) only
+    ''' once it is loaded, so the loading does not count as an edit.
+    ''' </summary>
+    Private Sub OpenProgressActivate()
+        FileOpen = False
+        ErrorListBox.Items.Clear()
+        OpenProgress.Value = 0
+        OpenProgress.Visible = True
+        OpenProgress.BringToFront()
+        BottomPanel.Height = 16
+    End Sub
+
+    Private Sub OpenProgressDeactivate()
+        OpenProgress.Visible = False
+        BottomPanel.Height = IIf(ErrorListBox.Items.Count > 0, 60, 0)
+        FileOpen = True
+    End Sub
+
+    Private Sub ErrorListBox_MeasureItem(ByVal sender As Object, ByVal e As MeasureItemEventArgs) Handles ErrorListBox.MeasureItem
+        e.ItemHeight = CInt(e.Graphics.MeasureString(ErrorListBox.Items(e.Index).ToString, ErrorListBox.Font, ErrorListBox.Width).Height) + 2
+    End Sub
+
+    Private Sub ErrorListBox_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs) Handles ErrorListBox.DrawItem
+        If e.Index < 0 Then Exit Sub
+        e.DrawBackground()
+        e.Graphics.DrawString(ErrorListBox.Items(e.Index).ToString, e.Font, New SolidBrush(e.ForeColor), e.Bounds)
+    End Sub
+
+    ''' <summary>
+    ''' Validates the XML text against the schemas its root names, else against the document's
+    ''' schema; an XSD is read from the text (the schema tree follows it) and compiled. Errors go
+    ''' to the bottom panel; showResult also reports a valid document there.
+    ''' </summary>
+    Public Sub ValidateXML(ByVal showResult As Boolean)
+        ErrorListBox.Items.Clear()
+        BottomPanel.Height = 0
+        Try
+            If ValChars = 1 Then
+                HasXMLSchChanged(True)
+                Dim sc As New XmlSchemaSet
+                AddHandler sc.ValidationEventHandler, AddressOf ValidationCallbackOne
+                sc.Add(XmlSchema.Read(New StringReader(rchTextBox.Text), AddressOf ValidationCallbackOne))
+                sc.Compile()
+            Else
+                Dim st As New XmlReaderSettings
+                st.ValidationType = ValidationType.Schema
+                st.ValidationFlags = st.ValidationFlags Or XmlSchemaValidationFlags.ProcessSchemaLocation Or XmlSchemaValidationFlags.ReportValidationWarnings
+                If InStr(1, rchTextBox.Text, "schemaLocation", CompareMethod.Text) = 0 And Not myCachedSchema Is Nothing Then st.Schemas.Add(myCachedSchema)
+                AddHandler st.ValidationEventHandler, AddressOf ValidationCallbackOne
+                Dim r As XmlReader = XmlReader.Create(New StringReader(rchTextBox.Text), st, DocFile)
+                Try
+                    Do While r.Read()
+                    Loop
+                Finally
+                    r.Close()
+                End Try
+            End If
+        Catch ex As XmlException
+            BottomPanelActivate(ex.Message, ex.LineNumber, ex.LinePosition)
+        Catch ex As Exception
+            BottomPanelActivate(ex.Message, 0, 0)
+        End Try
+        If showResult And ErrorListBox.Items.Count = 0 Then BottomPanelActivate(IIf(ValChars = 1, "The schema", "The document") & " is valid.", 0, 0)
+    End Sub
+
+    Private Sub ValidationCallbackOne(ByVal sender As Object, ByVal e As ValidationEventArgs)
+        BottomPanelActivate(e.Message, e.Exception.LineNumber, e.Exception.LinePosition)
+    End Sub
+
+    ''' <summary>
+    ''' Puts a new root node for myCachedSchema in the schema tree. An XSD document (isXSD) may be
+    ''' edited through the tree, and its text is the file the schema was read from.
+    ''' </summary>
+    Private Sub ShowXSD2(ByVal isXSD As Boolean)
+        SchmGridButton = IIf(isXSD, 1, 0)
+        mbSchemaLoaded = Not myCachedSchema Is Nothing
+        tvSchema.Nodes.Clear()
+        Dim root As New TreeNode("Schema")
+        root.Tag = myCachedSchema
+        tvSchema.Nodes.Add(root)
+        If isXSD Then
+            If Not isUTF16 Then
+                rchTextBox.LoadFile(SchemaFile, RichTextBoxStreamType.PlainText)
+            Else
+                rchTextBox.LoadFile(SchemaFile, RichTextBoxStreamType.UnicodePlainText)
+                Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
+                rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
+            End If
+            rchTextBox.Modified = False
+            UnmodifTxt = rchTextBox.Text
+        End If
+    End Sub
+
+    ''' <summary>Fills the schema tree under root with the schema's includes and items.</summary>
+    Private Sub ShowNextNodes(ByVal s As XmlSchema, ByVal root As TreeNode)
+        root.Nodes.Clear()
+        If Not s Is Nothing Then ReadXMLSchema(s, root)
+    End Sub
+
+    ''' <summary>
+    ''' The types the properties window offers: the built-in ones under the schema's prefix, then
+    ''' the schema's own named types.
+    ''' </summary>
+    Private Sub ProcTypes()
+        Dim types As New ArrayList
+        For Each tc As XmlTypeCode In [Enum].GetValues(GetType(XmlTypeCode))
+            Dim st As XmlSchemaSimpleType = XmlSchemaType.GetBuiltInSimpleType(tc)
+            If Not st Is Nothing AndAlso st.QualifiedName.Namespace = XmlSchema.Namespace AndAlso Not types.Contains(NameSpaceName & ":" & st.QualifiedName.Name) Then types.Add(NameSpaceName & ":" & st.QualifiedName.Name)
+        Next
+        types.Sort()
+        If Not myCachedSchema Is Nothing Then
+            For Each o As XmlSchemaObject In myCachedSchema.Items
+                If TypeOf o Is XmlSchemaType AndAlso CType(o, XmlSchemaType).Name <> "" Then types.Add(CType(o, XmlSchemaType).Name)
+            Next
+        End If
+        arrDataTypes = CType(types.ToArray(GetType(String)), String())
+    End Sub
+
+    ''' <summary>
+    ''' When the text differs from the one the schema tree was read from, reads the schema from the
+    ''' text again and, with b, rebuilds the tree. Text that is not a schema yet leaves both as they
+    ''' were.
+    ''' </summary>
+    Private Sub HasXMLSchChanged(ByVal b As Boolean)
+        If rchTextBox.Text = UnmodifTxt Then Exit Sub
+        UnmodifTxt = rchTextBox.Text
+        Try
+            myCachedSchema = XmlSchema.Read(New StringReader(UnmodifTxt), Nothing)
+        Catch ex As Exception
+            Exit Sub
+        End Try
+        If b Then
+            tvSchema.Nodes(0).Tag = myCachedSchema
+            ShowNextNodes(myCachedSchema, tvSchema.Nodes(0))
+            tvSchema.ExpandAll()
+            ProcTypes()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes the data's schema beside the document, names it on the root element unless the
+    ''' document names a schema already, shows it in the schema tree and selects the page tabName.
+    ''' </summary>
+    Private Sub AssignXSD2XML(ByVal tabName As String)
+        Try
+            Dim xsdFile As String = Path.ChangeExtension(DocFile, "xsd")
+            XMLTrVw.DataSet.WriteXmlSchema(xsdFile)
+            Dim t As String = rchTextBox.Text
+            If InStr(1, t, "schemaLocation", CompareMethod.Text) = 0 Then
+                ' The root is the first tag that is no declaration, instruction or comment.
+                Dim p As Integer = InStr(t, "<")
+                Do While p > 0 AndAlso InStr("?!", Mid(t, p + 1, 1)) > 0
+                    p = InStr(p + 1, t, "<")
+                Loop
+                Dim q As Integer = p + 1
+                Do While p > 0 And q <= t.Length AndAlso InStr(" />" & vbTab & vbCr & vbLf, Mid(t, q, 1)) = 0
+                    q += 1
+                Loop
+                If p > 0 Then rchTextBox.Text = Strings.Left(t, q - 1) & " xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xsi:noNamespaceSchemaLocation=""" & Path.GetFileName(xsdFile) & """" & Mid(t, q)
+            End If
+            Dim r As New StreamReader(xsdFile)
+            myCachedSchema = XmlSchema.Read(r, AddressOf ValidationCallbackOne)
+            r.Close()
+            ShowXSD2(False)
+            ShowNextNodes(myCachedSchema, tvSchema.Nodes(0))
+            tvSchema.ExpandAll()
+            TabXML.SelectedTab = TabXML.TabPages(tabName)
+        Catch ex As Exception
+            BottomPanelActivate(ex.Message, 0, 0)
+        End Try
+    End Sub
+
+    Private Sub btnAssignTo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAssignTo.Click
+        AssignXSD2XML(TabXML.SelectedTab.Name)
+    End Sub
+
+    Private Sub XMLView_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Resize, BottomPanel.Resize
+        ' The top toolbar is one row; below it the schema tree with its status bar on the left
+        ' (none for other files, or once the user hid it) and the pages on the right.
+        TopPanel.Height = ClientSize.Height - BottomPanel.Height
+        Dim h As Integer = TopPanel.Height - 25
+        Dim w As Integer = IIf(bf Or ValChars = 2 Or Glob.HideSchemaTree, 0, IIf(pnlLWidth < 20, 208, pnlLWidth))
+        tvSchema.SetBounds(0, 25, w, h - pnlSchemaStat.Height)
+        pnlSchemaStat.SetBounds(0, tvSchema.Bottom, w, pnlSchemaStat.Height)
+        spltrCenter.SetBounds(w + 1, 25, 2, h)
+        btnHideStructureTree.Location = New Point(w - 12, 27)
+        btnHideStructureTree.Visible = w > 0
+        TabXML.Dock = DockStyle.None
+        TabXML.SetBounds(w + IIf(w > 0, 3, 0), 25, ClientSize.Width - w - IIf(w > 0, 3, 0), h)
+        rchTextBox.SetBounds(lineNumbersForRichText1.Width, 25, Tab2.ClientSize.Width - lineNumbersForRichText1.Width, Tab2.ClientSize.Height - 25 - pnlTabXML.Height)
+    End Sub
+
+    Private Sub spltrCenter_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles spltrCenter.MouseDown
+        bMoved = True
+    End Sub
+
+    Private Sub spltrCenter_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles spltrCenter.MouseMove
+        If bMoved Then spltrCenter.Left += e.X
+    End Sub
+
+#End Region
+
+#Region "Text page"
+
+    ''' <summary>
+    ''' A change of the loaded text keeps the text before it for Undo and marks the document as
+    ''' changed for the host.
+    ''' </summary>
+    Private Sub rchTextBox_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rchTextBox.TextChanged
+        If FileOpen And rchTextBox.Text <> ModifiedTxt Then
+            strUND = ModifiedTxt
+            lngUNLength = rchTextBox.SelectionStart
+            btnUndo.Tag = "1"
+            btnUndo.Image = Imaging.StringImage(Imaging.gifUndo)
+            glbFlSvd = True
+        End If
+        ModifiedTxt = rchTextBox.Text
+        ShowTextStatus(sender, e)
+    End Sub
+
+    ''' <summary>Line, column and character code at the caret, and the edit buttons it enables.</summary>
+    Private Sub ShowTextStatus(ByVal sender As Object, ByVal e As EventArgs) Handles rchTextBox.SelectionChanged, rchTextBox.KeyUp, rchTextBox.MouseUp
+        With rchTextBox
+            Dim before As String = Strings.Left(.Text, .SelectionStart)
+            lblLineNumber.Text = "Ln " & (before.Length - before.Replace(vbLf, "").Length + 1)
+            lblColNumber.Text = "Col " & (.SelectionStart - InStrRev(before, vbLf))
+            lblAscii.Text = "ASCII" & If(.SelectionStart < .TextLength, " " & AscW(Mid(.Text, .SelectionStart + 1, 1)), "")
+            btnCut.Tag = IIf(.SelectionLength > 0, "1", "")
+            btnCopy.Tag = btnCut.Tag
+            btnPaste.Tag = "1"
+            btnCut.Image = Imaging.StringImage(IIf(.SelectionLength > 0, Imaging.gifCut, Imaging.gifCut0))
+            btnCopy.Image = Imaging.StringImage(IIf(.SelectionLength > 0, Imaging.gifCopy, Imaging.gifCopy0))
+            btnPaste.Image = Imaging.StringImage(Imaging.gifPaste)
+        End With
+    End Sub
+
+    Private Sub MenuEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuEditUndo.Click, MenuEditCut.Click, MenuEditCopy.Click, MenuEditPaste.Click, MenuEditFind.Click, MenuEditReplace.Click, MenuEditFont.Click, MenuEditSelectAll.Click
+        If sender Is MenuEditUndo Then
+            btnUndo_Click(btnUndo, e)
+        ElseIf sender Is MenuEditCut Then
+            rchTextBox.Cut()
+        ElseIf sender Is MenuEditCopy Then
+            rchTextBox.Copy()
+        ElseIf sender Is MenuEditPaste Then
+            rchTextBox.Paste()
+        ElseIf sender Is MenuEditFind Then
+            btnFind_Click(btnFind, e)
+        ElseIf sender Is MenuEditReplace Then
+            btnReplace_Click(btnReplace, e)
+        ElseIf sender Is MenuEditFont Then
+            btnFont_Click(btnFont, e)
+        Else
+            rchTextBox.SelectAll()
+        End If
+    End Sub
+
+    Private Sub btnValidate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnValidate.Click, MenuEditValidate.Click
+        If ValidateLeft Then ValidateXML(True)
+    End Sub
+
+    ''' <summary>The find dialog for the text, as DBTreeView.FindClick is for the tree.</summary>
+    Private Sub FindClick(ByVal title As String)
+        Dim FindForm As New frmFind
+        FindForm.Text = title
+        FindForm.ShowDialog()
+        If FindForm.Result Then MenuEditFindNext.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Selects the next match of the find text after the selection (before it when searching
+    ''' up). Replace replaces the next match from the selection on, Replace All every match.
+    ''' </summary>
+    Private Sub MenuEditFindNext_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuEditFindNext.Click
+        With FenlaRen.Common.CFG
+            If .sFind = "" Then Exit Sub
+            Dim cmp As CompareMethod = IIf(.bMatchin, CompareMethod.Binary, CompareMethod.Text)
+            Dim t As String = rchTextBox.Text
+            Dim p As Integer
+            If .nCurItem = SearchReplace.wfAll Then
+                rchTextBox.Text = Replace(t, .sFind, .sReplace, 1, -1, cmp)
+                Exit Sub
+            ElseIf .nCurItem = SearchReplace.wfOne Then
+                p = InStr(rchTextBox.SelectionStart + 1, t, .sFind, cmp)
+            ElseIf .bUp Then
+                If rchTextBox.SelectionStart > 0 Then p = InStrRev(t, .sFind, rchTextBox.SelectionStart, cmp)
+            Else
+                p = InStr(rchTextBox.SelectionStart + rchTextBox.SelectionLength + 1, t, .sFind, cmp)
+            End If
+            If p = 0 Then
+                BottomPanelActivate("""" & .sFind & """ was not found.", 0, 0)
+                Exit Sub
+            End If
+            rchTextBox.Select(p - 1, Len(.sFind))
+            If .nCurItem = SearchReplace.wfOne Then
+                rchTextBox.SelectedText = .sReplace
+                rchTextBox.Select(p - 1, Len(.sReplace))
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Converts the encoding: the declaration names the one chosen in frmUTFConvert, and Save
+    ''' writes the text in it.
+    ''' </summary>
+    Private Sub btnUtf_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUtf.Click
+        Dim f As New frmUTFConvert
+        f.lblEncoding.Text = Glob.Encod
+        For Each ei As EncodingInfo In Encoding.GetEncodings()
+            f.ComboBox1.Items.Add(ei.Name.ToUpper)
+        Next
+        f.ShowDialog()
+        If Not f.Result Then Exit Sub
+        Dim t As String = rchTextBox.Text
+        Dim enc As String = "encoding=""" & f.newEncoding & """"
+        Dim decl As RegularExpressions.Match = RegularExpressions.Regex.Match(t, "^<\?xml[^?]*\?>")
+        If Not decl.Success Then
+            rchTextBox.Text = "<?xml version=""1.0"" " & enc & "?>" & vbLf & t
+        ElseIf InStr(decl.Value, "encoding") > 0 Then
+            rchTextBox.Text = RegularExpressions.Regex.Replace(decl.Value, "encoding\s*=\s*(['""])[^'""]*\1", enc) & Mid(t, decl.Length + 1)
+        Else
+            rchTextBox.Text = RegularExpressions.Regex.Replace(decl.Value, "(version\s*=\s*(['""])[^'""]*\2)", "$1 " & enc) & Mid(t, decl.Length + 1)
+        End If
+        Glob.Encod = f.newEncoding
+        isUTF16 = (UCase(Glob.Encod) = "UTF-16")
+        If isUTF16 Then Glob.Im1 = ChrW(&HFEFF)
+    End Sub
+
+    Private Sub MenuItemHlp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemHlpHTMLColr.Click, MenuItemHlpXSLT.Click
+        Dim oHelp As New HelpSystem
+        oHelp.Activate(IIf(sender Is MenuItemHlpXSLT, "XSLT", "HTMLColors"))
+    End Sub
+
+#End Region
+
+#Region "Tree page, schema tree and grid page"
+
+    Private Sub TreeEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnTreeCut.Click, btnTreeCopy.Click, btnTreePaste.Click, btnTreeEdit.Click
+        If sender Is btnTreeCut Then
+            XMLTrVw.MenuEditCut.PerformClick()
+        ElseIf sender Is btnTreeCopy Then
+            XMLTrVw.MenuEditCopy.PerformClick()
+        ElseIf sender Is btnTreePaste Then
+            XMLTrVw.MenuEditPaste.PerformClick()
+        Else
+            XMLTrVw.MenuEditEdit.PerformClick()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The schema toolbar and menu: the properties window (as Enter in the tree), delete (as the
+    ''' Delete key), copy of the selected object's text, and cut (copy, then delete).
+    ''' </summary>
+    Private Sub SchemaEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSchmPrprt.Click, MenuSchmPrpt.Click, MenuSchmDelete.Click, btnSchmCut.Click, MenuSchmCut.Click, btnSchmCopy.Click, MenuSchmCopy.Click
+        If sender Is btnSchmPrprt Or sender Is MenuSchmPrpt Then
+            tvSchema_KeyDown(tvSchema, New KeyEventArgs(Keys.Enter))
+        ElseIf sender Is MenuSchmDelete Then
+            DeleteFromStructure()
+        ElseIf SchmGridButton = 1 And Not tvSchema.SelectedNode Is Nothing Then
+            msSchemaClipboard = New XmlSchemaObjectAsString(tvSchema.SelectedNode.Tag, rchTextBox).Copy()
+            If sender Is btnSchmCut Or sender Is MenuSchmCut Then DeleteFromStructure()
+        End If
+    End Sub
+
+    Private Sub btnRship_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRship.Click, MenuGridRelations.Click
+        Dim oRelDlg As New frmRelations
+        With oRelDlg
+            .DBDataSet = XMLTrVw.DataSet
+            .ShowDialog()
+            If .AssignXSD2XML Then
+                AssignXSD2XML("Tab4")
+            ElseIf .Updated Then
+                Modified = True
+                bOpenQuery = True
+                DGXML.DataSource = XMLTrVw.DataSet
+                DGXML.Refresh()
+                DGXML.Expand(0)
+                sTablIndex = 0
+            End If
+        End With
+    End Sub
+
+    Private Sub btnFontGrid_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFontGrid.Click, MenuGridFont.Click
+        dialogFont1.Font = DGXML.Font
+        If dialogFont1.ShowDialog() = DialogResult.OK Then
+            DGXML.Font = dialogFont1.Font
+            Glob.GridFontName = DGXML.Font.Name
+            Glob.GridFontSize = CStr(CInt(DGXML.Font.Size))
+            Glob.GridFontStyle = DGXML.Font.Style.ToString
+        End If
+    End Sub
+
+    Private Sub btnDropdn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDropdn.Click
+        menuTool.Show(btnDropdn, New Point(0, btnDropdn.Height))
+    End Sub
+
+#End Region
 
 End Class
 End Namespace

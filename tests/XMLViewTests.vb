@@ -1,0 +1,239 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' The editor control as Form1 hosts it: created with New, placed in a form, fed with PopulateTabs.
+''' </summary>
+Public Class XMLViewTests
+    Implements IDisposable
+
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "xmlview" & Guid.NewGuid.ToString("N")) & "/"
+    Private ReadOnly host As New Form
+    Private ReadOnly atn As XMLView
+
+    Private Const Xsd As String = "<?xml version=""1.0""?>" & vbLf &
+        "<xs:schema xmlns:xs=""http://www.w3.org/2001/XMLSchema"">" & vbLf &
+        "  <xs:element name=""order"">" & vbLf &
+        "    <xs:complexType>" & vbLf &
+        "      <xs:sequence>" & vbLf &
+        "        <xs:element name=""item"" type=""xs:string""/>" & vbLf &
+        "        <xs:element name=""qty"" type=""xs:string""/>" & vbLf &
+        "      </xs:sequence>" & vbLf &
+        "    </xs:complexType>" & vbLf &
+        "  </xs:element>" & vbLf &
+        "</xs:schema>" & vbLf
+
+    Public Sub New()
+        glbPath = dir
+        Directory.CreateDirectory(dir & "Temp")
+        atn = New XMLView
+        host.Controls.Add(atn)
+        host.Size = New Size(800, 600)
+        host.Show()
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        host.Dispose()
+        Directory.Delete(dir, True)
+    End Sub
+
+    Private Function Load(ByVal name As String, ByVal text As String) As String
+        File.WriteAllText(dir & name, text)
+        atn.XMLfileName = name
+        atn.PopulateTabs(dir & name, 0, "")
+        Application.DoEvents()
+        Return dir & name
+    End Function
+
+    Private Function Order(ByVal qty As String, Optional ByVal schema As String = "order.xsd") As String
+        Return "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbLf &
+            "<order xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xsi:noNamespaceSchemaLocation=""" & schema & """>" & vbLf &
+            "  <item>pen</item>" & vbLf & "  <qty>" & qty & "</qty>" & vbLf & "</order>" & vbLf
+    End Function
+
+    ''' <summary>Raises a control's event as the user would (a click on a PictureBox, a key...).</summary>
+    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
+        c.GetType.GetMethod("On" & name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, New Object() {e})
+    End Sub
+
+    ''' <summary>Runs act on the next modal dialog that opens, which act must close.</summary>
+    Private Shared Sub OnDialog(ByVal act As Action(Of Form))
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Modal Then
+                                       t.Stop()
+                                       act(f)
+                                       Exit Sub
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Function Errors() As String
+        Return String.Join(vbLf, atn.ErrorListBox.Items.Cast(Of Object).Select(Function(o) o.ToString))
+    End Function
+
+    <Fact>
+    Public Sub AnXmlFileFillsTextTreeGridAndSchemaTree()
+        Load("order.xml", Order("2"))
+        Console.WriteLine("ERR:" & Errors() & "|" & String.Join(",", atn.XMLTrVw.DataSet.Tables.Cast(Of DataTable).Select(Function(t) t.TableName)) & "|" & atn.XMLTrVw.DataSet.DataSetName)
+        Assert.Contains("<qty>2</qty>", atn.rchTextBox.Text)
+        Assert.True(atn.TabXML.TabPages.Contains(atn.Tab3) And atn.TabXML.TabPages.Contains(atn.Tab4))
+        Assert.Equal("2", atn.XMLTrVw.DataSet.Tables("order").Rows(0)("qty"))
+        Assert.Same(atn.XMLTrVw.DataSet, atn.DGXML.DataSource)
+        Assert.True(atn.tvSchema.Nodes(0).GetNodeCount(True) > 2)
+    End Sub
+
+    <Fact>
+    Public Sub AnXsdFileFillsTheSchemaTreeAndATextFileOnlyTheText()
+        Load("order.xsd", Xsd)
+        Assert.Contains("name=""qty""", atn.rchTextBox.Text)
+        Assert.False(atn.TabXML.TabPages.Contains(atn.Tab4))
+        Assert.Equal("order", atn.tvSchema.Nodes(0).Nodes(0).Text)
+        Load("notes.txt", "just text")
+        Assert.Equal("just text", atn.rchTextBox.Text)
+        Assert.Equal(1, atn.TabXML.TabPages.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SavingWritesTheEditedText()
+        Load("order.xml", Order("2"))
+        glbFlSvd = False
+        atn.rchTextBox.Text = atn.rchTextBox.Text.Replace("pen", "ink")
+        Assert.True(glbFlSvd)
+        atn.Save(dir & "out.xml")
+        Assert.Contains("<item>ink</item>", File.ReadAllText(dir & "out.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub SavingAfterAGridEditWritesTheData()
+        Load("order.xml", Order("2"))
+        atn.TabXML.SelectedTab = atn.Tab4
+        atn.DGXML.DataMember = "order"
+        Application.DoEvents()
+        Console.WriteLine("GRID:" & atn.DGXML.TableStyles.Count & "|" & atn.DGXML.VisibleColumnCount)
+        atn.DGXML(0, 1) = "7"
+        atn.DGXML.CurrentCell = New DataGridCell(0, 0)
+        atn.Save(dir & "out.xml")
+        Dim saved As String = File.ReadAllText(dir & "out.xml")
+        Console.WriteLine("SAVED:" & saved)
+        Assert.StartsWith("<?xml version=""1.0"" encoding=""UTF-8""?>", saved)
+        Assert.Contains("<qty>7</qty>", saved)
+    End Sub
+
+    <Fact>
+    Public Sub ValidationListsTheErrorsOfAnInvalidDocument()
+        File.WriteAllText(dir & "order.xsd", Xsd)
+        Load("good.xml", Order("2"))
+        atn.MenuEditValidate.PerformClick()
+        Assert.Contains("is valid", Errors())
+        Load("bad.xml", Order("2").Replace("<item>pen</item>", ""))
+        atn.MenuEditValidate.PerformClick()
+        Assert.Contains("qty", Errors())
+        Assert.DoesNotContain("is valid", Errors())
+    End Sub
+
+    <Fact>
+    Public Sub ValidatingAgainstAMissingSchemaOnlyListsIt()
+        Load("order.xml", Order("2", "missing.xsd"))
+        atn.MenuEditValidate.PerformClick()
+        Assert.Contains("missing.xsd", Errors())
+        Assert.Contains("<qty>2</qty>", atn.rchTextBox.Text)
+    End Sub
+
+    <Fact>
+    Public Sub TextToolsEditTheText()
+        Load("order.xml", Order("2"))
+        Dim box As RichTextBox = atn.rchTextBox
+        Dim start As Integer = box.Text.IndexOf("pen")
+        box.Select(start, 3)
+        atn.MenuEditCut.PerformClick()
+        Assert.DoesNotContain("pen", box.Text)
+        atn.MenuEditUndo.PerformClick()
+        Assert.Contains("<item>pen</item>", box.Text)
+        box.Select(start, 3)
+        atn.MenuEditCopy.PerformClick()
+        box.Select(box.Text.IndexOf("2</qty>"), 1)
+        atn.MenuEditPaste.PerformClick()
+        Assert.Contains("<qty>pen</qty>", box.Text)
+        ' Complete tag after an opening tag, then indent its line.
+        box.Text = "<a>" & vbLf & "<item>"
+        box.Select(box.TextLength, 0)
+        Raise(atn.btnComplTag, "Click", EventArgs.Empty)
+        Assert.Equal("<a>" & vbLf & "<item></item>" & vbLf, box.Text)
+        box.Select(0, 0)
+        Raise(atn.btnIncrIntd, "Click", EventArgs.Empty)
+        Assert.StartsWith("    <a>", box.Text)
+        Assert.Equal("Ln 1", atn.lblLineNumber.Text)
+    End Sub
+
+    <Fact>
+    Public Sub FindAndReplaceWorkOnTheText()
+        Load("order.xml", Order("2"))
+        OnDialog(Sub(f)
+                     Dim find As frmFind = CType(f, frmFind)
+                     find.cbxFind.Text = "item"
+                     find.btnFind_Click(Nothing, EventArgs.Empty)
+                 End Sub)
+        atn.rchTextBox.Select(0, 0)
+        Raise(atn.btnFind, "Click", EventArgs.Empty)
+        Console.WriteLine("FIND:" & FenlaRen.Common.CFG.sFind & "|" & atn.rchTextBox.SelectionStart & "|" & atn.rchTextBox.SelectionLength & "|" & Errors())
+        Assert.Equal("item", atn.rchTextBox.SelectedText)
+        OnDialog(Sub(f)
+                     Dim find As frmFind = CType(f, frmFind)
+                     find.cbxFind.Text = "pen"
+                     find.cbxReplace.Text = "ink"
+                     find.btnReplaceAll.PerformClick()
+                 End Sub)
+        Raise(atn.btnReplace, "Click", EventArgs.Empty)
+        Assert.Contains("<item>ink</item>", atn.rchTextBox.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ConvertingTheEncodingRewritesTheDeclarationAndTheFile()
+        Load("order.xml", Order("2"))
+        OnDialog(Sub(f)
+                     Dim u As frmUTFConvert = CType(f, frmUTFConvert)
+                     u.ComboBox1.Text = "UTF-16"
+                     u.btnOk.PerformClick()
+                 End Sub)
+        Raise(atn.btnUtf, "Click", EventArgs.Empty)
+        Assert.StartsWith("<?xml version=""1.0"" encoding=""UTF-16""?>", atn.rchTextBox.Text)
+        atn.Save(dir & "out.xml")
+        Dim bytes As Byte() = File.ReadAllBytes(dir & "out.xml")
+        Assert.Equal(&HFF, bytes(0))
+        Assert.Equal(&HFE, bytes(1))
+        Dim doc As New Xml.XmlDocument
+        doc.Load(dir & "out.xml")
+        Assert.Equal("2", doc.SelectSingleNode("/order/qty").InnerText)
+    End Sub
+
+    <Fact>
+    Public Sub ASchemaObjectIsSelectedRetypedAndDeleted()
+        Load("order.xsd", Xsd)
+        Dim qty As TreeNode = atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(1)
+        Assert.Equal("qty", qty.Text)
+        ' The text follows the selection.
+        Raise(atn.tvSchema, "Click", EventArgs.Empty)
+        atn.tvSchema.SelectedNode = qty
+        Raise(atn.rchTextBox, "MouseLeave", EventArgs.Empty)
+        Assert.StartsWith("xs:element name=""qty""", atn.rchTextBox.SelectedText)
+        ' The properties window changes its type; the next selection writes it into the text.
+        atn.MenuSchmPrpt.PerformClick()
+        Dim props As frmProperties = Application.OpenForms.OfType(Of frmProperties).Single
+        Assert.Contains("xs:int", props.cbTypes.Items.Cast(Of String))
+        props.cbTypes.SelectedItem = "xs:int"
+        atn.tvSchema.SelectedNode = atn.tvSchema.Nodes(0)
+        Console.WriteLine("XSD:" & atn.rchTextBox.Text)
+        Assert.Contains("name=""qty"" type=""xs:int""", atn.rchTextBox.Text)
+        ' Delete removes the object from the text and the tree.
+        qty = atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(1)
+        atn.tvSchema.SelectedNode = qty
+        atn.MenuSchmDelete.PerformClick()
+        Assert.DoesNotContain("qty", atn.rchTextBox.Text)
+        Assert.Equal(1, atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes.Count)
+    End Sub
+End Class
