@@ -79,7 +79,6 @@ Public Class XMLViewTests
     <Fact>
     Public Sub AnXmlFileFillsTextTreeGridAndSchemaTree()
         Load("order.xml", Order("2"))
-        Console.WriteLine("ERR:" & Errors() & "|" & String.Join(",", atn.XMLTrVw.DataSet.Tables.Cast(Of DataTable).Select(Function(t) t.TableName)) & "|" & atn.XMLTrVw.DataSet.DataSetName)
         Assert.Contains("<qty>2</qty>", atn.rchTextBox.Text)
         Assert.True(atn.TabXML.TabPages.Contains(atn.Tab3) And atn.TabXML.TabPages.Contains(atn.Tab4))
         Assert.Equal("2", atn.XMLTrVw.DataSet.Tables("order").Rows(0)("qty"))
@@ -113,13 +112,10 @@ Public Class XMLViewTests
         Load("order.xml", Order("2"))
         atn.TabXML.SelectedTab = atn.Tab4
         atn.DGXML.DataMember = "order"
-        Application.DoEvents()
-        Console.WriteLine("GRID:" & atn.DGXML.TableStyles.Count & "|" & atn.DGXML.VisibleColumnCount)
         atn.DGXML(0, 1) = "7"
         atn.DGXML.CurrentCell = New DataGridCell(0, 0)
         atn.Save(dir & "out.xml")
         Dim saved As String = File.ReadAllText(dir & "out.xml")
-        Console.WriteLine("SAVED:" & saved)
         Assert.StartsWith("<?xml version=""1.0"" encoding=""UTF-8""?>", saved)
         Assert.Contains("<qty>7</qty>", saved)
     End Sub
@@ -170,25 +166,24 @@ Public Class XMLViewTests
         Assert.Equal("Ln 1", atn.lblLineNumber.Text)
     End Sub
 
+    ''' <summary>Answers the find dialog that button opens with the texts, then presses go.</summary>
+    Private Sub FindWith(ByVal button As PictureBox, ByVal text As String, ByVal go As Func(Of frmFind, XPButton), Optional ByVal replacement As String = "")
+        OnDialog(Sub(f)
+                     Dim find As frmFind = CType(f, frmFind)
+                     find.cbxFind.Text = text
+                     find.cbxReplace.Text = replacement
+                     go(find).PerformClick()
+                 End Sub)
+        Raise(button, "Click", EventArgs.Empty)
+    End Sub
+
     <Fact>
     Public Sub FindAndReplaceWorkOnTheText()
         Load("order.xml", Order("2"))
-        OnDialog(Sub(f)
-                     Dim find As frmFind = CType(f, frmFind)
-                     find.cbxFind.Text = "item"
-                     find.btnFind_Click(Nothing, EventArgs.Empty)
-                 End Sub)
         atn.rchTextBox.Select(0, 0)
-        Raise(atn.btnFind, "Click", EventArgs.Empty)
-        Console.WriteLine("FIND:" & FenlaRen.Common.CFG.sFind & "|" & atn.rchTextBox.SelectionStart & "|" & atn.rchTextBox.SelectionLength & "|" & Errors())
+        FindWith(atn.btnFind, "item", Function(f) f.btnFind)
         Assert.Equal("item", atn.rchTextBox.SelectedText)
-        OnDialog(Sub(f)
-                     Dim find As frmFind = CType(f, frmFind)
-                     find.cbxFind.Text = "pen"
-                     find.cbxReplace.Text = "ink"
-                     find.btnReplaceAll.PerformClick()
-                 End Sub)
-        Raise(atn.btnReplace, "Click", EventArgs.Empty)
+        FindWith(atn.btnReplace, "pen", Function(f) f.btnReplaceAll, "ink")
         Assert.Contains("<item>ink</item>", atn.rchTextBox.Text)
     End Sub
 
@@ -221,13 +216,16 @@ Public Class XMLViewTests
         atn.tvSchema.SelectedNode = qty
         Raise(atn.rchTextBox, "MouseLeave", EventArgs.Empty)
         Assert.StartsWith("xs:element name=""qty""", atn.rchTextBox.SelectedText)
+        ' The context menu offers Move Up, not Move Down, to the last of two.
+        Raise(atn.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
+        Assert.True(atn.MenuSchmMoveUp.Enabled And atn.MenuSchmDelete.Enabled)
+        Assert.False(atn.MenuSchmMoveDn.Enabled)
         ' The properties window changes its type; the next selection writes it into the text.
         atn.MenuSchmPrpt.PerformClick()
         Dim props As frmProperties = Application.OpenForms.OfType(Of frmProperties).Single
         Assert.Contains("xs:int", props.cbTypes.Items.Cast(Of String))
         props.cbTypes.SelectedItem = "xs:int"
         atn.tvSchema.SelectedNode = atn.tvSchema.Nodes(0)
-        Console.WriteLine("XSD:" & atn.rchTextBox.Text)
         Assert.Contains("name=""qty"" type=""xs:int""", atn.rchTextBox.Text)
         ' Delete removes the object from the text and the tree.
         qty = atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(1)

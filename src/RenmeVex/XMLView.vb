@@ -843,13 +843,10 @@ Partial Public Class XMLView
         root.Tag = myCachedSchema
         tvSchema.Nodes.Add(root)
         If isXSD Then
-            If Not isUTF16 Then
-                rchTextBox.LoadFile(SchemaFile, RichTextBoxStreamType.PlainText)
-            Else
-                rchTextBox.LoadFile(SchemaFile, RichTextBoxStreamType.UnicodePlainText)
-                Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
-                rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
-            End If
+            ' The text is read in the encoding its byte order mark names, and saved in the one
+            ' its declaration names.
+            rchTextBox.Text = File.ReadAllText(SchemaFile)
+            isUTF16 = False
             rchTextBox.Modified = False
             UnmodifTxt = rchTextBox.Text
         End If
