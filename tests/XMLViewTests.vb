@@ -10,6 +10,7 @@ Public Class XMLViewTests
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "xmlview" & Guid.NewGuid.ToString("N")) & "/"
     Private ReadOnly host As New Form
     Private ReadOnly atn As XMLView
+    Private ReadOnly timers As New List(Of Timer)
 
     Private Const Xsd As String = "<?xml version=""1.0""?>" & vbLf &
         "<xs:schema xmlns:xs=""http://www.w3.org/2001/XMLSchema"">" & vbLf &
@@ -34,6 +35,7 @@ Public Class XMLViewTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        timers.ForEach(Sub(t) t.Dispose())
         host.Dispose()
         Directory.Delete(dir, True)
     End Sub
@@ -53,13 +55,14 @@ Public Class XMLViewTests
     End Function
 
     ''' <summary>Raises a control's event as the user would (a click on a PictureBox, a key...).</summary>
-    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
+    Private Shared Sub Raise(ByVal c As Object, ByVal name As String, ByVal e As EventArgs)
         c.GetType.GetMethod("On" & name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, New Object() {e})
     End Sub
 
     ''' <summary>Runs act on the next modal dialog that opens, which act must close.</summary>
-    Private Shared Sub OnDialog(ByVal act As Action(Of Form))
+    Private Sub OnDialog(ByVal act As Action(Of Form))
         Dim t As New Timer With {.Interval = 50}
+        timers.Add(t)
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
                                    If f.Modal Then
@@ -233,5 +236,26 @@ Public Class XMLViewTests
         atn.MenuSchmDelete.PerformClick()
         Assert.DoesNotContain("qty", atn.rchTextBox.Text)
         Assert.Equal(1, atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes.Count)
+    End Sub
+    <Fact>
+    Public Sub GridButtonsOpenTheGridDialogsTheExportAndTheXslSetup()
+        Load("order.xml", Order("2"))
+        atn.TabXML.SelectedTab = atn.Tab4
+        atn.DGXML.DataMember = "order"
+        Dim opened As New List(Of String)
+        For Each button As PictureBox In {atn.btnNewTbl, atn.btnTblDesign, atn.btnRship, atn.btnFilter, atn.btnPrintGrid, atn.btnConvert, atn.btnTreeXSL}
+            OnDialog(Sub(f)
+                         opened.Add(f.GetType.Name)
+                         f.Close()
+                     End Sub)
+            Raise(button, "Click", EventArgs.Empty)
+        Next
+        Assert.Equal({"frmNewTable", "frmTableDesign", "frmRelations", "frmFilter", "DialogForm", "frmConvert", "frmXSLSetup"}, opened)
+        ' The print dialog's document draws the grid.
+        Using page As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(page)
+            Dim e As New Drawing.Printing.PrintPageEventArgs(g, New Rectangle(50, 50, 750, 1000), New Rectangle(0, 0, 850, 1100), Nothing)
+            Raise(atn.PrintDialog1.Document, "PrintPage", e)
+            Assert.False(e.HasMorePages)
+        End Using
     End Sub
 End Class

@@ -1150,6 +1150,68 @@ Partial Public Class XMLView
         End If
     End Sub
 
+    ''' <summary>
+    ''' Filters the rows of the grid's table through frmFilter or, while filtered, shows them all
+    ''' again; the button's image and the menu item follow.
+    ''' </summary>
+    Private Sub btnFilter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFilter.Click, MenuGridFilter.Click
+        If DGXML.DataMember = "" Then Exit Sub
+        Dim view As DataView = CType(CType(DGXML.BindingContext(DGXML.DataSource, DGXML.DataMember), CurrencyManager).List, DataView)
+        If bFiltered Then
+            view.RowFilter = ""
+            bFiltered = False
+        Else
+            Dim oFilter As New frmFilter
+            With oFilter
+                .tableName = view.Table.TableName
+                .tblGrid = view.Table
+                .dGrid = DGXML
+                .ShowDialog()
+                If .Filtered Then
+                    view.RowFilter = .strCondition
+                    bFiltered = True
+                End If
+            End With
+        End If
+        DGXML_MouseUp(DGXML, e)
+    End Sub
+
+    Dim GridPrinter As DataGridPrint
+
+    ''' <summary>Prints the rows the grid shows on PrintDocument1, after the print dialog.</summary>
+    Private Sub btnPrintGrid_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrintGrid.Click, MenuGridPrint.Click
+        If DGXML.DataMember = "" Then Exit Sub
+        Try
+            GridPrinter = New DataGridPrint(PrintDocument1, New Grid(DGXML))
+            If PrintDialog1.ShowDialog() = DialogResult.OK Then PrintDocument1.Print()
+        Catch ex As Exception
+            BottomPanelActivate(ex.Message, 0, 0)
+        End Try
+    End Sub
+
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        e.HasMorePages = GridPrinter.Print(e.Graphics)
+    End Sub
+
+    ''' <summary>
+    ''' The export of the data (frmConvert), of the grid's table; a format's menu item picks that
+    ''' format in the dialog.
+    ''' </summary>
+    Private Sub Export_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnConvert.Click,
+            toolConvert1.Click, toolConvert2.Click, toolConvert3.Click, toolConvert4.Click, toolConvert5.Click,
+            toolConvert6.Click, toolConvert7.Click, toolConvert8.Click, toolConvert9.Click,
+            MenuGridConvert1.Click, MenuGridConvert2.Click, MenuGridConvert3.Click, MenuGridConvert4.Click,
+            MenuGridConvert5.Click, MenuGridConvert6.Click, MenuGridConvert7.Click, MenuGridConvert8.Click,
+            MenuGridConvert9.Click
+        If ds Is Nothing OrElse ds.Tables.Count = 0 Then Exit Sub
+        Dim oConvert As New frmConvert
+        oConvert.DBDataSet = ds
+        oConvert.DBView = If(DGXML.DataMember = "", ds.Tables(0).DefaultView, CType(CType(DGXML.BindingContext(DGXML.DataSource, DGXML.DataMember), CurrencyManager).List, DataView))
+        Dim item As ToolStripItem = TryCast(sender, ToolStripItem)
+        If Not item Is Nothing Then oConvert.ListView1.Items(Math.Max(menuTool.Items.IndexOf(item), MenuGridConvert.DropDownItems.IndexOf(item))).Selected = True
+        oConvert.ShowDialog()
+    End Sub
+
     Private Sub btnDropdn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDropdn.Click
         menuTool.Show(btnDropdn, New Point(0, btnDropdn.Height))
     End Sub
