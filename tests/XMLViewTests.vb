@@ -207,6 +207,11 @@ Public Class XMLViewTests
         Dim doc As New Xml.XmlDocument
         doc.Load(dir & "out.xml")
         Assert.Equal("2", doc.SelectSingleNode("/order/qty").InnerText)
+        ' Loaded again, the UTF-16 text keeps its first character aside (Glob.Im1) and saves it back.
+        atn.PopulateTabs(dir & "out.xml", 0, "")
+        atn.Save(dir & "again.xml")
+        doc.Load(dir & "again.xml")
+        Assert.Equal("2", doc.SelectSingleNode("/order/qty").InnerText)
     End Sub
 
     <Fact>

@@ -724,8 +724,8 @@ Partial Public Class XMLView
     ''' <summary>
     ''' Writes the document to FileName. After an edit in the grid or the tree, the text is first
     ''' written anew from the data, after the prolog kept at load. UTF-16 text gets back the first
-    ''' character that the loader took off; XML and XSD are written in the encoding their
-    ''' declaration names.
+    ''' character that the loader took off; other text is written in the encoding its declaration
+    ''' names, else in UTF-8.
     ''' </summary>
     Public Sub Save(ByVal FileName As String)
         Try
@@ -740,10 +740,8 @@ Partial Public Class XMLView
             Dim decl As RegularExpressions.Match = RegularExpressions.Regex.Match(rchTextBox.Text, "^<\?xml[^>]*encoding\s*=\s*[""']([^""']+)")
             If isUTF16 Then
                 File.WriteAllText(FileName, Glob.Im1 & rchTextBox.Text, New UnicodeEncoding(False, False))
-            ElseIf ValChars < 2 Then
-                File.WriteAllText(FileName, rchTextBox.Text, If(decl.Success AndAlso UCase(decl.Groups(1).Value) <> "UTF-8", Encoding.GetEncoding(decl.Groups(1).Value), New UTF8Encoding(False)))
             Else
-                rchTextBox.SaveFile(FileName, RichTextBoxStreamType.PlainText)
+                File.WriteAllText(FileName, rchTextBox.Text, If(decl.Success AndAlso UCase(decl.Groups(1).Value) <> "UTF-8", Encoding.GetEncoding(decl.Groups(1).Value), New UTF8Encoding(False)))
             End If
             Modified = False : au = False : XMLMode = False : XMLTrVw.Modified = False
             rchTextBox.Modified = False
