@@ -36,6 +36,9 @@ Public Class XMLViewTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         timers.ForEach(Sub(t) t.Dispose())
+        For Each props As frmProperties In Application.OpenForms.OfType(Of frmProperties).ToList
+            props.Close()
+        Next
         host.Dispose()
         Directory.Delete(dir, True)
     End Sub
