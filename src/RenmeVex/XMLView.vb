@@ -682,7 +682,7 @@ Partial Public Class XMLView
 
 #Region "Document state, loading and saving"
 
-    ''' <summary>Indexes of the schema tree's icons in SchmImgList (0 is the schema, 4 a group).</summary>
+    ''' <summary>Indexes of the schema tree's icons in SchmImgList (0 is the schema, 4 a sequence, choice or all).</summary>
     Private Enum ImageType
         ComplexType = 1
         Group = 2
