@@ -2,16 +2,22 @@ Imports System.IO
 
 ''' <summary>The Tree page: DBTreeView with its Edit menu and its dialogs, fed as XMLView.PopulateTabs feeds it.</summary>
 Public Class TreeViewTests
+    Implements IDisposable
     Private Const Shop As String = "<shop><customer><name>Ann</name><city>Oslo</city><order><item>Tea</item></order></customer>" & _
         "<customer><name>Bob</name><city>Rome</city></customer></shop>"
 
-    Private Shared Function NewTree() As DBTreeView
+    Private host As New Form
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        host.Dispose()
+    End Sub
+
+    Private Function NewTree() As DBTreeView
         Dim tree As New DBTreeView
         tree.TopStrings = New String() {"XmlDeclaration^1^xml^2^version=""1.0""^3^", "Comment^1^^2^ prices ^3^"}
         Dim ds As New DataSet
         ds.ReadXml(New StringReader(Shop))
         tree.DataSet = ds
-        Dim host As New Form
         host.Controls.Add(tree)
         host.Show()
         tree.TreeHasFocus = True
