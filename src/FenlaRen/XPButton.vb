@@ -526,6 +526,7 @@ Partial Public Class XPButton
         ' Region gets rid of big control borders
         Dim gp As New GraphicsPath
         gp.AddLines(pts)
+        gp.CloseFigure()
         Me.Region = New Region(gp)
 
         ' BackColor is reset to the Window colour on every parent change and resize, replacing any
