@@ -155,6 +155,7 @@ Public Class TreeViewTests
         Dim tree As DBTreeView = NewTree()
         Dim isFind As Func(Of Form, Boolean) = Function(f) TypeOf f Is frmFind
         Common.CFG.sFind = ""
+        glbQckFnd = ""
         ' An empty find string is refused and the dialog stays open until closed
         Dim dialog As frmFind = Nothing
         Dim stayed As Boolean
