@@ -1,8 +1,6 @@
 ' Stand-in for the outside Excel writer XLSCreate.XLS_Create that frmConvert's Excel export
 ' calls: only the members it calls, written from those calls. The workbook itself is NPOI's
 ' HSSF, which writes a real Excel 97-2003 (.xls) file.
-Imports NPOI.HSSF.UserModel
-Imports NPOI.SS.UserModel
 
 Namespace XLSCreate
 Public Class XLS_Create
@@ -38,11 +36,11 @@ Public Class XLS_Create
         xlsBold
     End Enum
 
-    Private Book As HSSFWorkbook
-    Private Sheet As ISheet
+    Private Book As NPOI.HSSF.UserModel.HSSFWorkbook
+    Private Sheet As NPOI.SS.UserModel.ISheet
     Private FileName As String
-    Private ReadOnly Fonts As New List(Of IFont)
-    Private ReadOnly Styles As New Dictionary(Of String, ICellStyle)
+    Private ReadOnly Fonts As New List(Of NPOI.SS.UserModel.IFont)
+    Private ReadOnly Styles As New Dictionary(Of String, NPOI.SS.UserModel.ICellStyle)
 
     Public Property PrintGridLines() As Boolean
         Get
@@ -55,14 +53,14 @@ Public Class XLS_Create
 
     Public Function CreateFile(ByVal FileName As String) As Integer
         Me.FileName = FileName
-        Book = New HSSFWorkbook()
+        Book = New NPOI.HSSF.UserModel.HSSFWorkbook()
         Sheet = Book.CreateSheet("Sheet1")
         Return 0
     End Function
 
     ''' <summary>Margins in inches.</summary>
     Public Function SetMargin(ByVal Margin As MarginTypes, ByVal Value As Double) As Integer
-        Dim Sides() As MarginType = {MarginType.LeftMargin, MarginType.RightMargin, MarginType.TopMargin, MarginType.BottomMargin}
+        Dim Sides() As NPOI.SS.UserModel.MarginType = {NPOI.SS.UserModel.MarginType.LeftMargin, NPOI.SS.UserModel.MarginType.RightMargin, NPOI.SS.UserModel.MarginType.TopMargin, NPOI.SS.UserModel.MarginType.BottomMargin}
         Sheet.SetMargin(Sides(Margin), Value)
         Return 0
     End Function
@@ -99,7 +97,7 @@ Public Class XLS_Create
 
     ''' <summary>Adds a font; WriteValue's CellFont names the fonts in the order they were added.</summary>
     Public Function SetFont(ByVal FontName As String, ByVal FontHeight As Integer, ByVal Format As FontFormatting) As Integer
-        Dim f As IFont = Book.CreateFont()
+        Dim f As NPOI.SS.UserModel.IFont = Book.CreateFont()
         f.FontName = FontName
         f.FontHeightInPoints = FontHeight
         f.IsBold = (Format = FontFormatting.xlsBold)
@@ -109,15 +107,15 @@ Public Class XLS_Create
 
     ''' <summary>Writes a number or a text into the cell at the 1-based Row and Column.</summary>
     Public Function WriteValue(ByVal ValueType As ValueTypes, ByVal Font As CellFont, ByVal Alignment As CellAlignment, ByVal HiddenLocked As CellHiddenLocked, ByVal Row As Integer, ByVal Column As Integer, ByVal Value As Object, ByVal CellFormat As Long) As Integer
-        Dim r As IRow = If(Sheet.GetRow(Row - 1), Sheet.CreateRow(Row - 1))
-        Dim c As ICell = r.CreateCell(Column - 1)
+        Dim r As NPOI.SS.UserModel.IRow = If(Sheet.GetRow(Row - 1), Sheet.CreateRow(Row - 1))
+        Dim c As NPOI.SS.UserModel.ICell = r.CreateCell(Column - 1)
         If ValueType = ValueTypes.xlsnumber Then c.SetCellValue(CDbl(Value)) Else c.SetCellValue(CStr(Value))
         ' Cells of one font and alignment share one style, as the format keeps few of them.
         Dim Key As String = Font & "," & Alignment
         If Not Styles.ContainsKey(Key) Then
-            Dim st As ICellStyle = Book.CreateCellStyle()
+            Dim st As NPOI.SS.UserModel.ICellStyle = Book.CreateCellStyle()
             If Font < Fonts.Count Then st.SetFont(Fonts(Font))
-            st.Alignment = IIf(Alignment = CellAlignment.xlsCentreAlign, HorizontalAlignment.Center, HorizontalAlignment.Left)
+            st.Alignment = IIf(Alignment = CellAlignment.xlsCentreAlign, NPOI.SS.UserModel.HorizontalAlignment.Center, NPOI.SS.UserModel.HorizontalAlignment.Left)
             Styles.Add(Key, st)
         End If
         c.CellStyle = Styles(Key)

@@ -1,5 +1,3 @@
-Imports System.IO
-
 Public Class BZip2Tests
     <Fact>
     Public Sub CompressedDataDecompressesToTheSameBytes()

@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' The grid's export (frmConvert) as XMLView opens it: the data set and the grid's view set,
 ''' a format picked in the list, then the file the user picks in the save dialog.

@@ -1,5 +1,3 @@
-Imports System.Drawing.Printing
-
 Public Class GridPrintTests
     <Fact>
     Public Sub GridPrintsTheShownRowsOnPagesAgainForEachJob()

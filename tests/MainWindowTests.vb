@@ -1,6 +1,3 @@
-Imports System.Drawing.Printing
-Imports System.Linq
-
 ''' <summary>
 ''' The start and the main window. Each test begins behind the licence check: it starts Main, or
 ''' creates Form1 as Main does after the check. Dialogs are answered from Application.Idle.
@@ -129,7 +126,6 @@ Public Class MainWindowTests
     Public Sub MainOpensTheFileNamedOnTheCommandLine()
         Dim path As String = MakeFile("books.xml", "<?xml version=""1.0""?><books><book><title>A</title></book></books>")
         Dim title As String = "", text As String = ""
-        SaveSetting("RenmeVex", "Licence", "FirstRun", Format(Today, "yyyy-MM-dd"))
         Answer(Sub(f)
                    title = f.Text
                    text = DirectCast(DirectCast(f, FenlaRen.Form1).Panel1.Controls(0), XMLView).rchTextBox.Text

@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>The Tree page: DBTreeView with its Edit menu and its dialogs, fed as XMLView.PopulateTabs feeds it.</summary>
 Public Class TreeViewTests
     Implements IDisposable

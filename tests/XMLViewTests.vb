@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-
 ''' <summary>
 ''' The editor control as Form1 hosts it: created with New, placed in a form, fed with PopulateTabs.
 ''' </summary>

@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' The XSL setup as XMLView's tree toolbar opens it: the data set and the document's name set,
 ''' then ShowDialog; the user changes a style, presses OK and accepts the offered .xsl name.

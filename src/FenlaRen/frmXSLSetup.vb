@@ -311,8 +311,8 @@ Public Class frmXSLSetup
         ' becomes 10 and 11.5 becomes 12.
         dlgFont.ShowDialog()
         txtbxTitleFont.Text = dlgFont.Font.Name
-        ' FontStyle.ToString gives names like "Bold" or "Bold, Italic". GetStyle reads this box
-        ' back by searching for those words, case-insensitively.
+        ' FontStyle.ToString gives names like "Bold" or "Bold, Italic". DBTreeView.FontValue reads
+        ' this box back by searching for those words, case-insensitively.
         txtbxTitleStyle.Text = dlgFont.Font.Style.ToString()
         txtbxTitleSize.Text = CStr(CInt(dlgFont.Font.Size))
     End Sub

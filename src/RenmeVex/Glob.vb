@@ -219,13 +219,10 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property bIsDemoVersion() As Boolean
+    Public Shared ReadOnly Property bIsDemoVersion() As Boolean
         Get
             Return glbDemo
         End Get
-        Set(ByVal Value As Boolean)
-            glbDemo = Value
-        End Set
     End Property
 
     Public Shared Property ᡍ() As String

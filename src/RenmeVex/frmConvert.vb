@@ -101,7 +101,7 @@ Partial Public Class frmConvert
                 ' Only the first column pair of the relation is used for the foreign key, and the
                 ' parent table must already exist, which holds because the caller creates it
                 ' before recursing here.
-                sCT = "ALTER TABLE " + EncloseWithBrackets(dbt.TableName, True) + "_ ADD CONSTRAINT " + DR.RelationName + " FOREIGN KEY (" + EncloseWithBrackets(DR.ChildColumns(0).ColumnName, False) + "_) REFERENCES " + EncloseWithBrackets(DR.ParentTable.TableName, True) + "_ (" + EncloseWithBrackets(DR.ParentColumns(0).ColumnName, False) + "_)"
+                sCT = "ALTER TABLE " + EncloseWithBrackets(dbt.TableName, True) + "_ ADD CONSTRAINT " + DR.RelationName + " FOREIGN KEY (" + DR.ChildColumns(0).ColumnName + "_) REFERENCES " + EncloseWithBrackets(DR.ParentTable.TableName, True) + "_ (" + DR.ParentColumns(0).ColumnName + "_)"
                 Try
                     DbCommand = New OleDbCommand(sCT, dbConnType)
                     DbCommand.ExecuteNonQuery()
