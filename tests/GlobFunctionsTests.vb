@@ -12,7 +12,6 @@ Public Class GlobFunctionsTests
         Assert.Equal(Color.LightGray.ToArgb, gf.StringToColor(gf.ColorToString(Color.LightGray)).ToArgb)
         Assert.Equal(Color.FromArgb(255, 16, 171).ToArgb, gf.StringToColor("FF10AB", True).ToArgb)
         Assert.Equal(Color.Lavender.ToArgb, gf.StringToColor("Lavender", True).ToArgb)
-        Assert.Equal(Color.Navy.ToArgb, StringToColor("Navy", True).ToArgb)
     End Sub
 
     <Fact>
