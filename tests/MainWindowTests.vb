@@ -177,6 +177,7 @@ Public Class MainWindowTests
         Assert.Contains("<a>2</a>", IO.File.ReadAllText(path))
 
         IO.File.Delete(other)
+        frm.dlgSave.InitialDirectory = dir
         Editor.rchTextBox.Text = Editor.rchTextBox.Text.Replace("<a>2</a>", "<a>3</a>")
         Answer(ChooseFile(other, "Save"))
         frm.MenuItem7.PerformClick()

@@ -678,7 +678,6 @@ Public Class Form1
         atn.Save(dlgSave.FileName)
         blnNewFrm = False
         SetCurrentFile(dlgSave.FileName)
-        glbFlSvd = False
     End Sub
 
     ''' <summary>
@@ -689,7 +688,6 @@ Public Class Form1
             MenuItem7.PerformClick()
         Else
             atn.Save(strCurrentFile)
-            glbFlSvd = False
         End If
     End Sub
 

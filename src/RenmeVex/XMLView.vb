@@ -1154,7 +1154,7 @@ Partial Public Class XMLView
     ''' </summary>
     Private Sub btnFilter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFilter.Click, MenuGridFilter.Click
         If DGXML.DataMember = "" Then Exit Sub
-        Dim view As DataView = CType(CType(DGXML.BindingContext(DGXML.DataSource, DGXML.DataMember), CurrencyManager).List, DataView)
+        Dim view As DataView = ShownView()
         If bFiltered Then
             view.RowFilter = ""
             bFiltered = False
@@ -1173,6 +1173,11 @@ Partial Public Class XMLView
         End If
         DGXML_MouseUp(DGXML, e)
     End Sub
+
+    ''' <summary>The rows of the table that the grid shows, as the grid shows them.</summary>
+    Private Function ShownView() As DataView
+        Return CType(CType(DGXML.BindingContext(DGXML.DataSource, DGXML.DataMember), CurrencyManager).List, DataView)
+    End Function
 
     Dim GridPrinter As DataGridPrint
 
@@ -1204,7 +1209,7 @@ Partial Public Class XMLView
         If ds Is Nothing OrElse ds.Tables.Count = 0 Then Exit Sub
         Dim oConvert As New frmConvert
         oConvert.DBDataSet = ds
-        oConvert.DBView = If(DGXML.DataMember = "", ds.Tables(0).DefaultView, CType(CType(DGXML.BindingContext(DGXML.DataSource, DGXML.DataMember), CurrencyManager).List, DataView))
+        oConvert.DBView = If(DGXML.DataMember = "", ds.Tables(0).DefaultView, ShownView())
         Dim item As ToolStripItem = TryCast(sender, ToolStripItem)
         If Not item Is Nothing Then oConvert.ListView1.Items(Math.Max(menuTool.Items.IndexOf(item), MenuGridConvert.DropDownItems.IndexOf(item))).Selected = True
         oConvert.ShowDialog()
