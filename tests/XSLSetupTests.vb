@@ -3,14 +3,12 @@
 ''' then ShowDialog; the user changes a style, presses OK and accepts the offered .xsl name.
 ''' </summary>
 Public Class XSLSetupTests
-    <Fact>
-    Public Sub OkWritesAStylesheetThatListsTheRowsAndKeepsTheStyle()
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "RenmeVexXsl") & Path.DirectorySeparatorChar
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "RenmeVexXsl") & Path.DirectorySeparatorChar
+
+    ''' <summary>Runs the setup on ds with the user's change, presses OK and returns the page the stylesheet makes of ds.</summary>
+    Private Function SetupAndTransform(ByVal ds As DataSet, ByVal change As Action(Of frmXSLSetup)) As Xml.XmlDocument
         Directory.CreateDirectory(dir & "Temp")
         glbPath = dir
-        Glob.NodeTyp = "orders"
-        Dim ds As DataSet = ExportTests.Orders()
-        Dim saved As String = gTitleBClr
         Dim oXSL As New frmXSLSetup
         oXSL.DBDataSet = ds
         oXSL.XMLfileName = "orders.xml"
@@ -27,27 +25,57 @@ Public Class XSLSetupTests
                                     Next
                                 End Sub
         AddHandler oXSL.Shown, Sub()
-                                   oXSL.txtbxTitleBClr.Text = "Navy"
+                                   change(oXSL)
                                    accept.Start()
                                    oXSL.btnOk.PerformClick()
                                End Sub
         oXSL.ShowDialog()
 
         Assert.Equal(dir & "Temp\orders.xsl", oXSL.XSLfileName)
-        Assert.Equal("Navy", GetSetting("RenmeVex", "XSLSetup", "TitleBClr"))
-        SaveSetting("RenmeVex", "XSLSetup", "TitleBClr", saved)
-        gTitleBClr = saved
         Dim xslt As New Xml.Xsl.XslCompiledTransform
         xslt.Load(oXSL.XSLfileName)
         Dim page As New Xml.XmlDocument
         Using w As Xml.XmlWriter = page.CreateNavigator().AppendChild()
             xslt.Transform(Xml.XmlReader.Create(New StringReader(ds.GetXml())), w)
         End Using
-        Dim rows As New List(Of String)
+        Return page
+    End Function
+
+    Private Shared Function Rows(ByVal page As Xml.XmlDocument) As List(Of String)
+        Dim texts As New List(Of String)
         For Each tr As Xml.XmlNode In page.SelectNodes("//table/tr")
-            rows.Add(tr.InnerText)
+            texts.Add(tr.InnerText)
         Next
-        Assert.Equal({"idcustomernameqty", "1Ann ""A"" & Co", "Widget2", "Gadget5", "2Bob", "Bolt9"}, rows)
+        Return texts
+    End Function
+
+    <Fact>
+    Public Sub OkWritesAStylesheetThatListsTheRowsAndKeepsTheStyle()
+        Glob.NodeTyp = "orders"
+        Dim ds As DataSet = ExportTests.Orders()
+        Dim saved As String = gTitleBClr
+        Dim page As Xml.XmlDocument = SetupAndTransform(ds, Sub(oXSL) oXSL.txtbxTitleBClr.Text = "Navy")
+
+        Assert.Equal("Navy", GetSetting("RenmeVex", "XSLSetup", "TitleBClr"))
+        SaveSetting("RenmeVex", "XSLSetup", "TitleBClr", saved)
+        gTitleBClr = saved
+        Assert.Equal({"idcustomernameqty", "1Ann ""A"" & Co", "Widget2", "Gadget5", "2Bob", "Bolt9"}, Rows(page))
         Assert.Contains("background-color: Navy", page.SelectSingleNode("//style").InnerText)
+    End Sub
+
+    <Fact>
+    Public Sub MnemonicCodesAreWrittenAsTheirCharacters()
+        Glob.NodeTyp = "list"
+        Dim ds As New DataSet
+        ds.ReadXml(New StringReader("<list><item><First_x0020_Name>Ann_x0020_Lee</First_x0020_Name><Price_x0023_>No_x0023_5</Price_x0023_></item></list>"))
+        Dim saved As Boolean = gBulkIns
+        Dim page As Xml.XmlDocument
+        Try
+            page = SetupAndTransform(ds, Sub(oXSL) oXSL.chbx.Checked = True)
+        Finally
+            gBulkIns = saved
+            SaveSetting("RenmeVex", "XSLSetup", "bReplaceChrMnemCode", IIf(saved, "1", "0"))
+        End Try
+        Assert.Equal({"First NamePrice#", "Ann LeeNo#5"}, Rows(page))
     End Sub
 End Class

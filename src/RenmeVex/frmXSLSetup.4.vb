@@ -157,11 +157,12 @@ Partial Public Class frmXSLSetup
                 value += "<xsl:choose>"
                 ' e is reused as the loop counter; the table loop has finished, so its count is no
                 ' longer needed.
-                For e = 1 To 243
-                    value += "<xsl:when test=""contains($MnemCode, '" & CStr(e).PadLeft(4, "0"c) & "')"">"
-                    ' Digits d are written as character d + 12. For example "0020" gives &#32;. A
-                    ' code whose digits match none of 0001 to 0243 writes nothing.
-                    value += "&#" & Trim(CStr(e + 12)) & ";"
+                For e = 32 To 255
+                    value += "<xsl:when test=""contains($MnemCode, '" & Hex(e).PadLeft(4, "0"c) & "')"">"
+                    ' The hexadecimal digits d are written as character d, in xsl:text so that a
+                    ' space is kept. For example "0020" gives &#32;. A code whose digits match none
+                    ' of 0020 to 00FF writes nothing.
+                    value += "<xsl:text>&#" & Trim(CStr(e)) & ";</xsl:text>"
                     value += "</xsl:when>"
                 Next
                 value += "</xsl:choose>"
