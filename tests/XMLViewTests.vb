@@ -98,6 +98,10 @@ Public Class XMLViewTests
         Load("notes.txt", "just text")
         Assert.Equal("just text", atn.rchTextBox.Text)
         Assert.Equal(1, atn.TabXML.TabPages.Count)
+        Assert.True(CType(atn.Tab2, Control).Visible)
+        ' The next XML file shows its selected page alone.
+        Load("order.xml", Order("2"))
+        Assert.Equal({atn.TabXML.SelectedTab}, atn.TabXML.TabPages.Cast(Of Control).Where(Function(p) p.Visible))
     End Sub
 
     <Fact>
@@ -207,11 +211,11 @@ Public Class XMLViewTests
         Dim doc As New Xml.XmlDocument
         doc.Load(dir & "out.xml")
         Assert.Equal("2", doc.SelectSingleNode("/order/qty").InnerText)
-        ' Loaded again, the UTF-16 text keeps its first character aside (Glob.Im1) and saves it back.
+        ' Opened again, the UTF-16 text shows as it is on disk and is saved unchanged byte for byte.
         atn.PopulateTabs(dir & "out.xml", 0, "")
+        Assert.StartsWith("<?xml version=""1.0"" encoding=""UTF-16""?>" & vbLf & "<order", atn.rchTextBox.Text)
         atn.Save(dir & "again.xml")
-        doc.Load(dir & "again.xml")
-        Assert.Equal("2", doc.SelectSingleNode("/order/qty").InnerText)
+        Assert.Equal(bytes, File.ReadAllBytes(dir & "again.xml"))
     End Sub
 
     <Fact>

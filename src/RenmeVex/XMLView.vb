@@ -277,12 +277,13 @@ Partial Public Class XMLView
 
                 OpenProgress.Value = 50
                 Me.Refresh()
-                ' UTF-16 text is loaded as Unicode; its first character is kept in Glob.Im1 and
-                ' removed from the editor text.
+                ' UTF-16 text is read as it is on disk, since Mono's UnicodePlainText load drops the
+                ' byte order mark and the line breaks; its first character, the mark, is kept in
+                ' Glob.Im1 and removed from the editor text.
                 If Not isUTF16 Then
                     rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                 Else
-                    rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)
+                    rchTextBox.Text = Encoding.Unicode.GetString(File.ReadAllBytes(filename))
                     Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
                     rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
                 End If
@@ -521,7 +522,7 @@ Partial Public Class XMLView
                     If Not isUTF16 Then
                         rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                     Else
-                        rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)
+                        rchTextBox.Text = Encoding.Unicode.GetString(File.ReadAllBytes(filename))
                         Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
                         rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
                     End If
@@ -553,7 +554,7 @@ Partial Public Class XMLView
                 If Not isUTF16 Then
                     rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                 Else
-                    rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)
+                    rchTextBox.Text = Encoding.Unicode.GetString(File.ReadAllBytes(filename))
                     Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
                     rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
                 End If
@@ -651,6 +652,11 @@ Partial Public Class XMLView
         Catch ey As Exception
             BottomPanelActivate(ey.Message, 0, 0)
         Finally
+            ' Only the selected page shows. Under Mono a page that takes the place of the removed
+            ' selected page, or is selected again, stays hidden, and one made visible stays over it.
+            For Each p As Control In TabXML.TabPages
+                p.Visible = p Is TabXML.SelectedTab
+            Next
             Try
                 myfile.Close()
                 myfile.Dispose()
@@ -1136,6 +1142,14 @@ Partial Public Class XMLView
                 sTablIndex = 0
             End If
         End With
+    End Sub
+
+    ''' <summary>
+    ''' Under Mono the grid keeps its table links where it laid them out while hidden during the
+    ''' load, so the list of tables is expanded anew when the grid shows.
+    ''' </summary>
+    Private Sub DGXML_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DGXML.VisibleChanged
+        If DGXML.Visible And DGXML.DataMember = "" Then DGXML.Collapse(0) : DGXML.Expand(0)
     End Sub
 
     Private Sub btnFontGrid_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFontGrid.Click, MenuGridFont.Click
