@@ -32,15 +32,20 @@ Namespace LineNumbersControlForRichTextBox
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
             If Box Is Nothing OrElse Box.TextLength = 0 Then Exit Sub
-            Dim line As Integer = Box.GetLineFromCharIndex(Box.GetCharIndexFromPosition(New Point(1, 1)))
-            Dim lines As Integer = Box.Lines.Length
+            ' Mono's GetLineFromCharIndex and GetFirstCharIndexFromLine count wrapped rows as lines, so
+            ' each line is found by the line breaks of the text, from the one the top row belongs to.
+            Dim text As String = Box.Text
+            Dim above As String = text.Substring(0, Box.GetCharIndexFromPosition(New Point(1, 1)))
+            Dim line As Integer = above.Split(ChrW(10)).Length - 1
+            Dim start As Integer = above.LastIndexOf(vbLf) + 1
             Dim y As Integer
-            Do While line < lines
-                y = Box.GetPositionFromCharIndex(Box.GetFirstCharIndexFromLine(line)).Y
+            Do
+                y = Box.GetPositionFromCharIndex(start).Y
                 If y > Height Then Exit Do
                 TextRenderer.DrawText(e.Graphics, CStr(line + 1), Box.Font, New Point(2, y), ForeColor)
                 line += 1
-            Loop
+                start = text.IndexOf(vbLf, start) + 1
+            Loop While start > 0
         End Sub
     End Class
 End Namespace

@@ -169,6 +169,26 @@ Public Class XMLViewTests
         Assert.Equal("Ln 1", atn.lblLineNumber.Text)
     End Sub
 
+    <Fact>
+    Public Sub EachLineNumberStandsBesideTheFirstRowOfItsLine()
+        Load("long.xml", "<a>" & vbLf & "<b>" & String.Join(" ", Enumerable.Repeat("word", 200)) & "</b>" & vbLf & "</a>")
+        atn.TabXML.SelectedTab = atn.Tab2
+        Application.DoEvents()
+        Dim box As RichTextBox = atn.rchTextBox
+        Dim h As Integer = box.Font.Height
+        Dim second As Integer = box.GetPositionFromCharIndex(box.Text.IndexOf("<b>")).Y
+        Dim last As Integer = box.GetPositionFromCharIndex(box.Text.IndexOf("</a>")).Y
+        Assert.True(last - second > 2 * h)
+        Using shot As New Bitmap(atn.lineNumbersForRichText1.Width, atn.lineNumbersForRichText1.Height)
+            atn.lineNumbersForRichText1.DrawToBitmap(shot, New Rectangle(Point.Empty, shot.Size))
+            Dim inked = Function(top As Integer, bottom As Integer) Enumerable.Range(top, bottom - top).Any(Function(y) Enumerable.Range(0, shot.Width).Any(Function(x) shot.GetPixel(x, y).GetBrightness < 0.5))
+            ' Number 2 beside the long line's first row, none beside its wrapped rows, 3 beside the last line.
+            Assert.True(inked(second, second + h))
+            Assert.False(inked(second + h, last))
+            Assert.True(inked(last, last + h))
+        End Using
+    End Sub
+
     ''' <summary>Answers the find dialog that button opens with the texts, then presses go.</summary>
     Private Sub FindWith(ByVal button As PictureBox, ByVal text As String, ByVal go As Func(Of frmFind, XPButton), Optional ByVal replacement As String = "")
         OnDialog(Sub(f)
