@@ -224,6 +224,22 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub PageSetupLandscapeReachesThePrintPreview()
+        Dim preview As New PreviewPrintController()
+        Start()
+        ' Fifty lines fill less than a portrait page and more than a landscape one.
+        Editor.rchTextBox.Text = String.Join(vbLf, Enumerable.Repeat("A line of the text to print", 50))
+        Answer(Sub(dlg)
+                   dlg.Controls.Find("radio_landscape", True).Cast(Of RadioButton).Single.Checked = True
+                   Press(dlg, "OK")
+               End Sub)
+        frm.MenuItem19.PerformClick()
+        frm.PrintDocument1.PrintController = preview
+        frm.PrintDocument1.Print()
+        Assert.Equal(2, preview.GetPreviewPageInfo.Length)
+    End Sub
+
+    <Fact>
     Public Sub PreferencesAreSavedAndReadBackOnTheNextStart()
         Dim saved As String = GetSetting("RenmeVex", "XMLDeclaration", "XMLFirstTable", "")
         Dim back As String = GetSetting("RenmeVex", "Options", "DataGridBackColor", "")
