@@ -133,10 +133,14 @@ Public Class XMLViewTests
         Load("good.xml", Order("2"))
         atn.MenuEditValidate.PerformClick()
         Assert.Contains("is valid", Errors())
-        Load("bad.xml", Order("2").Replace("<item>pen</item>", ""))
+        Load("bad.xml", Order("2").Replace("<item>pen</item>", "").Replace("<order ", "<order a=""1"" "))
         atn.MenuEditValidate.PerformClick()
         Assert.Contains("qty", Errors())
+        Assert.Contains("'a'", Errors())
         Assert.DoesNotContain("is valid", Errors())
+        ' Every message shows in the bottom panel.
+        Application.DoEvents()
+        Assert.InRange(atn.ErrorListBox.GetItemRectangle(1).Bottom, 1, atn.ErrorListBox.ClientSize.Height)
     End Sub
 
     <Fact>
@@ -191,6 +195,55 @@ Public Class XMLViewTests
             Assert.False(inked(second + h, last))
             Assert.True(inked(last, last + h))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ToolbarCutCopyAndPasteEditTheSelection()
+        Load("order.xml", Order("2"))
+        Dim box As RichTextBox = atn.rchTextBox
+        ' The user selects with the mouse; releasing it enables the buttons.
+        Dim pick As Action(Of String, Integer) = Sub(text, length)
+                                                     box.Select(box.Text.IndexOf(text), length)
+                                                     Raise(box, "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                                                 End Sub
+        pick("pen", 3)
+        Raise(atn.btnCopy, "Click", EventArgs.Empty)
+        pick("2</qty>", 1)
+        Raise(atn.btnPaste, "Click", EventArgs.Empty)
+        Assert.Contains("<qty>pen</qty>", box.Text)
+        pick("pen", 3)
+        Raise(atn.btnCut, "Click", EventArgs.Empty)
+        Assert.Contains("<item></item>", box.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ListMembersStaysUpUntilAnEntryIsPicked()
+        Load("order.xml", Order("2"))
+        atn.TabXML.SelectedTab = atn.Tab2
+        Dim box As RichTextBox = atn.rchTextBox
+        box.Focus()
+        box.Select(box.Text.IndexOf("</order>"), 0)
+        box.SelectedText = "<xsl:te"
+        Raise(atn.btnListMbrs, "Click", EventArgs.Empty)
+        Application.DoEvents()
+        Assert.True(atn.lstbxHints.Visible)
+        Assert.Equal("<xsl:template match="""" name="""" priority="""" mode=""""></xsl:template>", atn.lstbxHints.SelectedItem)
+        Raise(atn.lstbxHints, "DoubleClick", EventArgs.Empty)
+        Assert.False(atn.lstbxHints.Visible)
+        Assert.Contains("  <qty>2</qty>" & vbLf & "<xsl:template match", box.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ThePointerOverAnXsdsTextMovesTheTreeSelectionAndLeavesTheFocus()
+        Load("order.xsd", Xsd)
+        atn.TabXML.SelectedTab = atn.Tab2
+        Dim box As RichTextBox = atn.rchTextBox
+        box.Focus()
+        box.Select(box.Text.IndexOf("name=""qty"""), 0)
+        Raise(box, "MouseEnter", EventArgs.Empty)
+        Raise(box, "MouseMove", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
+        Assert.True(box.Focused)
+        Assert.Equal("qty", atn.tvSchema.SelectedNode.Text)
     End Sub
 
     ''' <summary>Answers the find dialog that button opens with the texts, then presses go.</summary>

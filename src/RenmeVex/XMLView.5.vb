@@ -119,7 +119,8 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub rchTxtBx_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.Leave
-        lstbxHints.Visible = False
+        ' The list of members stays up while it takes the focus from the text.
+        If ActiveControl IsNot lstbxHints Then lstbxHints.Visible = False
     End Sub
 
     Private Sub rchTxtBx_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rchTextBox.MouseClick
@@ -229,7 +230,6 @@ Partial Public Class XMLView
                             Exit Do
                         End Try
                     Loop
-                    .Focus()
                 End With
             Catch omhg As Exception
 

@@ -519,12 +519,14 @@ Partial Public Class XMLView
         If e.Control Then
             If e.KeyCode = Keys.Space Then
                 With rchTextBox
-                    ' This removes the character just before the caret, so it is neither part of
-                    ' the prefix nor left in the text. It is removed even when aco then shows no
-                    ' list.
-                    .SelectionStart -= 1
-                    .SelectionLength = 1
-                    .SelectedText = ""
+                    ' This removes the space the key typed just before the caret, so it is neither
+                    ' part of the prefix nor left in the text. It is removed even when aco then
+                    ' shows no list. Under Mono the key types nothing, and no character goes.
+                    If Mid(.Text, .SelectionStart, 1) = " " Then
+                        .SelectionStart -= 1
+                        .SelectionLength = 1
+                        .SelectedText = ""
+                    End If
 
                     Dim ix As Integer, iNewl As Integer
                     Dim str2 As String

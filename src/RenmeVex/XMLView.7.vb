@@ -320,9 +320,7 @@ Partial Public Class XMLView
     Private Sub btnCut_Click(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnCut.Click
         If sender.Tag = "1" Then
-            ' SendKeys goes to whichever control holds focus when the keys are processed. The
-            ' Enter handlers move focus to rchTextBox only when no file is open.
-            SendKeys.Send("^X")
+            rchTextBox.Cut()
         End If
         btnCut.Image = Imaging.StringImage(Imaging.gifCut)
 
@@ -348,7 +346,7 @@ Partial Public Class XMLView
     ByVal e As System.EventArgs) Handles btnCopy.Click
 
         If sender.Tag = "1" Then
-            SendKeys.Send("^C")
+            rchTextBox.Copy()
         End If
     End Sub
     Private Sub btnCopy_Enter(ByVal sender As System.Object, _
@@ -375,7 +373,7 @@ Partial Public Class XMLView
     ByVal e As System.EventArgs) Handles btnPaste.Click
 
         If sender.Tag = "1" Then
-            SendKeys.Send("^V")
+            rchTextBox.Paste()
         End If
     End Sub
     Private Sub btnPaste_Enter(ByVal sender As System.Object, _

@@ -277,6 +277,8 @@ Partial Public Class XMLView
         '
         Me.tvSchema.ImageList = Me.SchmImgList
         Me.tvSchema.ImageIndex = 0
+        ' The selection shows while the text keeps the focus, as the tree follows the caret's line.
+        Me.tvSchema.HideSelection = False
         Me.tvSchema.Name = "tvSchema"
         Me.tvSchema.SelectedImageIndex = 0
         Me.tvSchema.Size = New System.Drawing.Size(208, 340)
@@ -1575,6 +1577,7 @@ Partial Public Class XMLView
         Me.ErrorListBox.Name = "ErrorListBox"
         Me.ErrorListBox.Size = New System.Drawing.Size(480, 50)
         Me.ErrorListBox.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
+        Me.ErrorListBox.IntegralHeight = False
         '
         'OpenProgress
         '
@@ -1672,6 +1675,7 @@ Partial Public Class XMLView
         Me.Tab4.ResumeLayout(False)
         Me.pnlTabXML.ResumeLayout(False)
         Me.pnlSchemaStat.ResumeLayout(False)
+        Me.BottomPanel.ResumeLayout(False)
         CType(Me.DGXML, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DGXM_, System.ComponentModel.ISupportInitialize).EndInit()
         Me.Dock = System.Windows.Forms.DockStyle.Fill

@@ -724,7 +724,7 @@ Partial Public Class XMLView
     ''' <summary>The open document's file, and the file its schema tree was read from.</summary>
     Dim DocFile, SchemaFile As String
 
-    Friend WithEvents MenuItemHlpHTMLColr As New MenuItem("&HTML Colors")
+    Friend WithEvents MenuItemHlpHTMLColr As New MenuItem("HTML &Colors")
     Friend WithEvents MenuItemHlpXSLT As New MenuItem("&XSLT")
 
     ''' <summary>
@@ -762,7 +762,21 @@ Partial Public Class XMLView
     ''' </summary>
     Private Sub BottomPanelActivate(ByVal msg As String, ByVal line As Integer, ByVal pos As Integer)
         ErrorListBox.Items.Add(IIf(line > 0, "Ln " & line & ", Col " & pos & ": ", "") & msg)
-        If BottomPanel.Height < 60 Then BottomPanel.Height = 60
+        FitBottomPanel()
+    End Sub
+
+    ''' <summary>
+    ''' Makes the bottom panel tall enough for every listed message, at least 60 pixels and at most
+    ''' half the editor; past that the list scrolls.
+    ''' </summary>
+    Private Sub FitBottomPanel()
+        Dim h As Integer = 4
+        Using g As Graphics = ErrorListBox.CreateGraphics()
+            For Each item As Object In ErrorListBox.Items
+                h += CInt(g.MeasureString(item.ToString, ErrorListBox.Font, ErrorListBox.Width).Height) + 2
+            Next
+        End Using
+        BottomPanel.Height = Math.Max(60, Math.Min(h, ClientSize.Height \ 2))
     End Sub
 
     ''' <summary>
@@ -780,12 +794,15 @@ Partial Public Class XMLView
 
     Private Sub OpenProgressDeactivate()
         OpenProgress.Visible = False
-        BottomPanel.Height = IIf(ErrorListBox.Items.Count > 0, 60, 0)
+        If ErrorListBox.Items.Count > 0 Then FitBottomPanel() Else BottomPanel.Height = 0
         FileOpen = True
     End Sub
 
     Private Sub ErrorListBox_MeasureItem(ByVal sender As Object, ByVal e As MeasureItemEventArgs) Handles ErrorListBox.MeasureItem
         e.ItemHeight = CInt(e.Graphics.MeasureString(ErrorListBox.Items(e.Index).ToString, ErrorListBox.Font, ErrorListBox.Width).Height) + 2
+        ' Mono counts the rows a page holds by ItemHeight, so it is the tallest message's height and
+        ' the list scrolls to the last message.
+        ErrorListBox.ItemHeight = Math.Min(255, Math.Max(ErrorListBox.ItemHeight, e.ItemHeight))
     End Sub
 
     Private Sub ErrorListBox_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs) Handles ErrorListBox.DrawItem
