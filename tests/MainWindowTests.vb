@@ -203,6 +203,9 @@ Public Class MainWindowTests
                End Sub)
         frm.MnItRcntFls1.PerformClick()
         Assert.Equal("File not found", message)
+        ' As the message says, the file leaves the list and the menu.
+        Assert.Equal("", GetSetting("RenmeVex", "RcntFiles", "1", ""))
+        Assert.False(frm.MnItRcntFls1.Visible)
     End Sub
 
     <Fact>

@@ -128,6 +128,55 @@ Public Class XMLViewTests
     End Sub
 
     <Fact>
+    Public Sub SavingAfterATreeEditKeepsThePrologComment()
+        Load("order.xml", Order("2").Replace("?>", "?>" & vbLf & "<!-- my order -->"))
+        Dim tree As DBTreeView = atn.XMLTrVw
+        Dim qty As TreeNode = tree.DBtrVw.Nodes(0).Nodes(2).Nodes(1)
+        tree.DBtrVw.SelectedNode = qty
+        tree.StartNodeEdit(qty)
+        tree.TreeTextBox.Text = "5"
+        Raise(tree.TreeTextBox, "KeyDown", New KeyEventArgs(Keys.Enter))
+        atn.Save(dir & "out.xml")
+        Dim doc As New Xml.XmlDocument
+        doc.Load(dir & "out.xml")
+        Assert.Equal("my order", doc.SelectSingleNode("/comment()").Value.Trim)
+        Assert.Equal("5", doc.SelectSingleNode("/order/qty").InnerText)
+    End Sub
+
+    <Fact>
+    Public Sub SavingDuringAGridCellEditWritesTheTypedValue()
+        Load("order.xml", Order("2"))
+        atn.TabXML.SelectedTab = atn.Tab4
+        atn.DGXML.DataMember = "order"
+        atn.DGXML.Focus()
+        atn.DGXML.CurrentCell = New DataGridCell(0, 1)
+        Application.DoEvents()
+        Dim cell As TextBox = atn.DGXML.Controls.OfType(Of TextBox).Single(Function(t) t.Visible)
+        Raise(cell, "KeyPress", New KeyPressEventArgs("9"c))
+        cell.Text = "9"
+        atn.Save(dir & "out.xml")
+        Assert.Contains("<qty>9</qty>", File.ReadAllText(dir & "out.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub AnInlineSchemaIsSavedWithTheData()
+        Dim ds As New DataSet("shop")
+        ds.Tables.Add("item").Columns.Add("qty", GetType(Integer))
+        ds.Tables("item").Rows.Add(2)
+        Dim sw As New StringWriter
+        ds.WriteXml(sw, XmlWriteMode.WriteSchema)
+        Load("shop.xml", sw.ToString)
+        atn.TabXML.SelectedTab = atn.Tab4
+        atn.DGXML.DataMember = "item"
+        atn.DGXML(0, 0) = 3
+        atn.DGXML.CurrentCell = New DataGridCell(1, 0)
+        atn.Save(dir & "shop.xml")
+        atn.PopulateTabs(dir & "shop.xml", 0, "")
+        Assert.Equal(GetType(Integer), atn.XMLTrVw.DataSet.Tables("item").Columns("qty").DataType)
+        Assert.Equal(3, atn.XMLTrVw.DataSet.Tables("item").Rows(0)("qty"))
+    End Sub
+
+    <Fact>
     Public Sub ValidationListsTheErrorsOfAnInvalidDocument()
         File.WriteAllText(dir & "order.xsd", Xsd)
         Load("good.xml", Order("2"))

@@ -229,7 +229,7 @@ Namespace FenlaRen
 
                             'Node edit string
                             If Mid(TopStrings(ia), 1, ix - 1) = cComment Then
-                                TopStringsEdit(ia, 0) = cComment & Mid(TopStrings(ia), ix + 3, iy - ix - 3) & " " & cPart & "-->"
+                                TopStringsEdit(ia, 0) = "<!--" & Mid(TopStrings(ia), ix + 3, iy - ix - 3) & " " & cPart & "-->"
                             ElseIf Mid(TopStrings(ia), 1, ix - 1) = cCData Then
                                 TopStringsEdit(ia, 0) = "<![" & Mid(TopStrings(ia), ix + 3, iy - ix - 3) & " [" & cPart & "]]>"
                             Else

@@ -788,10 +788,12 @@ Public Class Form1
                 glbFiltInd = IIf(Microsoft.VisualBasic.Right(UCase(Trim(strCurrentFile)), 4) = ".XML", 1, 2)
             Else
                 MessageBox.Show("The file '" & Recents(Indx) & "' cannot be opened and will be removed from Recent list.", "File not found", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+                RemoveRecent(Indx)
             End If
 
         Catch ex As Exception
             MessageBox.Show("The file '" & Recents(Indx) & "' cannot be opened and will be removed from Recent list.", "File not found", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            RemoveRecent(Indx)
         End Try
     End Sub
 
@@ -1167,6 +1169,22 @@ Public Class Form1
             CreateRecentsMenu()
         Catch ex As Exception
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Takes Recents(Indx) out of the RcntFiles settings and the menu; the later entries move up
+    ''' one place.
+    ''' </summary>
+    Private Sub RemoveRecent(ByVal Indx As Integer)
+        For i As Integer = Indx To 3
+            Recents(i) = Recents(i + 1)
+        Next
+        Recents(4) = ""
+        DeleteSetting("RenmeVex", "RcntFiles")
+        For i As Integer = 1 To 4
+            If Recents(i) <> "" Then SaveSetting("RenmeVex", "RcntFiles", CStr(i), Recents(i)) Else MenuItem12.MenuItems(i - 1).Visible = False
+        Next
+        CreateRecentsMenu()
     End Sub
 
     Private Sub PrintDocument1_BeginPrint(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint

@@ -301,9 +301,9 @@ Partial Public Class XMLView
                     Try
                         ' A failed read may have consumed part of the stream, so the retry reads
                         ' again from the path.
-                        ds.ReadXml(myFileStream)
+                        InlineSchema = ds.ReadXml(myFileStream) = XmlReadMode.ReadSchema
                     Catch exb As Exception
-                        ds.ReadXml(filename)
+                        InlineSchema = ds.ReadXml(filename) = XmlReadMode.ReadSchema
                     End Try
                     If Not Except = 2 Then XMLTrVw.DataSet = ds
                 Catch ex As Exception
@@ -723,6 +723,8 @@ Partial Public Class XMLView
     Dim sTablIndex As Integer
     ''' <summary>The open document's file, and the file its schema tree was read from.</summary>
     Dim DocFile, SchemaFile As String
+    ''' <summary>The XML document held its schema inline, so it is written back with it.</summary>
+    Dim InlineSchema As Boolean
 
     Friend WithEvents MenuItemHlpHTMLColr As New MenuItem("HTML &Colors")
     Friend WithEvents MenuItemHlpXSLT As New MenuItem("&XSLT")
@@ -735,12 +737,15 @@ Partial Public Class XMLView
     ''' </summary>
     Public Sub Save(ByVal FileName As String)
         Try
+            ' A value still being typed in the grid is ended, as when the grid loses the focus, and
+            ' counted as an edit.
+            If DGXML.ContainsFocus Then TabXML.Focus() : ChangeViewImages(DGXML, EventArgs.Empty) : DGXML.Focus()
             If Modified Or au Or XMLTrVw.Modified Then
                 Dim sw As New StringWriter
                 For i As Integer = 0 To XMLTrVw.TopStringsEdit.GetUpperBound(0)
                     If XMLTrVw.TopStringsEdit(i, 0) <> "" Then sw.WriteLine(XMLTrVw.TopStringsEdit(i, 0))
                 Next
-                XMLTrVw.DataSet.WriteXml(sw)
+                XMLTrVw.DataSet.WriteXml(sw, If(InlineSchema, XmlWriteMode.WriteSchema, XmlWriteMode.IgnoreSchema))
                 rchTextBox.Text = sw.ToString
             End If
             Dim decl As RegularExpressions.Match = RegularExpressions.Regex.Match(rchTextBox.Text, "^<\?xml[^>]*encoding\s*=\s*[""']([^""']+)")
