@@ -776,11 +776,9 @@ Partial Public Class XMLView
     ''' </summary>
     Private Sub FitBottomPanel()
         Dim h As Integer = 4
-        Using g As Graphics = ErrorListBox.CreateGraphics()
-            For Each item As Object In ErrorListBox.Items
-                h += CInt(g.MeasureString(item.ToString, ErrorListBox.Font, ErrorListBox.Width).Height) + 2
-            Next
-        End Using
+        For i As Integer = 0 To ErrorListBox.Items.Count - 1
+            h += ErrorListBox.GetItemHeight(i)
+        Next
         BottomPanel.Height = Math.Max(60, Math.Min(h, ClientSize.Height \ 2))
     End Sub
 
