@@ -28,13 +28,13 @@ Public Class FilterTests
     End Function
 
     ''' <summary>Makes a cell of the criteria row current and presses the button it shows.</summary>
-    Private Shared Sub PressColumnButton(ByVal f As frmFilter, ByVal column As Integer)
+    Friend Shared Sub PressColumnButton(ByVal f As frmFilter, ByVal column As Integer)
         Dim grid As DataGrid = DialogDriver.Find(Of DataGrid)(f, "DataGrid1")
         grid.CurrentCell = New DataGridCell(0, column)
         grid.Controls.OfType(Of XPButton).First(Function(b) b.Visible).PerformClick()
     End Sub
 
-    Private Shared Sub SetConditions(ByVal f As Form, ByVal op1 As String, ByVal value1 As String, ByVal op2 As String, ByVal value2 As String)
+    Friend Shared Sub SetConditions(ByVal f As Form, ByVal op1 As String, ByVal value1 As String, ByVal op2 As String, ByVal value2 As String)
         DialogDriver.Find(Of ComboBox)(f, "ComboBox1").Text = op1
         DialogDriver.Find(Of TextBox)(f, "TextBox1").Text = value1
         DialogDriver.Find(Of ComboBox)(f, "ComboBox2").Text = op2
@@ -113,6 +113,8 @@ Public Class FilterTests
         Dim t As DataTable = Sales()
         Using driver As New DialogDriver
             driver.On(Of frmFilter)(Sub(f)
+                                        ' The grid fills its box, so the date column's button shows.
+                                        Assert.Equal(DialogDriver.Find(Of GroupBox)(f, "GroupBox1").DisplayRectangle.Size, DialogDriver.Find(Of DataGrid)(f, "DataGrid1").Size)
                                         PressColumnButton(f, 2)
                                         DialogDriver.Click(f, "btnFilter")
                                     End Sub)
@@ -149,6 +151,21 @@ Public Class FilterTests
             OnKeyUp(New KeyEventArgs(Keys.D3))
         End Sub
     End Class
+
+    <Fact>
+    Public Sub ANewDateBoxTakesTheFirstDigitsTyped()
+        Using form As New frmFilterDate
+            form.Show()
+            Dim box As DateTimeTextBox = DialogDriver.Find(Of DateTimeTextBox)(form, "TextBox1")
+            For Each c As Char In "01012023"
+                Dim e As New KeyPressEventArgs(c)
+                GetType(DateTimeTextBox).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {e})
+                ' The text box itself puts in a key that the handler leaves.
+                If Not e.Handled Then box.SelectedText = c
+            Next
+            Assert.Equal("01/01/2023", box.Text)
+        End Using
+    End Sub
 
     <Fact>
     Public Sub DateBoxWarnsOfAThirteenthMonthWithItsMessage()

@@ -243,6 +243,30 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub PrintAndPrintPreviewEachWorkAfterTheOther()
+        Start()
+        Editor.rchTextBox.Text = String.Join(vbLf, Enumerable.Repeat("A line of the text to print", 50))
+        Dim previewed, printed As Integer
+        AddHandler frm.PrintDocument1.PrintPage, Sub(s, e)
+                                                     If frm.PrintDocument1.PrintController.IsPreview Then previewed += 1 Else printed += 1
+                                                 End Sub
+        For Each printing As Boolean In {False, True, False, True}
+            previewed = 0 : printed = 0
+            If printing Then
+                Answer(Sub(dlg) Press(dlg, "OK"))
+                frm.MenuItem10.PerformClick()
+            Else
+                Answer(Sub(dlg)
+                           DirectCast(dlg, PrintPreviewDialog).PrintPreviewControl.Refresh()
+                           dlg.Close()
+                       End Sub)
+                frm.MenuItem22.PerformClick()
+            End If
+            Assert.Equal(If(printing, {0, 1}, {1, 0}), {previewed, printed})
+        Next
+    End Sub
+
+    <Fact>
     Public Sub PreferencesAreSavedAndReadBackOnTheNextStart()
         Dim saved As String = GetSetting("RenmeVex", "XMLDeclaration", "XMLFirstTable", "")
         Dim back As String = GetSetting("RenmeVex", "Options", "DataGridBackColor", "")

@@ -265,21 +265,36 @@ Public Class XMLViewTests
         Assert.Contains("<item></item>", box.Text)
     End Sub
 
-    <Fact>
-    Public Sub ListMembersStaysUpUntilAnEntryIsPicked()
+    ''' <summary>Types typed before the end tag on the text page and opens List Members.</summary>
+    Private Function ListMembersAfter(ByVal typed As String) As RichTextBox
         Load("order.xml", Order("2"))
         atn.TabXML.SelectedTab = atn.Tab2
         Dim box As RichTextBox = atn.rchTextBox
         box.Focus()
         box.Select(box.Text.IndexOf("</order>"), 0)
-        box.SelectedText = "<xsl:te"
+        box.SelectedText = typed
         Raise(atn.btnListMbrs, "Click", EventArgs.Empty)
         Application.DoEvents()
         Assert.True(atn.lstbxHints.Visible)
+        Return box
+    End Function
+
+    <Fact>
+    Public Sub ListMembersStaysUpUntilAnEntryIsPicked()
+        Dim box As RichTextBox = ListMembersAfter("<xsl:te")
         Assert.Equal("<xsl:template match="""" name="""" priority="""" mode=""""></xsl:template>", atn.lstbxHints.SelectedItem)
         Raise(atn.lstbxHints, "DoubleClick", EventArgs.Empty)
         Assert.False(atn.lstbxHints.Visible)
         Assert.Contains("  <qty>2</qty>" & vbLf & "<xsl:template match", box.Text)
+    End Sub
+
+    <Fact>
+    Public Sub EnterOnListMembersWithNoEntrySelectedInsertsNothing()
+        Dim box As RichTextBox = ListMembersAfter("<Item")
+        Dim before As String = box.Text
+        Assert.Equal(-1, atn.lstbxHints.SelectedIndex)
+        Raise(atn.lstbxHints, "KeyDown", New KeyEventArgs(Keys.Enter))
+        Assert.Equal(before, box.Text)
     End Sub
 
     <Fact>
@@ -368,6 +383,42 @@ Public Class XMLViewTests
         Assert.DoesNotContain("qty", atn.rchTextBox.Text)
         Assert.Equal(1, atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes.Count)
     End Sub
+    <Fact>
+    Public Sub AFilterValueTheDataCannotReadIsReportedAndTheGridStaysUnfiltered()
+        Dim ds As New DataSet("stock")
+        ds.Tables.Add("part").Columns.Add("Qty", GetType(Integer))
+        ds.Tables("part").Rows.Add(2)
+        ds.Tables("part").Rows.Add(5)
+        Dim sw As New StringWriter
+        ds.WriteXml(sw, XmlWriteMode.WriteSchema)
+        Load("stock.xml", sw.ToString)
+        atn.TabXML.SelectedTab = atn.Tab4
+        atn.DGXML.NavigateTo(0, "part")
+        Using driver As New DialogDriver
+            driver.On(Of frmFilter)(Sub(f)
+                                        FilterTests.PressColumnButton(f, 0)
+                                        DialogDriver.Click(f, "btnFilter")
+                                    End Sub)
+            driver.On(Of frmFilterNumeric)(Sub(f) FilterTests.SetConditions(f, ">", "abc", "", ""))
+            Raise(atn.btnFilter, "Click", EventArgs.Empty)
+        End Using
+        Assert.Equal(2, CType(atn.DGXML.BindingContext(atn.DGXML.DataSource, "part"), CurrencyManager).Count)
+        Assert.Contains("abc", Errors())
+    End Sub
+
+    <Fact>
+    Public Sub GoingBackInTheGridNeverReachesAnEarlierFile()
+        Load("books.xml", "<Library><book><title>A</title></book><book><title>B</title></book></Library>")
+        atn.TabXML.SelectedTab = atn.Tab4
+        atn.DGXML.NavigateTo(0, "book")
+        Load("plants.xml", "<Garden><plant><name>Fern</name></plant><plant><name>Moss</name></plant></Garden>")
+        atn.DGXML.NavigateTo(0, "plant")
+        atn.DGXML.NavigateBack()
+        atn.DGXML.NavigateBack()
+        Assert.Same(atn.XMLTrVw.DataSet, atn.DGXML.DataSource)
+        Assert.Equal("", atn.DGXML.DataMember)
+    End Sub
+
     <Fact>
     Public Sub GridButtonsOpenTheGridDialogsTheExportAndTheXslSetup()
         Load("order.xml", Order("2"))

@@ -51,6 +51,7 @@ Public Class DateTimeTextBox
         End Get
         Set(ByVal Value As Stencils)
             _Stencil = Value
+            DateTimeTextBox_TextChanged(Me, EventArgs.Empty)
         End Set
     End Property
     Private _DelimiterChar As String
@@ -132,8 +133,8 @@ Public Class DateTimeTextBox
     Private Sub DateTimeTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.TextChanged
         Try
             ' MinLength is the full length of the stencil with delimiters: 10 for MM/DD/YYYY, 8
-            ' for MM/DD/YY and HH:MM:SS, 5 for HH:MM. It is refreshed only on a text change, so a
-            ' new Stencil takes effect after the next edit.
+            ' for MM/DD/YY and HH:MM:SS, 5 for HH:MM. It is refreshed when Stencil is set and on
+            ' each text change.
             If _Stencil = Stencils.DDMMYYYY Or _Stencil = Stencils.MMDDYYYY Or _Stencil = Stencils.YYYYMMDD Then
                 MinLength = 10
             Else

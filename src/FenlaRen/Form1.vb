@@ -1210,7 +1210,11 @@ Public Class Form1
     End Sub
 
     Public Sub PrintDocument()
+        ' Mono's print dialog and preview each leave their own controller on the shared
+        ' PrintDocument1, so the one it had is put back after each.
+        Dim controller As System.Drawing.Printing.PrintController = PrintDocument1.PrintController
         If PrintDialog1.ShowDialog() = DialogResult.OK Then PrintDocument1.Print()
+        PrintDocument1.PrintController = controller
     End Sub
 
     Private Sub MenuItem19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem19.Click
@@ -1218,7 +1222,9 @@ Public Class Form1
     End Sub
 
     Private Sub MenuItem22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem22.Click
+        Dim controller As System.Drawing.Printing.PrintController = PrintDocument1.PrintController
         PrintPreviewDialog1.ShowDialog()
+        PrintDocument1.PrintController = controller
     End Sub
 
     Private Sub MenuItem25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem25.Click

@@ -104,7 +104,7 @@ Partial Class frmFilter
     Me.ShowInTaskbar = False
     Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
     Me.Text = "Filter records"
-    Me.GroupBox1.ResumeLayout(False)
+    Me.GroupBox1.ResumeLayout(True)
     CType(Me.DataGrid1, System.ComponentModel.ISupportInitialize).EndInit()
     Me.Panel1.ResumeLayout(False)
     Me.ResumeLayout(False)

@@ -483,9 +483,10 @@ Partial Public Class XMLView
 
         With rchTextBox
             lSelectionStart = .SelectionStart
-            ' A selected item is required below. When the prefix matches no entry, acm leaves
-            ' SelectedIndex at -1 and SelectedItem is Nothing.
-            If lstbxHints.Tag = "" Then
+            ' When the prefix matches no entry, acm leaves SelectedIndex at -1 and SelectedItem
+            ' is Nothing: then nothing is inserted.
+            If lstbxHints.SelectedItem Is Nothing Then
+            ElseIf lstbxHints.Tag = "" Then
                 .Text = Mid(.Text, 1, lSelectionStart) + lstbxHints.SelectedItem.ToString() + Mid(.Text, lSelectionStart + 1)
             Else
                 ' The stored prefix starts at the "<", so cutting Len(Tag) characters before the

@@ -338,8 +338,14 @@ Partial Public Class XMLView
 
                     With Me.DGXML
                         .Visible = True
-                        ' Clearing DataSource first drops the bindings to the previous DataSet
-                        ' before the new one is attached.
+                        ' Going back to the top first empties the grid's back history, which
+                        ' Mono's grid keeps across a new DataSource. Clearing DataSource then
+                        ' drops the bindings to the previous DataSet before the new one is attached.
+                        Dim member As String
+                        Do
+                            member = .DataMember
+                            .NavigateBack()
+                        Loop Until .DataMember = member
                         .DataSource = Nothing
                         .DataSource = ds
                         .BackgroundColor = Color.Lavender
@@ -1200,8 +1206,12 @@ Partial Public Class XMLView
                 .dGrid = DGXML
                 .ShowDialog()
                 If .Filtered Then
-                    view.RowFilter = .strCondition
-                    bFiltered = True
+                    Try
+                        view.RowFilter = .strCondition
+                        bFiltered = True
+                    Catch ex As Exception
+                        BottomPanelActivate(ex.Message, 0, 0)
+                    End Try
                 End If
             End With
         End If
