@@ -75,6 +75,30 @@ Public Class XMLViewTests
         t.Start()
     End Sub
 
+    ''' <summary>Opens the order document and shows its order table on the grid page.</summary>
+    Private Sub OrderTableInGrid()
+        Load("order.xml", Order("2"))
+        atn.TabXML.SelectedTab = atn.Tab4
+        atn.DGXML.DataMember = "order"
+    End Sub
+
+    ''' <summary>
+    ''' Opens a document of one table whose one Integer column holds values, its schema inline, and
+    ''' shows the table on the grid page.
+    ''' </summary>
+    Private Sub IntegerTableInGrid(ByVal name As String, ByVal table As String, ByVal column As String, ByVal ParamArray values() As Integer)
+        Dim ds As New DataSet("data")
+        ds.Tables.Add(table).Columns.Add(column, GetType(Integer))
+        For Each value As Integer In values
+            ds.Tables(table).Rows.Add(value)
+        Next
+        Dim sw As New StringWriter
+        ds.WriteXml(sw, XmlWriteMode.WriteSchema)
+        Load(name, sw.ToString)
+        atn.TabXML.SelectedTab = atn.Tab4
+        atn.DGXML.DataMember = table
+    End Sub
+
     Private Function Errors() As String
         Return String.Join(vbLf, atn.ErrorListBox.Items.Cast(Of Object).Select(Function(o) o.ToString))
     End Function
@@ -116,9 +140,7 @@ Public Class XMLViewTests
 
     <Fact>
     Public Sub SavingAfterAGridEditWritesTheData()
-        Load("order.xml", Order("2"))
-        atn.TabXML.SelectedTab = atn.Tab4
-        atn.DGXML.DataMember = "order"
+        OrderTableInGrid()
         atn.DGXML(0, 1) = "7"
         atn.DGXML.CurrentCell = New DataGridCell(0, 0)
         atn.Save(dir & "out.xml")
@@ -145,9 +167,7 @@ Public Class XMLViewTests
 
     <Fact>
     Public Sub SavingDuringAGridCellEditWritesTheTypedValue()
-        Load("order.xml", Order("2"))
-        atn.TabXML.SelectedTab = atn.Tab4
-        atn.DGXML.DataMember = "order"
+        OrderTableInGrid()
         atn.DGXML.Focus()
         atn.DGXML.CurrentCell = New DataGridCell(0, 1)
         Application.DoEvents()
@@ -160,14 +180,7 @@ Public Class XMLViewTests
 
     <Fact>
     Public Sub AnInlineSchemaIsSavedWithTheData()
-        Dim ds As New DataSet("shop")
-        ds.Tables.Add("item").Columns.Add("qty", GetType(Integer))
-        ds.Tables("item").Rows.Add(2)
-        Dim sw As New StringWriter
-        ds.WriteXml(sw, XmlWriteMode.WriteSchema)
-        Load("shop.xml", sw.ToString)
-        atn.TabXML.SelectedTab = atn.Tab4
-        atn.DGXML.DataMember = "item"
+        IntegerTableInGrid("shop.xml", "item", "qty", 2)
         atn.DGXML(0, 0) = 3
         atn.DGXML.CurrentCell = New DataGridCell(1, 0)
         atn.Save(dir & "shop.xml")
@@ -385,15 +398,7 @@ Public Class XMLViewTests
     End Sub
     <Fact>
     Public Sub AFilterValueTheDataCannotReadIsReportedAndTheGridStaysUnfiltered()
-        Dim ds As New DataSet("stock")
-        ds.Tables.Add("part").Columns.Add("Qty", GetType(Integer))
-        ds.Tables("part").Rows.Add(2)
-        ds.Tables("part").Rows.Add(5)
-        Dim sw As New StringWriter
-        ds.WriteXml(sw, XmlWriteMode.WriteSchema)
-        Load("stock.xml", sw.ToString)
-        atn.TabXML.SelectedTab = atn.Tab4
-        atn.DGXML.NavigateTo(0, "part")
+        IntegerTableInGrid("stock.xml", "part", "Qty", 2, 5)
         Using driver As New DialogDriver
             driver.On(Of frmFilter)(Sub(f)
                                         FilterTests.PressColumnButton(f, 0)
@@ -421,9 +426,7 @@ Public Class XMLViewTests
 
     <Fact>
     Public Sub GridButtonsOpenTheGridDialogsTheExportAndTheXslSetup()
-        Load("order.xml", Order("2"))
-        atn.TabXML.SelectedTab = atn.Tab4
-        atn.DGXML.DataMember = "order"
+        OrderTableInGrid()
         Dim opened As New List(Of String)
         For Each button As PictureBox In {atn.btnNewTbl, atn.btnTblDesign, atn.btnRship, atn.btnFilter, atn.btnPrintGrid, atn.btnConvert, atn.btnTreeXSL}
             OnDialog(Sub(f)
