@@ -237,6 +237,11 @@ Public Class XMLViewTests
         Raise(atn.btnIncrIntd, "Click", EventArgs.Empty)
         Assert.StartsWith("    <a>", box.Text)
         Assert.Equal("Ln 1", atn.lblLineNumber.Text)
+        ' The tag's name ends at its ">", whatever its content holds after it.
+        box.Text = "<a>some text"
+        box.Select(box.TextLength, 0)
+        Raise(atn.btnComplTag, "Click", EventArgs.Empty)
+        Assert.Equal("<a>some text</a>" & vbLf, box.Text)
     End Sub
 
     <Fact>
@@ -366,6 +371,12 @@ Public Class XMLViewTests
         Assert.StartsWith("<?xml version=""1.0"" encoding=""UTF-16""?>" & vbLf & "<order", atn.rchTextBox.Text)
         atn.Save(dir & "again.xml")
         Assert.Equal(bytes, File.ReadAllBytes(dir & "again.xml"))
+        ' A file without declaration opened after the UTF-16 one, or a text file, shows as it is.
+        Load("plain.xml", "<a>b</a>")
+        Assert.Equal("<a>b</a>", atn.rchTextBox.Text)
+        atn.PopulateTabs(dir & "out.xml", 0, "")
+        Load("notes.txt", "just text")
+        Assert.Equal("just text", atn.rchTextBox.Text)
     End Sub
 
     <Fact>
@@ -396,6 +407,39 @@ Public Class XMLViewTests
         Assert.DoesNotContain("qty", atn.rchTextBox.Text)
         Assert.Equal(1, atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes.Count)
     End Sub
+
+    <Fact>
+    Public Sub AnUnprefixedSchemaAndAChoiceShowInTheSchemaTree()
+        Load("plain.xsd", Xsd.Replace("xs:", "").Replace("xmlns:xs", "xmlns"))
+        Assert.Equal("order", atn.tvSchema.Nodes(0).Nodes(0).Text)
+        Load("choice.xsd", Xsd.Replace("<xs:element name=""qty"" type=""xs:string""/>", "<xs:choice><xs:element name=""cash""/><xs:element name=""card""/></xs:choice>"))
+        Dim sequence As TreeNode = atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0)
+        Assert.Equal({"item", "cash", "card"}, sequence.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+    End Sub
+
+    <Fact>
+    Public Sub TheSchemaMenuFollowsTheSelectionWhereverTheTreeIsScrolled()
+        Load("order.xsd", Xsd)
+        Dim qty As TreeNode = atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(1)
+        Raise(atn.tvSchema, "Click", EventArgs.Empty)
+        atn.tvSchema.SelectedNode = qty
+        Raise(atn.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
+        ' With nothing selected, no edit is offered.
+        atn.tvSchema.SelectedNode = Nothing
+        Raise(atn.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
+        Assert.False(atn.MenuSchmMoveUp.Enabled Or atn.MenuSchmAdd.Enabled)
+        ' Scrolled to the top of the tree, an object is still moved and deleted.
+        host.Height = 130
+        Application.DoEvents()
+        atn.tvSchema.SelectedNode = qty.PrevNode
+        atn.tvSchema.TopNode = qty.PrevNode
+        Assert.Same(qty.PrevNode, atn.tvSchema.TopNode)
+        Raise(atn.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
+        Assert.True(atn.MenuSchmMoveDn.Enabled And atn.MenuSchmDelete.Enabled)
+        atn.MenuSchmDelete.PerformClick()
+        Assert.DoesNotContain("item", atn.rchTextBox.Text)
+    End Sub
+
     <Fact>
     Public Sub AFilterValueTheDataCannotReadIsReportedAndTheGridStaysUnfiltered()
         IntegerTableInGrid("stock.xml", "part", "Qty", 2, 5)

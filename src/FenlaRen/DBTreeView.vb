@@ -561,6 +561,7 @@ Namespace FenlaRen
                             Modified = .Modified
                             Common.Modified = .Modified
                             If .Modified Then FillTree(eNode)
+                            .Dispose()
                         End With
                     End If
                 End If
@@ -665,6 +666,7 @@ Namespace FenlaRen
                 ' A confirmed dialog runs Find Next through the menu item's own handler.
                 MenuEditFindNext.PerformClick()
             End If
+            FindForm.Dispose()
         End Sub
 
         Private Sub AddLeafNodesVer2(ByVal dtable As DataTable, _

@@ -174,9 +174,9 @@ Public Class RSRichTextBox
                 old_location = old_location + SearchLength
             Loop While current_location > -1
             'loops until no more string is found
-            Me.ResumeLayout()
         End If
         'end if when searchtext is nothing
+        Me.ResumeLayout()
     End Sub
 
     Public Sub TextBackColorSet(ByVal BackColorDefault As Color)

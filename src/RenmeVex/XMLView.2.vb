@@ -596,6 +596,7 @@ Partial Public Class XMLView
         ElseIf Not oChoice Is Nothing Then
             ' A choice gets no node of its own. oTreeNode is still ParentNode here, so the
             ' choice's annotation and items are attached to the parent and ParentNode is returned.
+            ' Its Items are read here, so the reflection pass below is not run for it.
             Dim oChildAnnotation As System.Xml.Schema.XmlSchemaAnnotation = oChoice.Annotation
             If Not oChildAnnotation Is Nothing Then ReadXMLSchema(oChildAnnotation, oTreeNode)
 
@@ -606,6 +607,7 @@ Partial Public Class XMLView
                 Dim oElementX As Object = oIterator.Current
                 ReadXMLSchema(oElementX, oTreeNode)
             End While
+            Return oTreeNode
 
         ElseIf Not oGroup Is Nothing Then
             oTreeNode = New System.Windows.Forms.TreeNode(oGroup.Name)

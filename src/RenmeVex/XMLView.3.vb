@@ -397,8 +397,8 @@ Partial Public Class XMLView
 
     Private Sub DeleteFromStructure()
         ' Deletion runs only after a click in the schema tree (btnHideStructureTree_Click sets
-        ' ClickOn), only while SchmGridButton is at most 1, and never for the TopNode.
-        If Not ClickOn Or SchmGridButton > 1 Or tvSchema.SelectedNode Is tvSchema.TopNode Then Exit Sub
+        ' ClickOn), only while SchmGridButton is at most 1, and never for the schema root.
+        If Not ClickOn Or SchmGridButton > 1 Or tvSchema.Nodes.Contains(tvSchema.SelectedNode) Then Exit Sub
         Try
             Dim o As XmlSchemaObject
             Dim trnd As TreeNode
@@ -421,6 +421,8 @@ Partial Public Class XMLView
 
 
         Catch wx As Exception
+            SchemaScreen(False)
+            BottomPanelActivate(wx.Message, 0, 0)
         End Try
     End Sub
 
@@ -450,8 +452,9 @@ Partial Public Class XMLView
     End Sub
     Private Sub tvSchema_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvSchema.MouseUp
         Try
-            ' &H100000 is MouseButtons.Right. Releasing the right button sends Enter, so the
-            ' KeyDown handler opens the property window for the selected node.
+            ' &H100000 is MouseButtons.Left. Releasing the left button sends Enter, so the
+            ' KeyDown handler opens the property window for the clicked node; the right button
+            ' opens the context menu, whose Properties item does the same.
             If MouseButton = &H100000 Then SendKeys.Send("{ENTER}")
         Catch wx As Exception
         End Try

@@ -206,7 +206,7 @@ Partial Public Class XMLView
                             ' selected before.
                             Dim tmpNode1 As TreeNode = .SelectedNode.NextVisibleNode
                             .SelectedNode = tmpNode1
-                            Dim tmpAnnot As XmlSchemaObject
+                            Dim tmpAnnot As XmlSchemaObject = Nothing
                             Try
                                 tmpAnnot = DirectCast(tmpNode1.Tag, XmlSchemaObject)
                             Catch omhg As Exception

@@ -81,14 +81,15 @@ Partial Public Class XMLView
                     ' Needs a "<" before the caret and the caret more than two characters past it.
                     ' "<a>" with the caret after ">" is left alone.
                     If lngPos1 > 0 And lngPos2 - lngPos1 > 2 Then
-                        ' The searched span runs from "<" up to the caret. A space ends the tag
-                        ' name if there is one, otherwise ">".
-                        lngPos3 = InStr(Mid(.Text, lngPos1, lngPos2 - lngPos1 + 1), " ")
+                        ' The searched span runs from "<" up to the caret. A space before the
+                        ' first ">" ends the tag name if there is one, otherwise ">".
+                        lngPos3 = InStr(Split(Mid(.Text, lngPos1, lngPos2 - lngPos1 + 1), ">")(0), " ")
 
                         If lngPos3 = 0 Then
                             lngPos3 = InStr(Mid(.Text, lngPos1, lngPos2 - lngPos1 + 1), ">")
                         End If
-                        If lngPos3 > 0 Then
+                        ' A closing or self-closing tag ("</item>", "<item/>") needs no closing tag.
+                        If lngPos3 > 0 AndAlso Mid(.Text, lngPos1 + 1, 1) <> "/" AndAlso Strings.Right(Split(Mid(.Text, lngPos1, lngPos2 - lngPos1 + 1), ">")(0), 1) <> "/" Then
 
                             ' Mid takes lngPos3 - 1 characters, one more than the tag name, so the
                             ' delimiter comes along and Replace drops it when it is ">". Example:
@@ -613,11 +614,12 @@ Partial Public Class XMLView
                         If lngPos2 > 0 Then
 
                             ' Removes the old instruction from "<" through ">" and also the one
-                            ' character after it. Example: "<" at 40 and ">" as character 30 of
-                            ' the rest puts ">" at 69, and the text resumes at 71.
+                            ' character after it, unless that begins the next markup. Example: "<"
+                            ' at 40 and ">" as character 30 of the rest puts ">" at 69, and the
+                            ' text resumes at 71.
                             rchTextBox.Text = Mid(rchTextBox.Text, 1, _
                             lngPos1 - 1) _
-                         & Mid(rchTextBox.Text, lngPos1 + lngPos2 + 1)
+                         & Mid(rchTextBox.Text, lngPos1 + lngPos2 + IIf(Mid(rchTextBox.Text, lngPos1 + lngPos2, 1) = "<", 0, 1))
                             rchTextBox.Modified = True
                         End If
                     End If
@@ -633,6 +635,7 @@ Partial Public Class XMLView
                         TabXML.SelectedTab = Tab1
                     End If
                 End If
+                .Dispose()
             End With
         Catch oEx
         End Try

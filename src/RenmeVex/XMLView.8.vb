@@ -94,27 +94,26 @@ Partial Public Class XMLView
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
                                         (miSchemaMode = 1) And (msSchemaClipboard.Length > 0)
                                 Case "Delete"
-                                    ' Delete is never enabled for the node the tree reports as its
-                                    ' TopNode.
+                                    ' Delete is never enabled for the schema root.
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
                                         (miSchemaMode = 1) And _
-                                        (.SelectedNode IsNot .TopNode)
+                                        Not .Nodes.Contains(.SelectedNode)
                                 Case "Move Up"
                                     ' This needs at least two siblings and a node that is not
                                     ' first. Example with 3 siblings: index 0 disables Move Up;
                                     ' index 2 enables Move Up and disables Move Down, since 2 < 3
                                     ' - 1 is false.
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
-                                        (iCount > 1) And _
+                                        (iCount > 1) AndAlso _
                                         (.SelectedNode.Index > 0) And _
                                         (miSchemaMode = 1) And _
-                                        (.SelectedNode IsNot .TopNode)
+                                        Not .Nodes.Contains(.SelectedNode)
                                 Case "Move Down"
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
-                                        (iCount > 1) And _
+                                        (iCount > 1) AndAlso _
                                         (.SelectedNode.Index < (iCount - 1)) And _
                                         (miSchemaMode = 1) And _
-                                        (.SelectedNode IsNot .TopNode)
+                                        Not .Nodes.Contains(.SelectedNode)
                                 Case "Add"
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
                                         (miSchemaMode = 1)

@@ -1675,6 +1675,8 @@ Partial Public Class XMLView
         Me.Tab4.ResumeLayout(False)
         Me.pnlTabXML.ResumeLayout(False)
         Me.pnlSchemaStat.ResumeLayout(False)
+        Me.TopPanel.ResumeLayout(False)
+        Me.pnlToolBar.ResumeLayout(False)
         Me.BottomPanel.ResumeLayout(False)
         CType(Me.DGXML, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DGXM_, System.ComponentModel.ISupportInitialize).EndInit()

@@ -170,11 +170,13 @@ Partial Public Class XMLView
                         Glob.Encod = xnode.Encoding().ToString
                         ' XmlDeclaration gives an empty string for an omitted encoding or
                         ' standalone attribute, and these defaults fill them in. Without a
-                        ' declaration, Glob.Encod and Glob.Standalone keep the previous file's
-                        ' values, and isUTF16 below is derived from them.
+                        ' declaration, Glob.Encod and Glob.Standalone take the same defaults,
+                        ' and isUTF16 below is derived from them.
                         If Glob.Encod = String.Empty Then Glob.Encod = "UTF-8"
                         Glob.Standalone = xnode.Standalone().ToString
                         If Glob.Standalone = String.Empty Then Glob.Standalone = "yes"
+                    Else
+                        Glob.Encod = "UTF-8" : Glob.Standalone = "yes"
                     End If
                     '--------------------------------------------------------------------------
                     isUTF16 = (UCase(Glob.Encod) = "UTF-16")
@@ -493,6 +495,9 @@ Partial Public Class XMLView
                                 ' file is written.
                                 tempFileXSD = filename
                             End If
+                        Else
+                            ' A schema tag without prefix: the original file is read directly.
+                            tempFileXSD = filename
                         End If
                     Catch ex As Exception
                         ' Any read or write failure falls back to reading the original file
@@ -523,8 +528,9 @@ Partial Public Class XMLView
                         tvSchema.Nodes().Clear()
                         tvSchema.Refresh()
                     End If
-                    ' isUTF16 is set only while opening an XML file, so here it carries the value
-                    ' left by the last XML file opened.
+                    ' As when the schema loads, the text is read as plain text, whatever the last XML
+                    ' file opened was.
+                    isUTF16 = False
                     If Not isUTF16 Then
                         rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                     Else
@@ -557,6 +563,9 @@ Partial Public Class XMLView
                 Me.Refresh()
                 btnValidate.Enabled = False
                 tvSchema.Visible = False
+                ' No declaration names the encoding of another file: it is read as plain text,
+                ' whatever the last XML file opened was.
+                isUTF16 = False
                 If Not isUTF16 Then
                     rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                 Else
