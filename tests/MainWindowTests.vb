@@ -135,6 +135,8 @@ Public Class MainWindowTests
         Assert.Equal("books.xml - RenmeVex - Evaluation version", title)
         Assert.Contains("<title>A</title>", text)
         Assert.Equal(Application.ExecutablePath, Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\DrareRen\RenmeVex").GetValue("rootDir"))
+        ' The program's path is quoted in the association's command, as it may hold spaces.
+        Assert.Equal("""" & Application.ExecutablePath & """ ""%1""", Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("xmlfile\shell\Open\command").GetValue(""))
     End Sub
 
     <Fact>
@@ -183,6 +185,20 @@ Public Class MainWindowTests
         frm.MenuItem7.PerformClick()
         Assert.Contains("<a>3</a>", IO.File.ReadAllText(other))
         Assert.Equal("saved as.xml - RenmeVex - Evaluation version", frm.Text)
+        frm.MenuItem5.PerformClick()
+        Assert.Equal(other, GetSetting("RenmeVex", "RcntFiles", "1", ""))
+    End Sub
+
+    <Fact>
+    Public Sub XmlConverterNotInstalledGivesItsMessage()
+        Dim title As String = ""
+        Start()
+        Answer(Sub(box)
+                   title = box.Text
+                   Press(box, "Cancel")
+               End Sub)
+        frm.MenuItem25.PerformClick()
+        Assert.Equal("XML Converter interface error", title)
     End Sub
 
     <Fact>
@@ -316,10 +332,16 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub AboutOpens()
+    Public Sub AboutOpensAndEnterOnItsButtonClosesIt()
         Start()
         frm.MenuItem18.PerformClick()
-        Dim about As Form = Application.OpenForms.OfType(Of FenlaRen.frmAbout)().Single()
-        about.Close()
+        Dim about As FenlaRen.frmAbout = Application.OpenForms.OfType(Of FenlaRen.frmAbout)().Single()
+        about.Button1.Focus()
+        For Each handler As String In {"OnKeyDown", "OnKeyUp"}
+            GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(about.Button1, New Object() {New KeyEventArgs(Keys.Enter)})
+        Next
+        Dim closed As Boolean = about.IsDisposed
+        If Not closed Then about.Close()
+        Assert.True(closed)
     End Sub
 End Class

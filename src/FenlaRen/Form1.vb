@@ -662,7 +662,7 @@ Public Class Form1
 
     Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
         dlgSave.Title = "Save As"
-        dlgSave.FileName = Dir(atn.XMLfileName)
+        dlgSave.FileName = atn.XMLfileName
         dlgSave.Filter = "XML Files (*.xml)|*.xml|XSD Files (*.xsd)|*.xsd|All Files (*.*)|*.*"
         ' Anything not ending in .XML, including files opened under All Files, gets the XSD
         ' filter. This also changes the stored global index.
@@ -980,8 +980,8 @@ Public Class Form1
             If gotKey = True Then oKey3.CreateSubKey("command")
             oKey4 = oKey3.OpenSubKey("command", True)
             stVl = oKey4.GetValue("command", "qwe_(7&_25")
-            ' %1 is quoted so that a path with spaces reaches Main as a single argument.
-            If stVl = "qwe_(7&_25" Then oKey4.SetValue("", Application.ExecutablePath & " " & """" & "%1" & """")
+            ' The program's path and %1 are each quoted, so that paths with spaces stay whole.
+            If stVl = "qwe_(7&_25" Then oKey4.SetValue("", """" & Application.ExecutablePath & """ ""%1""")
 
             oKey = oKey2.GetSubKeyNames
             gotKey = True
@@ -1001,7 +1001,7 @@ Public Class Form1
             If gotKey = True Then oKey3.CreateSubKey("command")
             oKey4 = oKey3.OpenSubKey("command", True)
             stVl = oKey4.GetValue("command", "qwe_(7&_25")
-            If stVl = "qwe_(7&_25" Then oKey4.SetValue("", Application.ExecutablePath & " " & """" & "%1" & """")
+            If stVl = "qwe_(7&_25" Then oKey4.SetValue("", """" & Application.ExecutablePath & """ ""%1""")
             Try
                 ' When ddeexec is present the shell tries DDE before the command line, so it is
                 ' removed. DeleteSubKeyTree throws when other subkeys exist but ddeexec does not;
@@ -1066,7 +1066,7 @@ Public Class Form1
             If gotKey = True Then oKey3.CreateSubKey("command")
             oKey4 = oKey3.OpenSubKey("command", True)
             stVl = oKey4.GetValue("command", "qwe_(7&_25")
-            If stVl = "qwe_(7&_25" Then oKey4.SetValue("", Application.ExecutablePath & " " & """" & "%1" & """")
+            If stVl = "qwe_(7&_25" Then oKey4.SetValue("", """" & Application.ExecutablePath & """ ""%1""")
 
             oKey = oKey2.GetSubKeyNames
             gotKey = True
@@ -1085,7 +1085,7 @@ Public Class Form1
             If gotKey = True Then oKey3.CreateSubKey("command")
             oKey4 = oKey3.OpenSubKey("command", True)
             stVl = oKey4.GetValue("command", "qwe_(7&_25")
-            If stVl = "qwe_(7&_25" Then oKey4.SetValue("", Application.ExecutablePath & " " & """" & "%1" & """")
+            If stVl = "qwe_(7&_25" Then oKey4.SetValue("", """" & Application.ExecutablePath & """ ""%1""")
             Try
                 If oKey3.SubKeyCount > 0 Then oKey3.DeleteSubKeyTree("ddeexec")
             Catch ex1
@@ -1245,8 +1245,8 @@ Public Class Form1
             ' Step 3 Retrieve a reference to the second SubKey with OpenSubKey.
             Dim retrieveSubKey1 As Microsoft.Win32.RegistryKey = subKey.OpenSubKey("DrareRen")
             ' Step 4 Retrieve a reference to the third SubKey with OpenSubKey.
-            Dim retrieveSubKey2 As Microsoft.Win32.RegistryKey = retrieveSubKey1.OpenSubKey("RenmeVex")
-            ' Step 5 Retrieve program path from registry.
+            Dim retrieveSubKey2 As Microsoft.Win32.RegistryKey = retrieveSubKey1.OpenSubKey("XMLConverter")
+            ' Step 5 Retrieve the converter's path (this program's own is under DrareRen\RenmeVex).
             path = CStr(retrieveSubKey2.GetValue("rootDir"))
         Catch
             If MessageBox.Show(qMsg, "XML Converter interface error", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
@@ -1287,6 +1287,7 @@ Public Class Form1
     Private Sub MenuItem26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem26.Click
         Dim pref As New frmPreferences
         pref.ShowDialog()
+        pref.Dispose()
 
         Dim gf As New FenlaRen.GlobFunctions
         With atn.DGXM_

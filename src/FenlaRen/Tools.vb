@@ -132,6 +132,7 @@ Public Class HelpSystem
                     p.Close()
                 Else
                     p.Kill()
+                    p.Close()
                 End If
             Next
         Catch ex As Exception

@@ -247,12 +247,12 @@ Partial Public Class XPButton
 
     Protected Overrides Sub OnEnter(ByVal e As System.EventArgs)
         ' Repaint on focus change so the image switches between full strength and dimmed.
-        Invalidate(Bounds)
+        Invalidate()
         MyBase.OnEnter(e)
     End Sub
 
     Protected Overrides Sub OnLeave(ByVal e As System.EventArgs)
-        Invalidate(Bounds)
+        Invalidate()
         If _ButtonTipText <> String.Empty Then
             Button_ToolTip.Hide()
         End If
@@ -371,7 +371,7 @@ Partial Public Class XPButton
         ' if control is enabled, paint:
 
         ' paint backcolor
-        e.Graphics.FillRectangle(Me.ButtonBackGroundBrush1, Me.Left, Me.Top, w, h)
+        e.Graphics.FillRectangle(Me.ButtonBackGroundBrush1, 0, 0, w, h)
 
         Select Case CurrentState
             Case States.Normal
@@ -453,6 +453,7 @@ Partial Public Class XPButton
                 imgatt.SetGamma(0.6F)
                 Dim drect As Rectangle = New Rectangle(xImg, yImg, Image.Width, Image.Height)
                 e.Graphics.DrawImage(Me.Image, drect, 0, 0, Image.Width, Image.Height, GraphicsUnit.Pixel, imgatt)
+                imgatt.Dispose()
             End If
         End If
 
@@ -469,7 +470,7 @@ Partial Public Class XPButton
         ' this makes the button enter correctly even when clicked
         If CurrentState = States.Clicked Then
             CurrentState = States.Normal
-            Invalidate(Bounds)
+            Invalidate()
         End If
 
         ' A DialogResult compared with Nothing means DialogResult.None, so only a set result is
@@ -527,7 +528,10 @@ Partial Public Class XPButton
         Dim gp As New GraphicsPath
         gp.AddLines(pts)
         gp.CloseFigure()
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(gp)
+        gp.Dispose()
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
 
         ' BackColor is reset to the Window colour on every parent change and resize, replacing any
         ' value set earlier.
@@ -538,8 +542,7 @@ Partial Public Class XPButton
 
     Protected Overrides Sub OnKeyDown(ByVal ke As System.Windows.Forms.KeyEventArgs)
         If ke.KeyData = Keys.Enter Then
-            ' Enter gives the same Clicked look as a left mouse press at (2,2). OnKeyUp does not
-            ' undo it.
+            ' Enter gives the same Clicked look as a left mouse press at (2,2); OnKeyUp clicks.
             OnMouseDown(New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
         End If
 
@@ -547,6 +550,8 @@ Partial Public Class XPButton
     End Sub
 
     Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
+        ' Enter released after it gave the Clicked look clicks the button, as a mouse click does.
+        If e.KeyData = Keys.Enter And CurrentState = States.Clicked Then PerformClick()
         MyBase.OnKeyUp(e)
     End Sub
 
