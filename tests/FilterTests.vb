@@ -180,4 +180,52 @@ Public Class FilterTests
             Assert.Contains("month", tip.GetToolTip(box))
         End Using
     End Sub
+
+    ''' <summary>A key pressed and released, as the window system hands it to the control.</summary>
+    Private Shared Sub Press(ByVal c As Control, ByVal key As Keys)
+        For Each msg As Integer In {&H100, &H101}
+            GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {Message.Create(c.Handle, msg, New IntPtr(key), IntPtr.Zero)})
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub NumericCellInAGridMovesByItsKeysWhenItLosesTheFocus()
+        Dim t As New DataTable("n")
+        t.Columns.Add("a", GetType(Integer)) : t.Columns.Add("b", GetType(Integer)) : t.Columns.Add("c", GetType(Integer))
+        For i As Integer = 0 To 59 : t.Rows.Add(i, i, i) : Next
+        Using form As New Form, grid As New DataGrid, other As New Button
+            grid.Size = New Size(500, 300)
+            form.Controls.Add(grid) : form.Controls.Add(other)
+            grid.DataSource = t
+            form.Show()
+            Dim page As Integer = grid.VisibleRowCount
+            For Each c In {({Keys.Down}, 21, 1), ({Keys.Enter}, 20, 2), ({Keys.PageUp}, 20 - page, 1), ({Keys.PageDown}, 20 + page, 1),
+                           ({Keys.Left, Keys.Left}, 20, 0), ({Keys.End, Keys.End}, 20, 2)}
+                grid.CurrentCell = New DataGridCell(20, 1)
+                Dim cell As New NumericBox
+                grid.Controls.Add(cell)
+                cell.box.Text = "12"
+                cell.box.Focus()
+                cell.box.SelectionStart = If(c.Item1(0) = Keys.End, 2, 0)
+                For Each k As Keys In c.Item1 : Press(cell.box, k) : Next
+                other.Focus()
+                Assert.Equal(New DataGridCell(c.Item2, c.Item3), grid.CurrentCell)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KeyEventsReachTheTextEditAndThePicker()
+        Using form As New Form, text As New TextEdit, picker As New RSDateTimePicker
+            form.Controls.Add(text) : form.Controls.Add(picker)
+            form.Show()
+            For Each box As Control In {text, picker}
+                Dim log As String = ""
+                AddHandler box.KeyDown, Sub(sender, e) log &= "D"
+                AddHandler box.KeyUp, Sub(sender, e) log &= "U"
+                Press(box, Keys.Right)
+                Assert.Equal("DU", log)
+            Next
+        End Using
+    End Sub
 End Class

@@ -11,6 +11,10 @@ Public Class DataGridPrint
     Private _DrawingPosX As Single
     Private _DrawingPosY As Single
     ''' <summary>
+    ''' Where the title, the header and each row start on the left when printing left to right.
+    ''' </summary>
+    Private _StartPosX As Single
+    ''' <summary>
     ''' Index of the next row to print; each print job starts it again at 0.
     ''' </summary>
     Private _DrawingRow As Integer
@@ -63,6 +67,7 @@ Public Class DataGridPrint
     Public Function Print(ByVal g As System.Drawing.Graphics, ByRef X As Single, ByRef Y As Single) As Boolean
         _DrawingPosX = X
         _DrawingPosY = Y
+        _StartPosX = X
         Call PrintHeader(g)
         Dim mHasNext As Boolean = PrintPage(g)
         _DrawingPosX = X
@@ -78,6 +83,7 @@ Public Class DataGridPrint
 
         _DrawingPosX = _Document.DefaultPageSettings.Margins.Left
         _DrawingPosY = _Document.DefaultPageSettings.Margins.Top
+        _StartPosX = _DrawingPosX
 
         Call PrintHeader(g)
         Dim mHasNext As Boolean = PrintPage(g)
@@ -117,7 +123,8 @@ Public Class DataGridPrint
                         i += 1
                     End While
 
-                    Dim r As New RectangleF(_DrawingPosX, _DrawingPosY, width, g.MeasureString(TitleText, TitleFont).Height)
+                    ' Right-to-left, the band ends at the right margin, where the table starts.
+                    Dim r As New RectangleF(IIf(_RightToLeft, IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Height, _Document.DefaultPageSettings.PaperSize.Width) - _Document.DefaultPageSettings.Margins.Right - width, _DrawingPosX), _DrawingPosY, width, g.MeasureString(TitleText, TitleFont).Height)
 
                     Dim rec As RectangleF = r
 
@@ -136,11 +143,11 @@ Public Class DataGridPrint
                 ' Right-to-left starts at the right margin and draws each cell to the left of the
                 ' cursor. With paper width 850 and right margin 100, a first column 120 wide
                 ' covers 630 to 750.
-                _DrawingPosX = _Document.DefaultPageSettings.PaperSize.Width - _Document.DefaultPageSettings.Margins.Right
+                _DrawingPosX = IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Height, _Document.DefaultPageSettings.PaperSize.Width) - _Document.DefaultPageSettings.Margins.Right
                 mString.FormatFlags = StringFormatFlags.DirectionRightToLeft
 
             Else
-                _DrawingPosX = _Document.DefaultPageSettings.Margins.Left
+                _DrawingPosX = _StartPosX
             End If
 
             i = 0
@@ -180,10 +187,10 @@ Public Class DataGridPrint
             End While
 
             If _RightToLeft Then
-                _DrawingPosX = _Document.DefaultPageSettings.PaperSize.Width - _Document.DefaultPageSettings.Margins.Right
+                _DrawingPosX = IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Height, _Document.DefaultPageSettings.PaperSize.Width) - _Document.DefaultPageSettings.Margins.Right
             Else
 
-                _DrawingPosX = _Document.DefaultPageSettings.Margins.Left
+                _DrawingPosX = _StartPosX
             End If
 
 
@@ -203,10 +210,10 @@ Public Class DataGridPrint
             PageCounter += 1
 
             If _RightToLeft Then
-                _DrawingPosX = _Document.DefaultPageSettings.PaperSize.Width - _Document.DefaultPageSettings.Margins.Right
+                _DrawingPosX = IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Height, _Document.DefaultPageSettings.PaperSize.Width) - _Document.DefaultPageSettings.Margins.Right
                 mString.FormatFlags = StringFormatFlags.DirectionRightToLeft
             Else
-                _DrawingPosX = _Document.DefaultPageSettings.Margins.Left
+                _DrawingPosX = _StartPosX
             End If
 
             Dim i As Integer
@@ -262,9 +269,9 @@ Public Class DataGridPrint
                     j += 1
                 End While
                 If _RightToLeft Then
-                    _DrawingPosX = _Document.DefaultPageSettings.PaperSize.Width - _Document.DefaultPageSettings.Margins.Right
+                    _DrawingPosX = IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Height, _Document.DefaultPageSettings.PaperSize.Width) - _Document.DefaultPageSettings.Margins.Right
                 Else
-                    _DrawingPosX = _Document.DefaultPageSettings.Margins.Left
+                    _DrawingPosX = _StartPosX
                 End If
 
                 ' The row height is taken from column 0.
@@ -276,7 +283,7 @@ Public Class DataGridPrint
 
                 ' The check comes after drawing, so the last row on a page may run past the bottom
                 ' margin.
-                If _DrawingPosY > _Document.DefaultPageSettings.PaperSize.Height - _Document.DefaultPageSettings.Margins.Bottom Then
+                If _DrawingPosY > IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Width, _Document.DefaultPageSettings.PaperSize.Height) - _Document.DefaultPageSettings.Margins.Bottom Then
                     Return True
                 End If
 

@@ -41,9 +41,9 @@ Partial Public Class DateTimeBox
                     ' Jumps to the last visible column, not the grid's last column.
                     Case "END" : debounceCellColNo = debounceSubject.VisibleColumnCount - 1
                     Case "HOME" : debounceCellColNo = 0
-                    Case "LEFT" : SendKeys.Send(Keys.Right) : debounceKeys = "" : Exit Try
+                    Case "LEFT" : SendKeys.Send("{RIGHT}") : debounceKeys = "" : Exit Try
                     Case "UP" : debounceCellRowNo -= 1
-                    Case "RIGHT" : SendKeys.Send(Keys.Left) : debounceKeys = "" : Exit Try
+                    Case "RIGHT" : SendKeys.Send("{LEFT}") : debounceKeys = "" : Exit Try
                     Case "DOWN" : debounceCellRowNo += 1
                 End Select
 

@@ -186,7 +186,7 @@ Public Class DateTimeTextBox
                 End If
             End If
             ' The explicit month test matters because ValidMonthDay rejects month 0 but is only
-            ' reached after it. A non-numeric field throws, and the text is left as typed.
+            ' reached after it. A non-numeric field throws, and the text is restored too.
             If _Stencil = Stencils.DDMMYY Or _Stencil = Stencils.DDMMYYYY Or _Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY Or _Stencil = Stencils.YYYYMMDD Then
                 If _Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY Then
                     If (CInt(Me.Text.Substring(0, 2))) > 12 Then
@@ -225,6 +225,8 @@ Public Class DateTimeTextBox
                 End If
             End If
         Catch ex As Exception
+            ' An empty entry throws here too, and is kept.
+            If Me.Text <> "" Then Me.Text = LastText
         End Try
     End Sub
     Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
@@ -343,7 +345,8 @@ Public Class DateTimeTextBox
     ''' </summary>
     Private Sub DateTimeTextBox_MyToolTip()
         'Tooltips
-        Me.ToolTipDate = New System.Windows.Forms.ToolTip()
+        Me.components = New System.ComponentModel.Container()
+        Me.ToolTipDate = New System.Windows.Forms.ToolTip(Me.components)
         Me.ResumeLayout()
     End Sub
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
@@ -677,8 +680,8 @@ Public Class DateTimeTextBox
                                     If Block2.String1 = 2 Then
                                         ' A first day digit above 3 is padded, so 5 becomes "05".
                                         ' The day is then checked against the month at index 5
-                                        ' with no year, so February uses the current year. An
-                                        ' invalid day only shows a tooltip, and the digits stay.
+                                        ' and the year typed first. An invalid day only shows a
+                                        ' tooltip, and the digits stay.
                                         If (CInt(Microsoft.VisualBasic.Mid(strNew, 1, 1))) > 3 Then
                                             Dim mytb As BlockString = DefineBlock(Me.Text.Insert(8, "0"))
                                             Me.Text = mytb.String1.Insert(8, "")
@@ -686,7 +689,7 @@ Public Class DateTimeTextBox
                                         End If
                                         Dim temp As String
                                         temp = Me.Text.Substring(5, 2)
-                                        If Not ValidMonthDay(CInt(Replace(temp, _DelimiterChar, "")), CInt(strNew)) Then
+                                        If Not ValidMonthDay(CInt(Replace(temp, _DelimiterChar, "")), CInt(strNew), CInt(Me.Text.Substring(0, 4))) Then
                                             DoToolTip(IIf(ErrMessageRightDay = "", Resources.gs_DateTimeTextBox_ErrMessageRightDayYYYYMMDD, ErrMessageRightDay))
                                         ElseIf Block1.String1 = 2 Then
                                             Block2.String1 = Block2.String1 + 1

@@ -120,9 +120,6 @@ Public Class Grid
         Try
 
             Try
-                ' Cleared first so the new style is the only one, which applylayout reads as
-                ' TableStyles(0).
-                DtGd.TableStyles.Clear()
                 With GrdTblStyl
                     .MappingName = DtTbl.TableName
                     .BackColor = clsGlbFnctns.StringToColor(ICWSettings.gc_grid_back_color, False)
@@ -155,8 +152,9 @@ Public Class Grid
                         GrdTblStyl.GridColumnStyles.Add(txtclmnstyle)
                     End If
                 Next
-                ' On any error the style is not added, and the grid keeps no table style because
-                ' it was cleared above.
+                ' Cleared only now, so the new style is the only one, which applylayout reads as
+                ' TableStyles(0); on any error above the grid keeps the style it had.
+                DtGd.TableStyles.Clear()
                 DtGd.TableStyles.Add(GrdTblStyl)
             Catch ex As Exception
 
@@ -179,16 +177,16 @@ Public Class Grid
 
                     Dim CllTblStle As DataGridColumnStyle = _
                         DtGd.TableStyles(DtTbl.TableName).GridColumnStyles.Item(i)
-                    ' With at least two rows, the header takes the first-row cell's position;
+                    ' With at least one row, the header takes the first-row cell's position;
                     ' otherwise it is placed at the origin.
-                    If Me.Cells.GetLength(0) - 1 > 0 Then  'cells available
+                    If Me.Cells.GetLength(0) > 0 Then  'cells available
                         Me.Headers(i) = New Header(i, DtGd.HeaderFont, _
                             CllTblStle.Alignment, New RectangleF(Me.Cells(0, i).Location.X, _
                             Me.Cells(0, i).Location.Y, Me.Cells(0, i).Location.Width, Me.Cells(0, i).Location.Height), _
                             CllTblStle.HeaderText)
                     Else
-                        ' CInt rounds the size to whole pixels, e.g. a width of 80.6 becomes 81.
-                        Dim Rct As Rectangle = New Rectangle(0, 0, CInt(Me.Cells(0, i).Location.Width), CInt(Me.Cells(0, i).Location.Height))
+                        ' With no cells the size is the column style's, as the cells would take it.
+                        Dim Rct As Rectangle = New Rectangle(0, 0, CType(CllTblStle, DataGridTextBoxColumn).TextBox.Width, CType(CllTblStle, DataGridTextBoxColumn).TextBox.Height)
                         Dim rctf As RectangleF = CType(Rct, RectangleF)
                         Me.Headers(i) = New Header(i, DtGd.HeaderFont, CllTblStle.Alignment, rctf, CllTblStle.HeaderText)
                     End If

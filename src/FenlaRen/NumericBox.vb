@@ -74,7 +74,7 @@ Public Class NumericBox
                                 Me.strNextCellKey = "END"
                             End If
                         Else
-                            If Me.box.SelectionStart = 0 Then Me.bFirstLeft = True
+                            If Me.box.SelectionStart >= Me.box.TextLength Then Me.bFirstLeft = True
                         End If
 
                     Case Keys.Home
@@ -156,9 +156,13 @@ Public Class NumericBox
                 Dim col As Integer = cel.ColumnNumber
                 Select Case Me.strNextCellKey
                     Case "+Tab"
+                        col = col + 1
+                    Case "-Tab"
+                        col = col - 1
+                    Case "PageUP"
                         ' Moves by one visible page of rows.
                         row = row - d.VisibleRowCount
-                    Case "-Tab"
+                    Case "PageDown"
                         row = row + d.VisibleRowCount
                     Case "END"
                         col = d.VisibleColumnCount - 1
@@ -174,7 +178,7 @@ Public Class NumericBox
                         System.Windows.Forms.SendKeys.Send("-ShiftTab")
                         Me.strNextCellKey = ""
                         Exit Sub
-                    Case "+Tab"
+                    Case "DOWN"
                         row = row + 1
                 End Select
                 ' If this throws, the catch skips the reset below and the move stays pending.

@@ -144,6 +144,7 @@ Public Class NumericTextBox
     Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
 
         Me.strOriginalText = MyBase.Text
+        MyBase.OnGotFocus(e)
     End Sub
 
     Protected Overrides Sub OnLostFocus(ByVal e As System.EventArgs)
@@ -175,6 +176,8 @@ Public Class NumericTextBox
                 Exit Sub
             End If
         Catch ex As Exception
+        Finally
+            MyBase.OnLostFocus(e)
         End Try
     End Sub 'OnLostFocus
 
@@ -184,7 +187,7 @@ Public Class NumericTextBox
     Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
 
         ControlLostFocus(Me, e)
-
+        MyBase.OnKeyUp(e)
     End Sub
 
     Private Sub ControlLostFocus(ByVal sender As Object, ByVal e As EventArgs)

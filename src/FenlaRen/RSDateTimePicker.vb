@@ -8,8 +8,9 @@ Namespace FenlaRen
 
         Protected Overrides Function ProcessKeyMessage(ByRef m As System.Windows.Forms.Message) As Boolean
 
-            ' Each key message overwrites this; returning False leaves the key unhandled.
+            ' Each key message overwrites this; the key then goes on as the picker's own.
             PreProcessKey = m.WParam.ToInt32
+            Return MyBase.ProcessKeyMessage(m)
 
         End Function
     End Class

@@ -24,6 +24,7 @@ Public Class TextEdit
 		' Each key message overwrites this, so it holds only the latest message's raw WParam, not
 		' a character.
 		PreProcessKey = m.WParam.ToInt32
+		Return MyBase.ProcessKeyMessage(m)
 	End Function
 End Class
 End Namespace
