@@ -52,14 +52,18 @@ Public Class ExportTests
         Dim html As String = File.ReadAllText(Export(Orders(), 2))
         Assert.Contains("<TR><TD></TD><TD>Widget</TD><TD>2</TD></TR>", html)
         Assert.Contains("<TD>Ann &quot;A&quot; & Co</TD>", html)
+        Assert.Contains("charset=utf-8", html)
         Assert.EndsWith("</TABLE></BODY></HTML>", html.TrimEnd())
     End Sub
 
     <Fact>
     Public Sub JsonParsesBackWithTheChildRowsInsideTheirParent()
-        Dim json As Object = New Web.Script.Serialization.JavaScriptSerializer().DeserializeObject(File.ReadAllText(Export(Orders(), 8)))
+        Dim ds As DataSet = Orders()
+        ds.Tables("order").Rows(1)("customer") = "Bob\Co" & vbCrLf & "Ltd"
+        Dim json As Object = New Web.Script.Serialization.JavaScriptSerializer().DeserializeObject(File.ReadAllText(Export(ds, 8)))
         Dim order As Object = json("orders")("order")
         Assert.Equal("Ann ""A"" & Co", order(0)("customer"))
+        Assert.Equal("Bob\Co" & vbCrLf & "Ltd", order(1)("customer"))
         Assert.Equal("Gadget", order(0)("item")(1)("name"))
         Assert.Equal("9", order(1)("item")(0)("qty"))
     End Sub
@@ -81,10 +85,10 @@ Public Class ExportTests
             Dim ns As New Xml.XmlNamespaceManager(doc.NameTable)
             ns.AddNamespace("w", "http://schemas.openxmlformats.org/wordprocessingml/2006/main")
             Dim texts As New List(Of String)
-            For Each t As Xml.XmlNode In doc.SelectNodes("//w:p[w:r/w:t='Widget']/w:r/w:t", ns)
+            For Each t As Xml.XmlNode In doc.SelectNodes("//w:p[w:r/w:t='Widget' or w:r/w:t='1']/w:r/w:t", ns)
                 texts.Add(t.InnerText)
             Next
-            Assert.Equal({"Widget", "2"}, texts)
+            Assert.Equal({"1", "Ann ""A"" & Co", "Widget", "2"}, texts)
             Assert.NotNull(zip.GetEntry("[Content_Types].xml"))
         End Using
     End Sub

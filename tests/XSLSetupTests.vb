@@ -78,4 +78,41 @@ Public Class XSLSetupTests
         End Try
         Assert.Equal({"First NamePrice#", "Ann LeeNo#5"}, Rows(page))
     End Sub
+
+    <Fact>
+    Public Sub EachRootTableHasItsHeaderAboveItsFirstRow()
+        Glob.NodeTyp = "shop"
+        Dim ds As New DataSet
+        ds.ReadXml(New StringReader("<shop><order><id>1</id></order><order><id>2</id></order><supplier><name>Acme</name></supplier></shop>"))
+        Assert.Equal({"id", "1", "2", "name", "Acme"}, Rows(SetupAndTransform(ds, Sub(oXSL) oXSL.Refresh())))
+    End Sub
+
+    <Fact>
+    Public Sub CancelInTheFontDialogLeavesTheFontAndStyle()
+        Dim oXSL As New frmXSLSetup
+        oXSL.txtbxTitleFont.Text = "Arial"
+        oXSL.txtbxTitleStyle.Text = "Bold, Italic"
+        oXSL.txtbxTitleSize.Text = "10"
+        Using d As New DialogDriver
+            d.On(Of Form)(Sub(f) f.Close())
+            GetType(frmXSLSetup).GetMethod("Button1_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oXSL, {oXSL.Button1, EventArgs.Empty})
+            Assert.True(d.Done)
+        End Using
+        Assert.Equal({"Arial", "Bold, Italic"}, {oXSL.txtbxTitleFont.Text, oXSL.txtbxTitleStyle.Text})
+    End Sub
+
+    <Fact>
+    Public Sub AStylesheetThatCannotBeWrittenIsReportedAndTheSaveDialogStaysOpen()
+        Dim oXSL As New frmXSLSetup
+        oXSL.DBDataSet = ExportTests.Orders()
+        oXSL.dlgSave.FileName = dir & "missing" & Path.DirectorySeparatorChar & "orders.xsl"
+        Dim args As New ComponentModel.CancelEventArgs
+        Using d As New DialogDriver
+            d.OnMessage()
+            GetType(FileDialog).GetMethod("OnFileOk", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oXSL.dlgSave, {args})
+            Assert.True(d.Done)
+        End Using
+        Assert.True(args.Cancel)
+        Assert.Null(oXSL.XSLfileName)
+    End Sub
 End Class

@@ -247,9 +247,13 @@ Public Class frmConvert
         Return New PdfSharp.Drawing.XFont(IIf(sName.StartsWith("Courier"), "Courier New", IIf(sName.StartsWith("Times"), "Times New Roman", "Arial")), nSize, nStyle)
     End Function
 
-    ''' <summary>A value as it may stand between JSON quotes.</summary>
+    ''' <summary>A value as it may stand between JSON quotes; the other control characters as \u00XX.</summary>
     Private Function JsonText(ByVal v As String) As String
-        Return Replace(Replace(Replace(Replace(Replace(v, "\", "\\"), """", "\"""), vbCr, "\r"), vbLf, "\n"), vbTab, "\t")
+        v = Replace(Replace(Replace(Replace(Replace(v, "\", "\\"), """", "\"""), vbCr, "\r"), vbLf, "\n"), vbTab, "\t")
+        For c As Integer = 0 To 31
+            v = Replace(v, ChrW(c), "\u" & Hex(c).PadLeft(4, "0"c))
+        Next
+        Return v
     End Function
 
     '==========================================================================

@@ -306,15 +306,16 @@ Public Class frmXSLSetup
         ' the dialog opens. The current box values seed the dialog, so it opens on the present
         ' choice.
         dlgFont.Font = New System.Drawing.Font(txtbxTitleFont.Text, CInt(txtbxTitleSize.Text), DBTreeView.FontValue(txtbxTitleStyle.Text))
-        ' The dialog result is not checked. On Cancel, dlgFont.Font stays as seeded above, so the
-        ' boxes get back their own values. The size is still rounded by CInt, for example 10.5
-        ' becomes 10 and 11.5 becomes 12.
-        dlgFont.ShowDialog()
-        txtbxTitleFont.Text = dlgFont.Font.Name
-        ' FontStyle.ToString gives names like "Bold" or "Bold, Italic". DBTreeView.FontValue reads
-        ' this box back by searching for those words, case-insensitively.
-        txtbxTitleStyle.Text = dlgFont.Font.Style.ToString()
-        txtbxTitleSize.Text = CStr(CInt(dlgFont.Font.Size))
+        ' On Cancel the boxes keep their text: the seeded font may carry another name, that of
+        ' the font that stands in for a family not installed. On OK the size is rounded by CInt,
+        ' for example 10.5 becomes 10 and 11.5 becomes 12.
+        If dlgFont.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtbxTitleFont.Text = dlgFont.Font.Name
+            ' FontStyle.ToString gives names like "Bold" or "Bold, Italic". DBTreeView.FontValue reads
+            ' this box back by searching for those words, case-insensitively.
+            txtbxTitleStyle.Text = dlgFont.Font.Style.ToString()
+            txtbxTitleSize.Text = CStr(CInt(dlgFont.Font.Size))
+        End If
     End Sub
 
     Private Sub Button2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button2.Click, pnlTitleFClr.Click
@@ -341,10 +342,11 @@ Public Class frmXSLSetup
 
     Private Sub ButtonO1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO1.Click
         dlgFont.Font = New System.Drawing.Font(txtbxOddFont.Text, CInt(txtbxOddSize.Text), DBTreeView.FontValue(txtbxOddStyle.Text))
-        dlgFont.ShowDialog()
-        txtbxOddFont.Text = dlgFont.Font.Name
-        txtbxOddStyle.Text = dlgFont.Font.Style.ToString()
-        txtbxOddSize.Text = CStr(CInt(dlgFont.Font.Size))
+        If dlgFont.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtbxOddFont.Text = dlgFont.Font.Name
+            txtbxOddStyle.Text = dlgFont.Font.Style.ToString()
+            txtbxOddSize.Text = CStr(CInt(dlgFont.Font.Size))
+        End If
     End Sub
 
     Private Sub ButtonO2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO2.Click, pnlOddFClr.Click
@@ -365,10 +367,11 @@ Public Class frmXSLSetup
 
     Private Sub ButtonE1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE1.Click
         dlgFont.Font = New System.Drawing.Font(txtbxEvenFont.Text, CInt(txtbxEvenSize.Text), DBTreeView.FontValue(txtbxEvenStyle.Text))
-        dlgFont.ShowDialog()
-        txtbxEvenFont.Text = dlgFont.Font.Name
-        txtbxEvenStyle.Text = dlgFont.Font.Style.ToString()
-        txtbxEvenSize.Text = CStr(CInt(dlgFont.Font.Size))
+        If dlgFont.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtbxEvenFont.Text = dlgFont.Font.Name
+            txtbxEvenStyle.Text = dlgFont.Font.Style.ToString()
+            txtbxEvenSize.Text = CStr(CInt(dlgFont.Font.Size))
+        End If
     End Sub
 
     Private Sub ButtonE2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE2.Click, pnlEvenFClr.Click
@@ -474,11 +477,11 @@ Public Class frmXSLSetup
     End Sub
     Private Function GetStyle(ByVal myStyle As String) As System.Drawing.FontStyle
         If InStr(UCase(myStyle), "BOLD") > 0 And InStr(UCase(myStyle), "ITALIC") > 0 Then
-            GetStyle = Drawing.FontStyle.Italic
+            GetStyle = Drawing.FontStyle.Bold Or Drawing.FontStyle.Italic
         ElseIf InStr(UCase(myStyle), "BOLD") > 0 Then
-            GetStyle = Drawing.FontStyle.Italic
-        ElseIf InStr(UCase(myStyle), "ITALIC") > 0 Then
             GetStyle = Drawing.FontStyle.Bold
+        ElseIf InStr(UCase(myStyle), "ITALIC") > 0 Then
+            GetStyle = Drawing.FontStyle.Italic
         Else
             GetStyle = Drawing.FontStyle.Regular
         End If
@@ -804,7 +807,10 @@ Public Class frmXSLSetup
             ' leaves XSLfileName holding the previous path.
             XSLfileName = dlgSave.FileName
         Catch ex As Exception
-
+            ' The user is told, and the save dialog stays open for another name or folder.
+            FileClose(fn)
+            MessageBox.Show(ex.Message, Glob.MsgTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            eventArgs.Cancel = True
         End Try
     End Sub
 

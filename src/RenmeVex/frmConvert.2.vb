@@ -136,7 +136,7 @@ Partial Public Class frmConvert
                 ' "orders.xml" gives "orders".
                 If ext = "jso" Then
                     objWriter.WriteLine("{" + vbCrLf + "  """ +
-                                        IO.Path.GetFileNameWithoutExtension(DBDataSet.DataSetName) + """: {")
+                                        JsonText(IO.Path.GetFileNameWithoutExtension(DBDataSet.DataSetName)) + """: {")
                 End If
 
                 ' This counts the top-level tables so the last JSON array can be written without a
@@ -182,16 +182,22 @@ Partial Public Class frmConvert
                                 End If
                             Next
                             If Trim(Temp) <> "" Then objWriter.WriteLine(Temp)
+                            Temp = ""
                             If ext = "htm" Then objWriter.WriteLine(IIf(HTMLtype = 1, "</div>", "</TR>"))
                             If ext = "doc" Then
                                 objWriter.WriteLine("</w:p><w:p w:rsidR='00B1463D' w:rsidRDefault='00B1463D'>")
                             End If
                             If ext = "xls" Then objWriter.WriteLine("</row>")
                         End If
-                        If ext = "jso" Then objWriter.WriteLine("    """ + MyTable.TableName + """: [")
+                        If ext = "jso" Then objWriter.WriteLine("    """ + JsonText(MyTable.TableName) + """: [")
 
                         Dim fFlag As Boolean = False
                         Dim cRow As Integer = 1
+                        ' The last visible column ends a row with no separator after it.
+                        Dim lastCol As DataColumn = Nothing
+                        For Each col As DataColumn In MyTable.Columns
+                            If col.ColumnMapping <> MappingType.Hidden Then lastCol = col
+                        Next
                         For Each dr As DataRow In MyTable.Rows
                             Temp = IIf(ext = "jso", "    {" + vbCrLf, "")
                             firsttime = True
@@ -242,19 +248,19 @@ Partial Public Class frmConvert
                                     Select Case ext
                                         Case "txt", "pdf"
                                             Temp += dr.Item(col).ToString +
-                                                    IIf(col.Ordinal = MyTable.Columns.Count - 1, "", vbTab)
+                                                    IIf(col Is lastCol, "", vbTab)
                                         Case "jso"
                                             ' Every value, numbers included, is written as a
                                             ' quoted string.
-                                            Temp += "      """ + col.ColumnName + """" + ": " + """" +
+                                            Temp += "      """ + JsonText(col.ColumnName) + """" + ": " + """" +
                                                     JsonText(dr.Item(col).ToString().Trim()) + """" +
-                                                    IIf(col.Ordinal = MyTable.Columns.Count - 1, "", "," + vbCrLf)
+                                                    IIf(col Is lastCol, "", "," + vbCrLf)
                                         Case "csv"
                                             ' CSV fields are never quoted, so commas inside a
                                             ' value become periods to keep the column count. For
                                             ' example, "1,5" is written as "1.5".
                                             Temp += Replace(dr.Item(col).ToString, ",", ".") +
-                                                    IIf(col.Ordinal = MyTable.Columns.Count - 1, "", ",")
+                                                    IIf(col Is lastCol, "", ",")
                                         Case "htm"
                                             If HTMLtype = 1 Then
                                                 ' Angle brackets become "|" so that cell text cannot

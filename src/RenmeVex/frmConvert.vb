@@ -106,7 +106,8 @@ Partial Public Class frmConvert
                     DbCommand = New OleDbCommand(sCT, dbConnType)
                     DbCommand.ExecuteNonQuery()
                     DbCommand.Cancel()
-                Catch ign As Exception
+                Catch eFK As Exception
+                    MessageBox.Show(eFK.Message + vbLf + "The following SQL statement cannot be accomplished:" + vbLf + sCT, Glob.MsgTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     dbConnType.Close()
                     btnOk.Enabled = True
                     Exit Sub
@@ -392,7 +393,7 @@ Partial Public Class frmConvert
             ' Returns the first row after everything written for this row and its descendants.
             Return nRowNum
         Catch ex As Exception
-            Exit Function
+            Return nRowNum
         End Try
 
     End Function

@@ -304,6 +304,7 @@ Partial Public Class frmXSLSetup
             ' dialog closes sees a file that was actually written.
             XSLfileName = dlgSave.FileName
         Catch ex As Exception
+            FileClose(filenum)
         End Try
     End Sub
 End Class
