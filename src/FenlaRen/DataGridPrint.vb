@@ -93,6 +93,20 @@ Public Class DataGridPrint
 
     End Function
 
+    ''' <summary>The paper's width as the page is turned: its height in landscape.</summary>
+    Private ReadOnly Property PageWidth() As Single
+        Get
+            Return IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Height, _Document.DefaultPageSettings.PaperSize.Width)
+        End Get
+    End Property
+
+    ''' <summary>The paper's height as the page is turned: its width in landscape.</summary>
+    Private ReadOnly Property PageHeight() As Single
+        Get
+            Return IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Width, _Document.DefaultPageSettings.PaperSize.Height)
+        End Get
+    End Property
+
     ''' <summary>
     ''' The title and header row are drawn on every page, above that page's rows.
     ''' </summary>
@@ -124,7 +138,7 @@ Public Class DataGridPrint
                     End While
 
                     ' Right-to-left, the band ends at the right margin, where the table starts.
-                    Dim r As New RectangleF(IIf(_RightToLeft, IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Height, _Document.DefaultPageSettings.PaperSize.Width) - _Document.DefaultPageSettings.Margins.Right - width, _DrawingPosX), _DrawingPosY, width, g.MeasureString(TitleText, TitleFont).Height)
+                    Dim r As New RectangleF(IIf(_RightToLeft, PageWidth - _Document.DefaultPageSettings.Margins.Right - width, _DrawingPosX), _DrawingPosY, width, g.MeasureString(TitleText, TitleFont).Height)
 
                     Dim rec As RectangleF = r
 
@@ -143,7 +157,7 @@ Public Class DataGridPrint
                 ' Right-to-left starts at the right margin and draws each cell to the left of the
                 ' cursor. With paper width 850 and right margin 100, a first column 120 wide
                 ' covers 630 to 750.
-                _DrawingPosX = IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Height, _Document.DefaultPageSettings.PaperSize.Width) - _Document.DefaultPageSettings.Margins.Right
+                _DrawingPosX = PageWidth - _Document.DefaultPageSettings.Margins.Right
                 mString.FormatFlags = StringFormatFlags.DirectionRightToLeft
 
             Else
@@ -187,7 +201,7 @@ Public Class DataGridPrint
             End While
 
             If _RightToLeft Then
-                _DrawingPosX = IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Height, _Document.DefaultPageSettings.PaperSize.Width) - _Document.DefaultPageSettings.Margins.Right
+                _DrawingPosX = PageWidth - _Document.DefaultPageSettings.Margins.Right
             Else
 
                 _DrawingPosX = _StartPosX
@@ -210,7 +224,7 @@ Public Class DataGridPrint
             PageCounter += 1
 
             If _RightToLeft Then
-                _DrawingPosX = IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Height, _Document.DefaultPageSettings.PaperSize.Width) - _Document.DefaultPageSettings.Margins.Right
+                _DrawingPosX = PageWidth - _Document.DefaultPageSettings.Margins.Right
                 mString.FormatFlags = StringFormatFlags.DirectionRightToLeft
             Else
                 _DrawingPosX = _StartPosX
@@ -269,7 +283,7 @@ Public Class DataGridPrint
                     j += 1
                 End While
                 If _RightToLeft Then
-                    _DrawingPosX = IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Height, _Document.DefaultPageSettings.PaperSize.Width) - _Document.DefaultPageSettings.Margins.Right
+                    _DrawingPosX = PageWidth - _Document.DefaultPageSettings.Margins.Right
                 Else
                     _DrawingPosX = _StartPosX
                 End If
@@ -283,7 +297,7 @@ Public Class DataGridPrint
 
                 ' The check comes after drawing, so the last row on a page may run past the bottom
                 ' margin.
-                If _DrawingPosY > IIf(_Document.DefaultPageSettings.Landscape, _Document.DefaultPageSettings.PaperSize.Width, _Document.DefaultPageSettings.PaperSize.Height) - _Document.DefaultPageSettings.Margins.Bottom Then
+                If _DrawingPosY > PageHeight - _Document.DefaultPageSettings.Margins.Bottom Then
                     Return True
                 End If
 

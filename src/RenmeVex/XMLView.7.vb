@@ -83,13 +83,14 @@ Partial Public Class XMLView
                     If lngPos1 > 0 And lngPos2 - lngPos1 > 2 Then
                         ' The searched span runs from "<" up to the caret. A space before the
                         ' first ">" ends the tag name if there is one, otherwise ">".
-                        lngPos3 = InStr(Split(Mid(.Text, lngPos1, lngPos2 - lngPos1 + 1), ">")(0), " ")
+                        Dim strTag As String = Split(Mid(.Text, lngPos1, lngPos2 - lngPos1 + 1), ">")(0)
+                        lngPos3 = InStr(strTag, " ")
 
                         If lngPos3 = 0 Then
                             lngPos3 = InStr(Mid(.Text, lngPos1, lngPos2 - lngPos1 + 1), ">")
                         End If
                         ' A closing or self-closing tag ("</item>", "<item/>") needs no closing tag.
-                        If lngPos3 > 0 AndAlso Mid(.Text, lngPos1 + 1, 1) <> "/" AndAlso Strings.Right(Split(Mid(.Text, lngPos1, lngPos2 - lngPos1 + 1), ">")(0), 1) <> "/" Then
+                        If lngPos3 > 0 AndAlso Mid(.Text, lngPos1 + 1, 1) <> "/" AndAlso Strings.Right(strTag, 1) <> "/" Then
 
                             ' Mid takes lngPos3 - 1 characters, one more than the tag name, so the
                             ' delimiter comes along and Replace drops it when it is ">". Example:
