@@ -66,7 +66,7 @@ Partial Class frmConvert
         Me.ListView1.SmallImageList = Me.ImageList1
         Me.ListView1.TabIndex = 0
         Me.ListView1.View = System.Windows.Forms.View.List
-        ' Each item's Tag is the file extension; its first three letters name the job.
+        ' Each item's Tag is the file extension; its first three letters pick the export.
         Me.ListView1.Items.AddRange(New System.Windows.Forms.ListViewItem() { _
             New System.Windows.Forms.ListViewItem("TXT", 11) With {.Tag = "txt"}, _
             New System.Windows.Forms.ListViewItem("CSV", 12) With {.Tag = "csv"}, _

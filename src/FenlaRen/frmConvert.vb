@@ -124,8 +124,9 @@ Public Class frmConvert
     End Sub
 
     ''' <summary>
-    ''' Creates and fills each root table in the database behind the connection; AlterRelations
-    ''' then adds their descendants. The first hidden column of a root table is its key.
+    ''' Creates and fills each root table in the database behind the connection;
+    ''' ExportChildTables then adds their descendants. The first hidden column of a root table is
+    ''' its key.
     ''' </summary>
     Private Sub ExportToDatabase(ByVal sConnection As String)
         Dim dbConn As New OleDb.OleDbConnection(sConnection)
@@ -133,16 +134,16 @@ Public Class frmConvert
             dbConn.Open()
             For Each dt As DataTable In DBDataSet.Tables
                 If dt.ParentRelations.Count = 0 Then
-                    Dim sCT As String = "Create table " + EncloseWithBrackets(dt.TableName, True) + "_ ("
-                    Dim sCS As String = "Insert into " + EncloseWithBrackets(dt.TableName, True) + "_ ("
+                    Dim sCT As String = "Create table " + ValidDbName(dt.TableName, True) + "_ ("
+                    Dim sCS As String = "Insert into " + ValidDbName(dt.TableName, True) + "_ ("
                     Dim sValues As String = ""
                     Dim bKey As Boolean = False
                     For Each dc As DataColumn In dt.Columns
-                        Dim sCulName As String = EncloseWithBrackets(dc.ColumnName, False) + "_"
+                        Dim sCulName As String = ValidDbName(dc.ColumnName, False) + "_"
                         Dim sCulType As String
                         Dim lDataType As Integer = G.ColumnDataType(Mid(dc.DataType.ToString, 8))
                         If lDataType < 2 Then sCulType = IIf(Glob.nDatabaseType = 0, "Memo", "varchar(255)") Else If lDataType = 2 Then sCulType = "DateTime" Else If lDataType = 5 Then sCulType = IIf(Glob.nDatabaseType = 0, "Logical", "numeric") Else sCulType = IIf(Glob.nDatabaseType = 0, "Double", "numeric")
-                        sCT += sCulName + " " + sCulType + IIf(dc.ColumnMapping = MappingType.Hidden And Not bKey, " CONSTRAINT " + EncloseWithBrackets(dt.TableName, True) + "_" + sCulName + " PRIMARY KEY", "") + ", "
+                        sCT += sCulName + " " + sCulType + IIf(dc.ColumnMapping = MappingType.Hidden And Not bKey, " CONSTRAINT " + ValidDbName(dt.TableName, True) + "_" + sCulName + " PRIMARY KEY", "") + ", "
                         bKey = bKey Or dc.ColumnMapping = MappingType.Hidden
                         sCS += sCulName + ", "
                         sValues += "?,"
@@ -150,7 +151,7 @@ Public Class frmConvert
                     Dim DbCommand As New OleDb.OleDbCommand(Mid(sCT, 1, Len(sCT) - 2) + ")", dbConn)
                     DbCommand.ExecuteNonQuery()
                     sCS = Mid(sCS, 1, Len(sCS) - 2) + ") values (" + Mid(sValues, 1, Len(sValues) - 1) + ")"
-                    ' As in AlterRelations, the demo edition replaces the text of every second row.
+                    ' As in ExportChildTables, the demo edition replaces the text of every second row.
                     Dim i As Integer = 1
                     For Each DRt As DataRow In dt.Rows
                         DbCommand = New OleDb.OleDbCommand(sCS, dbConn)
@@ -162,7 +163,7 @@ Public Class frmConvert
                         DbCommand.ExecuteNonQuery()
                         i = i + 1
                     Next
-                    AlterRelations(dt, dbConn)
+                    ExportChildTables(dt, dbConn)
                 End If
             Next
             dbConn.Close()
@@ -257,19 +258,19 @@ Public Class frmConvert
     End Function
 
     '==========================================================================
-    'Процедура PopHtml
+    'Процедура WriteChildRows
     'Призначення :  Запис у файл рядків усіх вкладених таблиць рядка RW
     'Вхідні змінні : 
-    '           - dbCol, RW   : поточна таблиця і рядок
+    '           - dtParent, RW : поточна таблиця і рядок
     '           - s           : файл, у який пишемо
-    '           - ValueCount  : рівень вкладеності
+    '           - nLevel      : рівень вкладеності
     '           - Type        : формат тексту (txt, pdf, csv, htm, doc, jso)
     '==========================================================================
-    Private Sub PopHtml(ByVal dbCol As DataTable, ByVal RW As DataRow, ByVal s As System.IO.StreamWriter, ByVal ValueCount As Integer, ByVal Type As String)
+    Private Sub WriteChildRows(ByVal dtParent As DataTable, ByVal RW As DataRow, ByVal s As System.IO.StreamWriter, ByVal nLevel As Integer, ByVal Type As String)
 
         Dim Indent As String = ""                   'відступ відповідно до рівня вкладеності
         Dim nRel As Integer = 0
-        For CN As Integer = 1 To ValueCount
+        For CN As Integer = 1 To nLevel
             Select Case Type
                 Case "txt", "pdf"
                     Indent = Indent + ControlChars.Tab
@@ -284,7 +285,7 @@ Public Class frmConvert
             End Select
         Next
 
-        For Each Rl As DataRelation In dbCol.ChildRelations
+        For Each Rl As DataRelation In dtParent.ChildRelations
             Dim Rows() As DataRow = RW.GetChildRows(Rl)
             nRel += 1
             If Type = "jso" Then s.WriteLine(Indent + "  """ + JsonText(Rl.ChildTable.TableName) + """: [")
@@ -292,62 +293,62 @@ Public Class frmConvert
             Dim bField As Boolean = Glob.ShowConvertFields And Not Glob.ShowConvertFieldsFirstRow And Rows.Length > 0 And Type <> "jso"
             For nRow As Integer = IIf(bField, 0, 1) To Rows.Length
                 Dim drw As DataRow = Rows(Math.Max(nRow - 1, 0))
-                Dim Count As Boolean = False            'ознака, щоб не ставити зайвий відступ
+                Dim bStarted As Boolean = False         'ознака, щоб не ставити зайвий відступ
                 If Type = "jso" Then s.Write(Indent + "    {")
                 For ColCount As Integer = 0 To drw.ItemArray.Length - 1
                     If drw.Table.Columns(ColCount).ColumnMapping <> MappingType.Hidden Then
                         Dim v As String = IIf(nRow = 0, drw.Table.Columns(ColCount).ColumnName, drw(ColCount).ToString)
-                        If Not Count And Type <> "jso" Then
+                        If Not bStarted And Type <> "jso" Then
                             s.Write(IIf(Type = "htm", IIf(HTMLtype = 1, "<div class=""divRow"">", "<TR>"), "") + Indent)
                         End If
 
                         Select Case Type
                             Case "txt", "pdf"
-                                s.Write(IIf(Count, ControlChars.Tab, "") + v)
+                                s.Write(IIf(bStarted, ControlChars.Tab, "") + v)
                             Case "csv"
-                                s.Write(IIf(Count, ",", "") + Replace(v, ",", "."))
+                                s.Write(IIf(bStarted, ",", "") + Replace(v, ",", "."))
                             Case "htm"
                                 v = Replace(Replace(Replace(v, ">", "|"), "<", "|"), """", "&quot;")
                                 If nRow = 0 Then v = "<B>" + v + "</B>"
                                 s.Write(IIf(HTMLtype = 1, "<div class=""divCell"">" + v + "</div>", "<TD>" + v + "</TD>"))
                             Case "doc"
-                                s.Write("<w:r>" + IIf(nRow = 0, "<w:rPr><w:b /></w:rPr>", "") + IIf(Count, "<w:tab />", "") + "<w:t>" + Security.SecurityElement.Escape(v) + "</w:t></w:r>")
+                                s.Write("<w:r>" + IIf(nRow = 0, "<w:rPr><w:b /></w:rPr>", "") + IIf(bStarted, "<w:tab />", "") + "<w:t>" + Security.SecurityElement.Escape(v) + "</w:t></w:r>")
                             Case "jso"
-                                s.Write(IIf(Count, ", ", "") + """" + JsonText(drw.Table.Columns(ColCount).ColumnName) + """: """ + JsonText(v.Trim()) + """")
+                                s.Write(IIf(bStarted, ", ", "") + """" + JsonText(drw.Table.Columns(ColCount).ColumnName) + """: """ + JsonText(v.Trim()) + """")
                         End Select
-                        Count = True
+                        bStarted = True
                     End If
                 Next
                 If Type = "jso" Then
                     ' A row whose table has children holds their arrays after its own values.
                     If Rl.ChildTable.ChildRelations.Count > 0 Then
-                        s.WriteLine(IIf(Count, ",", ""))
-                        PopHtml(Rl.ChildTable, drw, s, ValueCount + 1, Type)
+                        s.WriteLine(IIf(bStarted, ",", ""))
+                        WriteChildRows(Rl.ChildTable, drw, s, nLevel + 1, Type)
                         s.Write(Indent + "    ")
                     End If
                     s.WriteLine("}" + IIf(nRow < Rows.Length, ",", ""))
                 Else
-                    If Count Then
+                    If bStarted Then
                         s.WriteLine(IIf(Type = "htm", IIf(HTMLtype = 1, "</div>", "</TR>"), IIf(Type = "doc", "</w:p><w:p w:rsidR='00B1463D' w:rsidRDefault='00B1463D'>", "")))
                     End If
-                    If nRow > 0 Then PopHtml(Rl.ChildTable, drw, s, ValueCount + 1, Type)
+                    If nRow > 0 Then WriteChildRows(Rl.ChildTable, drw, s, nLevel + 1, Type)
                 End If
             Next
-            If Type = "jso" Then s.WriteLine(Indent + "  ]" + IIf(nRel < dbCol.ChildRelations.Count, ",", ""))
+            If Type = "jso" Then s.WriteLine(Indent + "  ]" + IIf(nRel < dtParent.ChildRelations.Count, ",", ""))
         Next
 
     End Sub
 
     '==========================================================================
-    'Функція EncloseWithBrackets
+    'Функція ValidDbName
     'Призначення :  Формуємо назву таблиці бази без недопустимих символів
     'Вхідні змінні : 
     '           - ST, String   : Назва таблиці MDB
     '           - Rec, Boolean : призначення для рядків
     'Вихідні змінні : перетворена назва таблиці
     '==========================================================================
-    Private Function EncloseWithBrackets(ByVal ST As String, Optional ByVal Rec As Boolean = False) As String
-        EncloseWithBrackets = ""
+    Private Function ValidDbName(ByVal ST As String, Optional ByVal Rec As Boolean = False) As String
+        ValidDbName = ""
         Dim StrIn As String, StrOut As String                                       'Назва поля, символ
         Dim CharCount As Integer, ASCII_Ti As Integer                               'Лічильник символів, код символа
         ST = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(ST), 1, 63)       'Видаляємо з поля пусті символи на початку та вкінці поля й обрізаємо назву до 63 символів
@@ -361,10 +362,10 @@ Public Class frmConvert
                     StrIn = "_"                                                         'то його код переводимо в "_"
                 End If
             End If
-            EncloseWithBrackets = EncloseWithBrackets & StrIn                             'Формуємо назву поля проходячи по всіх символах рядка
+            ValidDbName = ValidDbName & StrIn                             'Формуємо назву поля проходячи по всіх символах рядка
         Next
-        StrOut = Microsoft.VisualBasic.Mid(EncloseWithBrackets, 1, 63)      'Обрізаємо назву до 63-х символів
-        EncloseWithBrackets = StrOut                                                                           'Повертаємо сформовану назву
+        StrOut = Microsoft.VisualBasic.Mid(ValidDbName, 1, 63)      'Обрізаємо назву до 63-х символів
+        ValidDbName = StrOut                                                                           'Повертаємо сформовану назву
     End Function
 
 #Region "Init DataTable & array Columns by final database"

@@ -149,7 +149,7 @@ Partial Public Class frmConvert
 
                 For Each MyTable As DataTable In DBDataSet.Tables
                     ' Only tables without a parent relation are walked here. Rows of child tables
-                    ' appear only through PopHtml under their parent row.
+                    ' appear only through WriteChildRows under their parent row.
                     If MyTable.ParentRelations.Count = 0 Then
                         firsttime = True
                         If Glob.ShowConvertFields And Not Glob.ShowConvertFieldsFirstRow Then
@@ -312,7 +312,7 @@ Partial Public Class frmConvert
                             If ext = "xls" Then objWriter.WriteLine("</row>")
                             ' This runs after the parent row has been written, so its output lands
                             ' beneath that row. For xls, it also runs after the row is closed.
-                            PopHtml(MyTable, dr, objWriter, 1, ext)
+                            WriteChildRows(MyTable, dr, objWriter, 1, ext)
 
                             ' cRow is 1-based, so every object except the table's last one gets a
                             ' comma.

@@ -9,7 +9,7 @@ Partial Public Class frmConvert
     ''' column name also suffixed "_", copies its rows, then recurses into that table's own
     ''' children.
     ''' </summary>
-    Private Sub AlterRelations(ByVal dt As DataTable, ByVal dbConnType As OleDbConnection)
+    Private Sub ExportChildTables(ByVal dt As DataTable, ByVal dbConn As OleDbConnection)
         Dim s As String
         Dim sCS As String
         Dim sCT As String
@@ -20,15 +20,15 @@ Partial Public Class frmConvert
             For Each DR In dt.ChildRelations
                 Dim dbt As DataTable = DR.ChildTable
 
-                sCS = "Insert into " + EncloseWithBrackets(dbt.TableName, True) + "_ ("
-                sCT = "Create table " + EncloseWithBrackets(dbt.TableName, True) + "_ ("
+                sCS = "Insert into " + ValidDbName(dbt.TableName, True) + "_ ("
+                sCT = "Create table " + ValidDbName(dbt.TableName, True) + "_ ("
                 Dim sCulName As String
                 Dim sCulType As String
 
 
                 Dim dc As DataColumn
                 For Each dc In dbt.Columns
-                    sCulName = EncloseWithBrackets(dc.ColumnName, False) + "_"
+                    sCulName = ValidDbName(dc.ColumnName, False) + "_"
                     ' Mid(..., 8) drops the 7-character "System." prefix, so "System.String" is
                     ' looked up as "String".
                     Dim lDataType As Integer = g.ColumnDataType(Mid(dc.DataType.ToString, 8))
@@ -41,7 +41,7 @@ Partial Public Class frmConvert
                     ' A hidden column other than the relation's first child column gets PRIMARY
                     ' KEY; with nDatabaseType 0, bpActive then limits this to the first such
                     ' column.
-                    sCT += sCulName + " " + sCulType + IIf(dc.ColumnMapping = MappingType.Hidden And dc.ColumnName <> DR.ChildColumns(0).ColumnName And bpActive = False, " CONSTRAINT " + EncloseWithBrackets(dbt.TableName, True) + "_" + sCulName + " PRIMARY KEY", "") + ", "
+                    sCT += sCulName + " " + sCulType + IIf(dc.ColumnMapping = MappingType.Hidden And dc.ColumnName <> DR.ChildColumns(0).ColumnName And bpActive = False, " CONSTRAINT " + ValidDbName(dbt.TableName, True) + "_" + sCulName + " PRIMARY KEY", "") + ", "
                     If Glob.nDatabaseType = 0 And dc.ColumnMapping = MappingType.Hidden And dc.ColumnName <> DR.ChildColumns(0).ColumnName And bpActive = False Then
                         bpActive = True
                     End If
@@ -53,7 +53,7 @@ Partial Public Class frmConvert
                 sCS = Mid(sCS, 1, Len(sCS) - 2) + ") values ("
 
                 Try
-                    DbCommand = New OleDbCommand(sCT, dbConnType)
+                    DbCommand = New OleDbCommand(sCT, dbConn)
                     DbCommand.ExecuteNonQuery()
                     DbCommand.Cancel()
                 Catch eCT As OleDbException
@@ -61,24 +61,24 @@ Partial Public Class frmConvert
                     ' hidden column is marked PRIMARY KEY.
                     Try 'Try again giving a primary key
 
-                        sCS = "Insert into " + EncloseWithBrackets(dbt.TableName, True) + "_ ("
-                        sCT = "Create table " + EncloseWithBrackets(dbt.TableName, True) + "_ ("
+                        sCS = "Insert into " + ValidDbName(dbt.TableName, True) + "_ ("
+                        sCT = "Create table " + ValidDbName(dbt.TableName, True) + "_ ("
 
 
                         For Each dc In dbt.Columns
-                            sCulName = EncloseWithBrackets(dc.ColumnName, False) + "_"
+                            sCulName = ValidDbName(dc.ColumnName, False) + "_"
                             Dim lDataType As Integer = g.ColumnDataType(Mid(dc.DataType.ToString, 8))
 
                             If lDataType < 2 Then sCulType = IIf(Glob.nDatabaseType = 0, "Memo", "varchar(255)") Else If lDataType = 2 Then sCulType = "DateTime" Else If lDataType = 5 Then sCulType = IIf(Glob.nDatabaseType = 0, "Logical", "numeric") Else sCulType = IIf(Glob.nDatabaseType = 0, "Double", "numeric")
 
-                            sCT += sCulName + " " + sCulType + IIf(dc.ColumnMapping = MappingType.Hidden And dc.ColumnName <> DR.ChildColumns(0).ColumnName, " CONSTRAINT " + EncloseWithBrackets(dbt.TableName, True) + "_" + sCulName + " PRIMARY KEY", "") + ", "
+                            sCT += sCulName + " " + sCulType + IIf(dc.ColumnMapping = MappingType.Hidden And dc.ColumnName <> DR.ChildColumns(0).ColumnName, " CONSTRAINT " + ValidDbName(dbt.TableName, True) + "_" + sCulName + " PRIMARY KEY", "") + ", "
                             sCS += sCulName + ", "
                         Next
 
 
                         sCT = Mid(sCT, 1, Len(sCT) - 2) + ")"
                         sCS = Mid(sCS, 1, Len(sCS) - 2) + ") values ("
-                        DbCommand = New OleDbCommand(sCT, dbConnType)
+                        DbCommand = New OleDbCommand(sCT, dbConn)
                         DbCommand.ExecuteNonQuery()
                         DbCommand.Cancel()
 
@@ -88,7 +88,7 @@ Partial Public Class frmConvert
                         ' stops this call.
                         If InStr(eCT_.Message, " already exist") = 0 Then
                             MessageBox.Show(eCT_.Message + vbLf + "Cannot create a table in the mdb database. It is possibly not correct Table/Column name." + vbLf + "The following SQL statement cannot be accomplished:" + vbLf + sCT + vbLf + "Please check your XML tags names.", Glob.MsgTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                            dbConnType.Close()
+                            dbConn.Close()
                             btnOk.Enabled = True
                             Exit Sub
                         End If
@@ -101,14 +101,14 @@ Partial Public Class frmConvert
                 ' Only the first column pair of the relation is used for the foreign key, and the
                 ' parent table must already exist, which holds because the caller creates it
                 ' before recursing here.
-                sCT = "ALTER TABLE " + EncloseWithBrackets(dbt.TableName, True) + "_ ADD CONSTRAINT " + DR.RelationName + " FOREIGN KEY (" + DR.ChildColumns(0).ColumnName + "_) REFERENCES " + EncloseWithBrackets(DR.ParentTable.TableName, True) + "_ (" + DR.ParentColumns(0).ColumnName + "_)"
+                sCT = "ALTER TABLE " + ValidDbName(dbt.TableName, True) + "_ ADD CONSTRAINT " + DR.RelationName + " FOREIGN KEY (" + DR.ChildColumns(0).ColumnName + "_) REFERENCES " + ValidDbName(DR.ParentTable.TableName, True) + "_ (" + DR.ParentColumns(0).ColumnName + "_)"
                 Try
-                    DbCommand = New OleDbCommand(sCT, dbConnType)
+                    DbCommand = New OleDbCommand(sCT, dbConn)
                     DbCommand.ExecuteNonQuery()
                     DbCommand.Cancel()
                 Catch eFK As Exception
                     MessageBox.Show(eFK.Message + vbLf + "The following SQL statement cannot be accomplished:" + vbLf + sCT, Glob.MsgTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    dbConnType.Close()
+                    dbConn.Close()
                     btnOk.Enabled = True
                     Exit Sub
                 End Try
@@ -146,7 +146,7 @@ Partial Public Class frmConvert
                     s = Mid(s, 1, Len(s) - 1) + ")"
                     Try
                         DbCommand.CommandText = s
-                        DbCommand.Connection = dbConnType
+                        DbCommand.Connection = dbConn
                         DbCommand.ExecuteNonQuery()
                         DbCommand.Cancel()
                     Catch ign As Exception
@@ -155,7 +155,7 @@ Partial Public Class frmConvert
                 Next
                 ' Recursing only after this table's rows are inserted lets grandchild foreign keys
                 ' reference a table that already holds its key values.
-                AlterRelations(dbt, dbConnType)
+                ExportChildTables(dbt, dbConn)
             Next
         Catch ex As Exception
         End Try
@@ -163,7 +163,7 @@ Partial Public Class frmConvert
 
     Private Sub WriteExcelFile(Optional ByVal bTitles As Boolean = False)
         Dim oExcel As XLSCreate.XLS_Create
-        Dim y As XLSCreate.XLS_Create.ValueTypes
+        Dim cellType As XLSCreate.XLS_Create.ValueTypes
         Dim xFile As System.IO.FileInfo
         Dim i As Integer = 1
         ' Rows are read from the view's underlying table, so the view's filter and sort do not
@@ -173,7 +173,7 @@ Partial Public Class frmConvert
             oExcel = New XLSCreate.XLS_Create
             With oExcel
                 Dim j As Integer = 1
-                Dim nRow As Long
+                Dim nCellFormat As Long
 
 
                 Try
@@ -225,8 +225,8 @@ Partial Public Class frmConvert
                         i = 1
                         For Each dc As DataColumn In dtView.Columns
                             If dc.ColumnMapping <> MappingType.Hidden Then
-                                y = XLSCreate.XLS_Create.ValueTypes.xlsText
-                                oExcel.WriteValue(y, XLSCreate.XLS_Create.CellFont.xlsFont1, XLSCreate.XLS_Create.CellAlignment.xlsCentreAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, j, i, dc.ColumnName, nRow)
+                                cellType = XLSCreate.XLS_Create.ValueTypes.xlsText
+                                oExcel.WriteValue(cellType, XLSCreate.XLS_Create.CellFont.xlsFont1, XLSCreate.XLS_Create.CellAlignment.xlsCentreAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, j, i, dc.ColumnName, nCellFormat)
                                 i = i + 1
                             End If
                         Next
@@ -252,8 +252,8 @@ Partial Public Class frmConvert
 
                                 ' Numeric-looking text is written as a number cell; everything
                                 ' else, including the demo notice, as text.
-                                If IsNumeric(Trim(AuxString)) Then y = XLSCreate.XLS_Create.ValueTypes.xlsnumber Else y = XLSCreate.XLS_Create.ValueTypes.xlsText
-                                oExcel.WriteValue(y, XLSCreate.XLS_Create.CellFont.xlsFont0, XLSCreate.XLS_Create.CellAlignment.xlsLeftAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, j, i, AuxString, nRow)
+                                If IsNumeric(Trim(AuxString)) Then cellType = XLSCreate.XLS_Create.ValueTypes.xlsnumber Else cellType = XLSCreate.XLS_Create.ValueTypes.xlsText
+                                oExcel.WriteValue(cellType, XLSCreate.XLS_Create.CellFont.xlsFont0, XLSCreate.XLS_Create.CellAlignment.xlsLeftAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, j, i, AuxString, nCellFormat)
                                 i = i + 1
                             End If
 
@@ -271,10 +271,10 @@ Partial Public Class frmConvert
     End Sub
 
     Private Sub WriteExcelFileSetTitle(ByVal oExcel As XLSCreate.XLS_Create)
-        Dim y As XLSCreate.XLS_Create.ValueTypes
+        Dim cellType As XLSCreate.XLS_Create.ValueTypes
         Try
             Dim j As Integer = 1
-            Dim nRow As Long
+            Dim nCellFormat As Long
             Dim i As Integer
             With oExcel
 
@@ -285,7 +285,7 @@ Partial Public Class frmConvert
                     For Each dt As DataTable In DBDataSet.Tables
                         For Each dc As DataColumn In dt.Columns
                             If dc.ColumnMapping <> MappingType.Hidden Then
-                                oExcel.WriteValue(XLSCreate.XLS_Create.ValueTypes.xlsText, XLSCreate.XLS_Create.CellFont.xlsFont1, XLSCreate.XLS_Create.CellAlignment.xlsLeftAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, j, i + 1, dc.ColumnName, nRow)
+                                oExcel.WriteValue(XLSCreate.XLS_Create.ValueTypes.xlsText, XLSCreate.XLS_Create.CellFont.xlsFont1, XLSCreate.XLS_Create.CellAlignment.xlsLeftAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, j, i + 1, dc.ColumnName, nCellFormat)
                                 i = i + 1
                             End If
                         Next
@@ -302,7 +302,7 @@ Partial Public Class frmConvert
 
                             For Each dc As DataColumn In DT.Columns
                                 If dc.ColumnMapping <> MappingType.Hidden Then
-                                    oExcel.WriteValue(XLSCreate.XLS_Create.ValueTypes.xlsText, XLSCreate.XLS_Create.CellFont.xlsFont1, XLSCreate.XLS_Create.CellAlignment.xlsLeftAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, j, i + 1, dc.ColumnName, nRow)
+                                    oExcel.WriteValue(XLSCreate.XLS_Create.ValueTypes.xlsText, XLSCreate.XLS_Create.CellFont.xlsFont1, XLSCreate.XLS_Create.CellAlignment.xlsLeftAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, j, i + 1, dc.ColumnName, nCellFormat)
                                     i = i + 1
                                 End If
                             Next
@@ -316,8 +316,8 @@ Partial Public Class frmConvert
                             i = 1
                             For Each dc As DataColumn In DT.Columns
                                 If dc.ColumnMapping <> MappingType.Hidden Then
-                                    If IsNumeric(Trim(DRt(dc).ToString)) Then y = XLSCreate.XLS_Create.ValueTypes.xlsnumber Else y = XLSCreate.XLS_Create.ValueTypes.xlsText
-                                    oExcel.WriteValue(y, XLSCreate.XLS_Create.CellFont.xlsFont0, XLSCreate.XLS_Create.CellAlignment.xlsLeftAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, j, i, DRt(dc).ToString, nRow)
+                                    If IsNumeric(Trim(DRt(dc).ToString)) Then cellType = XLSCreate.XLS_Create.ValueTypes.xlsnumber Else cellType = XLSCreate.XLS_Create.ValueTypes.xlsText
+                                    oExcel.WriteValue(cellType, XLSCreate.XLS_Create.CellFont.xlsFont0, XLSCreate.XLS_Create.CellAlignment.xlsLeftAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, j, i, DRt(dc).ToString, nCellFormat)
                                     i = i + 1
                                 End If
                             Next
@@ -338,10 +338,10 @@ Partial Public Class frmConvert
     ''' so direct children line up with root rows and each deeper level shifts one column right.
     ''' </summary>
     Private Function WriteSubExcelFile(ByVal DataTbl As DataTable, ByVal DataRw As DataRow, ByVal oExcel As XLSCreate.XLS_Create, ByVal nRowNum As Integer, ByVal nLevel As Integer) As Integer
-        Dim y As XLSCreate.XLS_Create.ValueTypes
+        Dim cellType As XLSCreate.XLS_Create.ValueTypes
         Try
             Dim j As Integer
-            Dim nRow As Long
+            Dim nCellFormat As Long
             Dim i As Integer
             Dim bField As Boolean
 
@@ -358,7 +358,7 @@ Partial Public Class frmConvert
                             j = nLevel
                             For Each dc As DataColumn In DRt2.Table.Columns
                                 If dc.ColumnMapping <> MappingType.Hidden Then
-                                    oExcel.WriteValue(XLSCreate.XLS_Create.ValueTypes.xlsText, XLSCreate.XLS_Create.CellFont.xlsFont1, XLSCreate.XLS_Create.CellAlignment.xlsLeftAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, nRowNum, j, dc.ColumnName, nRow)
+                                    oExcel.WriteValue(XLSCreate.XLS_Create.ValueTypes.xlsText, XLSCreate.XLS_Create.CellFont.xlsFont1, XLSCreate.XLS_Create.CellAlignment.xlsLeftAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, nRowNum, j, dc.ColumnName, nCellFormat)
                                     j = j + 1
                                 End If
                             Next
@@ -378,8 +378,8 @@ Partial Public Class frmConvert
                                     End If
                                 End If
 
-                                If IsNumeric(Trim(AuxString)) Then y = XLSCreate.XLS_Create.ValueTypes.xlsnumber Else y = XLSCreate.XLS_Create.ValueTypes.xlsText
-                                oExcel.WriteValue(y, XLSCreate.XLS_Create.CellFont.xlsFont0, XLSCreate.XLS_Create.CellAlignment.xlsLeftAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, nRowNum, j, AuxString, nRow)
+                                If IsNumeric(Trim(AuxString)) Then cellType = XLSCreate.XLS_Create.ValueTypes.xlsnumber Else cellType = XLSCreate.XLS_Create.ValueTypes.xlsText
+                                oExcel.WriteValue(cellType, XLSCreate.XLS_Create.CellFont.xlsFont0, XLSCreate.XLS_Create.CellAlignment.xlsLeftAlign, XLSCreate.XLS_Create.CellHiddenLocked.xlsNormal, nRowNum, j, AuxString, nCellFormat)
 
                                 j = j + 1
                             End If
