@@ -4,7 +4,7 @@ Public Class frmAccessFormats
     Public format As String
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click, btnCancel.Click
-        If CType(sender, XPButton) Is btnOk Then
+        If sender Is btnOk Then
             Result = True
             If r95.Checked Then
                 format = "95"
