@@ -17,20 +17,20 @@ Partial Class frmXSLSetup
 
     Friend WithEvents dlgFont As System.Windows.Forms.FontDialog
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents ProgressBar2 As System.Windows.Forms.Panel
-    Friend WithEvents ProgressBar1 As System.Windows.Forms.Panel
-    Friend WithEvents ProgressBar3 As System.Windows.Forms.Panel
+    Friend WithEvents pnlSeparator2 As System.Windows.Forms.Panel
+    Friend WithEvents pnlSeparator1 As System.Windows.Forms.Panel
+    Friend WithEvents pnlSeparator3 As System.Windows.Forms.Panel
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents ProgressBar4 As System.Windows.Forms.Panel
+    Friend WithEvents pnlSeparator4 As System.Windows.Forms.Panel
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents Label14 As System.Windows.Forms.Label
-    Friend WithEvents ProgressBar5 As System.Windows.Forms.Panel
+    Friend WithEvents pnlSeparator5 As System.Windows.Forms.Panel
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents Label16 As System.Windows.Forms.Label
     Friend WithEvents Label17 As System.Windows.Forms.Label
@@ -47,7 +47,7 @@ Partial Class frmXSLSetup
     Friend WithEvents chbx As System.Windows.Forms.CheckBox
     Friend WithEvents btnOk As XPButton
     Public WithEvents btnCancel As XPButton
-    Friend WithEvents ProgressBar6 As System.Windows.Forms.Panel
+    Friend WithEvents pnlSeparator6 As System.Windows.Forms.Panel
     Friend WithEvents btnView As XPButton
     Friend WithEvents dlgColor As System.Windows.Forms.ColorDialog
     Friend WithEvents txtbxTitleFont As System.Windows.Forms.TextBox

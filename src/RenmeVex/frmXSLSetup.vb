@@ -7,7 +7,7 @@ Partial Public Class frmXSLSetup
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.chbx = New System.Windows.Forms.CheckBox
-        Me.ProgressBar6 = New System.Windows.Forms.Panel
+        Me.pnlSeparator6 = New System.Windows.Forms.Panel
         Me.btnView = New XPButton
         Me.txtbxCellS = New System.Windows.Forms.TextBox
         Me.Label26 = New System.Windows.Forms.Label
@@ -31,9 +31,9 @@ Partial Public Class frmXSLSetup
         Me.txtbxBgClr = New System.Windows.Forms.TextBox
         Me.Label20 = New System.Windows.Forms.Label
         Me.Label21 = New System.Windows.Forms.Label
-        Me.ProgressBar5 = New System.Windows.Forms.Panel
+        Me.pnlSeparator5 = New System.Windows.Forms.Panel
         Me.Label19 = New System.Windows.Forms.Label
-        Me.ProgressBar3 = New System.Windows.Forms.Panel
+        Me.pnlSeparator3 = New System.Windows.Forms.Panel
         Me.pnlEvenBClr = New System.Windows.Forms.Panel
         Me.ButtonE3 = New XPButton
         Me.txtbxEvenBClr = New System.Windows.Forms.TextBox
@@ -65,7 +65,7 @@ Partial Public Class frmXSLSetup
         Me.Label9 = New System.Windows.Forms.Label
         Me.Label10 = New System.Windows.Forms.Label
         Me.Label11 = New System.Windows.Forms.Label
-        Me.ProgressBar2 = New System.Windows.Forms.Panel
+        Me.pnlSeparator2 = New System.Windows.Forms.Panel
         Me.Label12 = New System.Windows.Forms.Label
         Me.pnlTitleBClr = New System.Windows.Forms.Panel
         Me.Button3 = New XPButton
@@ -82,12 +82,12 @@ Partial Public Class frmXSLSetup
         Me.Label4 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
-        Me.ProgressBar1 = New System.Windows.Forms.Panel
+        Me.pnlSeparator1 = New System.Windows.Forms.Panel
         Me.Label1 = New System.Windows.Forms.Label
         Me.btnHelp = New XPButton
         Me.btnCancel = New XPButton
         Me.btnOk = New XPButton
-        Me.ProgressBar4 = New System.Windows.Forms.Panel
+        Me.pnlSeparator4 = New System.Windows.Forms.Panel
         Me.dlgFont = New System.Windows.Forms.FontDialog
         Me.dlgColor = New System.Windows.Forms.ColorDialog
         Me.dlgSave = New System.Windows.Forms.SaveFileDialog
@@ -97,7 +97,7 @@ Partial Public Class frmXSLSetup
         'Panel1
         '
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.chbx, Me.ProgressBar6, Me.btnView, Me.txtbxCellS, Me.Label26, Me.txtbxCellP, Me.Label25, Me.txtbxBorder, Me.Label24, Me.pnlBorderClrDrk, Me.ButtonT4, Me.txtbxBorderClrDrk, Me.pnlBorderClrLgt, Me.ButtonT3, Me.txtbxBorderClrLgt, Me.Label22, Me.Label23, Me.pnlBorderClr, Me.ButtonT2, Me.txtbxBorderClr, Me.pnlBgClr, Me.ButtonT1, Me.txtbxBgClr, Me.Label20, Me.Label21, Me.ProgressBar5, Me.Label19, Me.ProgressBar3, Me.pnlEvenBClr, Me.ButtonE3, Me.txtbxEvenBClr, Me.pnlEvenFClr, Me.txtbxEvenStyle, Me.txtbxEvenSize, Me.Label13, Me.ButtonE2, Me.txtbxEvenFClr, Me.ButtonE1, Me.txtbxEvenFont, Me.Label14, Me.Label15, Me.Label16, Me.Label17, Me.Label18, Me.pnlOddBClr, Me.ButtonO3, Me.txtbxOddBClr, Me.pnlOddFClr, Me.txtbxOddStyle, Me.txtbxOddSize, Me.Label7, Me.ButtonO2, Me.txtbxOddFClr, Me.ButtonO1, Me.txtbxOddFont, Me.Label8, Me.Label9, Me.Label10, Me.Label11, Me.ProgressBar2, Me.Label12, Me.pnlTitleBClr, Me.Button3, Me.txtbxTitleBClr, Me.pnlTitleFClr, Me.txtbxTitleStyle, Me.txtbxTitleSize, Me.Label6, Me.Button2, Me.txtbxTitleFClr, Me.Button1, Me.txtbxTitleFont, Me.Label5, Me.Label4, Me.Label3, Me.Label2, Me.ProgressBar1, Me.Label1, Me.btnHelp, Me.btnCancel, Me.btnOk, Me.ProgressBar4})
+        Me.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.chbx, Me.pnlSeparator6, Me.btnView, Me.txtbxCellS, Me.Label26, Me.txtbxCellP, Me.Label25, Me.txtbxBorder, Me.Label24, Me.pnlBorderClrDrk, Me.ButtonT4, Me.txtbxBorderClrDrk, Me.pnlBorderClrLgt, Me.ButtonT3, Me.txtbxBorderClrLgt, Me.Label22, Me.Label23, Me.pnlBorderClr, Me.ButtonT2, Me.txtbxBorderClr, Me.pnlBgClr, Me.ButtonT1, Me.txtbxBgClr, Me.Label20, Me.Label21, Me.pnlSeparator5, Me.Label19, Me.pnlSeparator3, Me.pnlEvenBClr, Me.ButtonE3, Me.txtbxEvenBClr, Me.pnlEvenFClr, Me.txtbxEvenStyle, Me.txtbxEvenSize, Me.Label13, Me.ButtonE2, Me.txtbxEvenFClr, Me.ButtonE1, Me.txtbxEvenFont, Me.Label14, Me.Label15, Me.Label16, Me.Label17, Me.Label18, Me.pnlOddBClr, Me.ButtonO3, Me.txtbxOddBClr, Me.pnlOddFClr, Me.txtbxOddStyle, Me.txtbxOddSize, Me.Label7, Me.ButtonO2, Me.txtbxOddFClr, Me.ButtonO1, Me.txtbxOddFont, Me.Label8, Me.Label9, Me.Label10, Me.Label11, Me.pnlSeparator2, Me.Label12, Me.pnlTitleBClr, Me.Button3, Me.txtbxTitleBClr, Me.pnlTitleFClr, Me.txtbxTitleStyle, Me.txtbxTitleSize, Me.Label6, Me.Button2, Me.txtbxTitleFClr, Me.Button1, Me.txtbxTitleFont, Me.Label5, Me.Label4, Me.Label3, Me.Label2, Me.pnlSeparator1, Me.Label1, Me.btnHelp, Me.btnCancel, Me.btnOk, Me.pnlSeparator4})
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(370, 359)
@@ -111,13 +111,13 @@ Partial Public Class frmXSLSetup
         Me.chbx.TabIndex = 23
         Me.chbx.Text = "Transform Character Mnemonic Codes (x00N based)"
         '
-        'ProgressBar6
+        'pnlSeparator6
         '
-        Me.ProgressBar6.Location = New System.Drawing.Point(6, 296)
-        Me.ProgressBar6.Name = "ProgressBar6"
-        Me.ProgressBar6.Size = New System.Drawing.Size(354, 1)
-        Me.ProgressBar6.BackColor = System.Drawing.Color.Silver
-        Me.ProgressBar6.TabIndex = 93
+        Me.pnlSeparator6.Location = New System.Drawing.Point(6, 296)
+        Me.pnlSeparator6.Name = "pnlSeparator6"
+        Me.pnlSeparator6.Size = New System.Drawing.Size(354, 1)
+        Me.pnlSeparator6.BackColor = System.Drawing.Color.Silver
+        Me.pnlSeparator6.TabIndex = 93
         '
         'btnView
         '
@@ -332,13 +332,13 @@ Partial Public Class frmXSLSetup
         Me.Label21.TabIndex = 70
         Me.Label21.Text = "Back Table Color"
         '
-        'ProgressBar5
+        'pnlSeparator5
         '
-        Me.ProgressBar5.Location = New System.Drawing.Point(98, 190)
-        Me.ProgressBar5.Name = "ProgressBar5"
-        Me.ProgressBar5.Size = New System.Drawing.Size(262, 1)
-        Me.ProgressBar5.BackColor = System.Drawing.Color.Silver
-        Me.ProgressBar5.TabIndex = 69
+        Me.pnlSeparator5.Location = New System.Drawing.Point(98, 190)
+        Me.pnlSeparator5.Name = "pnlSeparator5"
+        Me.pnlSeparator5.Size = New System.Drawing.Size(262, 1)
+        Me.pnlSeparator5.BackColor = System.Drawing.Color.Silver
+        Me.pnlSeparator5.TabIndex = 69
         '
         'Label19
         '
@@ -351,13 +351,13 @@ Partial Public Class frmXSLSetup
         Me.Label19.TabIndex = 68
         Me.Label19.Text = "Table (borders)"
         '
-        'ProgressBar3
+        'pnlSeparator3
         '
-        Me.ProgressBar3.Location = New System.Drawing.Point(74, 129)
-        Me.ProgressBar3.Name = "ProgressBar3"
-        Me.ProgressBar3.Size = New System.Drawing.Size(287, 1)
-        Me.ProgressBar3.BackColor = System.Drawing.Color.Silver
-        Me.ProgressBar3.TabIndex = 67
+        Me.pnlSeparator3.Location = New System.Drawing.Point(74, 129)
+        Me.pnlSeparator3.Name = "pnlSeparator3"
+        Me.pnlSeparator3.Size = New System.Drawing.Size(287, 1)
+        Me.pnlSeparator3.BackColor = System.Drawing.Color.Silver
+        Me.pnlSeparator3.TabIndex = 67
         '
         'pnlEvenBClr
         '
@@ -646,13 +646,13 @@ Partial Public Class frmXSLSetup
         Me.Label11.TabIndex = 35
         Me.Label11.Text = "Font"
         '
-        'ProgressBar2
+        'pnlSeparator2
         '
-        Me.ProgressBar2.Location = New System.Drawing.Point(67, 68)
-        Me.ProgressBar2.Name = "ProgressBar2"
-        Me.ProgressBar2.Size = New System.Drawing.Size(292, 1)
-        Me.ProgressBar2.BackColor = System.Drawing.Color.Silver
-        Me.ProgressBar2.TabIndex = 34
+        Me.pnlSeparator2.Location = New System.Drawing.Point(67, 68)
+        Me.pnlSeparator2.Name = "pnlSeparator2"
+        Me.pnlSeparator2.Size = New System.Drawing.Size(292, 1)
+        Me.pnlSeparator2.BackColor = System.Drawing.Color.Silver
+        Me.pnlSeparator2.TabIndex = 34
         '
         'Label12
         '
@@ -803,13 +803,13 @@ Partial Public Class frmXSLSetup
         Me.Label2.TabIndex = 18
         Me.Label2.Text = "Font"
         '
-        'ProgressBar1
+        'pnlSeparator1
         '
-        Me.ProgressBar1.Location = New System.Drawing.Point(168, 8)
-        Me.ProgressBar1.Name = "ProgressBar1"
-        Me.ProgressBar1.Size = New System.Drawing.Size(192, 1)
-        Me.ProgressBar1.BackColor = System.Drawing.Color.Silver
-        Me.ProgressBar1.TabIndex = 17
+        Me.pnlSeparator1.Location = New System.Drawing.Point(168, 8)
+        Me.pnlSeparator1.Name = "pnlSeparator1"
+        Me.pnlSeparator1.Size = New System.Drawing.Size(192, 1)
+        Me.pnlSeparator1.BackColor = System.Drawing.Color.Silver
+        Me.pnlSeparator1.TabIndex = 17
         '
         'Label1
         '
@@ -855,13 +855,13 @@ Partial Public Class frmXSLSetup
         Me.btnOk.TabIndex = 24
         Me.btnOk.Text = "OK"
         '
-        'ProgressBar4
+        'pnlSeparator4
         '
-        Me.ProgressBar4.Location = New System.Drawing.Point(7, 320)
-        Me.ProgressBar4.Name = "ProgressBar4"
-        Me.ProgressBar4.Size = New System.Drawing.Size(354, 1)
-        Me.ProgressBar4.BackColor = System.Drawing.Color.Silver
-        Me.ProgressBar4.TabIndex = 12
+        Me.pnlSeparator4.Location = New System.Drawing.Point(7, 320)
+        Me.pnlSeparator4.Name = "pnlSeparator4"
+        Me.pnlSeparator4.Size = New System.Drawing.Size(354, 1)
+        Me.pnlSeparator4.BackColor = System.Drawing.Color.Silver
+        Me.pnlSeparator4.TabIndex = 12
         '
         'dlgFont
         '
