@@ -280,21 +280,21 @@ Public Class frmXSLSetup
     ''' The textbox name is compared as an exact string, so renaming a textbox without updating this
     ''' list leaves its button hidden forever. Any name not listed hides every button.
     ''' </summary>
-    Private Sub txtbxEnter(ByVal btn As String)
+    Private Sub txtbxEnter(ByVal txtbxName As String)
         'show only a single button - not multiple ones - for each text field
-        Button1.Visible = (btn = "txtbxTitleFont")
-        Button2.Visible = (btn = "txtbxTitleFClr")
-        Button3.Visible = (btn = "txtbxTitleBClr")
-        ButtonO1.Visible = (btn = "txtbxOddFont")
-        ButtonO2.Visible = (btn = "txtbxOddFClr")
-        ButtonO3.Visible = (btn = "txtbxOddBClr")
-        ButtonE1.Visible = (btn = "txtbxEvenFont")
-        ButtonE2.Visible = (btn = "txtbxEvenFClr")
-        ButtonE3.Visible = (btn = "txtbxEvenBClr")
-        ButtonT1.Visible = (btn = "txtbxBgClr")
-        ButtonT2.Visible = (btn = "txtbxBorderClr")
-        ButtonT3.Visible = (btn = "txtbxBorderClrLgt")
-        ButtonT4.Visible = (btn = "txtbxBorderClrDrk")
+        Button1.Visible = (txtbxName = "txtbxTitleFont")
+        Button2.Visible = (txtbxName = "txtbxTitleFClr")
+        Button3.Visible = (txtbxName = "txtbxTitleBClr")
+        ButtonO1.Visible = (txtbxName = "txtbxOddFont")
+        ButtonO2.Visible = (txtbxName = "txtbxOddFClr")
+        ButtonO3.Visible = (txtbxName = "txtbxOddBClr")
+        ButtonE1.Visible = (txtbxName = "txtbxEvenFont")
+        ButtonE2.Visible = (txtbxName = "txtbxEvenFClr")
+        ButtonE3.Visible = (txtbxName = "txtbxEvenBClr")
+        ButtonT1.Visible = (txtbxName = "txtbxBgClr")
+        ButtonT2.Visible = (txtbxName = "txtbxBorderClr")
+        ButtonT3.Visible = (txtbxName = "txtbxBorderClrLgt")
+        ButtonT4.Visible = (txtbxName = "txtbxBorderClrDrk")
     End Sub
 
     Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
@@ -321,21 +321,19 @@ Public Class frmXSLSetup
     Private Sub Button2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button2.Click, pnlTitleFClr.Click
         ' This handler serves both the button and the colour swatch, so clicking the swatch opens
         ' the same picker. On Cancel, both the text and the swatch stay unchanged.
-        Dim dialogResult = dlgColor.ShowDialog()
-        If dialogResult = Windows.Forms.DialogResult.OK Then
+        If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' Color.Name gives the known name for named colours, such as "Red", and lowercase ARGB
             ' hex for the rest. Mid is 1-based, so an opaque custom colour named "ff336699" is
             ' stored as "336699" with the alpha byte dropped. A named colour is stored unchanged.
             ' The same conversion is repeated in every colour handler below.
-            txtbxTitleFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+            txtbxTitleFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlTitleFClr.BackColor = dlgColor.Color
         End If
     End Sub
 
     Private Sub Button3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button3.Click, pnlTitleBClr.Click
-        Dim dialogResult = dlgColor.ShowDialog()
-        If dialogResult = Windows.Forms.DialogResult.OK Then
-            txtbxTitleBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+        If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtbxTitleBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlTitleBClr.BackColor = dlgColor.Color
         End If
     End Sub
@@ -350,17 +348,15 @@ Public Class frmXSLSetup
     End Sub
 
     Private Sub ButtonO2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO2.Click, pnlOddFClr.Click
-        Dim dialogResult = dlgColor.ShowDialog()
-        If dialogResult = Windows.Forms.DialogResult.OK Then
-            txtbxOddFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+        If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtbxOddFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlOddFClr.BackColor = dlgColor.Color
         End If
     End Sub
 
     Private Sub ButtonO3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO3.Click, pnlOddBClr.Click
-        Dim dialogResult = dlgColor.ShowDialog()
-        If dialogResult = Windows.Forms.DialogResult.OK Then
-            txtbxOddBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+        If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtbxOddBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlOddBClr.BackColor = dlgColor.Color
         End If
     End Sub
@@ -375,49 +371,43 @@ Public Class frmXSLSetup
     End Sub
 
     Private Sub ButtonE2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE2.Click, pnlEvenFClr.Click
-        Dim dialogResult = dlgColor.ShowDialog()
-        If dialogResult = Windows.Forms.DialogResult.OK Then
-            txtbxEvenFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+        If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtbxEvenFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlEvenFClr.BackColor = dlgColor.Color
         End If
     End Sub
 
     Private Sub ButtonE3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE3.Click, pnlEvenBClr.Click
-        Dim dialogResult = dlgColor.ShowDialog()
-        If dialogResult = Windows.Forms.DialogResult.OK Then
-            txtbxEvenBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+        If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtbxEvenBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlEvenBClr.BackColor = dlgColor.Color
         End If
     End Sub
 
     Private Sub ButtonT1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT1.Click, pnlBgClr.Click
-        Dim dialogResult = dlgColor.ShowDialog()
-        If dialogResult = Windows.Forms.DialogResult.OK Then
-            txtbxBgClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+        If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtbxBgClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlBgClr.BackColor = dlgColor.Color
         End If
     End Sub
 
     Private Sub ButtonT2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT2.Click, pnlBorderClr.Click
-        Dim dialogResult = dlgColor.ShowDialog()
-        If dialogResult = Windows.Forms.DialogResult.OK Then
-            txtbxBorderClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+        If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtbxBorderClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlBorderClr.BackColor = dlgColor.Color
         End If
     End Sub
 
     Private Sub ButtonT3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT3.Click, pnlBorderClrLgt.Click
-        Dim dialogResult = dlgColor.ShowDialog()
-        If dialogResult = Windows.Forms.DialogResult.OK Then
-            txtbxBorderClrLgt.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+        If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtbxBorderClrLgt.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlBorderClrLgt.BackColor = dlgColor.Color
         End If
     End Sub
 
     Private Sub ButtonT4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT4.Click, pnlBorderClrDrk.Click
-        Dim dialogResult = dlgColor.ShowDialog()
-        If dialogResult = Windows.Forms.DialogResult.OK Then
-            txtbxBorderClrDrk.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", CStr(VB.Mid(dlgColor.Color.Name, 3)), dlgColor.Color.Name))
+        If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtbxBorderClrDrk.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlBorderClrDrk.BackColor = dlgColor.Color
         End If
     End Sub

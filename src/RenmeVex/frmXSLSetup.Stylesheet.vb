@@ -78,14 +78,14 @@ Partial Public Class frmXSLSetup
                     For j = 1 To 2
                         value += vbTab & "<xsl:when test=""$RowPos = " + IIf(j = 1, "1", "0") + """>" + vbNewLine
                         '------------------------------------------
-                        For Each x As DataColumn In dt.Columns
+                        For Each col As DataColumn In dt.Columns
                             '------------------------------------------
-                            If Not x.ColumnMapping = MappingType.Hidden Then
+                            If Not col.ColumnMapping = MappingType.Hidden Then
                                 ' Attribute columns need the "@" axis. EncodeName makes the name
                                 ' match element names that XML serialisation encodes, for example
                                 ' a space becomes _x0020_.
-                                Dim colName As String = IIf(x.ColumnMapping = MappingType.Attribute, "@", "") + _
-                                    XmlConvert.EncodeName(x.ColumnName)
+                                Dim colName As String = IIf(col.ColumnMapping = MappingType.Attribute, "@", "") + _
+                                    XmlConvert.EncodeName(col.ColumnName)
                                 '------------------------------------------
                                 value += vbTab & vbTab & "<td vAlign=""top"" align=""left"" class=""td{$RowPos}""> " & vbNewLine
                                 '------------------------------------------
