@@ -7,7 +7,7 @@ Public Class frmConvert
     Public DBView As DataView                                                       'Вихідні дані
     Dim TnList(,) As String                                                         'Масив назв полів таблиць бази даних (без вкладених таблиць)
     Dim TrLine() As Object                                                          'Кількість полів кожної основної таблиці
-    Dim G As New GlobFunctions
+    Dim GlobF As New GlobFunctions
     ''' <summary>The Access version picked in frmAccessFormats: 95, 97, 00 or 03.</summary>
     Dim AccessFormat As String
 
@@ -141,7 +141,7 @@ Public Class frmConvert
                     For Each dc As DataColumn In dt.Columns
                         Dim sCulName As String = ValidDbName(dc.ColumnName, False) + "_"
                         Dim sCulType As String
-                        Dim lDataType As Integer = G.ColumnDataType(Mid(dc.DataType.ToString, 8))
+                        Dim lDataType As Integer = GlobF.ColumnDataType(Mid(dc.DataType.ToString, 8))
                         If lDataType < 2 Then sCulType = IIf(Glob.nDatabaseType = 0, "Memo", "varchar(255)") Else If lDataType = 2 Then sCulType = "DateTime" Else If lDataType = 5 Then sCulType = IIf(Glob.nDatabaseType = 0, "Logical", "numeric") Else sCulType = IIf(Glob.nDatabaseType = 0, "Double", "numeric")
                         sCT += sCulName + " " + sCulType + IIf(dc.ColumnMapping = MappingType.Hidden And Not bKey, " CONSTRAINT " + ValidDbName(dt.TableName, True) + "_" + sCulName + " PRIMARY KEY", "") + ", "
                         bKey = bKey Or dc.ColumnMapping = MappingType.Hidden
@@ -157,7 +157,7 @@ Public Class frmConvert
                         DbCommand = New OleDb.OleDbCommand(sCS, dbConn)
                         For Each dc As DataColumn In dt.Columns
                             Dim oValue As Object = IIf(DRt(dc).ToString = String.Empty, DBNull.Value, DRt(dc))
-                            If Glob.bIsDemoVersion And i Mod 2 = 0 And G.ColumnDataType(Mid(dc.DataType.ToString, 8)) < 2 Then oValue = "DEMO Version"
+                            If Glob.bIsDemoVersion And i Mod 2 = 0 And GlobF.ColumnDataType(Mid(dc.DataType.ToString, 8)) < 2 Then oValue = "DEMO Version"
                             DbCommand.Parameters.AddWithValue("@p" & DbCommand.Parameters.Count, oValue)
                         Next
                         DbCommand.ExecuteNonQuery()

@@ -31,7 +31,7 @@ Partial Public Class frmConvert
                     sCulName = ValidDbName(dc.ColumnName, False) + "_"
                     ' Mid(..., 8) drops the 7-character "System." prefix, so "System.String" is
                     ' looked up as "String".
-                    Dim lDataType As Integer = g.ColumnDataType(Mid(dc.DataType.ToString, 8))
+                    Dim lDataType As Integer = GlobF.ColumnDataType(Mid(dc.DataType.ToString, 8))
 
                     ' Codes below 2 become text, 2 a date, 5 a boolean and anything else a number;
                     ' nDatabaseType 0 picks the Access type names (Memo, Logical, Double), any
@@ -67,7 +67,7 @@ Partial Public Class frmConvert
 
                         For Each dc In dbt.Columns
                             sCulName = ValidDbName(dc.ColumnName, False) + "_"
-                            Dim lDataType As Integer = g.ColumnDataType(Mid(dc.DataType.ToString, 8))
+                            Dim lDataType As Integer = GlobF.ColumnDataType(Mid(dc.DataType.ToString, 8))
 
                             If lDataType < 2 Then sCulType = IIf(Glob.nDatabaseType = 0, "Memo", "varchar(255)") Else If lDataType = 2 Then sCulType = "DateTime" Else If lDataType = 5 Then sCulType = IIf(Glob.nDatabaseType = 0, "Logical", "numeric") Else sCulType = IIf(Glob.nDatabaseType = 0, "Double", "numeric")
 
@@ -123,7 +123,7 @@ Partial Public Class frmConvert
 
                     For Each dc In dbt.Columns
                         Dim oValue As Object
-                        Select Case g.ColumnDataType(Mid(dc.DataType.ToString, 8))
+                        Select Case GlobF.ColumnDataType(Mid(dc.DataType.ToString, 8))
                             Case Is < 2
                                 Dim AuxString As String = DRt(dc).ToString
                                 If Glob.bIsDemoVersion Then
