@@ -27,7 +27,7 @@ Namespace WelleLix.BZip2
             End If
 
             ' Disposes the caller's outStream when decompression ends, even when it fails.
-            Using bis As Stream = outStream
+            Using bos As Stream = outStream
                 Using bzis As BZip2InputStream = New BZip2InputStream(inStream)
                     ' ReadByte returns -1 at end of data, so bytes are copied one at a time until
                     ' then.
