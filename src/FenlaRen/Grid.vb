@@ -23,12 +23,12 @@ Public Class Grid
     ''' Out-of-range reads return Nothing and out-of-range writes are ignored; Cells must already be
     ''' allocated.
     ''' </summary>
-    Default Public Property DefltPrprt(ByVal RowNumber As Integer, ByVal ColumnNumber As Integer) As Cell
+    Default Public Property Item(ByVal RowNumber As Integer, ByVal ColumnNumber As Integer) As Cell
         Get
             If RowNumber >= 0 AndAlso ColumnNumber >= 0 AndAlso _
                 RowNumber <= Cells.GetUpperBound(0) AndAlso ColumnNumber <= Cells.GetUpperBound(1) Then
-                DefltPrprt = Cells(RowNumber, ColumnNumber)
-            Else : DefltPrprt = Nothing
+                Item = Cells(RowNumber, ColumnNumber)
+            Else : Item = Nothing
             End If
         End Get
         Set(ByVal Value As Cell)
@@ -42,7 +42,7 @@ Public Class Grid
     ''' <summary>
     ''' The target slot comes from the passed cell's own row and column and is not bounds-checked.
     ''' </summary>
-    Default Public WriteOnly Property DefltPrprt(ByVal cell As FenlaRen.Cell) As Cell
+    Default Public WriteOnly Property Item(ByVal cell As FenlaRen.Cell) As Cell
         Set(ByVal Value As Cell)
             Cells(cell.RowNumber, cell.ColumnNumber) = Value
         End Set
@@ -51,9 +51,9 @@ Public Class Grid
     ''' <summary>
     ''' Not bounds-checked, unlike the row-and-column indexer.
     ''' </summary>
-    Default Public ReadOnly Property DefltPrprt(ByVal Column As Integer) As Header
+    Default Public ReadOnly Property Item(ByVal Column As Integer) As Header
         Get
-            DefltPrprt = Headers(Column)
+            Item = Headers(Column)
         End Get
     End Property
 
@@ -186,8 +186,7 @@ Public Class Grid
                             CllTblStle.HeaderText)
                     Else
                         ' With no cells the size is the column style's, as the cells would take it.
-                        Dim Rct As Rectangle = New Rectangle(0, 0, CType(CllTblStle, DataGridTextBoxColumn).TextBox.Width, CType(CllTblStle, DataGridTextBoxColumn).TextBox.Height)
-                        Dim rctf As RectangleF = CType(Rct, RectangleF)
+                        Dim rctf As New RectangleF(0, 0, CType(CllTblStle, DataGridTextBoxColumn).TextBox.Width, CType(CllTblStle, DataGridTextBoxColumn).TextBox.Height)
                         Me.Headers(i) = New Header(i, DtGd.HeaderFont, CllTblStle.Alignment, rctf, CllTblStle.HeaderText)
                     End If
 
