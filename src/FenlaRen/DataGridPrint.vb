@@ -86,9 +86,7 @@ Public Class DataGridPrint
         _StartPosX = _DrawingPosX
 
         Call PrintHeader(g)
-        Dim mHasNext As Boolean = PrintPage(g)
-
-        Return mHasNext
+        Return PrintPage(g)
 
 
     End Function
@@ -133,14 +131,12 @@ Public Class DataGridPrint
                     ' The title band spans the summed header widths, so it is as wide as the
                     ' table.
                     While i < _DataGrid.Columns
-                        width += CType(_DataGrid.Headers(i), Cell).Width
+                        width += _DataGrid.Headers(i).Width
                         i += 1
                     End While
 
                     ' Right-to-left, the band ends at the right margin, where the table starts.
-                    Dim r As New RectangleF(IIf(_RightToLeft, PageWidth - _Document.DefaultPageSettings.Margins.Right - width, _DrawingPosX), _DrawingPosY, width, g.MeasureString(TitleText, TitleFont).Height)
-
-                    Dim rec As RectangleF = r
+                    Dim rec As New RectangleF(IIf(_RightToLeft, PageWidth - _Document.DefaultPageSettings.Margins.Right - width, _DrawingPosX), _DrawingPosY, width, g.MeasureString(TitleText, TitleFont).Height)
 
                     g.FillRectangle(New SolidBrush(_DataGrid.CaptionBackColor), rec)
                     g.DrawString(TitleText, TitleFont, New SolidBrush(_DataGrid.CaptionForeColor), rec)
@@ -151,14 +147,14 @@ Public Class DataGridPrint
             Catch ex As Exception
             End Try
 
-            Dim mString As New StringFormat
+            Dim cellFormat As New StringFormat
 
             If _RightToLeft Then
                 ' Right-to-left starts at the right margin and draws each cell to the left of the
                 ' cursor. With paper width 850 and right margin 100, a first column 120 wide
                 ' covers 630 to 750.
                 _DrawingPosX = PageWidth - _Document.DefaultPageSettings.Margins.Right
-                mString.FormatFlags = StringFormatFlags.DirectionRightToLeft
+                cellFormat.FormatFlags = StringFormatFlags.DirectionRightToLeft
 
             Else
                 _DrawingPosX = _StartPosX
@@ -168,32 +164,32 @@ Public Class DataGridPrint
 
             While i < _DataGrid.Columns
                 ' Alignments not listed keep the value set for the previous column.
-                Select Case CType(_DataGrid.Headers.GetValue(i), Header).Alignment
+                Select Case _DataGrid.Headers(i).Alignment
                     Case System.Windows.Forms.HorizontalAlignment.Left
-                        mString.Alignment = StringAlignment.Near
+                        cellFormat.Alignment = StringAlignment.Near
                     Case System.Windows.Forms.HorizontalAlignment.Right
-                        mString.Alignment = StringAlignment.Far
+                        cellFormat.Alignment = StringAlignment.Far
                     Case System.Windows.Forms.HorizontalAlignment.Center
-                        mString.Alignment = StringAlignment.Center
+                        cellFormat.Alignment = StringAlignment.Center
                 End Select
                 If _RightToLeft Then
 
-                    g.FillRectangle(New SolidBrush(_DataGrid.HeaderBackColor), _DrawingPosX - CType(_DataGrid.Headers(i), Cell).Width, _DrawingPosY, CType(_DataGrid.Headers(i), Cell).Width, CType(_DataGrid.Headers(i), Cell).Height)
-                    g.DrawRectangle(New Pen(_DataGrid.LineColor), _DrawingPosX - CType(_DataGrid.Headers(i), Cell).Width, _DrawingPosY, CType(_DataGrid.Headers(i), Cell).Width, CType(_DataGrid.Headers(i), Cell).Height)
+                    g.FillRectangle(New SolidBrush(_DataGrid.HeaderBackColor), _DrawingPosX - _DataGrid.Headers(i).Width, _DrawingPosY, _DataGrid.Headers(i).Width, _DataGrid.Headers(i).Height)
+                    g.DrawRectangle(New Pen(_DataGrid.LineColor), _DrawingPosX - _DataGrid.Headers(i).Width, _DrawingPosY, _DataGrid.Headers(i).Width, _DataGrid.Headers(i).Height)
 
-                    g.DrawString(CType(_DataGrid.Headers(i), Cell).Text, CType(_DataGrid.Headers(i), Cell).Font, New SolidBrush(_DataGrid.HeaderForeColor), New RectangleF(_DrawingPosX - CType(_DataGrid.Headers(i), Cell).Width, _DrawingPosY, CType(_DataGrid.Headers(i), Cell).Width, CType(_DataGrid.Headers(i), Cell).Height), mString)
+                    g.DrawString(_DataGrid.Headers(i).Text, _DataGrid.Headers(i).Font, New SolidBrush(_DataGrid.HeaderForeColor), New RectangleF(_DrawingPosX - _DataGrid.Headers(i).Width, _DrawingPosY, _DataGrid.Headers(i).Width, _DataGrid.Headers(i).Height), cellFormat)
 
-                    _DrawingPosX -= CType(_DataGrid.Headers(i), Cell).Width
+                    _DrawingPosX -= _DataGrid.Headers(i).Width
 
                 Else
 
-                    g.FillRectangle(New SolidBrush(_DataGrid.HeaderBackColor), _DrawingPosX, _DrawingPosY, CType(_DataGrid.Headers(i), Cell).Width, CType(_DataGrid.Headers(i), Cell).Height)
-                    g.DrawRectangle(New Pen(_DataGrid.LineColor), _DrawingPosX, _DrawingPosY, CType(_DataGrid.Headers(i), Cell).Width, CType(_DataGrid.Headers(i), Cell).Height)
+                    g.FillRectangle(New SolidBrush(_DataGrid.HeaderBackColor), _DrawingPosX, _DrawingPosY, _DataGrid.Headers(i).Width, _DataGrid.Headers(i).Height)
+                    g.DrawRectangle(New Pen(_DataGrid.LineColor), _DrawingPosX, _DrawingPosY, _DataGrid.Headers(i).Width, _DataGrid.Headers(i).Height)
 
 
-                    g.DrawString(CType(_DataGrid.Headers(i), Cell).Text, CType(_DataGrid.Headers(i), Cell).Font, New SolidBrush(_DataGrid.HeaderForeColor), New RectangleF(_DrawingPosX, _DrawingPosY, CType(_DataGrid.Headers(i), Cell).Width, CType(_DataGrid.Headers(i), Cell).Height), mString)
+                    g.DrawString(_DataGrid.Headers(i).Text, _DataGrid.Headers(i).Font, New SolidBrush(_DataGrid.HeaderForeColor), New RectangleF(_DrawingPosX, _DrawingPosY, _DataGrid.Headers(i).Width, _DataGrid.Headers(i).Height), cellFormat)
 
-                    _DrawingPosX += CType(_DataGrid.Headers(i), Cell).Width
+                    _DrawingPosX += _DataGrid.Headers(i).Width
 
                 End If
 
@@ -210,7 +206,7 @@ Public Class DataGridPrint
 
             ' The header row height comes from the first header, so all headers are expected to
             ' share it.
-            _DrawingPosY += CType(_DataGrid.Headers(0), Cell).Height
+            _DrawingPosY += _DataGrid.Headers(0).Height
 
         Catch ex As Exception
         End Try
@@ -218,14 +214,14 @@ Public Class DataGridPrint
     Private Function PrintPage(ByVal g As System.Drawing.Graphics) As Boolean
         Try
 
-            Dim mString As New StringFormat
+            Dim cellFormat As New StringFormat
 
             ' This page is counted even if no rows are left to draw.
             PageCounter += 1
 
             If _RightToLeft Then
                 _DrawingPosX = PageWidth - _Document.DefaultPageSettings.Margins.Right
-                mString.FormatFlags = StringFormatFlags.DirectionRightToLeft
+                cellFormat.FormatFlags = StringFormatFlags.DirectionRightToLeft
             Else
                 _DrawingPosX = _StartPosX
             End If
@@ -244,11 +240,11 @@ Public Class DataGridPrint
                 While j < _DataGrid.Columns
                     Select Case _DataGrid(i, j).Alignment
                         Case System.Windows.Forms.HorizontalAlignment.Left
-                            mString.Alignment = StringAlignment.Near
+                            cellFormat.Alignment = StringAlignment.Near
                         Case System.Windows.Forms.HorizontalAlignment.Right
-                            mString.Alignment = StringAlignment.Far
+                            cellFormat.Alignment = StringAlignment.Far
                         Case System.Windows.Forms.HorizontalAlignment.Center
-                            mString.Alignment = StringAlignment.Center
+                            cellFormat.Alignment = StringAlignment.Center
                     End Select
 
                     If _RightToLeft Then
@@ -260,7 +256,7 @@ Public Class DataGridPrint
                         ' A cell whose text fails to draw is skipped so the rest of the row still
                         ' prints.
                         Try
-                            g.DrawString(_DataGrid(i, j).Text, _DataGrid(i, j).Font, New SolidBrush(_DataGrid.ForeColor), New RectangleF(_DrawingPosX - _DataGrid(i, j).Width, _DrawingPosY, _DataGrid(i, j).Width, _DataGrid(i, j).Height), mString)
+                            g.DrawString(_DataGrid(i, j).Text, _DataGrid(i, j).Font, New SolidBrush(_DataGrid.ForeColor), New RectangleF(_DrawingPosX - _DataGrid(i, j).Width, _DrawingPosY, _DataGrid(i, j).Width, _DataGrid(i, j).Height), cellFormat)
                         Catch ex As Exception
                         End Try
                         _DrawingPosX -= _DataGrid(i, j).Width
@@ -271,7 +267,7 @@ Public Class DataGridPrint
                         g.DrawRectangle(New Pen(_DataGrid.LineColor), _DrawingPosX, _DrawingPosY, _DataGrid(i, j).Width, _DataGrid(i, j).Height)
 
                         Try
-                            g.DrawString(_DataGrid(i, j).Text, _DataGrid(i, j).Font, New SolidBrush(_DataGrid.ForeColor), New RectangleF(_DrawingPosX, _DrawingPosY, _DataGrid(i, j).Width, _DataGrid(i, j).Height), mString)
+                            g.DrawString(_DataGrid(i, j).Text, _DataGrid(i, j).Font, New SolidBrush(_DataGrid.ForeColor), New RectangleF(_DrawingPosX, _DrawingPosY, _DataGrid(i, j).Width, _DataGrid(i, j).Height), cellFormat)
 
                         Catch ex As Exception
                         End Try
