@@ -1,8 +1,6 @@
-Imports System.Windows.Forms
-
 Namespace FenlaRen
 Partial Public Class DateTimeBox
-    Private debounceKeys As String = ""
+    Private strNextCellKey As String = ""
     Private debounceDataGrid As Boolean
 
     Sub New()
@@ -22,34 +20,34 @@ Partial Public Class DateTimeBox
 
     Private Sub box_KeyDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles box.KeyDown
         Try
-            If debounceKeys <> "" Then
-                Dim debounceSubject As DataGrid
-                Dim debounceCellRowNo As Integer
-                Dim debounceCellColNo As Integer
+            If strNextCellKey <> "" Then
+                Dim grid As DataGrid
+                Dim row As Integer
+                Dim col As Integer
 
                 ' If the parent is not a DataGrid, the cast throws, the handler swallows it and
-                ' debounceKeys keeps its value.
-                debounceSubject = Me.Parent
-                debounceCellRowNo = debounceSubject.CurrentRowIndex
-                debounceCellColNo = debounceSubject.CurrentCell.ColumnNumber
+                ' strNextCellKey keeps its value.
+                grid = Me.Parent
+                row = grid.CurrentRowIndex
+                col = grid.CurrentCell.ColumnNumber
 
-                Select Case debounceKeys
+                Select Case strNextCellKey
                     ' Rows are not clamped here, so page up from row 3 with 10 visible rows asks
                     ' for row -7.
-                    Case "PGUP" : debounceCellRowNo -= debounceSubject.VisibleRowCount
-                    Case "PGDN" : debounceCellRowNo += debounceSubject.VisibleRowCount
+                    Case "PGUP" : row -= grid.VisibleRowCount
+                    Case "PGDN" : row += grid.VisibleRowCount
                     ' Jumps to the last visible column, not the grid's last column.
-                    Case "END" : debounceCellColNo = debounceSubject.VisibleColumnCount - 1
-                    Case "HOME" : debounceCellColNo = 0
-                    Case "LEFT" : SendKeys.Send("{RIGHT}") : debounceKeys = "" : Exit Try
-                    Case "UP" : debounceCellRowNo -= 1
-                    Case "RIGHT" : SendKeys.Send("{LEFT}") : debounceKeys = "" : Exit Try
-                    Case "DOWN" : debounceCellRowNo += 1
+                    Case "END" : col = grid.VisibleColumnCount - 1
+                    Case "HOME" : col = 0
+                    Case "LEFT" : SendKeys.Send("{RIGHT}") : strNextCellKey = "" : Exit Try
+                    Case "UP" : row -= 1
+                    Case "RIGHT" : SendKeys.Send("{LEFT}") : strNextCellKey = "" : Exit Try
+                    Case "DOWN" : row += 1
                 End Select
 
-                debounceSubject.CurrentCell() = New DataGridCell(debounceCellRowNo, debounceCellColNo)
-                debounceSubject.Refresh()
-                debounceKeys = ""
+                grid.CurrentCell() = New DataGridCell(row, col)
+                grid.Refresh()
+                strNextCellKey = ""
 
             End If
 
