@@ -14,19 +14,19 @@ Public Class DateTimeTextBox
         HHMM12
     End Enum
     ''' <summary>
-    ''' String1 holds an Integer counter. Block1 is the caret offset inside the current segment, and
-    ''' Block2 is the index of that segment.
+    ''' Value holds an Integer counter. CaretInSegment is the caret offset inside the current
+    ''' segment, and SegmentIndex is the index of that segment.
     ''' </summary>
     Private Structure BlockTB
-        Dim String1 As Integer
+        Dim Value As Integer
         Dim BackColor As Color
         Dim ForeColor As Color
         Dim ColorBool As Boolean
         Dim Width As Integer
         Dim Height As Integer
         Dim font As Boolean
-        Public Sub New(ByVal String1 As Integer)
-            Me.String1 = String1
+        Public Sub New(ByVal Value As Integer)
+            Me.Value = Value
         End Sub
     End Structure
     Private Structure BlockString
@@ -124,8 +124,8 @@ Public Class DateTimeTextBox
     'Tooltips
     Private ToolTipDate As System.Windows.Forms.ToolTip
     Private components As System.ComponentModel.Container
-    Private Block1 As BlockTB
-    Private Block2 As BlockTB
+    Private CaretInSegment As BlockTB
+    Private SegmentIndex As BlockTB
     Public Sub New()
         MyBase.New()
         DateTimeTextBox_MyToolTip()
@@ -382,20 +382,20 @@ Public Class DateTimeTextBox
         Return myBlock
     End Function
     Private Sub HHMMSStextbox(ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        Dim Long1 As Integer = Me.Text.Length
+        Dim textLen As Integer = Me.Text.Length
         ' Here LastDel looks only before the caret; the date handlers use the last delimiter in
         ' the whole text.
         Dim LastDel As Integer = Me.Text.Substring(0, Me.SelectionStart).LastIndexOf(_DelimiterChar)
-        ' Block1 is the caret offset past the last delimiter before it, or past -1 when there is
-        ' none. 1 means the segment is empty, 2 means one digit is typed and 3 means two are
-        ' typed. With "12:5" and the caret at 4: 4 - 2 = 2.
-        Block1.String1 = Me.SelectionStart - Me.Text.Substring(0, Me.SelectionStart).LastIndexOf(_DelimiterChar)
-        Block2.String1 = 0
-        With Block2
+        ' CaretInSegment is the caret offset past the last delimiter before it, or past -1 when
+        ' there is none. 1 means the segment is empty, 2 means one digit is typed and 3 means two
+        ' are typed. With "12:5" and the caret at 4: 4 - 2 = 2.
+        CaretInSegment.Value = Me.SelectionStart - Me.Text.Substring(0, Me.SelectionStart).LastIndexOf(_DelimiterChar)
+        SegmentIndex.Value = 0
+        With SegmentIndex
             .BackColor = Me.BackColor
             .ForeColor = Me.ForeColor
             .ColorBool = True
-            .Width = Long1
+            .Width = textLen
             .Height = LastDel
             .font = True
         End With
@@ -404,13 +404,13 @@ Public Class DateTimeTextBox
         Dim i As Integer = 1
         Dim Res As Integer = 0
         Do
-            ' Counts the delimiters before the caret into Block2, which gives the index of the
-            ' segment being typed. InStr returns a 1-based position within Mid(ToSearch, i), so i
-            ' + Res moves just past each hit. OnKeyPress fills in a default delimiter first; an
+            ' Counts the delimiters before the caret into SegmentIndex, which gives the index of
+            ' the segment being typed. InStr returns a 1-based position within Mid(ToSearch, i), so
+            ' i + Res moves just past each hit. OnKeyPress fills in a default delimiter first; an
             ' empty search string would make InStr return 1 forever.
             Res = InStr((Microsoft.VisualBasic.Mid(ToSearch, i)), _DelimiterChar, CompareMethod.Binary)
             If Res > 0 Then
-                Block2.String1 = Block2.String1 + 1
+                SegmentIndex.Value = SegmentIndex.Value + 1
                 i = i + Res
             Else
                 Exit Do
@@ -421,37 +421,37 @@ Public Class DateTimeTextBox
         ' selection and the text are both empty.
         If Me.SelectedText = Me.Text And Not Char.IsLetter(e.KeyChar) Then
             LastDel = -1
-            Block1.String1 = 0
-            Block2.String1 = 0
+            CaretInSegment.Value = 0
+            SegmentIndex.Value = 0
             Me.Text = ""
-            Long1 = 0
+            textLen = 0
         End If
         If Char.IsDigit(e.KeyChar) Or e.KeyChar.ToString = _DelimiterChar Or e.KeyChar = ChrW(8) Then
             If e.KeyChar <> ChrW(8) Then
                 If e.KeyChar.ToString <> _DelimiterChar Then
-                    If Long1 >= MinLength And Me.SelectedText <> Me.Text Then
+                    If textLen >= MinLength And Me.SelectedText <> Me.Text Then
                         ' On an already full 12-hour entry, a digit typed one character after a
                         ' delimiter past the hours flips AM/PM and is not inserted.
-                        If LastDel > 1 And Block1.String1 = 2 And (_Stencil = Stencils.HHMM12 Or _Stencil = Stencils.HHMMSS12) Then
+                        If LastDel > 1 And CaretInSegment.Value = 2 And (_Stencil = Stencils.HHMM12 Or _Stencil = Stencils.HHMMSS12) Then
                             CType(Parent, DateTimeBox).AMPM.Text = IIf(CType(Parent, DateTimeBox).AMPM.Text = "AM", "PM", "AM")
                         End If
 
                         e.Handled = True
                         Exit Sub
-                    ElseIf Me.SelectionStart = Long1 Then
+                    ElseIf Me.SelectionStart = textLen Then
                         ' After two digits in the hours or minutes, a delimiter is appended before
                         ' the new digit: "12" and 3 give "12:3".
-                        If Block1.String1 = 3 And Block2.String1 < 2 Then
+                        If CaretInSegment.Value = 3 And SegmentIndex.Value < 2 Then
                             If e.KeyChar.ToString <> _DelimiterChar Then
-                                Block2.String1 = Block2.String1 + 1
+                                SegmentIndex.Value = SegmentIndex.Value + 1
                                 Me.AppendText(_DelimiterChar)
                             End If
                         End If
                         ToolTipDate.SetToolTip(Me, "")
-                        ' And binds tighter than Or, so this reads Block1 = 2 Or (digit > 2 And
-                        ' Block2 = 0). It is entered for the second digit of any segment, or for
-                        ' an hour digit 3-9 that cannot start a two-digit hour.
-                        If Block1.String1 = 2 Or CInt(e.KeyChar.ToString) > 2 And Block2.String1 = 0 Then
+                        ' And binds tighter than Or, so this reads CaretInSegment = 2 Or (digit > 2
+                        ' And SegmentIndex = 0). It is entered for the second digit of any segment,
+                        ' or for an hour digit 3-9 that cannot start a two-digit hour.
+                        If CaretInSegment.Value = 2 Or CInt(e.KeyChar.ToString) > 2 And SegmentIndex.Value = 0 Then
                             Dim resetHours As Boolean
                             If LastDel = -1 Then
                                 resetHours = True
@@ -465,12 +465,12 @@ Public Class DateTimeTextBox
                             ' "12:5" and 7 it is "57".
                             strNew = IIf(resetHours, str1, Me.Text.Substring(LastDel + 1) & e.KeyChar.ToString)
 
-                            If Block2.String1 < 2 Then
-                                If Me.SelectionStart = Long1 Then
+                            If SegmentIndex.Value < 2 Then
+                                If Me.SelectionStart = textLen Then
                                     ' A single digit gets a leading 0, so 5 in the hours becomes
                                     ' "05". e.Handled is set later so the key is not inserted
                                     ' twice.
-                                    If Block1.String1 = 1 Then Me.AppendText("0")
+                                    If CaretInSegment.Value = 1 Then Me.AppendText("0")
                                     Me.AppendText(e.KeyChar.ToString)
                                 End If
                                 If LastDel < 0 And Me.Text.Length < 3 Then
@@ -479,32 +479,32 @@ Public Class DateTimeTextBox
                                     ' into the minutes.
                                     If ((CInt(Me.Text) > IIf(_Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMM24, 24, 12)) Or ((CInt(Me.Text.Substring(0, 1))) > IIf(_Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMM24, 2, 1))) And (Me.Text.Length < 3) Then
                                         Dim mytb As BlockString = DefineBlock(Me.Text.Insert(0, "0"))
-                                        Dim mytbteststring As Boolean
+                                        Dim secondDigitHigh As Boolean
                                         Try
-                                            mytbteststring = CInt(Me.Text.Substring(1, 1)) > 5
-                                        Catch OWFex As Exception
-                                            mytbteststring = False
+                                            secondDigitHigh = CInt(Me.Text.Substring(1, 1)) > 5
+                                        Catch ex As Exception
+                                            secondDigitHigh = False
                                         End Try
                                         ' A moved digit above 5 cannot start a two-digit minute,
                                         ' so it is padded. 24-hour: "27" becomes "02:07" and "25"
                                         ' becomes "02:5". 12-hour: "17" becomes "01:07" and "13"
                                         ' becomes "01:3".
-                                        If CInt(Me.Text) > (IIf(_Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMM24, 25, 15)) And mytbteststring Then
+                                        If CInt(Me.Text) > (IIf(_Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMM24, 25, 15)) And secondDigitHigh Then
                                             Me.Text = mytb.String1.Insert(2, _DelimiterChar & "0")
-                                            Block2.String1 = Block2.String1 + 1
+                                            SegmentIndex.Value = SegmentIndex.Value + 1
                                             If _Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMMSS12 Then Me.AppendText(_DelimiterChar)
                                         Else
                                             Me.Text = mytb.String1.Insert(2, _DelimiterChar)
                                             Me.AppendText("")
                                         End If
-                                        Block2.String1 = Block2.String1 + 1
+                                        SegmentIndex.Value = SegmentIndex.Value + 1
                                     Else
                                         Me.AppendText(_DelimiterChar)
-                                        Block2.String1 = Block2.String1 + 1
+                                        SegmentIndex.Value = SegmentIndex.Value + 1
                                     End If
                                     e.Handled = True
                                 Else
-                                    If Block2.String1 = 1 Then
+                                    If SegmentIndex.Value = 1 Then
                                         ' A minute above 59 gets a 0 inserted at index 3. For
                                         ' stencils with seconds, a delimiter goes at index 5.
                                         If CInt(strNew) > 59 Then
@@ -518,7 +518,7 @@ Public Class DateTimeTextBox
                                         ElseIf _Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMMSS12 Then
                                             Me.AppendText(_DelimiterChar)
                                         End If
-                                        Block2.String1 = Block2.String1 + 1
+                                        SegmentIndex.Value = SegmentIndex.Value + 1
                                         e.Handled = True
                                     End If
                                 End If
@@ -528,15 +528,15 @@ Public Class DateTimeTextBox
                             ' two-digit value. It becomes 0X, followed by a delimiter if another
                             ' segment follows: "12:" and 7 give "12:07:" with seconds, or "12:07"
                             ' without.
-                            If Block1.String1 = 1 And CInt(e.KeyChar.ToString) > 5 And Block2.String1 < 3 Then 'minutes
-                                If Block1.String1 = 1 Then Me.AppendText("0")
+                            If CaretInSegment.Value = 1 And CInt(e.KeyChar.ToString) > 5 And SegmentIndex.Value < 3 Then 'minutes
+                                If CaretInSegment.Value = 1 Then Me.AppendText("0")
                                 Me.AppendText(e.KeyChar.ToString)
-                                If (Block2.String1 < 2 And (_Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMMSS12)) Or (Block2.String1 < 1 And (_Stencil = Stencils.HHMM24 Or _Stencil = Stencils.HHMM12)) Then Me.AppendText(_DelimiterChar)
-                                Block2.String1 = Block2.String1 + 1
+                                If (SegmentIndex.Value < 2 And (_Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMMSS12)) Or (SegmentIndex.Value < 1 And (_Stencil = Stencils.HHMM24 Or _Stencil = Stencils.HHMM12)) Then Me.AppendText(_DelimiterChar)
+                                SegmentIndex.Value = SegmentIndex.Value + 1
                                 e.Handled = True
-                            ElseIf Block2.String1 = 2 And (_Stencil = Stencils.HHMM24 Or _Stencil = Stencils.HHMM12) Then
+                            ElseIf SegmentIndex.Value = 2 And (_Stencil = Stencils.HHMM24 Or _Stencil = Stencils.HHMM12) Then
                                 e.Handled = True
-                            ElseIf Block1.String1 > 2 Then
+                            ElseIf CaretInSegment.Value > 2 Then
                                 e.Handled = True
                             End If
                         End If
@@ -546,10 +546,10 @@ Public Class DateTimeTextBox
                     ' the last delimiter and appends another delimiter. Both IIf branches pass the
                     ' whole text.
                     Dim mytb As BlockString = DefineBlock(IIf(LastDel = -1, Me.Text.Substring(LastDel + 1), Me.Text))
-                    If Block1.String1 = 1 Then
+                    If CaretInSegment.Value = 1 Then
                         Me.Text = mytb.String1.Insert(LastDel + 1, "0")
                         Me.AppendText(_DelimiterChar)
-                        Block2.String1 = Block2.String1 + 1
+                        SegmentIndex.Value = SegmentIndex.Value + 1
                         e.Handled = True
                     End If
                 End If
@@ -559,18 +559,18 @@ Public Class DateTimeTextBox
                 End If
             Else
                 e.Handled = False
-                If Long1 - LastDel = 1 Then
-                    Block2.String1 = Block2.String1 - 1
+                If textLen - LastDel = 1 Then
+                    SegmentIndex.Value = SegmentIndex.Value - 1
                     If LastDel > -1 Then
-                        Block1.String1 = 2
+                        CaretInSegment.Value = 2
                     Else
-                        Block1.String1 = Block1.String1 - 1
+                        CaretInSegment.Value = CaretInSegment.Value - 1
                     End If
                 Else
                     If LastDel > -1 Then
-                        Block1.String1 = Long1 - LastDel - 1
+                        CaretInSegment.Value = textLen - LastDel - 1
                     Else
-                        Block1.String1 = Long1 - 1
+                        CaretInSegment.Value = textLen - 1
                     End If
                 End If
 
@@ -585,16 +585,16 @@ Public Class DateTimeTextBox
         End If
     End Sub
     Private Sub YYYYMMDDtextbox(ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        Dim Long1 As Integer = Me.Text.Length
+        Dim textLen As Integer = Me.Text.Length
         ' LastDel here is the last delimiter in the whole text, not just before the caret.
         Dim LastDel As Integer = Me.Text.LastIndexOf(_DelimiterChar)
-        Block1.String1 = Me.SelectionStart - Microsoft.VisualBasic.Mid(Me.Text, 1, Me.SelectionStart).LastIndexOf(_DelimiterChar)
-        Block2.String1 = 0
-        With Block2
+        CaretInSegment.Value = Me.SelectionStart - Microsoft.VisualBasic.Mid(Me.Text, 1, Me.SelectionStart).LastIndexOf(_DelimiterChar)
+        SegmentIndex.Value = 0
+        With SegmentIndex
             .BackColor = Me.BackColor
             .ForeColor = Me.ForeColor
             .ColorBool = True
-            .Width = Long1
+            .Width = textLen
             .Height = LastDel
             .font = True
         End With
@@ -605,7 +605,7 @@ Public Class DateTimeTextBox
         Do
             Res = InStr((Microsoft.VisualBasic.Mid(ToSearch, i)), _DelimiterChar, CompareMethod.Binary)
             If Res > 0 Then
-                Block2.String1 = Block2.String1 + 1
+                SegmentIndex.Value = SegmentIndex.Value + 1
                 i = i + Res
             Else
                 Exit Do
@@ -613,29 +613,29 @@ Public Class DateTimeTextBox
         Loop
         If Me.SelectedText = Me.Text Then
             LastDel = -1
-            Block1.String1 = 0
-            Block2.String1 = 0
+            CaretInSegment.Value = 0
+            SegmentIndex.Value = 0
             Me.Text = ""
-            Long1 = 0
+            textLen = 0
         End If
         If Char.IsDigit(e.KeyChar) Or e.KeyChar.ToString = _DelimiterChar Or e.KeyChar = ChrW(8) Then
             If e.KeyChar <> ChrW(8) Then
-                If Long1 >= MinLength And Me.SelectedText <> Me.Text Then
+                If textLen >= MinLength And Me.SelectedText <> Me.Text Then
                     e.Handled = True
                 Else
-                    If Me.SelectionStart = Long1 Then
+                    If Me.SelectionStart = textLen Then
                         If e.KeyChar.ToString <> _DelimiterChar Then
                             ' A delimiter is appended after four year digits or two month digits.
-                            If (Block1.String1 = 5 And Block2.String1 < 1) Or (Block1.String1 = 3 And Block2.String1 = 1) Then
+                            If (CaretInSegment.Value = 5 And SegmentIndex.Value < 1) Or (CaretInSegment.Value = 3 And SegmentIndex.Value = 1) Then
                                 If e.KeyChar.ToString <> _DelimiterChar Then
-                                    Block2.String1 = Block2.String1 + 1
+                                    SegmentIndex.Value = SegmentIndex.Value + 1
                                     Me.AppendText(_DelimiterChar)
                                 End If
                             End If
                             ToolTipDate.SetToolTip(Me, "")
                             ' Covers the month and day segments: a second digit, or a first digit
                             ' of 2-9.
-                            If (Block1.String1 = 2 Or CInt(e.KeyChar.ToString) > 1) And (Block2.String1 = 1 Or Block2.String1 = 2) Then 'Days
+                            If (CaretInSegment.Value = 2 Or CInt(e.KeyChar.ToString) > 1) And (SegmentIndex.Value = 1 Or SegmentIndex.Value = 2) Then 'Days
                                 Dim resetMonths As Boolean
                                 If LastDel = -1 Then
                                     resetMonths = True
@@ -648,10 +648,10 @@ Public Class DateTimeTextBox
                                 ' A single month digit is padded: after the four year digits, 7
                                 ' gives "YYYY/07". LastDel is still -1 here even if a delimiter
                                 ' was just appended, so the month branch below runs.
-                                If (Block1.String1 = 1 Or Block1.String1 = 5) And Block2.String1 < 2 Then
+                                If (CaretInSegment.Value = 1 Or CaretInSegment.Value = 5) And SegmentIndex.Value < 2 Then
                                     Me.AppendText("0")
                                     Me.AppendText(e.KeyChar.ToString)
-                                ElseIf Block1.String1 < 3 Then
+                                ElseIf CaretInSegment.Value < 3 Then
                                     Me.AppendText(e.KeyChar.ToString)
                                 End If
                                 If LastDel < 0 Or LastDel = 4 Then
@@ -663,21 +663,21 @@ Public Class DateTimeTextBox
 
                                         If CInt(strNew.Substring(1, 1)) > 3 Then
                                             Me.Text = mytb.String1.Insert(7, _DelimiterChar & "0")
-                                            Block2.String1 = Block2.String1 + 1
+                                            SegmentIndex.Value = SegmentIndex.Value + 1
                                             Me.AppendText("")
                                         Else
                                             Me.Text = mytb.String1.Insert(7, _DelimiterChar)
-                                            Block2.String1 = Block2.String1 + 1
+                                            SegmentIndex.Value = SegmentIndex.Value + 1
                                             Me.AppendText("")
                                         End If
 
                                     Else
                                         Me.AppendText(_DelimiterChar)
-                                        Block2.String1 = Block2.String1 + 1
+                                        SegmentIndex.Value = SegmentIndex.Value + 1
                                     End If
                                     e.Handled = True
                                 Else
-                                    If Block2.String1 = 2 Then
+                                    If SegmentIndex.Value = 2 Then
                                         ' A first day digit above 3 is padded, so 5 becomes "05".
                                         ' The day is then checked against the month at index 5
                                         ' and the year typed first. An invalid day only shows a
@@ -685,35 +685,35 @@ Public Class DateTimeTextBox
                                         If (CInt(Microsoft.VisualBasic.Mid(strNew, 1, 1))) > 3 Then
                                             Dim mytb As BlockString = DefineBlock(Me.Text.Insert(8, "0"))
                                             Me.Text = mytb.String1.Insert(8, "")
-                                            Block2.String1 = Block2.String1 + 1
+                                            SegmentIndex.Value = SegmentIndex.Value + 1
                                         End If
                                         Dim temp As String
                                         temp = Me.Text.Substring(5, 2)
                                         If Not ValidMonthDay(CInt(Replace(temp, _DelimiterChar, "")), CInt(strNew), CInt(Me.Text.Substring(0, 4))) Then
                                             DoToolTip(IIf(ErrMessageRightDay = "", Resources.gs_DateTimeTextBox_ErrMessageRightDayYYYYMMDD, ErrMessageRightDay))
-                                        ElseIf Block1.String1 = 2 Then
-                                            Block2.String1 = Block2.String1 + 1
+                                        ElseIf CaretInSegment.Value = 2 Then
+                                            SegmentIndex.Value = SegmentIndex.Value + 1
                                         End If
                                         e.Handled = True
                                     Else
                                         Me.AppendText(_DelimiterChar)
-                                        Block2.String1 = Block2.String1 + 1
+                                        SegmentIndex.Value = SegmentIndex.Value + 1
                                         e.Handled = True
                                     End If
                                 End If
-                            ElseIf Block1.String1 = 1 And CInt(e.KeyChar.ToString) > 1 And (Block2.String1 = 1 Or Block2.String1 = 2) Then 'months
-                                If Block1.String1 = 1 Then Me.AppendText("0")
+                            ElseIf CaretInSegment.Value = 1 And CInt(e.KeyChar.ToString) > 1 And (SegmentIndex.Value = 1 Or SegmentIndex.Value = 2) Then 'months
+                                If CaretInSegment.Value = 1 Then Me.AppendText("0")
                                 Me.AppendText(e.KeyChar.ToString)
 
-                                If Block2.String1 < 2 Then
+                                If SegmentIndex.Value < 2 Then
                                     Me.AppendText(_DelimiterChar)
-                                    Block2.String1 = Block2.String1 + 1
+                                    SegmentIndex.Value = SegmentIndex.Value + 1
                                 End If
 
                                 e.Handled = True
-                            ElseIf Block1.String1 > 2 And Block2.String1 = 3 Then
+                            ElseIf CaretInSegment.Value > 2 And SegmentIndex.Value = 3 Then
                                 e.Handled = True
-                            ElseIf Block1.String1 = 1 And Block2.String1 = 3 Then
+                            ElseIf CaretInSegment.Value = 1 And SegmentIndex.Value = 3 Then
                                 ' years ultimate
                                 If CInt(e.KeyChar.ToString) > 3 Then
                                     Me.AppendText("0")
@@ -726,18 +726,18 @@ Public Class DateTimeTextBox
                             ' gets "200" in front, so 7 gives 2007. Two digits get 19 if above 29,
                             ' else 20, so 45 gives 1945 and 12 gives 2012. Three digits get 1 if
                             ' above 300, else 2, so 987 gives 1987 and 024 gives 2024.
-                            If Block2.String1 = 0 Then 'months
-                                If Block1.String1 > 1 And Block1.String1 < 5 Then
+                            If SegmentIndex.Value = 0 Then 'months
+                                If CaretInSegment.Value > 1 And CaretInSegment.Value < 5 Then
                                     Dim mytb As BlockString = DefineBlock(IIf(LastDel = -1, Me.Text.Substring(LastDel + 1), Me.Text))
-                                    If Block1.String1 = 2 Then
+                                    If CaretInSegment.Value = 2 Then
                                         Me.Text = mytb.String1.Insert(LastDel + 1, "200")
-                                    ElseIf Block1.String1 = 3 Then
+                                    ElseIf CaretInSegment.Value = 3 Then
                                         Me.Text = mytb.String1.Insert(LastDel + 1, IIf(CInt(mytb.String1) > 29, "19", "20"))
-                                    ElseIf Block1.String1 = 4 Then
+                                    ElseIf CaretInSegment.Value = 4 Then
                                         Me.Text = mytb.String1.Insert(LastDel + 1, IIf(CInt(mytb.String1) > 300, "1", "2"))
                                     End If
                                     Me.AppendText(_DelimiterChar)
-                                    Block2.String1 = Block2.String1 + 1
+                                    SegmentIndex.Value = SegmentIndex.Value + 1
                                     e.Handled = True
                                 End If
                             End If
@@ -754,15 +754,15 @@ Public Class DateTimeTextBox
         End If
     End Sub
     Private Sub MMDDYYYYtextbox(ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        Dim Long1 As Integer = Me.Text.Length
+        Dim textLen As Integer = Me.Text.Length
         Dim LastDel As Integer = Me.Text.LastIndexOf(_DelimiterChar)
-        Block1.String1 = Me.SelectionStart - Microsoft.VisualBasic.Mid(Me.Text, 1, Me.SelectionStart).LastIndexOf(_DelimiterChar)
-        Block2.String1 = 0
-        With Block2
+        CaretInSegment.Value = Me.SelectionStart - Microsoft.VisualBasic.Mid(Me.Text, 1, Me.SelectionStart).LastIndexOf(_DelimiterChar)
+        SegmentIndex.Value = 0
+        With SegmentIndex
             .BackColor = Me.BackColor
             .ForeColor = Me.ForeColor
             .ColorBool = True
-            .Width = Long1
+            .Width = textLen
             .Height = LastDel
             .font = True
         End With
@@ -773,7 +773,7 @@ Public Class DateTimeTextBox
         Do
             Res = InStr((Microsoft.VisualBasic.Mid(ToSearch, i)), _DelimiterChar, CompareMethod.Binary)
             If Res > 0 Then
-                Block2.String1 = Block2.String1 + 1
+                SegmentIndex.Value = SegmentIndex.Value + 1
                 i = i + Res
             Else
                 Exit Do
@@ -781,29 +781,29 @@ Public Class DateTimeTextBox
         Loop
         If Me.SelectedText = Me.Text Then
             LastDel = -1
-            Block1.String1 = 0
-            Block2.String1 = 0
+            CaretInSegment.Value = 0
+            SegmentIndex.Value = 0
             Me.Text = ""
-            Long1 = 0
+            textLen = 0
         End If
         If Char.IsDigit(e.KeyChar) Or e.KeyChar.ToString = _DelimiterChar Or e.KeyChar = ChrW(8) Then
             If e.KeyChar <> ChrW(8) Then
-                If Long1 >= MinLength And Me.SelectedText <> Me.Text Then
+                If textLen >= MinLength And Me.SelectedText <> Me.Text Then
                     e.Handled = True
                 Else
-                    If Me.SelectionStart = Long1 Then
+                    If Me.SelectionStart = textLen Then
                         If e.KeyChar.ToString <> _DelimiterChar Then
-                            If Block1.String1 = 3 And Block2.String1 < 2 Then
+                            If CaretInSegment.Value = 3 And SegmentIndex.Value < 2 Then
                                 If e.KeyChar.ToString <> _DelimiterChar Then
-                                    Block2.String1 = Block2.String1 + 1
+                                    SegmentIndex.Value = SegmentIndex.Value + 1
                                     Me.AppendText(_DelimiterChar)
                                 End If
                             End If
                             ToolTipDate.SetToolTip(Me, "")
-                            ' And binds tighter than Or, so this reads Block1 = 2 Or (digit > 1
-                            ' And Block2 = 0 And an MM stencil). DD stencils therefore reach it
+                            ' And binds tighter than Or, so this reads CaretInSegment = 2 Or (digit > 1
+                            ' And SegmentIndex = 0 And an MM stencil). DD stencils therefore reach it
                             ' only on the second digit of a segment.
-                            If Block1.String1 = 2 Or CInt(e.KeyChar.ToString) > 1 And Block2.String1 = 0 And (_Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY) Then 'months
+                            If CaretInSegment.Value = 2 Or CInt(e.KeyChar.ToString) > 1 And SegmentIndex.Value = 0 And (_Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY) Then 'months
                                 Dim resetMonths As Boolean
                                 If LastDel = -1 Then
                                     resetMonths = True
@@ -813,8 +813,8 @@ Public Class DateTimeTextBox
                                 Dim str1, strNew As String
                                 str1 = e.KeyChar.ToString
                                 strNew = IIf(resetMonths, str1, Me.Text.Substring(LastDel + 1) & e.KeyChar.ToString)
-                                If Block2.String1 < 2 Then
-                                    If Block1.String1 = 1 Then Me.AppendText("0")
+                                If SegmentIndex.Value < 2 Then
+                                    If CaretInSegment.Value = 1 Then Me.AppendText("0")
                                     Me.AppendText(e.KeyChar.ToString)
                                     If LastDel < 0 And Me.Text.Length < 3 Then
                                         If _Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY Then
@@ -825,24 +825,24 @@ Public Class DateTimeTextBox
                                             ' and just gets a delimiter.
                                             If (CInt(Me.Text)) > 12 Or ((CInt(Me.Text.Substring(0, 1))) > 1) Then
                                                 Dim mytb As BlockString = DefineBlock(Me.Text.Insert(0, "0"))
-                                                Dim mytbteststring As Boolean
+                                                Dim secondDigitHigh As Boolean
                                                 Try
-                                                    mytbteststring = CInt(Me.Text.Substring(1, 1)) > 3
-                                                Catch OWFex As Exception
-                                                    mytbteststring = False
+                                                    secondDigitHigh = CInt(Me.Text.Substring(1, 1)) > 3
+                                                Catch ex As Exception
+                                                    secondDigitHigh = False
                                                 End Try
-                                                If CInt(Me.Text) > 13 And mytbteststring Then
+                                                If CInt(Me.Text) > 13 And secondDigitHigh Then
                                                     Me.Text = mytb.String1.Insert(2, _DelimiterChar & "0")
-                                                    Block2.String1 = Block2.String1 + 1
+                                                    SegmentIndex.Value = SegmentIndex.Value + 1
                                                     Me.AppendText(_DelimiterChar)
                                                 Else
                                                     Me.Text = mytb.String1.Insert(2, _DelimiterChar)
                                                     Me.AppendText("")
                                                 End If
-                                                Block2.String1 = Block2.String1 + 1
+                                                SegmentIndex.Value = SegmentIndex.Value + 1
                                             Else
                                                 Me.AppendText(_DelimiterChar)
-                                                Block2.String1 = Block2.String1 + 1
+                                                SegmentIndex.Value = SegmentIndex.Value + 1
                                             End If
                                         ElseIf _Stencil = Stencils.DDMMYY Or _Stencil = Stencils.DDMMYYYY Then
                                             ' Day first: "35" becomes "03/5". A first digit above
@@ -851,15 +851,15 @@ Public Class DateTimeTextBox
                                                 Dim mytb As BlockString = DefineBlock(Me.Text.Insert(0, "0"))
                                                 Me.Text = mytb.String1.Insert(2, _DelimiterChar)
                                                 Me.AppendText("")
-                                                Block2.String1 = Block2.String1 + 1
+                                                SegmentIndex.Value = SegmentIndex.Value + 1
                                             Else
                                                 Me.AppendText(_DelimiterChar)
-                                                Block2.String1 = Block2.String1 + 1
+                                                SegmentIndex.Value = SegmentIndex.Value + 1
                                             End If
                                         End If
                                         e.Handled = True
                                     Else
-                                        If Block2.String1 = 1 Then
+                                        If SegmentIndex.Value = 1 Then
                                             If _Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY Then
                                                 ' Day check for MM stencils; the month is the text
                                                 ' before the first delimiter. No year is passed, so
@@ -869,7 +869,7 @@ Public Class DateTimeTextBox
                                                     DoToolTip(IIf(ErrMessageRightDay = "", Resources.gs_DateTimeTextBox_ErrMessageRightDay0, ErrMessageRightDay))
                                                 Else
                                                     Me.AppendText(_DelimiterChar)
-                                                    Block2.String1 = Block2.String1 + 1
+                                                    SegmentIndex.Value = SegmentIndex.Value + 1
                                                 End If
                                             ElseIf _Stencil = Stencils.DDMMYY Or _Stencil = Stencils.DDMMYYYY Then
                                                 ' DD stencils: a month above 12 is split at index 3.
@@ -879,13 +879,13 @@ Public Class DateTimeTextBox
                                                     Dim mytb As BlockString = DefineBlock(Me.Text.Insert(3, "0"))
                                                     Me.Text = mytb.String1.Insert(5, _DelimiterChar)
                                                     Me.AppendText("")
-                                                    Block2.String1 = Block2.String1 + 1
+                                                    SegmentIndex.Value = SegmentIndex.Value + 1
                                                 Else
                                                     If Not ValidMonthDay((CInt(strNew)), (CInt(Me.Text.Substring(0, LastDel)))) Then
                                                         DoToolTip(IIf(ErrMessageRightDay = "", Resources.gs_DateTimeTextBox_ErrMessageRightDay1, ErrMessageRightDay))
                                                     Else
                                                         Me.AppendText(_DelimiterChar)
-                                                        Block2.String1 = Block2.String1 + 1
+                                                        SegmentIndex.Value = SegmentIndex.Value + 1
                                                     End If
                                                 End If
                                             End If
@@ -893,38 +893,38 @@ Public Class DateTimeTextBox
                                         End If
                                     End If
                                 End If
-                            ElseIf Block1.String1 = 1 And CInt(e.KeyChar.ToString) > 3 And Block2.String1 < 2 And (_Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY) Then 'days 
-                                If Block1.String1 = 1 Then Me.AppendText("0")
+                            ElseIf CaretInSegment.Value = 1 And CInt(e.KeyChar.ToString) > 3 And SegmentIndex.Value < 2 And (_Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY) Then 'days 
+                                If CaretInSegment.Value = 1 Then Me.AppendText("0")
                                 Me.AppendText(e.KeyChar.ToString)
                                 Me.AppendText(_DelimiterChar)
-                                Block2.String1 = Block2.String1 + 1
+                                SegmentIndex.Value = SegmentIndex.Value + 1
                                 e.Handled = True
-                            ElseIf Block1.String1 = 1 And CInt(e.KeyChar.ToString) > 3 And Block2.String1 < 1 And (_Stencil = Stencils.DDMMYY Or _Stencil = Stencils.DDMMYYYY) Then 'months
-                                If Block1.String1 = 1 Then Me.AppendText("0")
+                            ElseIf CaretInSegment.Value = 1 And CInt(e.KeyChar.ToString) > 3 And SegmentIndex.Value < 1 And (_Stencil = Stencils.DDMMYY Or _Stencil = Stencils.DDMMYYYY) Then 'months
+                                If CaretInSegment.Value = 1 Then Me.AppendText("0")
                                 Me.AppendText(e.KeyChar.ToString)
                                 Me.AppendText(_DelimiterChar)
-                                Block2.String1 = Block2.String1 + 1
+                                SegmentIndex.Value = SegmentIndex.Value + 1
                                 e.Handled = True
-                            ElseIf Block1.String1 = 1 And CInt(e.KeyChar.ToString) > 1 And Block2.String1 = 1 And (_Stencil = Stencils.DDMMYY Or _Stencil = Stencils.DDMMYYYY) Then 'days
-                                If Block1.String1 = 1 Then Me.AppendText("0")
+                            ElseIf CaretInSegment.Value = 1 And CInt(e.KeyChar.ToString) > 1 And SegmentIndex.Value = 1 And (_Stencil = Stencils.DDMMYY Or _Stencil = Stencils.DDMMYYYY) Then 'days
+                                If CaretInSegment.Value = 1 Then Me.AppendText("0")
                                 Me.AppendText(e.KeyChar.ToString)
                                 Me.AppendText(_DelimiterChar)
-                                Block2.String1 = Block2.String1 + 1
+                                SegmentIndex.Value = SegmentIndex.Value + 1
                                 e.Handled = True
                                 ' Esto quita la condición de que el usuario tiene que pulsar un 0 delante del año
                             ElseIf _Stencil = Stencils.DDMMYYYY Or _Stencil = Stencils.MMDDYYYY Then 'years
                                 ' A first year digit above 2 only triggers a tooltip; it is still
                                 ' inserted.
-                                If Block1.String1 = 1 And Block2.String1 = 2 Then
+                                If CaretInSegment.Value = 1 And SegmentIndex.Value = 2 Then
                                     If CInt(e.KeyChar.ToString) > 2 Then
                                         DoToolTip(IIf(ErrMessageYearsStart = "", Resources.gs_DateTimeTextBox_ErrMessageYearsStart, ErrMessageYearsStart))
                                     End If
                                 End If
                                 ' A fifth year digit is rejected.
-                                If Block1.String1 > 4 Then e.Handled = True
+                                If CaretInSegment.Value > 4 Then e.Handled = True
                             ElseIf (_Stencil = Stencils.DDMMYY Or _Stencil = Stencils.MMDDYY) Then
                                 ' A third digit of a two-digit year is rejected.
-                                If Block1.String1 > 2 Then
+                                If CaretInSegment.Value > 2 Then
                                     e.Handled = True
                                 End If
                             End If
@@ -932,10 +932,10 @@ Public Class DateTimeTextBox
                             Dim mytb As BlockString = DefineBlock(IIf(LastDel = -1, Me.Text.Substring(LastDel + 1), Me.Text))
                             ' A delimiter typed with an empty segment before the caret puts a 0
                             ' just after the last delimiter and appends another delimiter.
-                            If Block1.String1 = 1 Then
+                            If CaretInSegment.Value = 1 Then
                                 Me.Text = mytb.String1.Insert(LastDel + 1, "0")
                                 Me.AppendText(_DelimiterChar)
-                                Block2.String1 = Block2.String1 + 1
+                                SegmentIndex.Value = SegmentIndex.Value + 1
                                 e.Handled = True
                             End If
                         End If
@@ -946,18 +946,18 @@ Public Class DateTimeTextBox
                 End If
             Else
                 e.Handled = False
-                If Long1 - LastDel = 1 Then
-                    Block2.String1 = Block2.String1 - 1
+                If textLen - LastDel = 1 Then
+                    SegmentIndex.Value = SegmentIndex.Value - 1
                     If LastDel > -1 Then
-                        Block1.String1 = 2
+                        CaretInSegment.Value = 2
                     Else
-                        Block1.String1 = Block1.String1 - 1
+                        CaretInSegment.Value = CaretInSegment.Value - 1
                     End If
                 Else
                     If LastDel > -1 Then
-                        Block1.String1 = Long1 - LastDel - 1
+                        CaretInSegment.Value = textLen - LastDel - 1
                     Else
-                        Block1.String1 = Long1 - 1
+                        CaretInSegment.Value = textLen - 1
                     End If
                 End If
             End If
