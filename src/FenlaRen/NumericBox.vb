@@ -1,6 +1,3 @@
-Imports System.Windows.Forms
-Imports system.Reflection
-
 Namespace FenlaRen
 ''' <summary>
 ''' A user control hosting a NumericTextBox inside a DataGrid. Key previews record a pending cell
@@ -16,7 +13,7 @@ Public Class NumericBox
     ''' Two-press rule for Left, Right, Home and End. The first press at the text edge arms this
     ''' flag, and the next press can leave the cell.
     ''' </summary>
-    Private bFirstLeft As Boolean
+    Private bEdgeArmed As Boolean
 
     ''' <summary>
     ''' Always returns False, so the box still handles every key. Any exception is swallowed.
@@ -61,7 +58,7 @@ Public Class NumericBox
                         Me.Finalize()
                         Me.strNextCellKey = "PageDown"
                     Case Keys.End
-                        If Me.bFirstLeft Then
+                        If Me.bEdgeArmed Then
                             Dim d As DataGrid
                             d = Parent
                             Dim cel As DataGridCell
@@ -74,11 +71,11 @@ Public Class NumericBox
                                 Me.strNextCellKey = "END"
                             End If
                         Else
-                            If Me.box.SelectionStart >= Me.box.TextLength Then Me.bFirstLeft = True
+                            If Me.box.SelectionStart >= Me.box.TextLength Then Me.bEdgeArmed = True
                         End If
 
                     Case Keys.Home
-                        If Me.bFirstLeft Then
+                        If Me.bEdgeArmed Then
                             Dim d As DataGrid
                             d = Me.Parent
                             Dim cel As DataGridCell
@@ -88,10 +85,10 @@ Public Class NumericBox
                                 Me.strNextCellKey = "-Tab"
                             End If
                         Else
-                            If Me.box.SelectionStart = 0 Then Me.bFirstLeft = True
+                            If Me.box.SelectionStart = 0 Then Me.bEdgeArmed = True
                         End If
                     Case Keys.Left
-                        If Me.bFirstLeft Then
+                        If Me.bEdgeArmed Then
                             Dim d As DataGrid
                             d = Parent
                             Dim cel As DataGridCell
@@ -102,9 +99,9 @@ Public Class NumericBox
                             End If
                             ' A second Left press disarms the flag whether or not the cell
                             ' changed.
-                            Me.bFirstLeft = False
+                            Me.bEdgeArmed = False
                         Else
-                            If Me.box.SelectionStart = 0 Then Me.bFirstLeft = True
+                            If Me.box.SelectionStart = 0 Then Me.bEdgeArmed = True
                         End If
 
                     Case Keys.Up
@@ -116,14 +113,14 @@ Public Class NumericBox
                         End If
 
                     Case Keys.Right
-                        If Me.bFirstLeft Then
+                        If Me.bEdgeArmed Then
                             If Me.box.SelectionStart >= Me.box.TextLength Then
                                 Me.Finalize()
                                 Me.strNextCellKey = "Tab"
                             End If
-                            Me.bFirstLeft = False
+                            Me.bEdgeArmed = False
                         Else
-                            If Me.box.SelectionStart >= Me.box.TextLength Then Me.bFirstLeft = True
+                            If Me.box.SelectionStart >= Me.box.TextLength Then Me.bEdgeArmed = True
                         End If
 
                     Case Keys.Down
