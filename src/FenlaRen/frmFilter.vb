@@ -1,7 +1,3 @@
-Imports System.Runtime.InteropServices.Marshal
-Imports System.Runtime.InteropServices
-Imports Microsoft.VisualBasic
-
 Namespace FenlaRen
 Public Class frmFilter
 
@@ -32,7 +28,7 @@ Public Class frmFilter
         Select Case glb.ColumnDataType(column.DataType.Name)
           Case 2
             Dim dateColumn As New DataGridXPButtonColumn
-            AddHandler dateColumn.Click, AddressOf XPButtonColumn1_Click
+            AddHandler dateColumn.Click, AddressOf DateColumn_Click
             colStyle = dateColumn
           Case 4, 5
           Case Else
@@ -82,7 +78,7 @@ Public Class frmFilter
     End Try
   End Sub
 
-  Private Sub XPButtonColumn1_Click(ByVal sender As DataGridXPButtonColumn, ByVal colName As String, ByVal cellValue As String)
+  Private Sub DateColumn_Click(ByVal sender As DataGridXPButtonColumn, ByVal colName As String, ByVal cellValue As String)
     Dim dt As frmFilterDate
     Try
       dt = New frmFilterDate
@@ -118,7 +114,7 @@ Public Class frmFilter
     End Try
   End Sub
 
-  Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click, btnFilter.Click, btnClose.Click
+  Private Sub Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click, btnFilter.Click, btnClose.Click
     'В зависимости от того, какая кнопка нажата, открываем HELP или закрываем форму фильтров с принятием или отменой установленных фильтров
 
     If RestrictedMode Then
@@ -141,20 +137,20 @@ Public Class frmFilter
         objHelp.Activate(TB_FILTER)
         Exit Sub
       ElseIf btn.Name = "btnFilter" Then
-        Dim xb As DataRow
-        xb = tbl.Rows(0)
+        Dim row As DataRow
+        row = tbl.Rows(0)
         Dim column As DataColumn
         For Each column In tbl.Columns
-          If xb.Item(column).ToString <> "" Then
+          If row.Item(column).ToString <> "" Then
             Filtered = True
             Exit For
           End If
         Next
         If Filtered = False Then
           With tblXtra
-            xb = .Rows(0)
+            row = .Rows(0)
             For Each column In tblXtra.Columns
-              If xb.Item(column).ToString <> "" Then
+              If row.Item(column).ToString <> "" Then
                 Filtered = True
                 Exit For
               End If
@@ -168,7 +164,7 @@ Public Class frmFilter
     Me.Close()
   End Sub
 
-  Private Sub btnLeave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DataGrid1.Leave, DataGrid1.CurrentCellChanged
+  Private Sub DataGrid1_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles DataGrid1.Leave, DataGrid1.CurrentCellChanged
     showCondition()
   End Sub
 
@@ -180,7 +176,6 @@ Public Class frmFilter
     Dim column As DataColumn
     Dim dt As DataTable
     strSQL = ""
-    dt = New DataTable
     dt = DataGrid1.DataSource
     strCondition = ""
     Try
