@@ -18,7 +18,7 @@ Partial Class frmColumns
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents XpButton1 As FenlaRen.XPButton
+    Friend WithEvents btnCancel As FenlaRen.XPButton
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
@@ -27,7 +27,7 @@ Partial Class frmColumns
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
     Friend WithEvents txbxValue As System.Windows.Forms.TextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents Button1 As FenlaRen.XPButton
+    Friend WithEvents btnOk As FenlaRen.XPButton
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.Label4 = New System.Windows.Forms.Label()
@@ -38,8 +38,8 @@ Partial Class frmColumns
         Me.Label3 = New System.Windows.Forms.Label()
         Me.txbxValue = New System.Windows.Forms.TextBox()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.Button1 = New FenlaRen.XPButton()
-        Me.XpButton1 = New FenlaRen.XPButton()
+        Me.btnOk = New FenlaRen.XPButton()
+        Me.btnCancel = New FenlaRen.XPButton()
         Me.SuspendLayout()
         '
         'Label4
@@ -73,15 +73,15 @@ Partial Class frmColumns
         '
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.Panel1.Size = New System.Drawing.Size(300, 44)
-        Me.Button1.Location = New System.Drawing.Point(126, 6)
-        Me.Button1.Size = New System.Drawing.Size(78, 32)
-        Me.Button1.TabIndex = 3
-        Me.Button1.Text = "Ok"
-        Me.XpButton1.Location = New System.Drawing.Point(210, 6)
-        Me.XpButton1.Size = New System.Drawing.Size(78, 32)
-        Me.XpButton1.TabIndex = 4
-        Me.XpButton1.Text = "Cancel"
-        Me.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button1, Me.XpButton1})
+        Me.btnOk.Location = New System.Drawing.Point(126, 6)
+        Me.btnOk.Size = New System.Drawing.Size(78, 32)
+        Me.btnOk.TabIndex = 3
+        Me.btnOk.Text = "Ok"
+        Me.btnCancel.Location = New System.Drawing.Point(210, 6)
+        Me.btnCancel.Size = New System.Drawing.Size(78, 32)
+        Me.btnCancel.TabIndex = 4
+        Me.btnCancel.Text = "Cancel"
+        Me.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnOk, Me.btnCancel})
         '
         'frmColumns
         '

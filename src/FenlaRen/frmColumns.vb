@@ -13,7 +13,7 @@ Public Class frmColumns
 
     Public Result As Boolean
 
-    Private Sub OnClickClose(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+    Private Sub OnClickClose(ByVal sender As Object, ByVal e As EventArgs) Handles btnOk.Click
         Me.Close()
     End Sub
 
@@ -44,7 +44,7 @@ Public Class frmColumns
         End If
     End Sub
 
-    Private Sub OnClickCancel(ByVal sender As Object, ByVal e As EventArgs) Handles XpButton1.Click
+    Private Sub OnClickCancel(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
         Result = False
         Me.Close()
     End Sub
