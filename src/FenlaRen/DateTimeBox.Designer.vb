@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 Namespace FenlaRen
 Partial Public Class DateTimeBox
     Inherits System.Windows.Forms.UserControl

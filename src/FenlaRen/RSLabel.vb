@@ -1,8 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.Windows.Forms
-
 Namespace FenlaRen
 Public Class RSLabel
     Inherits Label

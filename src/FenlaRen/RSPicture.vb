@@ -1,6 +1,3 @@
-Imports System
-Imports System.Windows.Forms
-
 Namespace FenlaRen
     Public Class RSPicture
         Inherits System.Windows.Forms.PictureBox

@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-
 Namespace FenlaRen
 Partial Class frmFilter
   Inherits System.Windows.Forms.Form

@@ -1,6 +1,3 @@
-Imports System.Windows.Forms
-Imports FenlaRen
-
 Namespace FenlaRen
 Public Class frmTableDesign
 
