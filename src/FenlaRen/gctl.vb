@@ -88,15 +88,15 @@ Public Class DataGridComboBox
         End Sub
     End Structure
     Private Structure DataGridComboBoxPropertyStructCount
-        Public String1 As Integer
+        Public Value As Integer
         Public DisplayMemberColor As Color
         Public ValueMemberColor As Color
         Public SearchComplete As Boolean
         Public counter1 As Integer
         Public StringLengthCounter As Integer
         Public DictionaryOpened As Boolean
-        Public Sub New(ByVal String1 As Integer)
-            Me.String1 = String1
+        Public Sub New(ByVal Value As Integer)
+            Me.Value = Value
         End Sub
     End Structure
     Public Property ButtonColor() As Color
@@ -139,9 +139,9 @@ Public Class DataGridComboBox
                     CursorPos = .SelectionStart
                     If CursorPos <> 0 Then
                         SearchComplete = False
-                        For SearchCounter.String1 = 0 To CInt(TblLoaded.Rows.Count - 1)
-                            If CBool(IIf(CaseSensitiveSearch = True, Mid(TblLoaded.Rows(SearchCounter.String1).Item(.DisplayMember).ToString, 1, CursorPos) = Mid(property1.String1, 1, CursorPos), UCase(Mid(TblLoaded.Rows(SearchCounter.String1).Item(.DisplayMember).ToString, 1, CursorPos)) = UCase(Mid(property1.String1, 1, CursorPos)))) Then
-                                .Text = TblLoaded.Rows(SearchCounter.String1).Item(.DisplayMember).ToString
+                        For SearchCounter.Value = 0 To CInt(TblLoaded.Rows.Count - 1)
+                            If CBool(IIf(CaseSensitiveSearch = True, Mid(TblLoaded.Rows(SearchCounter.Value).Item(.DisplayMember).ToString, 1, CursorPos) = Mid(property1.String1, 1, CursorPos), UCase(Mid(TblLoaded.Rows(SearchCounter.Value).Item(.DisplayMember).ToString, 1, CursorPos)) = UCase(Mid(property1.String1, 1, CursorPos)))) Then
+                                .Text = TblLoaded.Rows(SearchCounter.Value).Item(.DisplayMember).ToString
                                 .SelectionStart = CursorPos
                                 SearchComplete = True
                                 Exit For
@@ -163,8 +163,8 @@ Public Class DataGridComboBox
             Dim frm As frmDG
             Dim dvDG As DataView
             Dim dvmDG As DataViewManager
-            For Counter.String1 = 0 To TblLoaded.Rows.Count - 1
-                If TblLoaded.Rows(Counter.String1).Item(box.DisplayMember).ToString = box.Text Then
+            For Counter.Value = 0 To TblLoaded.Rows.Count - 1
+                If TblLoaded.Rows(Counter.Value).Item(box.DisplayMember).ToString = box.Text Then
                     Exit For
                 End If
             Next
@@ -220,7 +220,7 @@ Public Class DataGridComboBox
             End If
             frm.Height = FrmHeight
             frm.Tbl = TblLoaded
-            frm.StartRow = Counter.String1
+            frm.StartRow = Counter.Value
             frm.ShowDialog()
             If Not ChildFields(0) = "" Then
                 Try
@@ -262,7 +262,7 @@ Public Class DataGridComboBox
 
 Private Sub DataGridComboBoxKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
     Try
-        If e.KeyCode = HotKey Or e.Alt And e.KeyCode = (CType(HotKey, System.Int32) - 262144) Then
+        If e.KeyCode = HotKey Or e.Alt And e.KeyCode = (CType(HotKey, System.Int32) - Keys.Alt) Then
             Dim cb As ComboBox
             cb = CType(sender, ComboBox)
             DataGridComboBoxCallDictionary(cb)
