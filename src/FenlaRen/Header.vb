@@ -5,7 +5,7 @@ Public Class Header
     Public Sub New(ByVal Column As Integer, ByVal HeaderFont As Font, ByVal HeaderAlignment As HorizontalAlignment, _
         ByVal HeaderLocation As RectangleF, ByVal HeaderText As String)
         MyBase.New(0, Column, HeaderFont, HeaderAlignment, HeaderLocation, HeaderText)
-        prvt_Columns = Column
+        prvt_Column = Column
     End Sub
 
     ''' <summary>
@@ -13,9 +13,9 @@ Public Class Header
     ''' </summary>
     Public Overrides ReadOnly Property ColumnNumber() As Integer
         Get
-            Return prvt_Columns
+            Return prvt_Column
         End Get
     End Property
-    Private prvt_Columns As Integer
+    Private prvt_Column As Integer
 End Class
 End Namespace
