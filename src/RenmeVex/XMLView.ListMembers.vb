@@ -5,15 +5,9 @@ Namespace RenmeVex
 Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl
 
-    Private ReadOnly Property zj() As Boolean
-        Get
-            Return FileOpen
-        End Get
-    End Property
-
     ''' <summary>
-    ''' Its Tag works as a switch: only the value "1" lets aco show the list and lets acp and acq
-    ''' swap its image.
+    ''' Its Tag works as a switch: only the value "1" lets ShowListMembers show the list and lets
+    ''' btnListMbrs_MouseEnter and btnListMbrs_MouseLeave swap its image.
     ''' </summary>
     Friend WithEvents btnListMbrs As System.Windows.Forms.PictureBox
 
@@ -21,7 +15,7 @@ Partial Public Class XMLView
     ''' Fills the drop-down with the fixed snippet list, shows it and preselects the first entry
     ''' starting with prefix. The prefix includes the leading "&lt;".
     ''' </summary>
-    Private Sub acm(ByVal prefix As String)
+    Private Sub FillListMembers(ByVal prefix As String)
 
         With lstbxHints
             ' The list is rebuilt from scratch on every call, so the order of the Add calls below
@@ -353,24 +347,24 @@ Partial Public Class XMLView
     ''' <summary>
     ''' Shows the drop-down for the tag being typed on the caret's line.
     ''' </summary>
-    Private Sub acn(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.Click
+    Private Sub btnListMbrs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.Click
 
         Dim ix As Integer, iNewl As Integer
-        Dim str2 As String
+        Dim prefix As String
         With rchTextBox
-            str2 = ""
+            prefix = ""
 
             ' Prefix rule: take the text from the last "<" up to the caret, but only if that "<"
             ' is on the caret's line. InStrRev gives 1-based positions and SelectionStart is a
             ' 0-based count, hence the + 1. Example: Text "ab" & vbLf & "<ta" with the caret at 6
-            ' finds "<" at 4 and the line feed at 3, so str2 = Mid(Text, 4, 6 - 4 + 1) = "<ta".
+            ' finds "<" at 4 and the line feed at 3, so prefix = Mid(Text, 4, 6 - 4 + 1) = "<ta".
             ' With no "<" after the last line feed, the prefix stays "".
             ix = InStrRev(Mid(.Text, 1, .SelectionStart), "<")
             iNewl = InStrRev(Mid(.Text, 1, .SelectionStart), vbLf)
             If ix > iNewl And ix > 0 Then
-                str2 = Mid(.Text, ix, .SelectionStart - ix + 1)
+                prefix = Mid(.Text, ix, .SelectionStart - ix + 1)
             End If
-            aco(str2)
+            ShowListMembers(prefix)
         End With
 
     End Sub
@@ -379,7 +373,7 @@ Partial Public Class XMLView
     ''' Places the drop-down below the caret, sized to the room left in the text box, then fills it.
     ''' prefix is "" when no tag is being typed.
     ''' </summary>
-    Private Sub aco(Optional ByVal prefix As String = "")
+    Private Sub ShowListMembers(Optional ByVal prefix As String = "")
 
         Dim lpos As Point
         Dim iLeft, intHeight As Integer
@@ -421,43 +415,43 @@ Partial Public Class XMLView
                     .Top -= (intHeight + 2)
                 .Width = iLeft
                 .Height = intHeight
-                ' act reads this Tag to know how many typed characters to replace. It is set on
-                ' every call, including to "" when no tag is being typed.
+                ' InsertListMember reads this Tag to know how many typed characters to replace. It is
+                ' set on every call, including to "" when no tag is being typed.
                 .Tag = prefix
             End With
 
-            Call acm(prefix)
+            Call FillListMembers(prefix)
 
         End If
 
-        ' This runs whether or not the list was shown, except after the early exit above; acq sets
-        ' the same image.
+        ' This runs whether or not the list was shown, except after the early exit above;
+        ' btnListMbrs_MouseLeave sets the same image.
         btnListMbrs.Image = zk.StringImage(zk.gif1)
 
     End Sub
 
-    Private Sub acp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseEnter
+    Private Sub btnListMbrs_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseEnter
 
         If btnListMbrs.Tag = "1" Then btnListMbrs.Image = zk.StringImage(zk.gif11)
-        If Not zj Then rchTextBox.Focus()
+        If Not FileOpen Then rchTextBox.Focus()
 
     End Sub
 
-    Private Sub acq(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseLeave
+    Private Sub btnListMbrs_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseLeave
 
         If btnListMbrs.Tag = "1" Then btnListMbrs.Image = zk.StringImage(zk.gif1)
 
     End Sub
 
-    Private Sub acr( _
+    Private Sub lstbxHints_KeyDown( _
         ByVal sender As System.Object, _
         ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstbxHints.KeyDown
 
         With lstbxHints
             ' Enter inserts the selection. Escape hides the list without touching the text, and
-            ' Tag is left as it is until aco overwrites it.
+            ' Tag is left as it is until ShowListMembers overwrites it.
             If e.KeyCode = Keys.Enter Then
-                Call act()
+                Call InsertListMember()
             ElseIf e.KeyCode = Keys.Escape Then
                 .Visible = False
                 rchTextBox.Focus()
@@ -466,10 +460,10 @@ Partial Public Class XMLView
 
     End Sub
 
-    Private Sub acs(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstbxHints.DoubleClick
+    Private Sub lstbxHints_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstbxHints.DoubleClick
 
-        ' This inserts the current selection exactly as Enter does in acr.
-        act()
+        ' This inserts the current selection exactly as Enter does in lstbxHints_KeyDown.
+        InsertListMember()
 
     End Sub
 
@@ -477,14 +471,14 @@ Partial Public Class XMLView
     ''' Puts the selected snippet into the text, replacing the typed prefix if there is one, then
     ''' hides the list.
     ''' </summary>
-    Private Sub act()
+    Private Sub InsertListMember()
 
         Dim lSelectionStart As Integer
 
         With rchTextBox
             lSelectionStart = .SelectionStart
-            ' When the prefix matches no entry, acm leaves SelectedIndex at -1 and SelectedItem
-            ' is Nothing: then nothing is inserted.
+            ' When the prefix matches no entry, FillListMembers leaves SelectedIndex at -1 and
+            ' SelectedItem is Nothing: then nothing is inserted.
             If lstbxHints.SelectedItem Is Nothing Then
             ElseIf lstbxHints.Tag = "" Then
                 .Text = Mid(.Text, 1, lSelectionStart) + lstbxHints.SelectedItem.ToString() + Mid(.Text, lSelectionStart + 1)
@@ -493,7 +487,7 @@ Partial Public Class XMLView
                 ' caret also removes the "<". Example: text "<ta" with the caret at 3 and
                 ' "<table></table>" chosen gives Mid(..., 1, 0) + item + Mid(..., 4), so the whole
                 ' text becomes "<table></table>". This relies on the caret not having moved since
-                ' aco stored the prefix.
+                ' ShowListMembers stored the prefix.
                 .Text = Mid(.Text, 1, lSelectionStart - Len(lstbxHints.Tag)) + lstbxHints.SelectedItem.ToString() + Mid(.Text, lSelectionStart + 1)
             End If
             .Refresh()
@@ -511,9 +505,9 @@ Partial Public Class XMLView
     End Sub
 
     ''' <summary>
-    ''' Ctrl+Space opens the drop-down the same way acn does.
+    ''' Ctrl+Space opens the drop-down the same way btnListMbrs_Click does.
     ''' </summary>
-    Private Sub acu( _
+    Private Sub rchTextBox_KeyUp( _
         ByVal sender As System.Object, _
         ByVal e As System.Windows.Forms.KeyEventArgs) Handles rchTextBox.KeyUp
 
@@ -521,8 +515,8 @@ Partial Public Class XMLView
             If e.KeyCode = Keys.Space Then
                 With rchTextBox
                     ' This removes the space the key typed just before the caret, so it is neither
-                    ' part of the prefix nor left in the text. It is removed even when aco then
-                    ' shows no list. Under Mono the key types nothing, and no character goes.
+                    ' part of the prefix nor left in the text. It is removed even when ShowListMembers
+                    ' then shows no list. Under Mono the key types nothing, and no character goes.
                     If Mid(.Text, .SelectionStart, 1) = " " Then
                         .SelectionStart -= 1
                         .SelectionLength = 1
@@ -530,17 +524,17 @@ Partial Public Class XMLView
                     End If
 
                     Dim ix As Integer, iNewl As Integer
-                    Dim str2 As String
+                    Dim prefix As String
 
-                    str2 = ""
+                    prefix = ""
 
-                    ' This is the same prefix rule as in acn; keep the two copies in step.
+                    ' This is the same prefix rule as in btnListMbrs_Click; keep the two copies in step.
                     ix = InStrRev(Mid(.Text, 1, .SelectionStart), "<")
                     iNewl = InStrRev(Mid(.Text, 1, .SelectionStart), vbLf)
                     If ix > iNewl And ix > 0 Then
-                        str2 = Mid(.Text, ix, .SelectionStart - ix + 1)
+                        prefix = Mid(.Text, ix, .SelectionStart - ix + 1)
                     End If
-                    aco(str2)
+                    ShowListMembers(prefix)
 
                 End With
             End If
