@@ -3,7 +3,6 @@ Public Class frmFind
     Inherits System.Windows.Forms.Form
 
 
-    Private FullValue As ImagingVariables = AppImages
     Public Result As Boolean
 
     Public Sub New()
@@ -25,7 +24,7 @@ Public Class frmFind
                 Me.Height = Me.btnReplaceAll.Top + Me.btnReplaceAll.Height + 7 + SystemInformation.CaptionHeight + (SystemInformation.Border3DSize.Height * 2)
                 Me.Label2.Visible = False
                 Me.cbxReplace.Visible = False
-                Me.btnReplace.Image = FullValue.StringImage(FullValue.ReplGif)
+                Me.btnReplace.Image = AppImages.StringImage(AppImages.ReplGif)
                 Me.btnReplaceAll.Visible = False
                 Me.btnClose.Top = Me.btnReplace.Top + Me.btnReplace.Height + 7
             Else

@@ -299,19 +299,19 @@ Partial Public Class XMLView
         '
         Me.SchmImgList.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
         Me.SchmImgList.ImageSize = New System.Drawing.Size(12, 12)
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif0))
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif1))
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif2))
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif3))
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif4))
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif5))
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif6))
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif7))
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif8))
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif9))
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif10))
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif11))
-        Me.SchmImgList.Images.Add(zk.StringImage(zk.SchGif12))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif0))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif1))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif2))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif3))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif4))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif5))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif6))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif7))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif8))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif9))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif10))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif11))
+        Me.SchmImgList.Images.Add(AppImages.StringImage(AppImages.SchGif12))
         Me.SchmImgList.TransparentColor = System.Drawing.Color.Transparent
         '
         'TabXML
@@ -517,7 +517,7 @@ Partial Public Class XMLView
         Me.btnValidate.Name = "btnValidate"
         Me.btnValidate.Size = New System.Drawing.Size(90, 20)
         Me.btnValidate.TabIndex = 7
-        Me.btnValidate.Image = zk.StringImage(zk.gif0)
+        Me.btnValidate.Image = AppImages.StringImage(AppImages.gif0)
         Me.btnValidate.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btnValidate.ForeColor = System.Drawing.Color.Black
         Me.btnValidate.Text = "Validate"
@@ -531,7 +531,7 @@ Partial Public Class XMLView
         Me.btnListMbrs.Name = "btnListMbrs"
         Me.btnListMbrs.Size = New System.Drawing.Size(25, 25)
         Me.btnListMbrs.TabIndex = 6
-        Me.btnListMbrs.Image = zk.StringImage(zk.gif10)
+        Me.btnListMbrs.Image = AppImages.StringImage(AppImages.gif10)
         Me.BtnTips.SetToolTip(Me.btnListMbrs, "List Members")
         '
         'btnComplTag
@@ -541,7 +541,7 @@ Partial Public Class XMLView
         Me.btnComplTag.Name = "btnComplTag"
         Me.btnComplTag.Size = New System.Drawing.Size(25, 25)
         Me.btnComplTag.TabIndex = 5
-        Me.btnComplTag.Image = zk.StringImage(zk.gif20)
+        Me.btnComplTag.Image = AppImages.StringImage(AppImages.gif20)
         Me.BtnTips.SetToolTip(Me.btnComplTag, "Complete Tag")
         '
         'btnDecrIntd
@@ -551,7 +551,7 @@ Partial Public Class XMLView
         Me.btnDecrIntd.Name = "btnDecrIntd"
         Me.btnDecrIntd.Size = New System.Drawing.Size(25, 25)
         Me.btnDecrIntd.TabIndex = 4
-        Me.btnDecrIntd.Image = zk.StringImage(zk.gif30)
+        Me.btnDecrIntd.Image = AppImages.StringImage(AppImages.gif30)
         Me.BtnTips.SetToolTip(Me.btnDecrIntd, "Decrease Line Indent")
         '
         'btnIncrIntd
@@ -561,7 +561,7 @@ Partial Public Class XMLView
         Me.btnIncrIntd.Name = "btnIncrIntd"
         Me.btnIncrIntd.Size = New System.Drawing.Size(25, 25)
         Me.btnIncrIntd.TabIndex = 3
-        Me.btnIncrIntd.Image = zk.StringImage(zk.gif40)
+        Me.btnIncrIntd.Image = AppImages.StringImage(AppImages.gif40)
         Me.BtnTips.SetToolTip(Me.btnIncrIntd, "Increase Line Indent")
         '
         'btnCut
@@ -571,7 +571,7 @@ Partial Public Class XMLView
         Me.btnCut.ForeColor = System.Drawing.SystemColors.Control
         Me.btnCut.Name = "btnCut"
         Me.btnCut.Size = New System.Drawing.Size(26, 25)
-        Me.btnCut.Image = zk.StringImage(zk.gifCut0)
+        Me.btnCut.Image = AppImages.StringImage(AppImages.gifCut0)
         Me.BtnTips.SetToolTip(Me.btnCut, "Cut")
         '
         'btnCopy
@@ -580,7 +580,7 @@ Partial Public Class XMLView
         Me.btnCopy.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnCopy.Name = "btnCopy"
         Me.btnCopy.Size = New System.Drawing.Size(26, 25)
-        Me.btnCopy.Image = zk.StringImage(zk.gifCopy0)
+        Me.btnCopy.Image = AppImages.StringImage(AppImages.gifCopy0)
         Me.BtnTips.SetToolTip(Me.btnCopy, "Copy")
         '
         'btnPaste
@@ -589,7 +589,7 @@ Partial Public Class XMLView
         Me.btnPaste.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnPaste.Name = "btnPaste"
         Me.btnPaste.Size = New System.Drawing.Size(26, 25)
-        Me.btnPaste.Image = zk.StringImage(zk.gifPaste0)
+        Me.btnPaste.Image = AppImages.StringImage(AppImages.gifPaste0)
         Me.BtnTips.SetToolTip(Me.btnPaste, "Paste")
         '
         'btnUndo
@@ -598,7 +598,7 @@ Partial Public Class XMLView
         Me.btnUndo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnUndo.Name = "btnUndo"
         Me.btnUndo.Size = New System.Drawing.Size(26, 25)
-        Me.btnUndo.Image = zk.StringImage(zk.gifUndo0)
+        Me.btnUndo.Image = AppImages.StringImage(AppImages.gifUndo0)
         Me.BtnTips.SetToolTip(Me.btnUndo, "Undo")
         '
         'btnFind
@@ -607,7 +607,7 @@ Partial Public Class XMLView
         Me.btnFind.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnFind.Name = "btnFind"
         Me.btnFind.Size = New System.Drawing.Size(26, 25)
-        Me.btnFind.Image = zk.StringImage(zk.gifFind0)
+        Me.btnFind.Image = AppImages.StringImage(AppImages.gifFind0)
         Me.BtnTips.SetToolTip(Me.btnFind, "Find")
         '
         'btnReplace
@@ -616,7 +616,7 @@ Partial Public Class XMLView
         Me.btnReplace.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnReplace.Name = "btnReplace"
         Me.btnReplace.Size = New System.Drawing.Size(26, 25)
-        Me.btnReplace.Image = zk.StringImage(zk.gifReplace0)
+        Me.btnReplace.Image = AppImages.StringImage(AppImages.gifReplace0)
         Me.BtnTips.SetToolTip(Me.btnReplace, "Replace")
         '
         'btnFont
@@ -625,7 +625,7 @@ Partial Public Class XMLView
         Me.btnFont.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnFont.Name = "btnFont"
         Me.btnFont.Size = New System.Drawing.Size(26, 25)
-        Me.btnFont.Image = zk.StringImage(zk.gifFont0)
+        Me.btnFont.Image = AppImages.StringImage(AppImages.gifFont0)
         Me.BtnTips.SetToolTip(Me.btnFont, "Font")
         '
         'SeprtrC
@@ -641,7 +641,7 @@ Partial Public Class XMLView
         Me.btnAssignFrom.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnAssignFrom.Name = "btnAssignFrom"
         Me.btnAssignFrom.Size = New System.Drawing.Size(26, 25)
-        Me.btnAssignFrom.Image = zk.StringImage(zk.gifAssignFrom)
+        Me.btnAssignFrom.Image = AppImages.StringImage(AppImages.gifAssignFrom)
         Me.BtnTips.SetToolTip(Me.btnAssignFrom, "Assign XSD from file")
         '
         'btnUtf
@@ -650,7 +650,7 @@ Partial Public Class XMLView
         Me.btnUtf.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnUtf.Name = "btnUtf"
         Me.btnUtf.Size = New System.Drawing.Size(26, 25)
-        Me.btnUtf.Image = zk.StringImage(zk.gifUtf)
+        Me.btnUtf.Image = AppImages.StringImage(AppImages.gifUtf)
         Me.BtnTips.SetToolTip(Me.btnUtf, "Convert encoding")
         '
         'Seprtr1
@@ -681,7 +681,7 @@ Partial Public Class XMLView
         Me.btnTreeCut.ForeColor = System.Drawing.SystemColors.Control
         Me.btnTreeCut.Name = "btnTreeCut"
         Me.btnTreeCut.Size = New System.Drawing.Size(26, 25)
-        Me.btnTreeCut.Image = zk.StringImage(zk.gifCut0)
+        Me.btnTreeCut.Image = AppImages.StringImage(AppImages.gifCut0)
         Me.BtnTips.SetToolTip(Me.btnTreeCut, "Cut")
         '
         'btnTreeCopy
@@ -690,7 +690,7 @@ Partial Public Class XMLView
         Me.btnTreeCopy.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnTreeCopy.Name = "btnTreeCopy"
         Me.btnTreeCopy.Size = New System.Drawing.Size(26, 25)
-        Me.btnTreeCopy.Image = zk.StringImage(zk.gifCopy0)
+        Me.btnTreeCopy.Image = AppImages.StringImage(AppImages.gifCopy0)
         Me.BtnTips.SetToolTip(Me.btnTreeCopy, "Copy")
         '
         'btnTreePaste
@@ -699,7 +699,7 @@ Partial Public Class XMLView
         Me.btnTreePaste.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnTreePaste.Name = "btnTreePaste"
         Me.btnTreePaste.Size = New System.Drawing.Size(26, 25)
-        Me.btnTreePaste.Image = zk.StringImage(zk.gifPaste0)
+        Me.btnTreePaste.Image = AppImages.StringImage(AppImages.gifPaste0)
         Me.BtnTips.SetToolTip(Me.btnTreePaste, "Paste")
         '
         'btnTreeEdit
@@ -708,7 +708,7 @@ Partial Public Class XMLView
         Me.btnTreeEdit.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnTreeEdit.Name = "btnTreeEdit"
         Me.btnTreeEdit.Size = New System.Drawing.Size(26, 25)
-        Me.btnTreeEdit.Image = zk.StringImage(zk.TreeEdit)
+        Me.btnTreeEdit.Image = AppImages.StringImage(AppImages.TreeEdit)
         Me.BtnTips.SetToolTip(Me.btnTreeEdit, "Edit")
         '
         'btnTreeFind
@@ -717,7 +717,7 @@ Partial Public Class XMLView
         Me.btnTreeFind.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnTreeFind.Name = "btnTreeFind"
         Me.btnTreeFind.Size = New System.Drawing.Size(26, 25)
-        Me.btnTreeFind.Image = zk.StringImage(zk.gifFind)
+        Me.btnTreeFind.Image = AppImages.StringImage(AppImages.gifFind)
         Me.BtnTips.SetToolTip(Me.btnTreeFind, "Find")
         '
         'btnTreeReplace
@@ -726,7 +726,7 @@ Partial Public Class XMLView
         Me.btnTreeReplace.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnTreeReplace.Name = "btnTreeReplace"
         Me.btnTreeReplace.Size = New System.Drawing.Size(26, 25)
-        Me.btnTreeReplace.Image = zk.StringImage(zk.gifReplace)
+        Me.btnTreeReplace.Image = AppImages.StringImage(AppImages.gifReplace)
         Me.BtnTips.SetToolTip(Me.btnTreeReplace, "Replace")
         '
         'btnTreeFont
@@ -735,7 +735,7 @@ Partial Public Class XMLView
         Me.btnTreeFont.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnTreeFont.Name = "btnTreeFont"
         Me.btnTreeFont.Size = New System.Drawing.Size(26, 25)
-        Me.btnTreeFont.Image = zk.StringImage(zk.gifFont)
+        Me.btnTreeFont.Image = AppImages.StringImage(AppImages.gifFont)
         Me.BtnTips.SetToolTip(Me.btnTreeFont, "Font")
         '
         'btnTreeXSL
@@ -744,7 +744,7 @@ Partial Public Class XMLView
         Me.btnTreeXSL.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnTreeXSL.Name = "btnTreeXSL"
         Me.btnTreeXSL.Size = New System.Drawing.Size(26, 25)
-        Me.btnTreeXSL.Image = zk.StringImage(zk.gifXSL)
+        Me.btnTreeXSL.Image = AppImages.StringImage(AppImages.gifXSL)
         Me.BtnTips.SetToolTip(Me.btnTreeXSL, "Create XSL file")
         '
         'Seprtr5
@@ -903,7 +903,7 @@ Partial Public Class XMLView
         Me.btnHideStructureTree.TabIndex = 6
         Me.btnHideStructureTree.TabStop = False
         Me.btnHideStructureTree.Height = 10
-        Me.btnHideStructureTree.Image = zk.StringImage(zk.gifCloseTree)
+        Me.btnHideStructureTree.Image = AppImages.StringImage(AppImages.gifCloseTree)
         Me.BtnTips.SetToolTip(Me.btnHideStructureTree, "Hide XML Schema Structure Tree")
         '
         'lstbxHints
@@ -930,27 +930,27 @@ Partial Public Class XMLView
         Me.MenuEditUndo.MergeIndex = 0
         Me.MenuEditUndo.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Z), System.Windows.Forms.Keys)
         Me.MenuEditUndo.Text = "Undo"
-        Me.MenuEditUndo.Image = zk.StringImage(zk.gifUndo)
+        Me.MenuEditUndo.Image = AppImages.StringImage(AppImages.gifUndo)
         Me.MenuEdit_1.MergeIndex = 1
         Me.MenuEdit_1.AccessibleRole = System.Windows.Forms.AccessibleRole.Separator
         Me.MenuEditCut.MergeIndex = 2
         Me.MenuEditCut.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.X), System.Windows.Forms.Keys)
         Me.MenuEditCut.Text = "Cut"
-        Me.MenuEditCut.Image = zk.StringImage(zk.gifCut)
+        Me.MenuEditCut.Image = AppImages.StringImage(AppImages.gifCut)
         '
         'MenuEditCopy
         '
         Me.MenuEditCopy.MergeIndex = 3
         Me.MenuEditCopy.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.C), System.Windows.Forms.Keys)
         Me.MenuEditCopy.Text = "Copy"
-        Me.MenuEditCopy.Image = zk.StringImage(zk.gifCopy)
+        Me.MenuEditCopy.Image = AppImages.StringImage(AppImages.gifCopy)
         '
         'MenuEditPaste
         '
         Me.MenuEditPaste.MergeIndex = 4
         Me.MenuEditPaste.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.V), System.Windows.Forms.Keys)
         Me.MenuEditPaste.Text = "Paste"
-        Me.MenuEditPaste.Image = zk.StringImage(zk.gifPaste)
+        Me.MenuEditPaste.Image = AppImages.StringImage(AppImages.gifPaste)
         '
         'MenuEdit_2
         '
@@ -962,7 +962,7 @@ Partial Public Class XMLView
         Me.MenuEditFind.MergeIndex = 6
         Me.MenuEditFind.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F), System.Windows.Forms.Keys)
         Me.MenuEditFind.Text = "Find"
-        Me.MenuEditFind.Image = zk.StringImage(zk.gifFind)
+        Me.MenuEditFind.Image = AppImages.StringImage(AppImages.gifFind)
         '
         'MenuEditFindNext
         '
@@ -975,7 +975,7 @@ Partial Public Class XMLView
         Me.MenuEditReplace.MergeIndex = 8
         Me.MenuEditReplace.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.H), System.Windows.Forms.Keys)
         Me.MenuEditReplace.Text = "Replace"
-        Me.MenuEditReplace.Image = zk.StringImage(zk.gifReplace)
+        Me.MenuEditReplace.Image = AppImages.StringImage(AppImages.gifReplace)
         '
         'MenuEdit_3
         '
@@ -986,7 +986,7 @@ Partial Public Class XMLView
         '
         Me.MenuEditFont.MergeIndex = 10
         Me.MenuEditFont.Text = "Font"
-        Me.MenuEditFont.Image = zk.StringImage(zk.gifFont)
+        Me.MenuEditFont.Image = AppImages.StringImage(AppImages.gifFont)
         '
         'MenuEdit_4
         '
@@ -1009,7 +1009,7 @@ Partial Public Class XMLView
         Me.MenuEditValidate.MergeIndex = 14
         Me.MenuEditValidate.ShortcutKeys = System.Windows.Forms.Keys.F7
         Me.MenuEditValidate.Text = "Validate XML"
-        Me.MenuEditValidate.Image = zk.StringImage(zk.gif0)
+        Me.MenuEditValidate.Image = AppImages.StringImage(AppImages.gif0)
         '
         'menuSchm
         '
@@ -1023,7 +1023,7 @@ Partial Public Class XMLView
         '
         Me.MenuSchmPrpt.ShortcutKeys = System.Windows.Forms.Keys.F4
         Me.MenuSchmPrpt.Text = "Properties"
-        Me.MenuSchmPrpt.Image = zk.StringImage(zk.PrprtGif0)
+        Me.MenuSchmPrpt.Image = AppImages.StringImage(AppImages.PrprtGif0)
         '
         'MenuSchm_1
         '
@@ -1038,223 +1038,223 @@ Partial Public Class XMLView
         'MenuSchmAdd1
         '
         Me.MenuSchmAdd1.Text = "New Element"
-        Me.MenuSchmAdd1.Image = zk.StringImage(zk.SchGif10)
+        Me.MenuSchmAdd1.Image = AppImages.StringImage(AppImages.SchGif10)
         '
         'MenuSchmAdd2
         '
         Me.MenuSchmAdd2.Text = "New Attribute"
-        Me.MenuSchmAdd2.Image = zk.StringImage(zk.SchGif8)
+        Me.MenuSchmAdd2.Image = AppImages.StringImage(AppImages.SchGif8)
         '
         'MenuSchmAdd3
         '
         Me.MenuSchmAdd3.Text = "New ComplexType"
-        Me.MenuSchmAdd3.Image = zk.StringImage(zk.SchGif1)
+        Me.MenuSchmAdd3.Image = AppImages.StringImage(AppImages.SchGif1)
         '
         'MenuSchmAdd4
         '
         Me.MenuSchmAdd4.Text = "New SimpleType"
-        Me.MenuSchmAdd4.Image = zk.StringImage(zk.SchGif11)
+        Me.MenuSchmAdd4.Image = AppImages.StringImage(AppImages.SchGif11)
         '
         'MenuSchmAdd5
         '
         Me.MenuSchmAdd5.Text = "New Group"
-        Me.MenuSchmAdd5.Image = zk.StringImage(zk.SchGif2)
+        Me.MenuSchmAdd5.Image = AppImages.StringImage(AppImages.SchGif2)
         '
         'MenuSchmAdd6
         '
         Me.MenuSchmAdd6.Text = "New AttributeGroup"
-        Me.MenuSchmAdd6.Image = zk.StringImage(zk.SchGif2)
+        Me.MenuSchmAdd6.Image = AppImages.StringImage(AppImages.SchGif2)
         '
         'MenuSchmAddFacets
         '
         Me.MenuSchmAddFacets.Text = "New Facet"
-        Me.MenuSchmAddFacets.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacets.Image = AppImages.StringImage(AppImages.SchGif5)
         Me.MenuSchmAddFacets.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuSchmAddFacet1, Me.MenuSchmAddFacet2, Me.MenuSchmAddFacet3, Me.MenuSchmAddFacet4, Me.MenuSchmAddFacet5, Me.MenuSchmAddFacet6, Me.MenuSchmAddFacet7, Me.MenuSchmAddFacet8, Me.MenuSchmAddFacet9, Me.MenuSchmAddFacet10, Me.MenuSchmAddFacet11, Me.MenuSchmAddFacet12})
         '
         'MenuSchmAddFacet1
         '
         Me.MenuSchmAddFacet1.Text = "Enumeration"
-        Me.MenuSchmAddFacet1.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacet1.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAddFacet2
         '
         Me.MenuSchmAddFacet2.Text = "Pattern"
-        Me.MenuSchmAddFacet2.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacet2.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAddFacet3
         '
         Me.MenuSchmAddFacet3.Text = "Length"
-        Me.MenuSchmAddFacet3.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacet3.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAddFacet4
         '
         Me.MenuSchmAddFacet4.Text = "FractionDigits"
-        Me.MenuSchmAddFacet4.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacet4.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAddFacet5
         '
         Me.MenuSchmAddFacet5.Text = "MaxExclusive"
-        Me.MenuSchmAddFacet5.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacet5.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAddFacet6
         '
         Me.MenuSchmAddFacet6.Text = "MaxInclusive"
-        Me.MenuSchmAddFacet6.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacet6.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAddFacet7
         '
         Me.MenuSchmAddFacet7.Text = "MaxLength"
-        Me.MenuSchmAddFacet7.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacet7.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAddFacet8
         '
         Me.MenuSchmAddFacet8.Text = "MinExclusive"
-        Me.MenuSchmAddFacet8.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacet8.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAddFacet9
         '
         Me.MenuSchmAddFacet9.Text = "MinInclusive"
-        Me.MenuSchmAddFacet9.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacet9.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAddFacet10
         '
         Me.MenuSchmAddFacet10.Text = "MinLength"
-        Me.MenuSchmAddFacet10.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacet10.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAddFacet11
         '
         Me.MenuSchmAddFacet11.Text = "TotalDigits"
-        Me.MenuSchmAddFacet11.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacet11.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAddFacet12
         '
         Me.MenuSchmAddFacet12.Text = "WhiteSpace"
-        Me.MenuSchmAddFacet12.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAddFacet12.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAdd8
         '
         Me.MenuSchmAdd8.Text = "New Sequence"
-        Me.MenuSchmAdd8.Image = zk.StringImage(zk.SchGif4)
+        Me.MenuSchmAdd8.Image = AppImages.StringImage(AppImages.SchGif4)
         '
         'MenuSchmAdd9
         '
         Me.MenuSchmAdd9.Text = "New Choice"
-        Me.MenuSchmAdd9.Image = zk.StringImage(zk.SchGif4)
+        Me.MenuSchmAdd9.Image = AppImages.StringImage(AppImages.SchGif4)
         '
         'MenuSchmAdd10
         '
         Me.MenuSchmAdd10.Text = "New All"
-        Me.MenuSchmAdd10.Image = zk.StringImage(zk.SchGif4)
+        Me.MenuSchmAdd10.Image = AppImages.StringImage(AppImages.SchGif4)
         '
         'MenuSchmAdd11
         '
         Me.MenuSchmAdd11.Text = "New Restriction"
-        Me.MenuSchmAdd11.Image = zk.StringImage(zk.SchGif6)
+        Me.MenuSchmAdd11.Image = AppImages.StringImage(AppImages.SchGif6)
         '
         'MenuSchmAdd12
         '
         Me.MenuSchmAdd12.Text = "New SimpleTypeUnion"
-        Me.MenuSchmAdd12.Image = zk.StringImage(zk.SchGif6)
+        Me.MenuSchmAdd12.Image = AppImages.StringImage(AppImages.SchGif6)
         '
         'MenuSchmAdd13
         '
         Me.MenuSchmAdd13.Text = "New SimpleTypeList"
-        Me.MenuSchmAdd13.Image = zk.StringImage(zk.SchGif6)
+        Me.MenuSchmAdd13.Image = AppImages.StringImage(AppImages.SchGif6)
         '
         'MenuSchmAdd14
         '
         Me.MenuSchmAdd14.Text = "Annotation"
-        Me.MenuSchmAdd14.Image = zk.StringImage(zk.SchGif3)
+        Me.MenuSchmAdd14.Image = AppImages.StringImage(AppImages.SchGif3)
         '
         'MenuSchmAdd15
         '
         Me.MenuSchmAdd15.Text = "Documentation"
-        Me.MenuSchmAdd15.Image = zk.StringImage(zk.SchGif12)
+        Me.MenuSchmAdd15.Image = AppImages.StringImage(AppImages.SchGif12)
         '
         'MenuSchmAdd16
         '
         Me.MenuSchmAdd16.Text = "AppInfo"
-        Me.MenuSchmAdd16.Image = zk.StringImage(zk.SchGif7)
+        Me.MenuSchmAdd16.Image = AppImages.StringImage(AppImages.SchGif7)
         '
         'MenuSchmAdd17
         '
         Me.MenuSchmAdd17.Text = "New Any"
-        Me.MenuSchmAdd17.Image = zk.StringImage(zk.SchGif9)
+        Me.MenuSchmAdd17.Image = AppImages.StringImage(AppImages.SchGif9)
         '
         'MenuSchmAdd18
         '
         Me.MenuSchmAdd18.Text = "New AnyAttribute"
-        Me.MenuSchmAdd18.Image = zk.StringImage(zk.SchGif9)
+        Me.MenuSchmAdd18.Image = AppImages.StringImage(AppImages.SchGif9)
         '
         'MenuSchmAdd19
         '
         Me.MenuSchmAdd19.Text = "New SimpleContent"
-        Me.MenuSchmAdd19.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAdd19.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAdd20
         '
         Me.MenuSchmAdd20.Text = "New ComplexContent"
-        Me.MenuSchmAdd20.Image = zk.StringImage(zk.SchGif5)
+        Me.MenuSchmAdd20.Image = AppImages.StringImage(AppImages.SchGif5)
         '
         'MenuSchmAdd21
         '
         Me.MenuSchmAdd21.Text = "New Extension"
-        Me.MenuSchmAdd21.Image = zk.StringImage(zk.SchGif6)
+        Me.MenuSchmAdd21.Image = AppImages.StringImage(AppImages.SchGif6)
         '
         'MenuSchmAdd22
         '
         Me.MenuSchmAdd22.Text = "Group Reference"
-        Me.MenuSchmAdd22.Image = zk.StringImage(zk.SchGif12)
+        Me.MenuSchmAdd22.Image = AppImages.StringImage(AppImages.SchGif12)
         '
         'MenuSchmAdd23
         '
         Me.MenuSchmAdd23.Text = "AttributeGroup Reference"
-        Me.MenuSchmAdd23.Image = zk.StringImage(zk.SchGif12)
+        Me.MenuSchmAdd23.Image = AppImages.StringImage(AppImages.SchGif12)
         '
         'MenuSchmAdd24
         '
         Me.MenuSchmAdd24.Text = "Import"
-        Me.MenuSchmAdd24.Image = zk.StringImage(zk.SchGif7)
+        Me.MenuSchmAdd24.Image = AppImages.StringImage(AppImages.SchGif7)
         '
         'MenuSchmAdd25
         '
         Me.MenuSchmAdd25.Text = "Include"
-        Me.MenuSchmAdd25.Image = zk.StringImage(zk.SchGif7)
+        Me.MenuSchmAdd25.Image = AppImages.StringImage(AppImages.SchGif7)
         '
         'MenuSchmAdd26
         '
         Me.MenuSchmAdd26.Text = "New Unique"
-        Me.MenuSchmAdd26.Image = zk.StringImage(zk.SchGif7)
+        Me.MenuSchmAdd26.Image = AppImages.StringImage(AppImages.SchGif7)
         '
         'MenuSchmAdd27
         '
         Me.MenuSchmAdd27.Text = "New Key"
-        Me.MenuSchmAdd27.Image = zk.StringImage(zk.SchGif7)
+        Me.MenuSchmAdd27.Image = AppImages.StringImage(AppImages.SchGif7)
         '
         'MenuSchmAdd28
         '
         Me.MenuSchmAdd28.Text = "New Key Reference"
-        Me.MenuSchmAdd28.Image = zk.StringImage(zk.SchGif7)
+        Me.MenuSchmAdd28.Image = AppImages.StringImage(AppImages.SchGif7)
         '
         'MenuSchmAdd29
         '
         Me.MenuSchmAdd29.Text = "New Field"
-        Me.MenuSchmAdd29.Image = zk.StringImage(zk.SchGif9)
+        Me.MenuSchmAdd29.Image = AppImages.StringImage(AppImages.SchGif9)
         '
         'MenuSchmAdd30
         '
         Me.MenuSchmAdd30.Text = "Selector"
-        Me.MenuSchmAdd30.Image = zk.StringImage(zk.SchGif9)
+        Me.MenuSchmAdd30.Image = AppImages.StringImage(AppImages.SchGif9)
         '
         'MenuSchmAdd31
         '
         Me.MenuSchmAdd31.Text = "Notation"
-        Me.MenuSchmAdd31.Image = zk.StringImage(zk.SchGif3)
+        Me.MenuSchmAdd31.Image = AppImages.StringImage(AppImages.SchGif3)
         '
         'MenuSchmAdd32
         '
         Me.MenuSchmAdd32.Text = "Redefine"
-        Me.MenuSchmAdd32.Image = zk.StringImage(zk.SchGif3)
+        Me.MenuSchmAdd32.Image = AppImages.StringImage(AppImages.SchGif3)
         '
         'MenuSchmAdd_1
         '
@@ -1267,17 +1267,17 @@ Partial Public Class XMLView
         'MenuSchmCut
         '
         Me.MenuSchmCut.Text = "Cut"
-        Me.MenuSchmCut.Image = zk.StringImage(zk.gifCut)
+        Me.MenuSchmCut.Image = AppImages.StringImage(AppImages.gifCut)
         '
         'MenuSchmCopy
         '
         Me.MenuSchmCopy.Text = "Copy"
-        Me.MenuSchmCopy.Image = zk.StringImage(zk.gifCopy)
+        Me.MenuSchmCopy.Image = AppImages.StringImage(AppImages.gifCopy)
         '
         'MenuSchmPaste
         '
         Me.MenuSchmPaste.Text = "Paste"
-        Me.MenuSchmPaste.Image = zk.StringImage(zk.gifPaste)
+        Me.MenuSchmPaste.Image = AppImages.StringImage(AppImages.gifPaste)
         '
         'MenuSchmDelete
         '
@@ -1304,12 +1304,12 @@ Partial Public Class XMLView
         'MenuGridAdd
         '
         Me.MenuGridAdd.Text = "Create Table"
-        Me.MenuGridAdd.Image = zk.StringImage(zk.gifNewTbl)
+        Me.MenuGridAdd.Image = AppImages.StringImage(AppImages.gifNewTbl)
         '
         'MenuGridDesign
         '
         Me.MenuGridDesign.Text = "Design Table"
-        Me.MenuGridDesign.Image = zk.StringImage(zk.gifTblDesign)
+        Me.MenuGridDesign.Image = AppImages.StringImage(AppImages.gifTblDesign)
         '
         'MenuGridDelete
         '
@@ -1322,17 +1322,17 @@ Partial Public Class XMLView
         'MenuGridPrint
         '
         Me.MenuGridPrint.Text = "Print"
-        Me.MenuGridPrint.Image = zk.StringImage(zk.gifPrint)
+        Me.MenuGridPrint.Image = AppImages.StringImage(AppImages.gifPrint)
         '
         'MenuGridFilter
         '
         Me.MenuGridFilter.Text = "Filter records"
-        Me.MenuGridFilter.Image = zk.StringImage(zk.gifFilter)
+        Me.MenuGridFilter.Image = AppImages.StringImage(AppImages.gifFilter)
         '
         'MenuGridFont
         '
         Me.MenuGridFont.Text = "Font"
-        Me.MenuGridFont.Image = zk.StringImage(zk.gifFont)
+        Me.MenuGridFont.Image = AppImages.StringImage(AppImages.gifFont)
         '
         'MenuGrid_2
         '
@@ -1341,7 +1341,7 @@ Partial Public Class XMLView
         'MenuGridConvert
         '
         Me.MenuGridConvert.Text = "Export to"
-        Me.MenuGridConvert.Image = zk.StringImage(zk.gifConvert)
+        Me.MenuGridConvert.Image = AppImages.StringImage(AppImages.gifConvert)
         Me.MenuGridConvert.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuGridConvert1, Me.MenuGridConvert2, Me.MenuGridConvert3, Me.MenuGridConvert4, Me.MenuGridConvert5, Me.MenuGridConvert6, Me.MenuGridConvert7, Me.MenuGridConvert8, Me.MenuGridConvert9})
         '
         'MenuGridConvert1
@@ -1396,12 +1396,12 @@ Partial Public Class XMLView
         'MenuGridRelations
         '
         Me.MenuGridRelations.Text = "Relationships"
-        Me.MenuGridRelations.Image = zk.StringImage(zk.gifRship)
+        Me.MenuGridRelations.Image = AppImages.StringImage(AppImages.gifRship)
         '
         'MenuBetterView
         '
         Me.MenuBetterView.Text = "Better Grid View"
-        Me.MenuBetterView.Image = zk.StringImage(zk.gifEye)
+        Me.MenuBetterView.Image = AppImages.StringImage(AppImages.gifEye)
         '
         'menuTool
         '
@@ -1456,7 +1456,7 @@ Partial Public Class XMLView
         Me.btnNewXML.ForeColor = System.Drawing.SystemColors.Control
         Me.btnNewXML.Name = "btnNewXML"
         Me.btnNewXML.Size = New System.Drawing.Size(26, 25)
-        Me.btnNewXML.Image = zk.StringImage(zk.gifNewXML)
+        Me.btnNewXML.Image = AppImages.StringImage(AppImages.gifNewXML)
         Me.BtnTips.SetToolTip(Me.btnNewXML, "New XML")
         '
         'btnNewXSD
@@ -1465,7 +1465,7 @@ Partial Public Class XMLView
         Me.btnNewXSD.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnNewXSD.Name = "btnNewXSD"
         Me.btnNewXSD.Size = New System.Drawing.Size(26, 25)
-        Me.btnNewXSD.Image = zk.StringImage(zk.gifNewXSD)
+        Me.btnNewXSD.Image = AppImages.StringImage(AppImages.gifNewXSD)
         Me.BtnTips.SetToolTip(Me.btnNewXSD, "New XSD")
         '
         'btnOpen
@@ -1474,7 +1474,7 @@ Partial Public Class XMLView
         Me.btnOpen.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnOpen.Name = "btnOpen"
         Me.btnOpen.Size = New System.Drawing.Size(26, 25)
-        Me.btnOpen.Image = zk.StringImage(zk.gifOpen)
+        Me.btnOpen.Image = AppImages.StringImage(AppImages.gifOpen)
         Me.BtnTips.SetToolTip(Me.btnOpen, "Open")
         '
         'btnSave
@@ -1483,7 +1483,7 @@ Partial Public Class XMLView
         Me.btnSave.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnSave.Name = "btnSave"
         Me.btnSave.Size = New System.Drawing.Size(26, 25)
-        Me.btnSave.Image = zk.StringImage(zk.gifSave)
+        Me.btnSave.Image = AppImages.StringImage(AppImages.gifSave)
         Me.BtnTips.SetToolTip(Me.btnSave, "Save")
         '
         'btnPrint
@@ -1492,7 +1492,7 @@ Partial Public Class XMLView
         Me.btnPrint.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnPrint.Name = "btnPrint"
         Me.btnPrint.Size = New System.Drawing.Size(26, 25)
-        Me.btnPrint.Image = zk.StringImage(zk.gifPrint)
+        Me.btnPrint.Image = AppImages.StringImage(AppImages.gifPrint)
         Me.BtnTips.SetToolTip(Me.btnPrint, "Print")
         '
         'SeprtrA
@@ -1509,7 +1509,7 @@ Partial Public Class XMLView
         Me.btnSchmCut.ForeColor = System.Drawing.SystemColors.Control
         Me.btnSchmCut.Name = "btnSchmCut"
         Me.btnSchmCut.Size = New System.Drawing.Size(26, 25)
-        Me.btnSchmCut.Image = zk.StringImage(zk.gifCut0)
+        Me.btnSchmCut.Image = AppImages.StringImage(AppImages.gifCut0)
         Me.BtnTips.SetToolTip(Me.btnSchmCut, "Cut")
         '
         'btnSchmCopy
@@ -1518,7 +1518,7 @@ Partial Public Class XMLView
         Me.btnSchmCopy.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnSchmCopy.Name = "btnSchmCopy"
         Me.btnSchmCopy.Size = New System.Drawing.Size(26, 25)
-        Me.btnSchmCopy.Image = zk.StringImage(zk.gifCopy0)
+        Me.btnSchmCopy.Image = AppImages.StringImage(AppImages.gifCopy0)
         Me.BtnTips.SetToolTip(Me.btnSchmCopy, "Copy")
         '
         'btnSchmPaste
@@ -1527,7 +1527,7 @@ Partial Public Class XMLView
         Me.btnSchmPaste.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnSchmPaste.Name = "btnSchmPaste"
         Me.btnSchmPaste.Size = New System.Drawing.Size(26, 25)
-        Me.btnSchmPaste.Image = zk.StringImage(zk.gifPaste0)
+        Me.btnSchmPaste.Image = AppImages.StringImage(AppImages.gifPaste0)
         Me.BtnTips.SetToolTip(Me.btnSchmPaste, "Paste")
         '
         'Seprtr4
@@ -1543,7 +1543,7 @@ Partial Public Class XMLView
         Me.btnSchmPrprt.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnSchmPrprt.Name = "btnSchmPrprt"
         Me.btnSchmPrprt.Size = New System.Drawing.Size(26, 25)
-        Me.btnSchmPrprt.Image = zk.StringImage(zk.PrprtGif0)
+        Me.btnSchmPrprt.Image = AppImages.StringImage(AppImages.PrprtGif0)
         Me.BtnTips.SetToolTip(Me.btnSchmPrprt, "Properties")
         '
         'SeprtrB
@@ -1559,7 +1559,7 @@ Partial Public Class XMLView
         Me.btnOpenTo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnOpenTo.Name = "btnOpenTo"
         Me.btnOpenTo.Size = New System.Drawing.Size(26, 25)
-        Me.btnOpenTo.Image = zk.StringImage(zk.gifOpenTo)
+        Me.btnOpenTo.Image = AppImages.StringImage(AppImages.gifOpenTo)
         Me.BtnTips.SetToolTip(Me.btnOpenTo, "Open XSD in separate window")
         '
         'btnAssignTo
@@ -1568,7 +1568,7 @@ Partial Public Class XMLView
         Me.btnAssignTo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.btnAssignTo.Name = "btnAssignTo"
         Me.btnAssignTo.Size = New System.Drawing.Size(26, 25)
-        Me.btnAssignTo.Image = zk.StringImage(zk.gifAssignTo)
+        Me.btnAssignTo.Image = AppImages.StringImage(AppImages.gifAssignTo)
         Me.BtnTips.SetToolTip(Me.btnAssignTo, "Assign XSD to XML")
         '
         'ErrorListBox
@@ -1615,7 +1615,7 @@ Partial Public Class XMLView
         '
         Me.btnLegend.Dock = System.Windows.Forms.DockStyle.Right
         Me.btnLegend.Location = New System.Drawing.Point(228, 0)
-        Me.btnLegend.Image = zk.StringImage(zk.SchGif)
+        Me.btnLegend.Image = AppImages.StringImage(AppImages.SchGif)
         Me.btnLegend.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btnLegend.ForeColor = System.Drawing.Color.Black
         Me.btnLegend.BackColor = System.Drawing.SystemColors.Control

@@ -26,7 +26,6 @@ Partial Public Class XMLView
     Dim yt As Integer
     Dim yu As Integer
     Dim yv As String
-    Dim zk As ImagingVariables = AppImages
 
     Private Sub DGXML_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGXML.MouseUp
         Try
@@ -37,27 +36,27 @@ Partial Public Class XMLView
             ' An empty DataMember means no table is shown, so every toolbar icon takes its "0"
             ' image and no cell value is kept.
             If DGXML.DataMember = "" Then
-                btnTblDesign.Image = zk.StringImage(zk.gifTblDesign0)
-                btnPrintGrid.Image = zk.StringImage(zk.gifPrint0)
-                btnFilter.Image = zk.StringImage(zk.gifFilter0)
-                btnFontGrid.Image = zk.StringImage(zk.gifFont0)
-                btnConvert.Image = zk.StringImage(zk.gifConvert0)
-                btnDropdn.Image = zk.StringImage(zk.gifDropdn0)
-                btnBetterView.Image = zk.StringImage(zk.gifEye0)
+                btnTblDesign.Image = AppImages.StringImage(AppImages.gifTblDesign0)
+                btnPrintGrid.Image = AppImages.StringImage(AppImages.gifPrint0)
+                btnFilter.Image = AppImages.StringImage(AppImages.gifFilter0)
+                btnFontGrid.Image = AppImages.StringImage(AppImages.gifFont0)
+                btnConvert.Image = AppImages.StringImage(AppImages.gifConvert0)
+                btnDropdn.Image = AppImages.StringImage(AppImages.gifDropdn0)
+                btnBetterView.Image = AppImages.StringImage(AppImages.gifEye0)
                 yv = Nothing
                 yu = ys
             Else
-                btnTblDesign.Image = zk.StringImage(zk.gifTblDesign)
-                btnPrintGrid.Image = zk.StringImage(zk.gifPrint)
+                btnTblDesign.Image = AppImages.StringImage(AppImages.gifTblDesign)
+                btnPrintGrid.Image = AppImages.StringImage(AppImages.gifPrint)
                 ' The button image, and the menu item's image and text below, all follow
                 ' bFiltered; the menu item is only updated while a table is shown.
-                btnFilter.Image = zk.StringImage(IIf(bFiltered, zk.gifFltDsc, zk.gifFilter))
-                MenuGridFilter.Image = zk.StringImage(IIf(bFiltered, zk.gifFltDsc, zk.gifFilter)) '-6.6.1
+                btnFilter.Image = AppImages.StringImage(IIf(bFiltered, AppImages.gifFltDsc, AppImages.gifFilter))
+                MenuGridFilter.Image = AppImages.StringImage(IIf(bFiltered, AppImages.gifFltDsc, AppImages.gifFilter)) '-6.6.1
                 MenuGridFilter.Text = IIf(bFiltered, "Discard Filter", "Filter records") '-6.6.1
-                btnFontGrid.Image = zk.StringImage(zk.gifFont)
-                btnConvert.Image = zk.StringImage(zk.gifConvert)
-                btnDropdn.Image = zk.StringImage(zk.gifDropdn)
-                btnBetterView.Image = zk.StringImage(zk.gifEye)
+                btnFontGrid.Image = AppImages.StringImage(AppImages.gifFont)
+                btnConvert.Image = AppImages.StringImage(AppImages.gifConvert)
+                btnDropdn.Image = AppImages.StringImage(AppImages.gifDropdn)
+                btnBetterView.Image = AppImages.StringImage(AppImages.gifEye)
                 If ds.Tables(0).Rows.Count = 0 Then
                     yv = Nothing
                     yu = ys

@@ -426,20 +426,20 @@ Partial Public Class XMLView
 
         ' This runs whether or not the list was shown, except after the early exit above;
         ' btnListMbrs_MouseLeave sets the same image.
-        btnListMbrs.Image = zk.StringImage(zk.gif1)
+        btnListMbrs.Image = AppImages.StringImage(AppImages.gif1)
 
     End Sub
 
     Private Sub btnListMbrs_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseEnter
 
-        If btnListMbrs.Tag = "1" Then btnListMbrs.Image = zk.StringImage(zk.gif11)
+        If btnListMbrs.Tag = "1" Then btnListMbrs.Image = AppImages.StringImage(AppImages.gif11)
         If Not FileOpen Then rchTextBox.Focus()
 
     End Sub
 
     Private Sub btnListMbrs_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseLeave
 
-        If btnListMbrs.Tag = "1" Then btnListMbrs.Image = zk.StringImage(zk.gif1)
+        If btnListMbrs.Tag = "1" Then btnListMbrs.Image = AppImages.StringImage(AppImages.gif1)
 
     End Sub
 

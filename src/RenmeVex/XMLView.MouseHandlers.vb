@@ -26,7 +26,6 @@ Partial Public Class XMLView
     Public pnlLWidth As Integer
     Dim bSelectChanged As Boolean
     Dim bRchChanged As Boolean
-    Dim imgv As ImagingVariables = AppImages
     Private ReadOnly Property gFrmProp() As frmProperties
         Get
             Return frmPrprty
@@ -63,12 +62,12 @@ Partial Public Class XMLView
 
 
     Private Sub toolbarover(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbToolBar.MouseEnter
-        Me.pcbToolBar.Image = imgv.StringImage(imgv.gifDTOtool4)
+        Me.pcbToolBar.Image = AppImages.StringImage(AppImages.gifDTOtool4)
 
     End Sub
 
     Private Sub toolbarout(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbToolBar.MouseLeave
-        Me.pcbToolBar.Image = imgv.StringImage(imgv.gifDTOtool2)
+        Me.pcbToolBar.Image = AppImages.StringImage(AppImages.gifDTOtool2)
 
     End Sub
 
@@ -77,18 +76,18 @@ Partial Public Class XMLView
         ' The toolbar tab and the panel are shown in turn, and the close click reverses this.
         pcbToolBar.Visible = False
 
-        pcbClose.Image = imgv.StringImage(imgv.gifDTOtool1)
+        pcbClose.Image = AppImages.StringImage(AppImages.gifDTOtool1)
         With DGXML
             ' Buttons show their "0" image while the grid has no DataMember. The relationship
             ' button always gets the same image.
-            btnTblDesign.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifTblDesign0, imgv.gifTblDesign))
-            btnPrintGrid.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifPrint0, imgv.gifPrint))
-            btnFilter.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifFilter0, IIf(bFiltered, imgv.gifFltDsc, imgv.gifFilter)))
-            btnFontGrid.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifFont0, imgv.gifFont))
-            btnConvert.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifConvert0, imgv.gifConvert))
-            btnDropdn.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifDropdn0, imgv.gifDropdn))
-            btnRship.Image = imgv.StringImage(imgv.gifRship)
-            btnBetterView.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifEye0, imgv.gifEye))
+            btnTblDesign.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, AppImages.gifTblDesign))
+            btnPrintGrid.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifPrint0, AppImages.gifPrint))
+            btnFilter.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifFilter0, IIf(bFiltered, AppImages.gifFltDsc, AppImages.gifFilter)))
+            btnFontGrid.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifFont0, AppImages.gifFont))
+            btnConvert.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifConvert0, AppImages.gifConvert))
+            btnDropdn.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifDropdn0, AppImages.gifDropdn))
+            btnRship.Image = AppImages.StringImage(AppImages.gifRship)
+            btnBetterView.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifEye0, AppImages.gifEye))
         End With
         pnlToolBar.Top = 0
         ' Centres the close button; with a panel 200 wide and a button 16 wide, Left is 92.
@@ -99,12 +98,12 @@ Partial Public Class XMLView
 
     Private Sub pcbCloseOver(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbClose.MouseEnter
 
-        Me.pcbClose.Image = imgv.StringImage(imgv.gifDTOtool3)
+        Me.pcbClose.Image = AppImages.StringImage(AppImages.gifDTOtool3)
 
     End Sub
 
     Private Sub pcbCloseOut(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbClose.MouseLeave
-        Me.pcbClose.Image = imgv.StringImage(imgv.gifDTOtool1)
+        Me.pcbClose.Image = AppImages.StringImage(AppImages.gifDTOtool1)
     End Sub
 
     Private Sub pcbCloseClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbClose.Click

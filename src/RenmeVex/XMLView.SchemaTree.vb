@@ -68,7 +68,6 @@ Partial Public Class XMLView
     ''' needs it to be set.
     ''' </summary>
     Dim ClickOn As Boolean
-    Dim ImgVars As ImagingVariables = AppImages
     Dim frmPrprty As New frmProperties
 
     Public bFiltered As Boolean
@@ -236,9 +235,9 @@ Partial Public Class XMLView
         Dim o As XmlSchemaObject
         bSelectChanged = True
         If SchmGridButton = 1 Then
-            btnSchmCut.Image = ImgVars.StringImage(ImgVars.gifCut)
-            btnSchmCopy.Image = ImgVars.StringImage(ImgVars.gifCopy)
-            btnSchmPaste.Image = ImgVars.StringImage(ImgVars.gifPaste)
+            btnSchmCut.Image = AppImages.StringImage(AppImages.gifCut)
+            btnSchmCopy.Image = AppImages.StringImage(AppImages.gifCopy)
+            btnSchmPaste.Image = AppImages.StringImage(AppImages.gifPaste)
             ' Pending edits from the property window are written back before the new selection is
             ' shown. The schema is recompiled, with errors going to ValidationCallbackOne, and its
             ' text is put in the editor. The flag is cleared even when compiling or writing fails,
@@ -489,11 +488,11 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub btnHideStructureTree_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.MouseEnter
-        btnHideStructureTree.Image = ImgVars.StringImage(ImgVars.gifCloseTree1)
+        btnHideStructureTree.Image = AppImages.StringImage(AppImages.gifCloseTree1)
     End Sub
 
     Private Sub btnHideStructureTree_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.MouseLeave
-        btnHideStructureTree.Image = ImgVars.StringImage(ImgVars.gifCloseTree)
+        btnHideStructureTree.Image = AppImages.StringImage(AppImages.gifCloseTree)
     End Sub
 
 #Region "Views"
@@ -503,14 +502,14 @@ Partial Public Class XMLView
             Dim dgx As DataGrid = DGXML
             ' An empty DataMember means no table is shown in the grid, so each button gets its "0"
             ' image. The filter button also shows whether bFiltered is set.
-            btnTblDesign.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifTblDesign0, ImgVars.gifTblDesign))
-            btnPrintGrid.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifPrint0, ImgVars.gifPrint))
-            btnFilter.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifFilter0, IIf(bFiltered, ImgVars.gifFltDsc, ImgVars.gifFilter)))
-            btnFontGrid.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifFont0, ImgVars.gifFont))
-            btnConvert.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifConvert0, ImgVars.gifConvert))
-            btnDropdn.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifDropdn0, ImgVars.gifDropdn))
-            btnRship.Image = ImgVars.StringImage(ImgVars.gifRship)
-            btnBetterView.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifEye0, ImgVars.gifEye))
+            btnTblDesign.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, AppImages.gifTblDesign))
+            btnPrintGrid.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifPrint0, AppImages.gifPrint))
+            btnFilter.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifFilter0, IIf(bFiltered, AppImages.gifFltDsc, AppImages.gifFilter)))
+            btnFontGrid.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifFont0, AppImages.gifFont))
+            btnConvert.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifConvert0, AppImages.gifConvert))
+            btnDropdn.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifDropdn0, AppImages.gifDropdn))
+            btnRship.Image = AppImages.StringImage(AppImages.gifRship)
+            btnBetterView.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifEye0, AppImages.gifEye))
             vwXML = False
             Dim d As String
             Dim g As DataGridCell = dgx.CurrentCell

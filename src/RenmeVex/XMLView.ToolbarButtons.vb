@@ -27,7 +27,6 @@ Partial Public Class XMLView
     ''' complete tag and decrease indent do nothing.
     ''' </summary>
     Dim FileOpen As Boolean
-    Dim Imaging As ImagingVariables = AppImages
 
 #Region " XMLView controls "
 
@@ -115,19 +114,19 @@ Partial Public Class XMLView
         Catch oEx
         End Try
         ' Runs after a failure too, so every click leaves the normal image showing.
-        btnComplTag.Image = Imaging.StringImage(Imaging.gif2)
+        btnComplTag.Image = AppImages.StringImage(AppImages.gif2)
     End Sub
     Private Sub btnCplTg_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnComplTag.Enter
         If btnComplTag.Tag = "1" Then btnComplTag.Image = _
-        Imaging.StringImage(Imaging.gif21)
+        AppImages.StringImage(AppImages.gif21)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 
     Private Sub btnCplTg_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnComplTag.Leave
         If btnComplTag.Tag = "1" Then btnComplTag.Image = _
-            Imaging.StringImage(Imaging.gif2)
+            AppImages.StringImage(AppImages.gif2)
     End Sub
 #End Region
 #End Region
@@ -211,12 +210,12 @@ Partial Public Class XMLView
             End If
         Catch oEx
         End Try
-        btnDecrIntd.Image = Imaging.StringImage(Imaging.gif3)
+        btnDecrIntd.Image = AppImages.StringImage(AppImages.gif3)
     End Sub
     Private Sub btnDecrIntd_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnDecrIntd.Enter
         If btnDecrIntd.Tag = "1" Then btnDecrIntd.Image = _
-        Imaging.StringImage(Imaging.gif31)
+        AppImages.StringImage(AppImages.gif31)
         If Not FileOpen Then rchTextBox.Focus()
 
     End Sub
@@ -224,7 +223,7 @@ Partial Public Class XMLView
     Private Sub btnDecrIntd_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnDecrIntd.Leave
         If btnDecrIntd.Tag = "1" Then btnDecrIntd.Image = _
-        Imaging.StringImage(Imaging.gif3)
+        AppImages.StringImage(AppImages.gif3)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 #End Region
@@ -305,14 +304,14 @@ Partial Public Class XMLView
     Private Sub btnIncrIntd_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnIncrIntd.Enter
         If btnIncrIntd.Tag = "1" Then btnIncrIntd.Image = _
-        Imaging.StringImage(Imaging.gif41)
+        AppImages.StringImage(AppImages.gif41)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 
     Private Sub btnIncrIntd_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnIncrIntd.Leave
         If btnIncrIntd.Tag = "1" Then btnIncrIntd.Image = _
-        Imaging.StringImage(Imaging.gif4)
+        AppImages.StringImage(AppImages.gif4)
     End Sub
 #End Region
 
@@ -324,20 +323,20 @@ Partial Public Class XMLView
         If sender.Tag = "1" Then
             rchTextBox.Cut()
         End If
-        btnCut.Image = Imaging.StringImage(Imaging.gifCut)
+        btnCut.Image = AppImages.StringImage(AppImages.gifCut)
 
     End Sub
     Private Sub btnCut_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnCut.Enter
         If btnCut.Tag = "1" Then btnCut.Image = _
-        Imaging.StringImage(Imaging.gifCut1)
+        AppImages.StringImage(AppImages.gifCut1)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 
     Private Sub btnCut_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnCut.Leave
         If btnCut.Tag = "1" Then btnCut.Image = _
-                Imaging.StringImage(Imaging.gifCut)
+                AppImages.StringImage(AppImages.gifCut)
     End Sub
 #End Region
 
@@ -355,7 +354,7 @@ Partial Public Class XMLView
     ByVal e As System.EventArgs) Handles btnCopy.Enter
 
         If btnCopy.Tag = "1" Then btnCopy.Image = _
-        Imaging.StringImage(Imaging.gifCopy1)
+        AppImages.StringImage(AppImages.gifCopy1)
 
         If Not FileOpen Then rchTextBox.Focus()
 
@@ -364,7 +363,7 @@ Partial Public Class XMLView
     Private Sub btnCopy_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnCopy.Leave
         If btnCopy.Tag = "1" Then btnCopy.Image = _
-              Imaging.StringImage(Imaging.gifCopy)
+              AppImages.StringImage(AppImages.gifCopy)
     End Sub
 #End Region
 
@@ -381,14 +380,14 @@ Partial Public Class XMLView
     Private Sub btnPaste_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnPaste.Enter
         If btnPaste.Tag = "1" Then btnPaste.Image = _
-        Imaging.StringImage(Imaging.gifPaste1)
+        AppImages.StringImage(AppImages.gifPaste1)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 
     Private Sub btnPaste_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnPaste.Leave
         If btnPaste.Tag = "1" Then btnPaste.Image = _
-                Imaging.StringImage(Imaging.gifPaste)
+                AppImages.StringImage(AppImages.gifPaste)
     End Sub
 #End Region
 
@@ -409,7 +408,7 @@ Partial Public Class XMLView
             .Text = strUND
             .SelectionStart = lngUNLength
         End With
-        btnUndo.Image = Imaging.StringImage(Imaging.gifUndo0)
+        btnUndo.Image = AppImages.StringImage(AppImages.gifUndo0)
         ' Clearing Tag disables the button, so one snapshot is restored once. Click, Enter and
         ' Leave ignore the button until Tag is "1" again.
         btnUndo.Tag = ""
@@ -417,14 +416,14 @@ Partial Public Class XMLView
     Private Sub btnUndo_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnUndo.Enter
         If btnUndo.Tag = "1" Then btnUndo.Image = _
-        Imaging.StringImage(Imaging.gifUndo1)
+        AppImages.StringImage(AppImages.gifUndo1)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 
     Private Sub btnUndo_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnUndo.Leave
         If btnUndo.Tag = "1" Then btnUndo.Image = _
-                Imaging.StringImage(Imaging.gifUndo)
+                AppImages.StringImage(AppImages.gifUndo)
     End Sub
 #End Region
 
@@ -436,19 +435,19 @@ Partial Public Class XMLView
         If sender.Tag = "1" Then
             FindClick("Find")
         End If
-        btnFind.Image = Imaging.StringImage(Imaging.gifFind)
+        btnFind.Image = AppImages.StringImage(AppImages.gifFind)
     End Sub
 
     Private Sub btnFind_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnFind.Enter
         If btnFind.Tag = "1" Then btnFind.Image = _
-        Imaging.StringImage(Imaging.gifFind1)
+        AppImages.StringImage(AppImages.gifFind1)
     End Sub
 
     Private Sub btnFind_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnFind.Leave
         If btnFind.Tag = "1" Then btnFind.Image = _
-        Imaging.StringImage(Imaging.gifFind)
+        AppImages.StringImage(AppImages.gifFind)
     End Sub
 
     Private Sub btnReplace_Click(ByVal sender As System.Object, _
@@ -458,19 +457,19 @@ Partial Public Class XMLView
         If sender.Tag = "1" Then
             FindClick("Replace")
         End If
-        btnReplace.Image = Imaging.StringImage(Imaging.gifReplace)
+        btnReplace.Image = AppImages.StringImage(AppImages.gifReplace)
     End Sub
 
     Private Sub btnReplace_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnReplace.Enter
         If btnReplace.Tag = "1" Then btnReplace.Image = _
-        Imaging.StringImage(Imaging.gifReplace1)
+        AppImages.StringImage(AppImages.gifReplace1)
     End Sub
 
     Private Sub btnReplace_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnReplace.Leave
         If btnReplace.Tag = "1" Then btnReplace.Image = _
-        Imaging.StringImage(Imaging.gifReplace)
+        AppImages.StringImage(AppImages.gifReplace)
     End Sub
 #End Region
 
@@ -484,18 +483,18 @@ Partial Public Class XMLView
         If sender.Tag = "1" Then
             rchTextBox.Font = XMLTrVw.FontClick("")
         End If
-        btnFont.Image = Imaging.StringImage(Imaging.gifFont)
+        btnFont.Image = AppImages.StringImage(AppImages.gifFont)
     End Sub
     Private Sub btnFont_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnFont.Enter
         If btnFont.Tag = "1" Then btnFont.Image = _
-        Imaging.StringImage(Imaging.gifFont1)
+        AppImages.StringImage(AppImages.gifFont1)
     End Sub
 
     Private Sub btnFont_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnFont.Leave
         If btnFont.Tag = "1" Then btnFont.Image = _
-        Imaging.StringImage(Imaging.gifFont)
+        AppImages.StringImage(AppImages.gifFont)
     End Sub
 #End Region
 
@@ -511,13 +510,13 @@ Partial Public Class XMLView
             XMLTrVw.FindClick("Find")
 
         End If
-        btnTreeFind.Image = Imaging.StringImage(Imaging.gifFind)
+        btnTreeFind.Image = AppImages.StringImage(AppImages.gifFind)
     End Sub
     Private Sub btnTreeFind_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnTreeFind.Enter
 
         If btnTreeFind.Tag = "1" Then btnTreeFind.Image = _
-        Imaging.StringImage(Imaging.gifFind1)
+        AppImages.StringImage(AppImages.gifFind1)
 
     End Sub
 
@@ -525,7 +524,7 @@ Partial Public Class XMLView
     ByVal e As System.EventArgs) Handles btnTreeFind.Leave
 
         If btnTreeFind.Tag = "1" Then btnTreeFind.Image = _
-        Imaging.StringImage(Imaging.gifFind)
+        AppImages.StringImage(AppImages.gifFind)
 
     End Sub
 
@@ -537,14 +536,14 @@ Partial Public Class XMLView
         If sender.Tag = "1" Then
             XMLTrVw.FindClick("Replace")
         End If
-        btnTreeReplace.Image = Imaging.StringImage(Imaging.gifReplace)
+        btnTreeReplace.Image = AppImages.StringImage(AppImages.gifReplace)
 
     End Sub
     Private Sub btnTreeReplace_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnTreeReplace.Enter
 
         If btnTreeReplace.Tag = "1" Then btnTreeReplace.Image = _
-        Imaging.StringImage(Imaging.gifReplace1)
+        AppImages.StringImage(AppImages.gifReplace1)
 
     End Sub
 
@@ -552,7 +551,7 @@ Partial Public Class XMLView
     ByVal e As System.EventArgs) Handles btnTreeReplace.Leave
 
         If btnTreeReplace.Tag = "1" Then btnTreeReplace.Image = _
-        Imaging.StringImage(Imaging.gifReplace)
+        AppImages.StringImage(AppImages.gifReplace)
 
     End Sub
 
@@ -563,12 +562,12 @@ Partial Public Class XMLView
         If sender.Tag = "1" Then
             XMLTrVw.DBtrVw.Font = XMLTrVw.FontClick("Tree")
         End If
-        btnTreeFont.Image = Imaging.StringImage(Imaging.gifFont)
+        btnTreeFont.Image = AppImages.StringImage(AppImages.gifFont)
     End Sub
     Private Sub btnTreeFont_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnTreeFont.Enter
         If btnTreeFont.Tag = "1" Then btnTreeFont.Image = _
-        Imaging.StringImage(Imaging.gifFont1)
+        AppImages.StringImage(AppImages.gifFont1)
 
     End Sub
 
@@ -576,14 +575,14 @@ Partial Public Class XMLView
         ByVal e As System.EventArgs) Handles btnTreeFont.Leave
 
         If btnTreeFont.Tag = "1" Then btnTreeFont.Image = _
-        Imaging.StringImage(Imaging.gifFont)
+        AppImages.StringImage(AppImages.gifFont)
 
     End Sub
 
     Private Sub btnTreeXSL_Click(ByVal sender As System.Object, _
             ByVal e As System.EventArgs) Handles btnTreeXSL.Click
 
-        btnTreeXSL.Image = Imaging.StringImage(Imaging.gifXSL)
+        btnTreeXSL.Image = AppImages.StringImage(AppImages.gifXSL)
 
         Dim oXSL As frmXSLSetup
         Dim lngPos1 As Integer
@@ -645,14 +644,14 @@ Partial Public Class XMLView
     Private Sub btnTreeXSL_Enter(ByVal sender As System.Object, _
         ByVal e As System.EventArgs) Handles btnTreeXSL.Enter
 
-        btnTreeXSL.Image = Imaging.StringImage(Imaging.gifXSL1)
+        btnTreeXSL.Image = AppImages.StringImage(AppImages.gifXSL1)
 
     End Sub
 
     Private Sub btnTreeXSL_Leave(ByVal sender As System.Object, _
         ByVal e As System.EventArgs) Handles btnTreeXSL.Leave
 
-        btnTreeXSL.Image = Imaging.StringImage(Imaging.gifXSL)
+        btnTreeXSL.Image = AppImages.StringImage(AppImages.gifXSL)
 
     End Sub
 
@@ -663,9 +662,9 @@ Partial Public Class XMLView
         ' IIf returns Object and evaluates both images, hence the CType to Byte(). The image
         ' ending in 0 shows while the grid has no DataMember.
         btnTblDesign.Image = _
-        Imaging.StringImage(CType(IIf( _
-        DGXML.DataMember.ToString = String.Empty, Imaging.gifTblDesign0, _
-        Imaging.gifTblDesign), Byte()))
+        AppImages.StringImage(CType(IIf( _
+        DGXML.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, _
+        AppImages.gifTblDesign), Byte()))
 
         Dim oTableDDlg As frmTableDesign
         Dim oEx As Exception
@@ -705,28 +704,28 @@ Partial Public Class XMLView
 
     Private Sub btnNewTbl_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnNewTbl.Enter
-        btnNewTbl.Image = Imaging.StringImage(Imaging.gifNewTbl1)
+        btnNewTbl.Image = AppImages.StringImage(AppImages.gifNewTbl1)
     End Sub
 
     Private Sub btnNewTbl_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnNewTbl.Leave
-        btnNewTbl.Image = Imaging.StringImage(Imaging.gifNewTbl)
+        btnNewTbl.Image = AppImages.StringImage(AppImages.gifNewTbl)
     End Sub
 
     Private Sub btnTblDesign_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnTblDesign.Enter
         btnTblDesign.Image = _
-        Imaging.StringImage(CType(IIf( _
-        DGXML.DataMember.ToString = String.Empty, Imaging.gifTblDesign0, _
-        Imaging.gifTblDesign1), Byte()))
+        AppImages.StringImage(CType(IIf( _
+        DGXML.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, _
+        AppImages.gifTblDesign1), Byte()))
     End Sub
 
     Private Sub btnTblDesign_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnTblDesign.Leave
         btnTblDesign.Image = _
-        Imaging.StringImage(CType(IIf( _
-        DGXML.DataMember.ToString = String.Empty, Imaging.gifTblDesign0, _
-        Imaging.gifTblDesign), Byte()))
+        AppImages.StringImage(CType(IIf( _
+        DGXML.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, _
+        AppImages.gifTblDesign), Byte()))
     End Sub
 
     Private Sub btnNewTable_Click(ByVal sender As System.Object, _

@@ -1011,7 +1011,7 @@ Partial Public Class XMLView
             strUND = ModifiedTxt
             lngUNLength = rchTextBox.SelectionStart
             btnUndo.Tag = "1"
-            btnUndo.Image = Imaging.StringImage(Imaging.gifUndo)
+            btnUndo.Image = AppImages.StringImage(AppImages.gifUndo)
             glbFlSvd = True
         End If
         ModifiedTxt = rchTextBox.Text
@@ -1028,9 +1028,9 @@ Partial Public Class XMLView
             btnCut.Tag = IIf(.SelectionLength > 0, "1", "")
             btnCopy.Tag = btnCut.Tag
             btnPaste.Tag = "1"
-            btnCut.Image = Imaging.StringImage(IIf(.SelectionLength > 0, Imaging.gifCut, Imaging.gifCut0))
-            btnCopy.Image = Imaging.StringImage(IIf(.SelectionLength > 0, Imaging.gifCopy, Imaging.gifCopy0))
-            btnPaste.Image = Imaging.StringImage(Imaging.gifPaste)
+            btnCut.Image = AppImages.StringImage(IIf(.SelectionLength > 0, AppImages.gifCut, AppImages.gifCut0))
+            btnCopy.Image = AppImages.StringImage(IIf(.SelectionLength > 0, AppImages.gifCopy, AppImages.gifCopy0))
+            btnPaste.Image = AppImages.StringImage(AppImages.gifPaste)
         End With
     End Sub
 
