@@ -11,26 +11,11 @@ Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl
 
 
-    Private ReadOnly Property schema() As XmlSchema
-        Get
-            Return myCachedSchema
-        End Get
-    End Property
-    Private ReadOnly Property imodel() As Integer
-        Get
-            Return SchmGridButton
-        End Get
-    End Property
     Private bMoved As Boolean
     Private pnlLastRight As Integer
     Public pnlLWidth As Integer
     Dim bSelectChanged As Boolean
     Dim bRchChanged As Boolean
-    Private ReadOnly Property gFrmProp() As frmProperties
-        Get
-            Return frmPrprty
-        End Get
-    End Property
 
     Friend WithEvents TabXML As System.Windows.Forms.TabControl
     Friend WithEvents pnlSchemaStat As System.Windows.Forms.Panel
@@ -124,19 +109,19 @@ Partial Public Class XMLView
 
     Private Sub rchTxtBx_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rchTextBox.MouseClick
         lstbxHints.Visible = False
-        ' And does not short-circuit, so gFrmProp is read even when imodel is not 1.
-        If gFrmProp.SchemaChanged And imodel = 1 Then
+        ' And does not short-circuit, so frmPrprty is read even when SchemaMode is not 1.
+        If frmPrprty.SchemaChanged And SchemaMode = 1 Then
             Try
-                schema.Compile(AddressOf ValidationCallbackOne)
+                myCachedSchema.Compile(AddressOf ValidationCallbackOne)
                 Dim sw As New StringWriter
-                schema.Write(sw)
+                myCachedSchema.Write(sw)
                 rchTextBox.Text = sw.ToString
                 rchTextBox.Refresh()
             Catch omhg As Exception
             End Try
             ' Cleared even when compiling or writing fails, so a bad schema is not recompiled on
             ' every click.
-            gFrmProp.SchemaChanged = False
+            frmPrprty.SchemaChanged = False
             SchemaScreen(True)
             ValidateXML(False)
             SchemaScreen(False)
@@ -144,23 +129,23 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub rchTxtBx_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.MouseLeave
-        If gFrmProp.SchemaChanged And imodel = 1 Then
+        If frmPrprty.SchemaChanged And SchemaMode = 1 Then
             Try
-                schema.Compile(AddressOf ValidationCallbackOne)
+                myCachedSchema.Compile(AddressOf ValidationCallbackOne)
                 Dim sw As New StringWriter
-                schema.Write(sw)
+                myCachedSchema.Write(sw)
                 rchTextBox.Text = sw.ToString
                 rchTextBox.Refresh()
             Catch omhg As Exception
             End Try
-            gFrmProp.SchemaChanged = False
+            frmPrprty.SchemaChanged = False
             SchemaScreen(True)
             ValidateXML(False)
             SchemaScreen(False)
         End If
         ' Skipped while the selection is locked. With no selected node, or a tag that is not a
         ' schema object, the sub exits.
-        If imodel = 1 And Glob.bSyncTreeToText And bSelectChanged And Not Glob.bLockSelChanged Then
+        If SchemaMode = 1 And Glob.bSyncTreeToText And bSelectChanged And Not Glob.bLockSelChanged Then
             Try
                 Dim tmpAnnot As XmlSchemaObject
                 Try
@@ -177,10 +162,10 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub rchTxtBx_MouseMove(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.MouseMove
-        If rchTextBox.Modified And imodel = 1 Then HasXMLSchChanged(True)
+        If rchTextBox.Modified And SchemaMode = 1 Then HasXMLSchChanged(True)
         ' bRchChanged is only true between the pointer entering and leaving the text box, so
         ' text-to-tree sync runs only while the pointer is over it.
-        If imodel = 1 And Glob.bSyncTextToTree And bRchChanged Then
+        If SchemaMode = 1 And Glob.bSyncTextToTree And bRchChanged Then
             Try
                 With tvSchema
                     Dim j As Integer = 0

@@ -25,18 +25,12 @@ Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl
 
 #Region "Declarations"
-    ''' <summary>1 while the schema may be edited (an XSD document): SchmGridButton.</summary>
-    Private ReadOnly Property miSchemaMode() As Integer
-        Get
-            Return SchmGridButton
-        End Get
-    End Property
     Private mbSchemaLoaded As Boolean
     ''' <summary>Text of the schema object last copied or cut.</summary>
     Private msSchemaClipboard As String = ""
 
     ''' <summary>True when the object can take an annotation: it has none yet.</summary>
-    Private Function CanCutSchemaObject(ByVal o As SXS.XmlSchemaObject) As Boolean
+    Private Function CanAddAnnotation(ByVal o As SXS.XmlSchemaObject) As Boolean
         Return TypeOf o Is SXS.XmlSchemaAnnotated AndAlso CType(o, SXS.XmlSchemaAnnotated).Annotation Is Nothing
     End Function
 #End Region
@@ -45,7 +39,7 @@ Partial Public Class XMLView
 
     ''' <summary>
     ''' Refreshes the schema menu before it is shown. Top-level edit commands get Enabled from the
-    ''' selection, the sibling position and miSchemaMode. Items under Add get Visible from the kind
+    ''' selection, the sibling position and SchemaMode. Items under Add get Visible from the kind
     ''' of schema object in the selected node's Tag. The outer Try swallows every exception, so
     ''' opening the menu never fails, but an error part way through leaves later items as they were.
     ''' </summary>
@@ -79,24 +73,24 @@ Partial Public Class XMLView
                             'set properties for main menu
                             Select Case mnu.Text
                                 Case "Properties"
-                                    ' Every edit command requires a selected node and miSchemaMode
+                                    ' Every edit command requires a selected node and SchemaMode
                                     ' = 1.
-                                    mnu.Enabled = (.SelectedNode IsNot Nothing) And (miSchemaMode = 1)
+                                    mnu.Enabled = (.SelectedNode IsNot Nothing) And (SchemaMode = 1)
                                 Case "Cut"
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
-                                        (miSchemaMode = 1)
+                                        (SchemaMode = 1)
                                 Case "Copy"
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
-                                        (miSchemaMode = 1)
+                                        (SchemaMode = 1)
                                 Case "Paste"
                                     ' Paste also needs text in msSchemaClipboard; an empty string
                                     ' disables it.
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
-                                        (miSchemaMode = 1) And (msSchemaClipboard.Length > 0)
+                                        (SchemaMode = 1) And (msSchemaClipboard.Length > 0)
                                 Case "Delete"
                                     ' Delete is never enabled for the schema root.
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
-                                        (miSchemaMode = 1) And _
+                                        (SchemaMode = 1) And _
                                         Not .Nodes.Contains(.SelectedNode)
                                 Case "Move Up"
                                     ' This needs at least two siblings and a node that is not
@@ -106,17 +100,17 @@ Partial Public Class XMLView
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
                                         (iCount > 1) AndAlso _
                                         (.SelectedNode.Index > 0) And _
-                                        (miSchemaMode = 1) And _
+                                        (SchemaMode = 1) And _
                                         Not .Nodes.Contains(.SelectedNode)
                                 Case "Move Down"
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
                                         (iCount > 1) AndAlso _
                                         (.SelectedNode.Index < (iCount - 1)) And _
-                                        (miSchemaMode = 1) And _
+                                        (SchemaMode = 1) And _
                                         Not .Nodes.Contains(.SelectedNode)
                                 Case "Add"
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
-                                        (miSchemaMode = 1)
+                                        (SchemaMode = 1)
                                     If mnu.Enabled Then
                                         Dim sChild As String
                                         ' iChildType encodes the selected node's kind for the
@@ -128,10 +122,10 @@ Partial Public Class XMLView
                                         ' matches none of the cases.
                                         Dim iChildType As Integer = 0
                                         Dim iHasDescendants As Integer = 0
-                                        ' bCanCut only drives the Enabled state of the Annotation
+                                        ' bCanAnnotate only drives the Enabled state of the Annotation
                                         ' item. It starts True, which covers the schema node and
                                         ' types not listed below.
-                                        Dim bCanCut As Boolean = True
+                                        Dim bCanAnnotate As Boolean = True
                                         Dim iAnnotationHelper As Integer = 0
                                         Try
                                             Dim oSchemaObj As SXS.XmlSchemaObject = _
@@ -149,7 +143,7 @@ Partial Public Class XMLView
                                                     iChildType = 2
                                                     Dim oElement As SXS.XmlSchemaElement = _
                                                         CType(oSchemaObj, SXS.XmlSchemaElement)
-                                                    bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                    bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     Dim s As SXS.XmlSchemaSimpleType = Nothing
                                                     Dim c As SXS.XmlSchemaComplexType = Nothing
                                                     Try
@@ -173,7 +167,7 @@ Partial Public Class XMLView
                                                     iChildType = 3
                                                     Dim a As SXS.XmlSchemaAttribute = _
                                                         CType(oSchemaObj, SXS.XmlSchemaAttribute)
-                                                    bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                    bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     Dim s As SXS.XmlSchemaSimpleType = Nothing
                                                     Try
                                                         ' Either the compiled AttributeSchemaType or the
@@ -192,7 +186,7 @@ Partial Public Class XMLView
                                                     iChildType = 4
                                                     Dim c As SXS.XmlSchemaComplexType = _
                                                         CType(oSchemaObj, SXS.XmlSchemaComplexType)
-                                                    bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                    bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     Dim a As SXS.XmlSchemaAnyAttribute = c.AnyAttribute
                                                     If Not a Is Nothing Then iHasDescendants = 1
                                                     Dim ss As SXS.XmlSchemaSequence = Nothing
@@ -229,7 +223,7 @@ Partial Public Class XMLView
                                                     iChildType = 5
                                                     Dim s As SXS.XmlSchemaSimpleType = _
                                                         CType(oSchemaObj, SXS.XmlSchemaSimpleType)
-                                                    bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                    bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     Dim r As SXS.XmlSchemaSimpleTypeRestriction = Nothing
                                                     Try
                                                         r = CType(s.Content, _
@@ -258,7 +252,7 @@ Partial Public Class XMLView
                                                     iChildType = 6
                                                     Dim g As SXS.XmlSchemaGroup = _
                                                         CType(oSchemaObj, SXS.XmlSchemaGroup)
-                                                    bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                    bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     Dim ss As SXS.XmlSchemaSequence = Nothing
                                                     Dim ch As SXS.XmlSchemaChoice = Nothing
                                                     Dim sa As SXS.XmlSchemaAll = Nothing
@@ -282,110 +276,110 @@ Partial Public Class XMLView
                                                         CType(oSchemaObj, SXS.XmlSchemaAttributeGroup)
                                                     Dim a As SXS.XmlSchemaAnyAttribute = g.AnyAttribute
                                                     If Not a Is Nothing Then iHasDescendants = 1
-                                                    bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                    bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                 Case Else
                                                     ' Any type name containing "Facet" gets 8, and this
                                                     ' test runs before the exact comparisons below.
                                                     If InStr(sChild, "Facet") > 0 Then
                                                         iChildType = 8
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSequence" Then
                                                         iChildType = 9
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaChoice" Then
                                                         iChildType = 10
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaAll" Then
                                                         iChildType = 11
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleTypeRestriction" Then
                                                         iChildType = 12
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleTypeUnion" Then
                                                         iChildType = 13
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleTypeList" Then
                                                         iChildType = 14
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaAnnotation" Then
                                                         iChildType = 15
                                                         ' An annotation cannot take another annotation; this
                                                         ' False disables the Annotation item.
-                                                        bCanCut = False
+                                                        bCanAnnotate = False
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaDocumentation" Then
-                                                        ' Documentation and AppInfo keep the default bCanCut
+                                                        ' Documentation and AppInfo keep the default bCanAnnotate
                                                         ' of True, so Annotation stays enabled for them.
                                                         iChildType = 16
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaAppInfo" Then
                                                         iChildType = 17
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaAny" Then
                                                         iChildType = 18
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaAnyAttribute" Then
                                                         iChildType = 19
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleContent" Then
                                                         iChildType = 20
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaComplexContent" Then
                                                         iChildType = 21
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleContentExtension" Then
                                                         iChildType = 22
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaComplexContentExtension" Then
                                                         iChildType = 23
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleContentRestriction" Then
                                                         iChildType = 24
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaComplexContentRestriction" Then
                                                         iChildType = 25
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaGroupRef" Then
                                                         iChildType = 26
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaAttributeGroupRef" Then
                                                         iChildType = 27
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaUnique" Then
                                                         iChildType = 28
                                                         Dim u As SXS.XmlSchemaUnique = _
                                                             CType(oSchemaObj, SXS.XmlSchemaUnique)
                                                         Dim s As SXS.XmlSchemaXPath = u.Selector
                                                         If Not s Is Nothing Then iAnnotationHelper = 1
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaKey" Then
                                                         iChildType = 29
                                                         Dim u As SXS.XmlSchemaKey = _
                                                             CType(oSchemaObj, SXS.XmlSchemaKey)
                                                         Dim s As SXS.XmlSchemaXPath = u.Selector
                                                         If Not s Is Nothing Then iAnnotationHelper = 1
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaKeyref" Then
                                                         iChildType = 30
                                                         Dim u As SXS.XmlSchemaKeyref = _
                                                             CType(oSchemaObj, SXS.XmlSchemaKeyref)
                                                         Dim s As SXS.XmlSchemaXPath = u.Selector
                                                         If Not s Is Nothing Then iAnnotationHelper = 1
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaXPath" Then
                                                         iChildType = 31
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaImport" Then
                                                         iChildType = 32
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaInclude" Then
                                                         iChildType = 33
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaNotation" Then
                                                         iChildType = 34
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaRedefine" Then
                                                         iChildType = 35
                                                         ' Redefine sets True directly instead of asking
-                                                        ' CanCutSchemaObject.
-                                                        bCanCut = True
+                                                        ' CanAddAnnotation.
+                                                        bCanAnnotate = True
                                                     End If
                                             End Select
                                         Catch ex As Exception
@@ -554,7 +548,7 @@ Partial Public Class XMLView
                                                     mInner.Visible = (.SelectedNode IsNot Nothing) And _
                                                         (iChildType = 1)
                                                 Case "Annotation"
-                                                    mInner.Enabled = (.SelectedNode IsNot Nothing) And bCanCut
+                                                    mInner.Enabled = (.SelectedNode IsNot Nothing) And bCanAnnotate
                                                 Case "Documentation"
                                                     ' Documentation and AppInfo are offered only under
                                                     ' an annotation (15).

@@ -40,18 +40,13 @@ Partial Public Class XMLView
 #End Region
 
 #Region "Variables"
-    Private ReadOnly Property xsd() As XmlSchema
-        Get
-            Return myCachedSchema
-        End Get
-    End Property
     Public WithEvents XMLTrVw As DBTreeView
     Friend WithEvents tvSchema As System.Windows.Forms.TreeView
     ''' <summary>
     ''' A value of 1 allows schema edits through Enter and recompiles on selection. A value above 1
     ''' blocks deletion.
     ''' </summary>
-    Dim SchmGridButton As Integer
+    Dim SchemaMode As Integer
     ''' <summary>
     ''' SchmRow, SchmColumn and SchmCellValue hold the grid cell, and its value, seen on the last
     ''' ChangeViewImages call.
@@ -234,7 +229,7 @@ Partial Public Class XMLView
     Private Sub tvSchema_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvSchema.AfterSelect
         Dim o As XmlSchemaObject
         bSelectChanged = True
-        If SchmGridButton = 1 Then
+        If SchemaMode = 1 Then
             btnSchmCut.Image = AppImages.StringImage(AppImages.gifCut)
             btnSchmCopy.Image = AppImages.StringImage(AppImages.gifCopy)
             btnSchmPaste.Image = AppImages.StringImage(AppImages.gifPaste)
@@ -244,9 +239,9 @@ Partial Public Class XMLView
             ' so a failed change is not retried on the next selection.
             If frmPrprty.SchemaChanged Then
                 Try
-                    xsd.Compile(AddressOf ValidationCallbackOne)
+                    myCachedSchema.Compile(AddressOf ValidationCallbackOne)
                     Dim writer As New StringWriter
-                    xsd.Write(writer)
+                    myCachedSchema.Write(writer)
                     rchTextBox.Text = writer.ToString
 
                     rchTextBox.Refresh()
@@ -270,7 +265,7 @@ Partial Public Class XMLView
 
     Private Sub tvSchema_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tvSchema.KeyDown
         Dim o As XmlSchemaObject
-        If e.KeyCode = Keys.Enter And SchmGridButton = 1 Then
+        If e.KeyCode = Keys.Enter And SchemaMode = 1 Then
             Try
                 Try
                     ' A missing selected node throws here, and the key is ignored.
@@ -387,7 +382,7 @@ Partial Public Class XMLView
             End Try
         Else
             If e.KeyCode = Keys.Delete Then
-                ' Delete reaches this call whatever SchmGridButton is, because DeleteFromStructure
+                ' Delete reaches this call whatever SchemaMode is, because DeleteFromStructure
                 ' does its own checks.
                 DeleteFromStructure()
             End If
@@ -396,8 +391,8 @@ Partial Public Class XMLView
 
     Private Sub DeleteFromStructure()
         ' Deletion runs only after a click in the schema tree (btnHideStructureTree_Click sets
-        ' ClickOn), only while SchmGridButton is at most 1, and never for the schema root.
-        If Not ClickOn Or SchmGridButton > 1 Or tvSchema.Nodes.Contains(tvSchema.SelectedNode) Then Exit Sub
+        ' ClickOn), only while SchemaMode is at most 1, and never for the schema root.
+        If Not ClickOn Or SchemaMode > 1 Or tvSchema.Nodes.Contains(tvSchema.SelectedNode) Then Exit Sub
         Try
             Dim o As XmlSchemaObject
             Dim trnd As TreeNode

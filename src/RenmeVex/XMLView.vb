@@ -875,7 +875,7 @@ Partial Public Class XMLView
     ''' edited through the tree, and its text is the file the schema was read from.
     ''' </summary>
     Private Sub ShowXSD2(ByVal isXSD As Boolean)
-        SchmGridButton = IIf(isXSD, 1, 0)
+        SchemaMode = IIf(isXSD, 1, 0)
         mbSchemaLoaded = Not myCachedSchema Is Nothing
         tvSchema.Nodes.Clear()
         Dim root As New TreeNode("Schema")
@@ -1155,7 +1155,7 @@ Partial Public Class XMLView
             tvSchema_KeyDown(tvSchema, New KeyEventArgs(Keys.Enter))
         ElseIf sender Is MenuSchmDelete Then
             DeleteFromStructure()
-        ElseIf SchmGridButton = 1 And Not tvSchema.SelectedNode Is Nothing Then
+        ElseIf SchemaMode = 1 And Not tvSchema.SelectedNode Is Nothing Then
             msSchemaClipboard = New XmlSchemaObjectAsString(tvSchema.SelectedNode.Tag, rchTextBox).Copy()
             If sender Is btnSchmCut Or sender Is MenuSchmCut Then DeleteFromStructure()
         End If
