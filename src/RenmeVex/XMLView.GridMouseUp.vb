@@ -22,16 +22,16 @@ Partial Public Class XMLView
 
 #End Region
 
-    Dim ys As Integer
-    Dim yt As Integer
-    Dim yu As Integer
-    Dim yv As String
+    Dim GridRow As Integer
+    Dim GridColumn As Integer
+    Dim GridClearedRow As Integer
+    Dim GridCellValue As String
 
     Private Sub DGXML_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGXML.MouseUp
         Try
 
-            ys = DGXML.CurrentCell.RowNumber
-            yt = DGXML.CurrentCell.ColumnNumber
+            GridRow = DGXML.CurrentCell.RowNumber
+            GridColumn = DGXML.CurrentCell.ColumnNumber
 
             ' An empty DataMember means no table is shown, so every toolbar icon takes its "0"
             ' image and no cell value is kept.
@@ -43,8 +43,8 @@ Partial Public Class XMLView
                 btnConvert.Image = AppImages.StringImage(AppImages.gifConvert0)
                 btnDropdn.Image = AppImages.StringImage(AppImages.gifDropdn0)
                 btnBetterView.Image = AppImages.StringImage(AppImages.gifEye0)
-                yv = Nothing
-                yu = ys
+                GridCellValue = Nothing
+                GridClearedRow = GridRow
             Else
                 btnTblDesign.Image = AppImages.StringImage(AppImages.gifTblDesign)
                 btnPrintGrid.Image = AppImages.StringImage(AppImages.gifPrint)
@@ -58,26 +58,26 @@ Partial Public Class XMLView
                 btnDropdn.Image = AppImages.StringImage(AppImages.gifDropdn)
                 btnBetterView.Image = AppImages.StringImage(AppImages.gifEye)
                 If ds.Tables(0).Rows.Count = 0 Then
-                    yv = Nothing
-                    yu = ys
+                    GridCellValue = Nothing
+                    GridClearedRow = GridRow
                 Else
                     ' A database null is stored as Nothing, the same as for an unbound or empty
-                    ' grid; yu keeps its earlier value on this path.
-                    If IsDBNull(DGXML.Item(ys, yt)) Then
-                        yv = Nothing
+                    ' grid; GridClearedRow keeps its earlier value on this path.
+                    If IsDBNull(DGXML.Item(GridRow, GridColumn)) Then
+                        GridCellValue = Nothing
                     Else
                         ' Option Strict Off lets the cell value convert to String implicitly.
-                        yv = DGXML.Item(ys, yt)
+                        GridCellValue = DGXML.Item(GridRow, GridColumn)
                     End If
                 End If
             End If
         Catch ex As Exception
             ' Any failure while reading the cell resets the position to row 0, column 0 and clears
             ' the value, so position and value are reset together.
-            ys = 0
-            yt = 0
-            yv = Nothing
-            yu = ys
+            GridRow = 0
+            GridColumn = 0
+            GridCellValue = Nothing
+            GridClearedRow = GridRow
         End Try
     End Sub
 

@@ -25,7 +25,7 @@ Partial Public Class XMLView
     Friend WithEvents spltrCenter As System.Windows.Forms.PictureBox
     Friend WithEvents lstbxHints As System.Windows.Forms.ListBox
 
-    Private Sub splCManns(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles spltrCenter.MouseUp
+    Private Sub spltrCenter_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles spltrCenter.MouseUp
         bMoved = False
         ' Keeps the splitter at least 20 pixels from either edge.
         If spltrCenter.Left + 20 > Me.Width Then spltrCenter.Left = Me.Width - 20
@@ -117,7 +117,7 @@ Partial Public Class XMLView
                 myCachedSchema.Write(sw)
                 rchTextBox.Text = sw.ToString
                 rchTextBox.Refresh()
-            Catch omhg As Exception
+            Catch ex As Exception
             End Try
             ' Cleared even when compiling or writing fails, so a bad schema is not recompiled on
             ' every click.
@@ -136,7 +136,7 @@ Partial Public Class XMLView
                 myCachedSchema.Write(sw)
                 rchTextBox.Text = sw.ToString
                 rchTextBox.Refresh()
-            Catch omhg As Exception
+            Catch ex As Exception
             End Try
             frmPrprty.SchemaChanged = False
             SchemaScreen(True)
@@ -150,12 +150,12 @@ Partial Public Class XMLView
                 Dim tmpAnnot As XmlSchemaObject
                 Try
                     tmpAnnot = DirectCast(tvSchema.SelectedNode.Tag, XmlSchemaObject)
-                Catch omhg As Exception
+                Catch ex As Exception
                     Exit Sub
                 End Try
                 Dim tmpSchObjAsString As XmlSchemaObjectAsString = New XmlSchemaObjectAsString(tmpAnnot, rchTextBox)
                 tmpSchObjAsString.Highlight(True)
-            Catch omhg As Exception
+            Catch ex As Exception
 
             End Try
         End If
@@ -193,7 +193,7 @@ Partial Public Class XMLView
                             Dim tmpAnnot As XmlSchemaObject = Nothing
                             Try
                                 tmpAnnot = DirectCast(tmpNode1.Tag, XmlSchemaObject)
-                            Catch omhg As Exception
+                            Catch ex As Exception
 
                             End Try
                             ' Stops on an exact line match. On the first node whose line passes
@@ -209,13 +209,13 @@ Partial Public Class XMLView
                                 j = tmpAnnot.LineNumber
                             End If
 
-                        Catch omhg As Exception
+                        Catch ex As Exception
                             .SelectedNode = tmpNode
                             Exit Do
                         End Try
                     Loop
                 End With
-            Catch omhg As Exception
+            Catch ex As Exception
 
             End Try
         End If

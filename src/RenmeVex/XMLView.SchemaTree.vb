@@ -59,7 +59,7 @@ Partial Public Class XMLView
     Dim arrDataTypes As String()
     Dim MouseButton As Integer
     ''' <summary>
-    ''' Set by btnHideStructureTree_Click and cleared by btnTblDesign_Click. DeleteFromStructure
+    ''' Set by tvSchema_Click and cleared by btnTblDesign_Click. DeleteFromStructure
     ''' needs it to be set.
     ''' </summary>
     Dim ClickOn As Boolean
@@ -390,7 +390,7 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub DeleteFromStructure()
-        ' Deletion runs only after a click in the schema tree (btnHideStructureTree_Click sets
+        ' Deletion runs only after a click in the schema tree (tvSchema_Click sets
         ' ClickOn), only while SchemaMode is at most 1, and never for the schema root.
         If Not ClickOn Or SchemaMode > 1 Or tvSchema.Nodes.Contains(tvSchema.SelectedNode) Then Exit Sub
         Try
@@ -421,8 +421,8 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub SchemaScreen(Optional ByVal SwitchOn As Boolean = True)
-        ' While bf is set, the tree is never swapped with its cover label.
-        If bf Then Exit Sub
+        ' While bSchemaTreeHidden is set, the tree is never swapped with its cover label.
+        If bSchemaTreeHidden Then Exit Sub
         Try
             If SwitchOn Then
                 tvSchema.Visible = False
@@ -461,7 +461,7 @@ Partial Public Class XMLView
 
 #Region "Hide/Show Schema Treeview"
 
-    Private Sub btnHideStructureTree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tvSchema.Click
+    Private Sub tvSchema_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tvSchema.Click
         ClickOn = True
         XMLTrVw.TreeTextBox.Visible = False
         XMLTrVw.TextBoxLabel.Visible = False
@@ -469,11 +469,11 @@ Partial Public Class XMLView
 
 #End Region
 
-    Private Sub btnShowStructureTree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.Click
+    Private Sub btnHideStructureTree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.Click
         Try
-            ' Setting bf stops SchemaScreen from hiding or showing the schema tree from now on.
-            bf = True
-            bg = True
+            ' Setting bSchemaTreeHidden stops SchemaScreen from hiding or showing the schema tree from now on.
+            bSchemaTreeHidden = True
+            bSchemaTreeClosed = True
             ' Changing the width by one pixel makes the control go through a resize.
             Me.Width = Me.Width + 1
             Form1.pbSchemaTreeOpen.Visible = True
@@ -494,35 +494,34 @@ Partial Public Class XMLView
     Private Sub ChangeViewImages(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DGXML.CurrentCellChanged
         Try
             Dim vwXML As Boolean
-            Dim dgx As DataGrid = DGXML
             ' An empty DataMember means no table is shown in the grid, so each button gets its "0"
             ' image. The filter button also shows whether bFiltered is set.
-            btnTblDesign.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, AppImages.gifTblDesign))
-            btnPrintGrid.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifPrint0, AppImages.gifPrint))
-            btnFilter.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifFilter0, IIf(bFiltered, AppImages.gifFltDsc, AppImages.gifFilter)))
-            btnFontGrid.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifFont0, AppImages.gifFont))
-            btnConvert.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifConvert0, AppImages.gifConvert))
-            btnDropdn.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifDropdn0, AppImages.gifDropdn))
+            btnTblDesign.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, AppImages.gifTblDesign))
+            btnPrintGrid.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifPrint0, AppImages.gifPrint))
+            btnFilter.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifFilter0, IIf(bFiltered, AppImages.gifFltDsc, AppImages.gifFilter)))
+            btnFontGrid.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifFont0, AppImages.gifFont))
+            btnConvert.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifConvert0, AppImages.gifConvert))
+            btnDropdn.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifDropdn0, AppImages.gifDropdn))
             btnRship.Image = AppImages.StringImage(AppImages.gifRship)
-            btnBetterView.Image = AppImages.StringImage(IIf(dgx.DataMember.ToString = String.Empty, AppImages.gifEye0, AppImages.gifEye))
+            btnBetterView.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifEye0, AppImages.gifEye))
             vwXML = False
             Dim d As String
-            Dim g As DataGridCell = dgx.CurrentCell
+            Dim g As DataGridCell = DGXML.CurrentCell
             Dim CurRow As Integer
             Dim CurColumn As Integer
 
             CurRow = g.RowNumber
-            g = dgx.CurrentCell
+            g = DGXML.CurrentCell
             CurColumn = g.ColumnNumber
 
             ' The cell recorded on the previous call is compared with its current content to
             ' detect an edit. DBNull, and a cell that can no longer be read, both count as
             ' Nothing.
             Try
-                If IsDBNull(dgx.Item(SchmRow, SchmColumn)) Then
+                If IsDBNull(DGXML.Item(SchmRow, SchmColumn)) Then
                     d = Nothing
                 Else
-                    d = dgx.Item(SchmRow, SchmColumn)
+                    d = DGXML.Item(SchmRow, SchmColumn)
                 End If
             Catch ex As Exception
                 d = Nothing
@@ -538,23 +537,22 @@ Partial Public Class XMLView
                     vwXML = SchmCellValue <> d
                 End If
             End If
-            ' A detected edit only sets XMLMode, au and the host's unsaved flag. It never clears them.
+            ' A detected edit only sets XMLMode, GridEdited and the host's unsaved flag. It never clears them.
             If vwXML Then
                 XMLMode = True
-                au = True
+                GridEdited = True
                 glbFlSvd = True
             End If
             ' The current cell and its value become the baseline for the next call.
             SchmRow = CurRow
             SchmColumn = CurColumn
-            dgx.CurrentCell = New DataGridCell(SchmRow, SchmColumn)
-            dgx.Refresh()
-            If IsDBNull(dgx.Item(SchmRow, SchmColumn)) Then
+            DGXML.CurrentCell = New DataGridCell(SchmRow, SchmColumn)
+            DGXML.Refresh()
+            If IsDBNull(DGXML.Item(SchmRow, SchmColumn)) Then
                 SchmCellValue = Nothing
             Else
-                SchmCellValue = dgx.Item(SchmRow, SchmColumn)
+                SchmCellValue = DGXML.Item(SchmRow, SchmColumn)
             End If
-            dgx = Nothing
         Catch ew As Exception
         End Try
     End Sub

@@ -34,27 +34,27 @@ Partial Public Class XMLView
             ' written to TempFile.<FileExtn> in the temp folder, and filename then names that
             ' file, so its extension picks the branch below.
             If FileExtn <> "" Then
-                Dim e As String = Glob.TempFolder & "TempFile." & FileExtn
+                Dim tempFile As String = Glob.TempFolder & "TempFile." & FileExtn
                 Try
                     ' FileOpen in Binary mode does not truncate an existing file, so the old temp
                     ' file is deleted first. Otherwise a shorter new text would leave the tail of
                     ' the previous one behind. A failed delete is ignored.
-                    Kill(e)
+                    Kill(tempFile)
                 Catch ex As Exception
                 End Try
                 Try
                     Dim filenumber As Integer
                     filenumber = FreeFile()
-                    FileSystem.FileOpen(filenumber, e, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+                    FileSystem.FileOpen(filenumber, tempFile, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
                     FilePut(filenumber, filename, -1)
                     FileClose(filenumber)
-                    filename = e
+                    filename = tempFile
                 Catch ex As Exception
                     BottomPanelActivate(ex.Message, 0, 0)
                 End Try
             End If
             DocFile = filename
-            Modified = False : au = False : XMLMode = False : XMLTrVw.Modified = False
+            Modified = False : GridEdited = False : XMLMode = False : XMLTrVw.Modified = False
             OpenProgress.Value = 20
             Me.Refresh()
             XMLTrVw.Visible = False
@@ -66,11 +66,8 @@ Partial Public Class XMLView
                 XMLTrVw.DBtrVw.Nodes.Clear()
                 XMLTrVw.TopStrings = New String(0) {}
                 XMLTrVw.TopStringsEdit = New String(0, 3) {}
-                Dim sf1 As Font
-                sf1 = New Font(Glob.TextFontName, CInt(Glob.TextFontSize), XMLTrVw.FontValue(Glob.TextFontStyle))
-                rchTextBox.Font = sf1
-                sf1 = New Font(Glob.TreeFontName, CInt(Glob.TreeFontSize), XMLTrVw.FontValue(Glob.TreeFontStyle))
-                XMLTrVw.DBtrVw.Font = sf1
+                rchTextBox.Font = New Font(Glob.TextFontName, CInt(Glob.TextFontSize), XMLTrVw.FontValue(Glob.TextFontStyle))
+                XMLTrVw.DBtrVw.Font = New Font(Glob.TreeFontName, CInt(Glob.TreeFontSize), XMLTrVw.FontValue(Glob.TreeFontStyle))
             End If
 
             lblLineNumber.Text = "Ln 1"
@@ -379,7 +376,7 @@ Partial Public Class XMLView
 
                 OpenProgress.Value = 80
                 Me.Refresh()
-                Dim ds1 As DataSet = New DataSet()
+                Dim schemaDataSet As DataSet = New DataSet()
 
                 ' The schema derived by ReadXmlSchema is written to TempXSD.xsd and read back as
                 ' the XmlSchema shown in the schema tree.
@@ -388,9 +385,9 @@ Partial Public Class XMLView
                 myFileStream = New FileStream(filename, FileMode.Open, FileAccess.Read)
                 Try
                     Try
-                        ds1.ReadXmlSchema(myFileStream)
+                        schemaDataSet.ReadXmlSchema(myFileStream)
                     Catch ex As Exception
-                        ds1.ReadXmlSchema(filename)
+                        schemaDataSet.ReadXmlSchema(filename)
                     End Try
                 Catch exc As Exception
                     BottomPanelActivate(exc.Message, 0, 0)
@@ -402,8 +399,8 @@ Partial Public Class XMLView
                 End Try
                 Try : Kill(tempFileXSD) : Catch ex As Exception : End Try
 
-                ds1.WriteXmlSchema(tempFileXSD)
-                ds1.Dispose()
+                schemaDataSet.WriteXmlSchema(tempFileXSD)
+                schemaDataSet.Dispose()
 
                 OpenProgress.Value = 90
                 Me.Refresh()
@@ -730,10 +727,10 @@ Partial Public Class XMLView
     ''' </summary>
     Dim UnmodifTxt, ModifiedTxt As String
     Dim UnmodifTxtLine, ModifiedTxtLine As Integer
-    ''' <summary>bf and bg: the user hid the schema tree.</summary>
-    Dim bf, bg As Boolean
-    ''' <summary>au: a grid cell was edited, so the text must be written anew from the data.</summary>
-    Dim au As Boolean
+    ''' <summary>bSchemaTreeHidden and bSchemaTreeClosed: the user hid the schema tree.</summary>
+    Dim bSchemaTreeHidden, bSchemaTreeClosed As Boolean
+    ''' <summary>A grid cell was edited, so the text must be written anew from the data.</summary>
+    Dim GridEdited As Boolean
     Dim bOpenQuery As Boolean
     Dim sTablIndex As Integer
     ''' <summary>The open document's file, and the file its schema tree was read from.</summary>
@@ -755,7 +752,7 @@ Partial Public Class XMLView
             ' A value still being typed in the grid is ended, as when the grid loses the focus, and
             ' counted as an edit.
             If DGXML.ContainsFocus Then TabXML.Focus() : ChangeViewImages(DGXML, EventArgs.Empty) : DGXML.Focus()
-            If Modified Or au Or XMLTrVw.Modified Then
+            If Modified Or GridEdited Or XMLTrVw.Modified Then
                 Dim sw As New StringWriter
                 For i As Integer = 0 To XMLTrVw.TopStringsEdit.GetUpperBound(0)
                     If XMLTrVw.TopStringsEdit(i, 0) <> "" Then sw.WriteLine(XMLTrVw.TopStringsEdit(i, 0))
@@ -769,7 +766,7 @@ Partial Public Class XMLView
             Else
                 File.WriteAllText(FileName, rchTextBox.Text, If(decl.Success AndAlso UCase(decl.Groups(1).Value) <> "UTF-8", Encoding.GetEncoding(decl.Groups(1).Value), New UTF8Encoding(False)))
             End If
-            Modified = False : au = False : XMLMode = False : XMLTrVw.Modified = False
+            Modified = False : GridEdited = False : XMLMode = False : XMLTrVw.Modified = False
             rchTextBox.Modified = False
             glbFlSvd = False
         Catch ex As Exception
@@ -979,7 +976,7 @@ Partial Public Class XMLView
         ' (none for other files, or once the user hid it) and the pages on the right.
         TopPanel.Height = ClientSize.Height - BottomPanel.Height
         Dim h As Integer = TopPanel.Height - 25
-        Dim w As Integer = IIf(bf Or ValChars = 2 Or Glob.HideSchemaTree, 0, IIf(pnlLWidth < 20, 208, pnlLWidth))
+        Dim w As Integer = IIf(bSchemaTreeHidden Or ValChars = 2 Or Glob.HideSchemaTree, 0, IIf(pnlLWidth < 20, 208, pnlLWidth))
         tvSchema.SetBounds(0, 25, w, h - pnlSchemaStat.Height)
         pnlSchemaStat.SetBounds(0, tvSchema.Bottom, w, pnlSchemaStat.Height)
         spltrCenter.SetBounds(w + 1, 25, 2, h)
