@@ -38,8 +38,7 @@ Namespace FenlaRen
         Private Const cFind As String = Constants.mlMnuSrcRepl
         Private Const cReplace As String = Constants.mlTitleReplace
         ' FontClick's argument for the tree font; any other argument selects the text font.
-        Private Const cFont As String = "Tree"
-        Private Const cTextBoxFont As String = cFont
+        Private Const cTreeFont As String = "Tree"
         Private Const cBold As String = "BOLD"
         Private Const cItalic As String = "ITALIC"
 
@@ -720,7 +719,7 @@ Namespace FenlaRen
 
 
         Private Sub MenuEditFont_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditFont.Click
-            DBtrVw.Font = FontClick(cTextBoxFont)
+            DBtrVw.Font = FontClick(cTreeFont)
         End Sub
 
 #Region "Treeview and textbox events"
@@ -786,9 +785,9 @@ Namespace FenlaRen
         Public Function FontClick(Optional ByVal TagName As String = "") As Drawing.Font
             Try
                 With dlgFont
-                    ' cFont selects the general font settings. Any other tag selects the XML font
+                    ' cTreeFont selects the general font settings. Any other tag selects the XML font
                     ' settings.
-                    If TagName = cFont Then
+                    If TagName = cTreeFont Then
                         .Font = New Font(FontName, CInt(FontSize), FontValue(FontStyle))
                         .ShowDialog()
                         FontName = .Font.Name

@@ -12,8 +12,8 @@ Public Class frmFind
 
     Private Sub frmFind_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            AnchorIndexIF("")
-            AnchorIndexIR("")
+            UpdateFindHistory("")
+            UpdateReplaceHistory("")
             Me.cbxFind.Text = Common.CFG.sFind
             Me.cbxReplace.Text = Common.CFG.sReplace
             Me.chbMatch.Checked = Common.CFG.bMatchin
@@ -51,9 +51,9 @@ Public Class frmFind
                 Me.btnClose.Top = Me.btnReplace.Top + (Me.btnReplace.Height + 7) * 2
             Else
                 Common.CFG.nCurItem = SearchReplace.wfOne
-                If Common.CFG.sFind <> Me.cbxFind.Text Then AnchorIndexIF(Common.CFG.sFind) : Common.CFG.bRegIsF = False
+                If Common.CFG.sFind <> Me.cbxFind.Text Then UpdateFindHistory(Common.CFG.sFind) : Common.CFG.bRegIsF = False
                 Common.CFG.sFind = Me.cbxFind.Text
-                If Common.CFG.sReplace <> Me.cbxReplace.Text Then AnchorIndexIR(Common.CFG.sReplace)
+                If Common.CFG.sReplace <> Me.cbxReplace.Text Then UpdateReplaceHistory(Common.CFG.sReplace)
                 Common.CFG.sReplace = Me.cbxReplace.Text
                 Common.CFG.nTop = Me.Top : Common.CFG.nLeft = Me.Left
                 Result = False
@@ -70,9 +70,9 @@ Public Class frmFind
     Private Sub btnReplaceAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReplaceAll.Click
         Try
             Common.CFG.nCurItem = SearchReplace.wfAll
-            If Common.CFG.sFind <> Me.cbxFind.Text Then AnchorIndexIF(Common.CFG.sFind) : Common.CFG.bRegIsF = False
+            If Common.CFG.sFind <> Me.cbxFind.Text Then UpdateFindHistory(Common.CFG.sFind) : Common.CFG.bRegIsF = False
             Common.CFG.sFind = Me.cbxFind.Text
-            If Common.CFG.sReplace <> Me.cbxReplace.Text Then AnchorIndexIR(Common.CFG.sReplace)
+            If Common.CFG.sReplace <> Me.cbxReplace.Text Then UpdateReplaceHistory(Common.CFG.sReplace)
             Common.CFG.sReplace = Me.cbxReplace.Text
             Common.CFG.nTop = Me.Top : Common.CFG.nLeft = Me.Left
             Result = False
@@ -88,7 +88,7 @@ Public Class frmFind
     Public Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
         Try
             Common.CFG.nCurItem = SearchReplace.wfFird
-            If Common.CFG.sFind <> Me.cbxFind.Text Then AnchorIndexIF(Common.CFG.sFind) : Common.CFG.bRegIsF = False
+            If Common.CFG.sFind <> Me.cbxFind.Text Then UpdateFindHistory(Common.CFG.sFind) : Common.CFG.bRegIsF = False
             Common.CFG.sFind = Me.cbxFind.Text
             Common.CFG.nTop = Me.Top : Common.CFG.nLeft = Me.Left
             Result = False
@@ -125,7 +125,7 @@ Public Class frmFind
         Common.CFG.bUp = Me.chbUp.Checked
     End Sub
 
-    Private Function AnchorIndexIF(Optional ByVal sValue As String = "")
+    Private Function UpdateFindHistory(Optional ByVal sValue As String = "")
         Dim sPrev As Boolean = False
 
         Try
@@ -166,7 +166,7 @@ Public Class frmFind
         End Try
     End Function
 
-    Private Function AnchorIndexIR(Optional ByVal sValue As String = "")
+    Private Function UpdateReplaceHistory(Optional ByVal sValue As String = "")
         Dim sPrev As Boolean = False
 
         Try

@@ -23,12 +23,12 @@ Partial Class frmPasteMsg
     'Do not modify it using the code editor.
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents btnCancel As FenlaRen.XPButton
-    Friend WithEvents Button2 As FenlaRen.XPButton
-    Friend WithEvents Button1 As FenlaRen.XPButton
+    Friend WithEvents btnAfter As FenlaRen.XPButton
+    Friend WithEvents btnBefore As FenlaRen.XPButton
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.Button1 = New FenlaRen.XPButton()
-        Me.Button2 = New FenlaRen.XPButton()
+        Me.btnBefore = New FenlaRen.XPButton()
+        Me.btnAfter = New FenlaRen.XPButton()
         Me.btnCancel = New FenlaRen.XPButton()
         Me.SuspendLayout()
         '
@@ -40,27 +40,27 @@ Partial Class frmPasteMsg
         Me.Label1.Text = "Paste Replace,Before,After option"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'Button1
+        'btnBefore
         '
-        Me.Button1.BackColor = System.Drawing.SystemColors.Window
-        Me.Button1.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.Button1.Image = Nothing
-        Me.Button1.Location = New System.Drawing.Point(12, 64)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(70, 32)
-        Me.Button1.TabIndex = 0
-        Me.Button1.Text = "Before"
+        Me.btnBefore.BackColor = System.Drawing.SystemColors.Window
+        Me.btnBefore.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnBefore.Image = Nothing
+        Me.btnBefore.Location = New System.Drawing.Point(12, 64)
+        Me.btnBefore.Name = "btnBefore"
+        Me.btnBefore.Size = New System.Drawing.Size(70, 32)
+        Me.btnBefore.TabIndex = 0
+        Me.btnBefore.Text = "Before"
         '
-        'Button2
+        'btnAfter
         '
-        Me.Button2.BackColor = System.Drawing.SystemColors.Window
-        Me.Button2.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.Button2.Image = Nothing
-        Me.Button2.Location = New System.Drawing.Point(91, 64)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(70, 32)
-        Me.Button2.TabIndex = 1
-        Me.Button2.Text = "After"
+        Me.btnAfter.BackColor = System.Drawing.SystemColors.Window
+        Me.btnAfter.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnAfter.Image = Nothing
+        Me.btnAfter.Location = New System.Drawing.Point(91, 64)
+        Me.btnAfter.Name = "btnAfter"
+        Me.btnAfter.Size = New System.Drawing.Size(70, 32)
+        Me.btnAfter.TabIndex = 1
+        Me.btnAfter.Text = "After"
         '
         'btnCancel
         '
@@ -77,7 +77,7 @@ Partial Class frmPasteMsg
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 15)
         Me.ClientSize = New System.Drawing.Size(250, 101)
-        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.btnCancel, Me.Button2, Me.Button1})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.btnCancel, Me.btnAfter, Me.btnBefore})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -14,12 +14,12 @@ Public Class frmPasteMsg
 
     Public Result As Integer
 
-    Private Sub OnClickBefore(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+    Private Sub OnClickBefore(ByVal sender As Object, ByVal e As EventArgs) Handles btnBefore.Click
         Me.Result = 1
         Me.Close()
     End Sub
 
-    Private Sub OnClickAfter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub OnClickAfter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAfter.Click
         Me.Result = 2
         Me.Close()
     End Sub
@@ -30,7 +30,7 @@ Public Class frmPasteMsg
     End Sub
 
     Private Sub OnClickLoading(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Button1.Select()
+        Me.btnBefore.Select()
     End Sub
 End Class
 

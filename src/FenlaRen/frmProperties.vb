@@ -36,7 +36,7 @@ Public Class frmProperties
         isDirty = True
     End Sub
 
-    Private Sub frmProperties_Activated_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub frmProperties_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
 
         SchemaChanged = isDirty
     End Sub

@@ -6,12 +6,6 @@ Namespace FenlaRen
 		Public DBDataSet As DataSet
 		Public Locatn As Point
 		Dim Dtatbl As DataTable
-		' InitDatagrid reads a child row node's tag with these: the tag starts with xTopLevel, and
-		' put together again from its parts it is the name of that child's button column.
-		Private Const xTopLevel As String = DBTreeView.cTable
-		Private Const xAttributes As String = DBTreeView.cMiddleMark
-		Private Const xElement As String = DBTreeView.cStartMark
-		Private Const xElementql As String = DBTreeView.cMiddleMark
 
 		Public Sub New()
 			MyBase.New()
@@ -22,20 +16,25 @@ Namespace FenlaRen
 			AddHandler MyBase.Resize, AddressOf frmTreeRowEdit_Resize
 		End Sub
 
-		Private Sub InitDatagrid(ByVal col As DataGridXPButtonColumn, ByVal startValue As String, ByVal elmntName As String)
+		''' <summary>
+		''' A child row's button opens that row in another of these dialogs. A child row node's tag
+		''' starts with DBTreeView.cTable, and put together again from its parts it is the name of
+		''' that child's button column.
+		''' </summary>
+		Private Sub OpenChildRow(ByVal col As DataGridXPButtonColumn, ByVal startValue As String, ByVal elmntName As String)
 			Try
 				Dim node As String
 				Dim TreeNod As TreeNode
 				Dim ctr As Integer
 				'loop thru selected node's tree and find parent Element node
 				For Each TreeNod In eNode.Nodes
-					If Mid(TreeNod.Tag, 1, 7) = xTopLevel Then
-						ctr = InStr(TreeNod.Tag, xAttributes)
+					If Mid(TreeNod.Tag, 1, 7) = DBTreeView.cTable Then
+						ctr = InStr(TreeNod.Tag, DBTreeView.cMiddleMark)
 						If ctr = 0 Then
-							node = xElement & Mid(TreeNod.Tag, 8)
+							node = DBTreeView.cStartMark & Mid(TreeNod.Tag, 8)
 						Else
-							node = xElement & Mid(TreeNod.Tag, 8, ctr - 8) & _
-							   xElementql & Mid(TreeNod.Tag, ctr + 5)
+							node = DBTreeView.cStartMark & Mid(TreeNod.Tag, 8, ctr - 8) & _
+							   DBTreeView.cMiddleMark & Mid(TreeNod.Tag, ctr + 5)
 						End If
 						If startValue = node Then Exit For
 					End If
@@ -76,7 +75,7 @@ Namespace FenlaRen
 
 		''' <summary>The DataSet row that eNode's tag (table and row index) names.</summary>
 		Private Function EditedRow() As DataRow
-			Dim m As Integer = InStr(eNode.Tag, xAttributes)
+			Dim m As Integer = InStr(eNode.Tag, DBTreeView.cMiddleMark)
 			Return DBDataSet.Tables(Mid(eNode.Tag, 8, m - 8)).Rows(CInt(Mid(eNode.Tag, m + 5)))
 		End Function
 
@@ -97,9 +96,9 @@ Namespace FenlaRen
 				End If
 			Next
 			For Each child As TreeNode In eNode.Nodes
-				If Mid(child.Tag, 1, 7) = xTopLevel Then
+				If Mid(child.Tag, 1, 7) = DBTreeView.cTable Then
 					Dim button As New DataGridXPButtonColumn
-					AddHandler button.Click, AddressOf InitDatagrid
+					AddHandler button.Click, AddressOf OpenChildRow
 					AddColumn(style, button, child.Tag, child.Text)
 					values.Add(child.Nodes(0).Text)
 				End If
