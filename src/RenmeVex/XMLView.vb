@@ -409,7 +409,7 @@ Partial Public Class XMLView
                 Dim myValidationEventHandler As New ValidationEventHandler(AddressOf ValidationCallbackOne)
                 myCachedSchema = System.Xml.Schema.XmlSchema.Read(myfile, myValidationEventHandler)
 
-                ShowXSD2(False)
+                ShowSchemaRoot(False)
 
             ElseIf Strings.Right(UCase(Trim(filename)), 4) = ".XSD" Then
                 '---------------  BEGIN OF XSD ------------------------------------------
@@ -510,7 +510,7 @@ Partial Public Class XMLView
                     Dim myValidationEventHandler As New ValidationEventHandler(AddressOf ValidationCallbackOne)
                     myCachedSchema = System.Xml.Schema.XmlSchema.Read(myfile, myValidationEventHandler)
 
-                    ShowXSD2(True)
+                    ShowSchemaRoot(True)
                     SchemaScreen(True)
 
                     ValidateXML(False)
@@ -661,8 +661,8 @@ Partial Public Class XMLView
 
             lblRowsCount.Text = "Rows " & XMLTrVw.DataSetRecordsCount(ds)
             XMLTrVw.lblRows.Text = lblRowsCount.Text
-        Catch ey As Exception
-            BottomPanelActivate(ey.Message, 0, 0)
+        Catch ex As Exception
+            BottomPanelActivate(ex.Message, 0, 0)
         Finally
             ' Only the selected page shows. Under Mono a page that takes the place of the removed
             ' selected page, or is selected again, stays hidden, and one made visible stays over it.
@@ -672,7 +672,7 @@ Partial Public Class XMLView
             Try
                 myfile.Close()
                 myfile.Dispose()
-            Catch eyy As Exception
+            Catch ex As Exception
             End Try
         End Try
         OpenProgressDeactivate()
@@ -871,7 +871,7 @@ Partial Public Class XMLView
     ''' Puts a new root node for myCachedSchema in the schema tree. An XSD document (isXSD) may be
     ''' edited through the tree, and its text is the file the schema was read from.
     ''' </summary>
-    Private Sub ShowXSD2(ByVal isXSD As Boolean)
+    Private Sub ShowSchemaRoot(ByVal isXSD As Boolean)
         SchemaMode = IIf(isXSD, 1, 0)
         mbSchemaLoaded = Not myCachedSchema Is Nothing
         tvSchema.Nodes.Clear()
@@ -915,10 +915,10 @@ Partial Public Class XMLView
 
     ''' <summary>
     ''' When the text differs from the one the schema tree was read from, reads the schema from the
-    ''' text again and, with b, rebuilds the tree. Text that is not a schema yet leaves both as they
+    ''' text again and, with rebuildTree, rebuilds the tree. Text that is not a schema yet leaves both as they
     ''' were.
     ''' </summary>
-    Private Sub HasXMLSchChanged(ByVal b As Boolean)
+    Private Sub HasXMLSchChanged(ByVal rebuildTree As Boolean)
         If rchTextBox.Text = UnmodifTxt Then Exit Sub
         UnmodifTxt = rchTextBox.Text
         Try
@@ -926,7 +926,7 @@ Partial Public Class XMLView
         Catch ex As Exception
             Exit Sub
         End Try
-        If b Then
+        If rebuildTree Then
             tvSchema.Nodes(0).Tag = myCachedSchema
             ShowNextNodes(myCachedSchema, tvSchema.Nodes(0))
             tvSchema.ExpandAll()
@@ -958,7 +958,7 @@ Partial Public Class XMLView
             Dim r As New StreamReader(xsdFile)
             myCachedSchema = XmlSchema.Read(r, AddressOf ValidationCallbackOne)
             r.Close()
-            ShowXSD2(False)
+            ShowSchemaRoot(False)
             ShowNextNodes(myCachedSchema, tvSchema.Nodes(0))
             tvSchema.ExpandAll()
             TabXML.SelectedTab = TabXML.TabPages(tabName)
