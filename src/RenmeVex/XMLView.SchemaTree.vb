@@ -395,14 +395,14 @@ Partial Public Class XMLView
         If Not ClickOn Or SchemaMode > 1 Or tvSchema.Nodes.Contains(tvSchema.SelectedNode) Then Exit Sub
         Try
             Dim o As XmlSchemaObject
-            Dim trnd As TreeNode
+            Dim prevNode As TreeNode
             Try
                 o = tvSchema.SelectedNode.Tag
             Catch wx As Exception
                 Exit Sub
             End Try
             Dim schmObj As New XmlSchemaObjectAsString(o, rchTextBox)
-            trnd = tvSchema.SelectedNode.PrevNode
+            prevNode = tvSchema.SelectedNode.PrevNode
             ' The tree is covered by the label before the delete and the revalidation, and it is
             ' uncovered only after both finish.
             SchemaScreen()
@@ -446,10 +446,10 @@ Partial Public Class XMLView
     End Sub
     Private Sub tvSchema_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvSchema.MouseUp
         Try
-            ' &H100000 is MouseButtons.Left. Releasing the left button sends Enter, so the
-            ' KeyDown handler opens the property window for the clicked node; the right button
-            ' opens the context menu, whose Properties item does the same.
-            If MouseButton = &H100000 Then SendKeys.Send("{ENTER}")
+            ' Releasing the left button sends Enter, so the KeyDown handler opens the property
+            ' window for the clicked node; the right button opens the context menu, whose
+            ' Properties item does the same.
+            If MouseButton = MouseButtons.Left Then SendKeys.Send("{ENTER}")
         Catch wx As Exception
         End Try
     End Sub

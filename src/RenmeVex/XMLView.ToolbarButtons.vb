@@ -18,7 +18,7 @@ Partial Public Class XMLView
     Public XMLfileName As String   'Name of the file currently edited
     Dim Modified As Boolean    'Flag if document modified after Save XML
     ''' <summary>
-    ''' Undo snapshot: the text and caret position that btnUndo_Excute writes back into rchTextBox.
+    ''' Undo snapshot: the text and caret position that btnUndo_Execute writes back into rchTextBox.
     ''' </summary>
     Dim strUND As String
     Dim lngUNLength As Integer
@@ -65,7 +65,7 @@ Partial Public Class XMLView
         If Not FileOpen Or sender.Tag = "" Then Exit Sub
 
         Dim lngPos1 As Integer, lngPos2 As Integer, lngPos3 As Integer
-        Dim strTrvwNode As String
+        Dim strCloseTag As String
         Dim oEx As Exception
 
         ' Any exception is caught and dropped without a message. The text keeps whatever
@@ -96,9 +96,9 @@ Partial Public Class XMLView
                             ' "<item>" with the caret after ">" gives lngPos1 = 1, lngPos2 = 6 and
                             ' lngPos3 = 6, so Mid returns "item>", and "</item>" plus a line feed
                             ' is inserted at the caret.
-                            strTrvwNode = "</" & Replace(Mid(.Text, lngPos1 + 1, lngPos3 - 1), ">", "") & ">" & vbLf
+                            strCloseTag = "</" & Replace(Mid(.Text, lngPos1 + 1, lngPos3 - 1), ">", "") & ">" & vbLf
 
-                            .Text = Mid(.Text, 1, lngPos2) & strTrvwNode & _
+                            .Text = Mid(.Text, 1, lngPos2) & strCloseTag & _
                             Mid(.Text, lngPos2 + 1)
 
                             .Refresh()
@@ -116,14 +116,14 @@ Partial Public Class XMLView
         ' Runs after a failure too, so every click leaves the normal image showing.
         btnComplTag.Image = AppImages.StringImage(AppImages.gif2)
     End Sub
-    Private Sub btnCplTg_Enter(ByVal sender As System.Object, _
+    Private Sub btnComplTag_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnComplTag.Enter
         If btnComplTag.Tag = "1" Then btnComplTag.Image = _
         AppImages.StringImage(AppImages.gif21)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 
-    Private Sub btnCplTg_Leave(ByVal sender As System.Object, _
+    Private Sub btnComplTag_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnComplTag.Leave
         If btnComplTag.Tag = "1" Then btnComplTag.Image = _
             AppImages.StringImage(AppImages.gif2)
@@ -234,7 +234,7 @@ Partial Public Class XMLView
     ByVal e As System.EventArgs) Handles btnIncrIntd.Click
 
         Dim lngPos1 As Integer, lngPos2 As Integer, lngPos3 As _
-        Integer, lngpos4 As Integer, intOldLen As Integer
+        Integer, lngpos4 As Integer, intLineFeeds As Integer
         Dim strText As String, strText2 As String
         Dim oEx As Exception
 
@@ -264,7 +264,7 @@ Partial Public Class XMLView
                         Do While InStr(strText2, vbLf) > 0
                             strText2 = Mid(strText2, InStr(strText2, _
                             vbLf) + 1)
-                            intOldLen += 1  'find the row count
+                            intLineFeeds += 1  'find the row count
                         Loop
 
                         .Text = Mid(.Text, 1, lngPos1) & strText & _
@@ -278,7 +278,7 @@ Partial Public Class XMLView
                         ' and also takes in the first indent. Example: a selection at line start
                         ' 10, length 25, with two line feeds inside keeps start 10 and gets length
                         ' 25 + 8 + 4 = 37.
-                        .SelectionLength = lngPos3 + (4 * intOldLen) + _
+                        .SelectionLength = lngPos3 + (4 * intLineFeeds) + _
                             IIf(lngPos2 = lngPos1, 4, 0)
 
                         .Focus()
@@ -398,12 +398,12 @@ Partial Public Class XMLView
     ByVal e As System.EventArgs) Handles btnUndo.Click
         If (sender.Tag = "1") Then
 
-            btnUndo_Excute()
+            btnUndo_Execute()
 
 
         End If
     End Sub
-    Private Sub btnUndo_Excute()
+    Private Sub btnUndo_Execute()
         With rchTextBox
             .Text = strUND
             .SelectionStart = lngUNLength
@@ -659,12 +659,11 @@ Partial Public Class XMLView
             ByVal e As System.EventArgs) Handles btnTblDesign.Click, MenuGridDesign.Click
 
         ClickOn = False
-        ' IIf returns Object and evaluates both images, hence the CType to Byte(). The image
-        ' ending in 0 shows while the grid has no DataMember.
+        ' The image ending in 0 shows while the grid has no DataMember.
         btnTblDesign.Image = _
-        AppImages.StringImage(CType(IIf( _
+        AppImages.StringImage(IIf( _
         DGXML.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, _
-        AppImages.gifTblDesign), Byte()))
+        AppImages.gifTblDesign))
 
         Dim oTableDDlg As frmTableDesign
         Dim oEx As Exception
@@ -715,17 +714,17 @@ Partial Public Class XMLView
     Private Sub btnTblDesign_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnTblDesign.Enter
         btnTblDesign.Image = _
-        AppImages.StringImage(CType(IIf( _
+        AppImages.StringImage(IIf( _
         DGXML.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, _
-        AppImages.gifTblDesign1), Byte()))
+        AppImages.gifTblDesign1))
     End Sub
 
     Private Sub btnTblDesign_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnTblDesign.Leave
         btnTblDesign.Image = _
-        AppImages.StringImage(CType(IIf( _
+        AppImages.StringImage(IIf( _
         DGXML.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, _
-        AppImages.gifTblDesign), Byte()))
+        AppImages.gifTblDesign))
     End Sub
 
     Private Sub btnNewTable_Click(ByVal sender As System.Object, _
