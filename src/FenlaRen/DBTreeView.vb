@@ -374,7 +374,7 @@ Namespace FenlaRen
             End If
         End Sub
 
-        Private Sub AddLeafNodesVer2(ByVal dtable As DataTable, _
+        Private Sub CopyChildRows(ByVal dtable As DataTable, _
             ByVal drC As DataRow, ByVal dtableCopy As DataTable)
             Dim dRowchild As DataTable
             Dim dRelation As DataRelation
@@ -403,7 +403,7 @@ Namespace FenlaRen
                         Next
                         CopyDataSet.Tables(r(i).Table.TableName).Rows.Add(c)
                         'Call this procedure recursively for child rows
-                        AddLeafNodesVer2(r(i).Table, r(i), CopyDataSet.Tables(r(i).Table.TableName))
+                        CopyChildRows(r(i).Table, r(i), CopyDataSet.Tables(r(i).Table.TableName))
                     Next
                 Next
             Catch ex As Exception
@@ -412,7 +412,7 @@ Namespace FenlaRen
         End Sub
 
         'Add child rows of the specified row to the dataset
-        Private Sub AddLeafNodes(ByVal dtable As DataTable, _
+        Private Sub PasteChildRows(ByVal dtable As DataTable, _
             ByVal drC As DataRow, ByVal drCP As DataRow)
             Dim dRowchild As DataTable
             Dim xtable As DataTable
@@ -446,7 +446,7 @@ Namespace FenlaRen
                         Next
                         MyDataSet.Tables(xtable.TableName).Rows.Add(c)
                         'Call this procedure recursively for child rows
-                        AddLeafNodes(xtable, r(i), c)
+                        PasteChildRows(xtable, r(i), c)
                     Next
                 Next
             Catch ex As Exception
@@ -495,15 +495,15 @@ Namespace FenlaRen
                         ' One line per LF plus one. Each line takes node height + 2, with 50 as
                         ' the minimum. Example: 3 lines at node height 16 give 54.
                         If InStr(eNode.Text, Chr(10)) > 0 Then
-                            Dim g As Integer = 1
+                            Dim lineCount As Integer = 1
                             Dim strSubp As String = eNode.Text
 
                             While InStr(strSubp, Chr(10)) > 0
                                 strSubp = Mid(strSubp, InStr(strSubp, Chr(10)) + 1)
-                                g = g + 1
+                                lineCount = lineCount + 1
                             End While
 
-                            TextBoxHeight = (eNode.Bounds.Height + 2) * g
+                            TextBoxHeight = (eNode.Bounds.Height + 2) * lineCount
                             If TextBoxHeight < 50 Then
                                 TextBoxHeight = 50
                             End If
@@ -548,8 +548,8 @@ Namespace FenlaRen
                     StartNodeEdit = True
                 Else 'Non-leaf node
                     If Mid(CStr(eNode.Tag), 1, 7) = cTable Then
-                        Dim MyNewNode As New frmTreeRowEdit
-                        With MyNewNode
+                        Dim frmRowEdit As New frmTreeRowEdit
+                        With frmRowEdit
                             ' The dialog is made at least as wide as this control.
                             .Width = IIf(Me.Width < .Width, .Width, Me.Width)
                             .eNode = eNode
@@ -668,7 +668,7 @@ Namespace FenlaRen
             FindForm.Dispose()
         End Sub
 
-        Private Sub AddLeafNodesVer2(ByVal dtable As DataTable, _
+        Private Sub FindInChildRows(ByVal dtable As DataTable, _
             ByVal drC As DataRow)
             Dim dRowchild As DataRow
             Dim dRelation As DataRelation
@@ -709,7 +709,7 @@ Namespace FenlaRen
                                 End If
                             End If
                         Next i
-                        AddLeafNodesVer2(dRelation.ChildTable, dRowchild)
+                        FindInChildRows(dRelation.ChildTable, dRowchild)
                     Next
                 Next
             Catch ex As Exception
@@ -776,7 +776,7 @@ Namespace FenlaRen
         ''' This handles the bottom panel's resize and keeps each separator 2 pixels left of its
         ''' label.
         ''' </summary>
-        Private Sub DBtrVw_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomPanel.Resize
+        Private Sub BottomPanel_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomPanel.Resize
             Seprtr1.Left = lblRows.Left - 2
             Seprtr2.Left = lblRow.Left - 2
             Seprtr3.Left = lblField.Left - 2
@@ -811,14 +811,14 @@ Namespace FenlaRen
             End Try
         End Function
 
-        Public Shared Function FontValue(ByVal FontName As String) As System.Drawing.FontStyle
+        Public Shared Function FontValue(ByVal StyleText As String) As System.Drawing.FontStyle
             ' The argument is a style string. It is matched by substring after upper-casing, so
             ' word order does not matter.
-            If InStr(UCase(FontName), cBold) > 0 And InStr(UCase(FontName), cItalic) > 0 Then
+            If InStr(UCase(StyleText), cBold) > 0 And InStr(UCase(StyleText), cItalic) > 0 Then
                 Return System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Italic
-            ElseIf InStr(UCase(FontName), cItalic) > 0 Then
+            ElseIf InStr(UCase(StyleText), cItalic) > 0 Then
                 Return System.Drawing.FontStyle.Italic
-            ElseIf InStr(UCase(FontName), cBold) > 0 Then
+            ElseIf InStr(UCase(StyleText), cBold) > 0 Then
                 Return System.Drawing.FontStyle.Bold
             Else
                 Return System.Drawing.FontStyle.Regular
@@ -911,7 +911,7 @@ Namespace FenlaRen
                     Dim copy As DataTable = source.Clone
                     CopyDataSet.Tables.Add(copy)
                     copy.ImportRow(row)
-                    AddLeafNodesVer2(source, row, copy)
+                    CopyChildRows(source, row, copy)
                     CBClipPrevious = 2
                 Else
                     CBClipPreviousText = node.Text
@@ -953,7 +953,7 @@ Namespace FenlaRen
                         Next
                     Next
                     target.Rows.InsertAt(pasted, CInt(parts(1)) + ask.Result - 1)
-                    AddLeafNodes(source.Table, source, pasted)
+                    PasteChildRows(source.Table, source, pasted)
                 End If
                 Modified = True
                 Common.Modified = True
@@ -1009,7 +1009,7 @@ Namespace FenlaRen
                                     "^B!" & CStr(r) & "^C!" & CStr(c) & "^D!" & dtable.Columns(c).ColumnName
                             End If
                         Next
-                        AddLeafNodesVer2(dtable, dtable.Rows(r))
+                        FindInChildRows(dtable, dtable.Rows(r))
                     Next
                 End If
             Next
