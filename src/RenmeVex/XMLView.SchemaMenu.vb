@@ -121,12 +121,12 @@ Partial Public Class XMLView
                                         ' with simple content. It stays 0 when the type name
                                         ' matches none of the cases.
                                         Dim iChildType As Integer = 0
-                                        Dim iHasDescendants As Integer = 0
+                                        Dim iHasAnyAttribute As Integer = 0
                                         ' bCanAnnotate only drives the Enabled state of the Annotation
                                         ' item. It starts True, which covers the schema node and
                                         ' types not listed below.
                                         Dim bCanAnnotate As Boolean = True
-                                        Dim iAnnotationHelper As Integer = 0
+                                        Dim iHasSelector As Integer = 0
                                         Try
                                             Dim oSchemaObj As SXS.XmlSchemaObject = _
                                                 CType(Me.tvSchema.SelectedNode.Tag, SXS.XmlSchemaObject)
@@ -188,7 +188,7 @@ Partial Public Class XMLView
                                                         CType(oSchemaObj, SXS.XmlSchemaComplexType)
                                                     bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     Dim a As SXS.XmlSchemaAnyAttribute = c.AnyAttribute
-                                                    If Not a Is Nothing Then iHasDescendants = 1
+                                                    If Not a Is Nothing Then iHasAnyAttribute = 1
                                                     Dim ss As SXS.XmlSchemaSequence = Nothing
                                                     Dim ch As SXS.XmlSchemaChoice = Nothing
                                                     Dim sa As SXS.XmlSchemaAll = Nothing
@@ -275,7 +275,7 @@ Partial Public Class XMLView
                                                     Dim g As SXS.XmlSchemaAttributeGroup = _
                                                         CType(oSchemaObj, SXS.XmlSchemaAttributeGroup)
                                                     Dim a As SXS.XmlSchemaAnyAttribute = g.AnyAttribute
-                                                    If Not a Is Nothing Then iHasDescendants = 1
+                                                    If Not a Is Nothing Then iHasAnyAttribute = 1
                                                     bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                 Case Else
                                                     ' Any type name containing "Facet" gets 8, and this
@@ -347,21 +347,21 @@ Partial Public Class XMLView
                                                         Dim u As SXS.XmlSchemaUnique = _
                                                             CType(oSchemaObj, SXS.XmlSchemaUnique)
                                                         Dim s As SXS.XmlSchemaXPath = u.Selector
-                                                        If Not s Is Nothing Then iAnnotationHelper = 1
+                                                        If Not s Is Nothing Then iHasSelector = 1
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaKey" Then
                                                         iChildType = 29
                                                         Dim u As SXS.XmlSchemaKey = _
                                                             CType(oSchemaObj, SXS.XmlSchemaKey)
                                                         Dim s As SXS.XmlSchemaXPath = u.Selector
-                                                        If Not s Is Nothing Then iAnnotationHelper = 1
+                                                        If Not s Is Nothing Then iHasSelector = 1
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaKeyref" Then
                                                         iChildType = 30
                                                         Dim u As SXS.XmlSchemaKeyref = _
                                                             CType(oSchemaObj, SXS.XmlSchemaKeyref)
                                                         Dim s As SXS.XmlSchemaXPath = u.Selector
-                                                        If Not s Is Nothing Then iAnnotationHelper = 1
+                                                        If Not s Is Nothing Then iHasSelector = 1
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaXPath" Then
                                                         iChildType = 31
@@ -444,11 +444,11 @@ Partial Public Class XMLView
                                                     mInner.Visible = (.SelectedNode IsNot Nothing) And _
                                                         (iChildType = 9 Or iChildType = 10)
                                                 Case "New AnyAttribute"
-                                                    ' iHasDescendants is 1 when the complex type or
+                                                    ' iHasAnyAttribute is 1 when the complex type or
                                                     ' attribute group already has an AnyAttribute. That
                                                     ' hides this item, so a second one is not offered.
                                                     mInner.Visible = (.SelectedNode IsNot Nothing) And _
-                                                        iHasDescendants = 0 And _
+                                                        iHasAnyAttribute = 0 And _
                                                         (iChildType = 7 Or iChildType = 4 Or _
                                                         (iChildType > 400 And iChildType < 500) Or _
                                                         iChildType = 22 Or _
@@ -538,11 +538,11 @@ Partial Public Class XMLView
                                                     mInner.Visible = (.SelectedNode IsNot Nothing) And _
                                                         (iChildType = 28 Or iChildType = 29 Or iChildType = 30)
                                                 Case "Selector"
-                                                    ' iAnnotationHelper is 1 once the unique, key or
+                                                    ' iHasSelector is 1 once the unique, key or
                                                     ' keyref has a Selector, so a second Selector is not
                                                     ' offered. New Field has no such limit.
                                                     mInner.Visible = (.SelectedNode IsNot Nothing) And _
-                                                        iAnnotationHelper = 0 And _
+                                                        iHasSelector = 0 And _
                                                         (iChildType = 28 Or iChildType = 29 Or iChildType = 30)
                                                 Case "Redefine"
                                                     mInner.Visible = (.SelectedNode IsNot Nothing) And _

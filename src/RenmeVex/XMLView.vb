@@ -102,7 +102,7 @@ Partial Public Class XMLView
                 btnAssignFrom.Visible = True
                 btnUtf.Visible = True
 
-                ValChars = 0
+                FileKind = 0
 
                 Try
                     ' The Else branch of this single-line If holds a nested If, so a hidden page
@@ -139,7 +139,7 @@ Partial Public Class XMLView
                         End Try
                     End If
                     btnValidate.Enabled = True
-                    ValidateLeft = True
+                    CanValidate = True
                     Panel1.Visible = True
                     ' Adding XMLTrVw to Panel1 moves it from any previous parent, since a control
                     ' has only one parent.
@@ -423,8 +423,8 @@ Partial Public Class XMLView
                 btnOpenTo.Image = AppImages.StringImage(AppImages.gifxsdxml)
                 BtnTips.SetToolTip(btnOpenTo, "Create an empty XML from the XSD")
                 btnOpenTo.Visible = True
-                ' ValChars marks the kind of file: 0 for XML, 1 for XSD, 2 for any other.
-                ValChars = 1
+                ' FileKind marks the kind of file: 0 for XML, 1 for XSD, 2 for any other.
+                FileKind = 1
 
                 Try
                     If Glob.HideBrowserPage Then TabXML.Controls.Remove(Tab1) Else If Not TabXML.Controls.Contains(Tab1) Then TabXML.Controls.Add(Tab1)
@@ -451,7 +451,7 @@ Partial Public Class XMLView
                 End If
                 Try
                     btnValidate.Enabled = True
-                    ValidateLeft = True
+                    CanValidate = True
                     If Not Glob.HideSchemaTree Then tvSchema.Visible = True
 
                     ' The name comes from the time of day with ':' and '.' removed:
@@ -550,7 +550,7 @@ Partial Public Class XMLView
                 Catch ex As Exception
                 End Try
                 btnAssignTo.Visible = False
-                ValChars = 2
+                FileKind = 2
 
                 If TabXML.Controls.Contains(Tab1) Then TabXML.Controls.Remove(Tab1)
                 If Not TabXML.Controls.Contains(Tab2) Then TabXML.Controls.Add(Tab2)
@@ -572,7 +572,7 @@ Partial Public Class XMLView
                 End If
                 OpenProgress.Value = 75
                 Me.Refresh()
-                ValidateLeft = False
+                CanValidate = False
                 pnlLWidth = 1
                 Me.Width += 1
                 ' Other files stop here. The progress bar is closed explicitly because Exit Sub
@@ -718,8 +718,8 @@ Partial Public Class XMLView
     ''' <summary>The schema of the document: the XSD itself, or the one derived from the XML.</summary>
     Dim myCachedSchema As XmlSchema
     ''' <summary>0 for an XML document, 1 for an XSD, 2 for any other file.</summary>
-    Dim ValChars As Integer
-    Dim ValidateLeft As Boolean
+    Dim FileKind As Integer
+    Dim CanValidate As Boolean
     Dim isUTF16 As Boolean
     ''' <summary>
     ''' UnmodifTxt is the text the schema tree was read from; ModifiedTxt the text after the last
@@ -835,7 +835,7 @@ Partial Public Class XMLView
         ErrorListBox.Items.Clear()
         BottomPanel.Height = 0
         Try
-            If ValChars = 1 Then
+            If FileKind = 1 Then
                 HasXMLSchChanged(True)
                 Dim sc As New XmlSchemaSet
                 AddHandler sc.ValidationEventHandler, AddressOf ValidationCallbackOne
@@ -860,7 +860,7 @@ Partial Public Class XMLView
         Catch ex As Exception
             BottomPanelActivate(ex.Message, 0, 0)
         End Try
-        If showResult And ErrorListBox.Items.Count = 0 Then BottomPanelActivate(IIf(ValChars = 1, "The schema", "The document") & " is valid.", 0, 0)
+        If showResult And ErrorListBox.Items.Count = 0 Then BottomPanelActivate(IIf(FileKind = 1, "The schema", "The document") & " is valid.", 0, 0)
     End Sub
 
     Private Sub ValidationCallbackOne(ByVal sender As Object, ByVal e As ValidationEventArgs)
@@ -976,7 +976,7 @@ Partial Public Class XMLView
         ' (none for other files, or once the user hid it) and the pages on the right.
         TopPanel.Height = ClientSize.Height - BottomPanel.Height
         Dim h As Integer = TopPanel.Height - 25
-        Dim w As Integer = IIf(bSchemaTreeHidden Or ValChars = 2 Or Glob.HideSchemaTree, 0, IIf(pnlLWidth < 20, 208, pnlLWidth))
+        Dim w As Integer = IIf(bSchemaTreeHidden Or FileKind = 2 Or Glob.HideSchemaTree, 0, IIf(pnlLWidth < 20, 208, pnlLWidth))
         tvSchema.SetBounds(0, 25, w, h - pnlSchemaStat.Height)
         pnlSchemaStat.SetBounds(0, tvSchema.Bottom, w, pnlSchemaStat.Height)
         spltrCenter.SetBounds(w + 1, 25, 2, h)
@@ -1052,7 +1052,7 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub btnValidate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnValidate.Click, MenuEditValidate.Click
-        If ValidateLeft Then ValidateXML(True)
+        If CanValidate Then ValidateXML(True)
     End Sub
 
     ''' <summary>The find dialog for the text, as DBTreeView.FindClick is for the tree.</summary>
