@@ -11,7 +11,7 @@ Public Class RSRichTextBox
     ''' Page bounds are in hundredths of an inch and EM_FORMATRANGE expects twips, so one inch
     ''' becomes 100 × 14.4 = 1440.
     ''' </summary>
-    Private Const CMInchesFactor As Double = 14.4
+    Private Const HundredthInchToTwips As Double = 14.4
     Private Const WM_USER As Integer = 1024
     Private Const EM_FORMATRANGE As Integer = WM_USER + 57
 
@@ -60,16 +60,16 @@ Public Class RSRichTextBox
         cr.cpMax = charTo
 
         Dim marginScaled As _RectStruct
-        marginScaled.Top = CInt(e.MarginBounds.Top * CMInchesFactor)
-        marginScaled.Bottom = CInt(e.MarginBounds.Bottom * CMInchesFactor)
-        marginScaled.Left = CInt(e.MarginBounds.Left * CMInchesFactor)
-        marginScaled.Right = CInt(e.MarginBounds.Right * CMInchesFactor)
+        marginScaled.Top = CInt(e.MarginBounds.Top * HundredthInchToTwips)
+        marginScaled.Bottom = CInt(e.MarginBounds.Bottom * HundredthInchToTwips)
+        marginScaled.Left = CInt(e.MarginBounds.Left * HundredthInchToTwips)
+        marginScaled.Right = CInt(e.MarginBounds.Right * HundredthInchToTwips)
 
-        Dim charRect As _RectStruct
-        charRect.Top = CInt(e.PageBounds.Top * CMInchesFactor)
-        charRect.Bottom = CInt(e.PageBounds.Bottom * CMInchesFactor)
-        charRect.Left = CInt(e.PageBounds.Left * CMInchesFactor)
-        charRect.Right = CInt(e.PageBounds.Right * CMInchesFactor)
+        Dim pageScaled As _RectStruct
+        pageScaled.Top = CInt(e.PageBounds.Top * HundredthInchToTwips)
+        pageScaled.Bottom = CInt(e.PageBounds.Bottom * HundredthInchToTwips)
+        pageScaled.Left = CInt(e.PageBounds.Left * HundredthInchToTwips)
+        pageScaled.Right = CInt(e.PageBounds.Right * HundredthInchToTwips)
 
         Dim hdc As IntPtr
         ' The HDC must be released before e.Graphics is used again.
@@ -81,7 +81,7 @@ Public Class RSRichTextBox
         ' The same printer DC is used for both rendering and measuring.
         fmtRange.hdcTarget = hdc
         fmtRange.rc = marginScaled
-        fmtRange.rcPage = charRect
+        fmtRange.rcPage = pageScaled
 
         ' a non-zero wParam tells the control to render the text
         Dim intres As System.IntPtr = System.IntPtr.Zero

@@ -23,7 +23,7 @@ Namespace FenlaRen
 		''' </summary>
 		Private Sub OpenChildRow(ByVal col As DataGridXPButtonColumn, ByVal startValue As String, ByVal elmntName As String)
 			Try
-				Dim node As String
+				Dim childColumnName As String
 				Dim TreeNod As TreeNode
 				Dim ctr As Integer
 				'loop thru selected node's tree and find parent Element node
@@ -31,12 +31,12 @@ Namespace FenlaRen
 					If Mid(TreeNod.Tag, 1, 7) = DBTreeView.cTable Then
 						ctr = InStr(TreeNod.Tag, DBTreeView.cMiddleMark)
 						If ctr = 0 Then
-							node = DBTreeView.cStartMark & Mid(TreeNod.Tag, 8)
+							childColumnName = DBTreeView.cStartMark & Mid(TreeNod.Tag, 8)
 						Else
-							node = DBTreeView.cStartMark & Mid(TreeNod.Tag, 8, ctr - 8) & _
+							childColumnName = DBTreeView.cStartMark & Mid(TreeNod.Tag, 8, ctr - 8) & _
 							   DBTreeView.cMiddleMark & Mid(TreeNod.Tag, ctr + 5)
 						End If
-						If startValue = node Then Exit For
+						If startValue = childColumnName Then Exit For
 					End If
 				Next
 
