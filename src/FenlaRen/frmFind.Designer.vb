@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-Imports System.Windows.Forms
 Namespace FenlaRen
 Partial Class frmFind
     Inherits System.Windows.Forms.Form

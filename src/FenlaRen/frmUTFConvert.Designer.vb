@@ -1,5 +1,3 @@
-Imports System.Resources
-
 Namespace FenlaRen
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmUTFConvert

@@ -1,9 +1,4 @@
-Imports System.Reflection.Assembly
-Imports System.Windows.Forms.DockStyle
-Imports System.Windows.Forms.AnchorStyles
 Imports System.Xml.Schema
-Imports System.Xml.XPath
-Imports System.Data.OleDb
 Imports System.IO
 
 Namespace RenmeVex

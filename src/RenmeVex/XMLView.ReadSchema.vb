@@ -1,9 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Xml
-Imports RenmeVex.Config
-Imports RenmeVex.RTFSyntax
-Imports System.Reflection
 Imports System.Xml.Schema
 
 Namespace RenmeVex
