@@ -163,7 +163,7 @@ Partial Public Class XMLView
 
             ParentNode.Nodes.Add(oTreeNode)
 
-            Dim oChildAnnotation As System.Xml.Schema.XmlSchemaAnnotation = CType(oAttribute.Annotation, System.Xml.Schema.XmlSchemaAnnotation)
+            Dim oChildAnnotation As System.Xml.Schema.XmlSchemaAnnotation = oAttribute.Annotation
             If Not oChildAnnotation Is Nothing Then ReadXMLSchema(oChildAnnotation, oTreeNode)
 
             Dim oChildSimpleType As System.Xml.Schema.XmlSchemaSimpleType = Nothing
@@ -787,7 +787,7 @@ Partial Public Class XMLView
                     Dim oEnumerator As System.Collections.IEnumerator = oElementC.GetEnumerator
                     While oEnumerator.MoveNext
                         Dim oElementX As Object
-                        oElementX = CType(oEnumerator.Current, Object)
+                        oElementX = oEnumerator.Current
                         ReadXMLSchema(oElementX, oTreeNode)
                     End While
 

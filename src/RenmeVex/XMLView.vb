@@ -145,7 +145,7 @@ Partial Public Class XMLView
                 OpenProgress.Value = 40
                 Me.Refresh()
 
-                Dim sa(0) As Object
+                Dim prologNodes(0) As Object
                 Dim xmlReader As System.Xml.XmlTextReader = Nothing
                 Try
 
@@ -156,7 +156,7 @@ Partial Public Class XMLView
                     xmlDoc.Load(filename)
 
                     If xmlDoc.FirstChild.NodeType = XmlNodeType.XmlDeclaration Then
-                        Dim xnode As Object = DirectCast((xmlDoc.FirstChild), XmlDeclaration)
+                        Dim xnode As XmlDeclaration = DirectCast(xmlDoc.FirstChild, XmlDeclaration)
                         Glob.Encod = xnode.Encoding().ToString
                         ' XmlDeclaration gives an empty string for an omitted encoding or
                         ' standalone attribute, and these defaults fill them in. Without a
@@ -187,15 +187,15 @@ Partial Public Class XMLView
                             Case XmlNodeType.Whitespace
                                 Exit Select
                             Case Else
-                                ' sa starts with one empty slot and grows by one slot per stored
-                                ' node, so a file with no prolog nodes still yields a TopStrings
-                                ' array of length 1.
-                                ReDim Preserve sa(c)
+                                ' prologNodes starts with one empty slot and grows by one slot per
+                                ' stored node, so a file with no prolog nodes still yields a
+                                ' TopStrings array of length 1.
+                                ReDim Preserve prologNodes(c)
                                 ' Each node before the first element is stored as
                                 ' NodeType^1^Name^2^Value^3^; a comment " hi " gives Comment^1^^2^
                                 ' hi ^3^. Whitespace is skipped and the loop stops at the first
                                 ' element, so only the prolog is collected.
-                                sa(c) = xmlReader.NodeType.ToString & "^1^" & xmlReader.Name.ToString & "^2^" & xmlReader.Value & "^3^"
+                                prologNodes(c) = xmlReader.NodeType.ToString & "^1^" & xmlReader.Name.ToString & "^2^" & xmlReader.Value & "^3^"
                                 If xmlReader.NodeType = XmlNodeType.DocumentType _
                                And xmlReader.HasAttributes Then
 
@@ -206,14 +206,14 @@ Partial Public Class XMLView
                                         ' drops an empty quoted value. Example: PUBLIC "-//A"
                                         ' SYSTEM "a.dtd" appends PUBLIC "-//A", a line break, then
                                         ' "a.dtd".
-                                        sa(c) += "PUBLIC " & Replace("""" & xmlReader.GetAttribute("PUBLIC").ToString & """" & vbCrLf & """" & xmlReader.GetAttribute("SYSTEM").ToString & """", """""", "")
+                                        prologNodes(c) += "PUBLIC " & Replace("""" & xmlReader.GetAttribute("PUBLIC").ToString & """" & vbCrLf & """" & xmlReader.GetAttribute("SYSTEM").ToString & """", """""", "")
 
                                     Catch ex As Exception
                                         Try
-                                            sa(c) += "SYSTEM " & Replace("""" & xmlReader.GetAttribute("SYSTEM").ToString & """", """""", "")
+                                            prologNodes(c) += "SYSTEM " & Replace("""" & xmlReader.GetAttribute("SYSTEM").ToString & """", """""", "")
 
                                         Catch exc As Exception
-                                            sa(c) += "PUBLIC " & Replace("""" & xmlReader.GetAttribute("PUBLIC").ToString & """", """""", "")
+                                            prologNodes(c) += "PUBLIC " & Replace("""" & xmlReader.GetAttribute("PUBLIC").ToString & """", """""", "")
                                         End Try
 
                                     End Try
@@ -254,8 +254,8 @@ Partial Public Class XMLView
                                 c = c + 1
                         End Select
                     Loop
-                    XMLTrVw.TopStrings = New String(sa.Length() - 1) {}
-                    sa.CopyTo(XMLTrVw.TopStrings, 0)
+                    XMLTrVw.TopStrings = New String(prologNodes.Length() - 1) {}
+                    prologNodes.CopyTo(XMLTrVw.TopStrings, 0)
                 Catch exc As Exception
                     BottomPanelActivate(exc.Message, 0, 0)
                 Finally
