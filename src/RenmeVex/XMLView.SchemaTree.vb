@@ -51,7 +51,7 @@ Partial Public Class XMLView
     ''' Set by tvSchema_Click and cleared by btnTblDesign_Click. DeleteFromStructure
     ''' needs it to be set.
     ''' </summary>
-    Dim ClickOn As Boolean
+    Dim SchemaTreeClicked As Boolean
     Dim frmPrprty As New frmProperties
 
     Public bFiltered As Boolean
@@ -380,8 +380,8 @@ Partial Public Class XMLView
 
     Private Sub DeleteFromStructure()
         ' Deletion runs only after a click in the schema tree (tvSchema_Click sets
-        ' ClickOn), only while SchemaMode is at most 1, and never for the schema root.
-        If Not ClickOn Or SchemaMode > 1 Or tvSchema.Nodes.Contains(tvSchema.SelectedNode) Then Exit Sub
+        ' SchemaTreeClicked), only while SchemaMode is at most 1, and never for the schema root.
+        If Not SchemaTreeClicked Or SchemaMode > 1 Or tvSchema.Nodes.Contains(tvSchema.SelectedNode) Then Exit Sub
         Try
             Dim o As XmlSchemaObject
             Dim prevNode As TreeNode
@@ -451,7 +451,7 @@ Partial Public Class XMLView
 #Region "Hide/Show Schema Treeview"
 
     Private Sub tvSchema_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tvSchema.Click
-        ClickOn = True
+        SchemaTreeClicked = True
         XMLTrVw.TreeTextBox.Visible = False
         XMLTrVw.TextBoxLabel.Visible = False
     End Sub

@@ -645,7 +645,7 @@ Partial Public Class XMLView
     Private Sub btnTblDesign_Click(ByVal sender As System.Object, _
             ByVal e As System.EventArgs) Handles btnTblDesign.Click, MenuGridDesign.Click
 
-        ClickOn = False
+        SchemaTreeClicked = False
         ' The image ending in 0 shows while the grid has no DataMember.
         btnTblDesign.Image = _
         AppImages.StringImage(IIf( _
