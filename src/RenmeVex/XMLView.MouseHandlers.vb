@@ -142,13 +142,13 @@ Partial Public Class XMLView
         ' schema object, the sub exits.
         If SchemaMode = 1 And Glob.bSyncTreeToText And bSelectChanged And Not Glob.bLockSelChanged Then
             Try
-                Dim tmpAnnot As XmlSchemaObject
+                Dim tmpSchemaObject As XmlSchemaObject
                 Try
-                    tmpAnnot = DirectCast(tvSchema.SelectedNode.Tag, XmlSchemaObject)
+                    tmpSchemaObject = DirectCast(tvSchema.SelectedNode.Tag, XmlSchemaObject)
                 Catch ex As Exception
                     Exit Sub
                 End Try
-                Dim tmpSchObjAsString As XmlSchemaObjectAsString = New XmlSchemaObjectAsString(tmpAnnot, rchTextBox)
+                Dim tmpSchObjAsString As XmlSchemaObjectAsString = New XmlSchemaObjectAsString(tmpSchemaObject, rchTextBox)
                 tmpSchObjAsString.Highlight(True)
             Catch ex As Exception
 
@@ -185,23 +185,23 @@ Partial Public Class XMLView
                             ' selected before.
                             Dim tmpNode1 As TreeNode = .SelectedNode.NextVisibleNode
                             .SelectedNode = tmpNode1
-                            Dim tmpAnnot As XmlSchemaObject = Nothing
+                            Dim tmpSchemaObject As XmlSchemaObject = Nothing
                             Try
-                                tmpAnnot = DirectCast(tmpNode1.Tag, XmlSchemaObject)
+                                tmpSchemaObject = DirectCast(tmpNode1.Tag, XmlSchemaObject)
                             Catch ex As Exception
 
                             End Try
                             ' Stops on an exact line match. On the first node whose line passes
                             ' the caret line, while the last line seen was still below it, steps
                             ' back one visible node.
-                            If tmpAnnot.LineNumber = iLine Then
+                            If tmpSchemaObject.LineNumber = iLine Then
                                 Exit Do
-                            ElseIf tmpAnnot.LineNumber > iLine And j < iLine Then
+                            ElseIf tmpSchemaObject.LineNumber > iLine And j < iLine Then
                                 tmpNode1 = .SelectedNode.PrevVisibleNode
                                 .SelectedNode = tmpNode1
                                 Exit Do
                             Else
-                                j = tmpAnnot.LineNumber
+                                j = tmpSchemaObject.LineNumber
                             End If
 
                         Catch ex As Exception

@@ -37,12 +37,12 @@ Partial Public Class XMLView
     ''' </summary>
     Dim SchemaMode As Integer
     ''' <summary>
-    ''' SchmRow, SchmColumn and SchmCellValue hold the grid cell, and its value, seen on the last
-    ''' ChangeViewImages call.
+    ''' LastCellRow, LastCellColumn and LastCellValue hold the grid cell, and its value, seen on
+    ''' the last ChangeViewImages call.
     ''' </summary>
-    Dim SchmRow As Integer
-    Dim SchmColumn As Integer
-    Dim SchmCellValue As String
+    Dim LastCellRow As Integer
+    Dim LastCellColumn As Integer
+    Dim LastCellValue As String
     Dim XMLMode As Boolean
     Public NameSpaceName As String
     Dim arrDataTypes As String()
@@ -482,7 +482,7 @@ Partial Public Class XMLView
 #Region "Views"
     Private Sub ChangeViewImages(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DGXML.CurrentCellChanged
         Try
-            Dim vwXML As Boolean
+            Dim bCellEdited As Boolean
             ' An empty DataMember means no table is shown in the grid, so each button gets its "0"
             ' image. The filter button also shows whether bFiltered is set.
             btnTblDesign.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, AppImages.gifTblDesign))
@@ -493,54 +493,54 @@ Partial Public Class XMLView
             btnDropdn.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifDropdn0, AppImages.gifDropdn))
             btnRship.Image = AppImages.StringImage(AppImages.gifRship)
             btnBetterView.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifEye0, AppImages.gifEye))
-            vwXML = False
-            Dim d As String
-            Dim g As DataGridCell = DGXML.CurrentCell
+            bCellEdited = False
+            Dim cellValue As String
+            Dim cell As DataGridCell = DGXML.CurrentCell
             Dim CurRow As Integer
             Dim CurColumn As Integer
 
-            CurRow = g.RowNumber
-            g = DGXML.CurrentCell
-            CurColumn = g.ColumnNumber
+            CurRow = cell.RowNumber
+            cell = DGXML.CurrentCell
+            CurColumn = cell.ColumnNumber
 
             ' The cell recorded on the previous call is compared with its current content to
             ' detect an edit. DBNull, and a cell that can no longer be read, both count as
             ' Nothing.
             Try
-                If IsDBNull(DGXML.Item(SchmRow, SchmColumn)) Then
-                    d = Nothing
+                If IsDBNull(DGXML.Item(LastCellRow, LastCellColumn)) Then
+                    cellValue = Nothing
                 Else
-                    d = DGXML.Item(SchmRow, SchmColumn)
+                    cellValue = DGXML.Item(LastCellRow, LastCellColumn)
                 End If
             Catch ex As Exception
-                d = Nothing
+                cellValue = Nothing
             End Try
             ' Examples: "abc" then "abd" is a change; Nothing then "x" is a change; "x" then
             ' Nothing is a change; Nothing then Nothing is not.
-            If SchmCellValue Is Nothing Then
-                vwXML = Not d Is Nothing
+            If LastCellValue Is Nothing Then
+                bCellEdited = Not cellValue Is Nothing
             Else
-                If d Is Nothing Then
-                    vwXML = True
+                If cellValue Is Nothing Then
+                    bCellEdited = True
                 Else
-                    vwXML = SchmCellValue <> d
+                    bCellEdited = LastCellValue <> cellValue
                 End If
             End If
             ' A detected edit only sets XMLMode, GridEdited and the host's unsaved flag. It never clears them.
-            If vwXML Then
+            If bCellEdited Then
                 XMLMode = True
                 GridEdited = True
                 glbFlSvd = True
             End If
             ' The current cell and its value become the baseline for the next call.
-            SchmRow = CurRow
-            SchmColumn = CurColumn
-            DGXML.CurrentCell = New DataGridCell(SchmRow, SchmColumn)
+            LastCellRow = CurRow
+            LastCellColumn = CurColumn
+            DGXML.CurrentCell = New DataGridCell(LastCellRow, LastCellColumn)
             DGXML.Refresh()
-            If IsDBNull(DGXML.Item(SchmRow, SchmColumn)) Then
-                SchmCellValue = Nothing
+            If IsDBNull(DGXML.Item(LastCellRow, LastCellColumn)) Then
+                LastCellValue = Nothing
             Else
-                SchmCellValue = DGXML.Item(SchmRow, SchmColumn)
+                LastCellValue = DGXML.Item(LastCellRow, LastCellColumn)
             End If
         Catch ew As Exception
         End Try
