@@ -4,12 +4,12 @@ Namespace FenlaRen
         Public cSize As System.Drawing.Size
         Private MyDataSet As DataSet        'TreeView dataset
         Private TargetNodeTag As String
-        Private CBClipPrevious As Integer
-        Private CBClipPreviousType As String
+        Private ClipboardKind As Integer
+        Private ClipboardType As String
         Private CopyDataSet As DataSet
         Private MouseButtonClicked As Integer
-        Private CBClipPreviousText As String
-        Private CBClipPreviousIndex As Integer
+        Private ClipboardText As String
+        Private ClipboardIndex As Integer
         Public Modified As Boolean
         Public TreeHasFocus As Boolean
         Public TopStrings() As String
@@ -739,17 +739,17 @@ Namespace FenlaRen
             ' Zero means nothing is on the clipboard. A row node, whose tag has cMiddleMark,
             ' accepts only a value of 2. Other table or untagged nodes refuse. Any other node
             ' accepts only 1 with a non-empty type.
-            If CBClipPrevious = 0 Then
+            If ClipboardKind = 0 Then
                 CanPaste = False
             ElseIf Mid(CStr(currNode.Tag), 1, 7) = cTable Or currNode.Tag = "" Then
                 indx = InStr(CStr(currNode.Tag), cMiddleMark)
                 If indx > 0 Then
-                    CanPaste = CBClipPrevious = 2
+                    CanPaste = ClipboardKind = 2
                 Else
                     CanPaste = False
                 End If
             Else
-                CanPaste = (CBClipPrevious = 1 And CBClipPreviousType <> "")
+                CanPaste = (ClipboardKind = 1 And ClipboardType <> "")
             End If
         End Function
 
@@ -912,11 +912,11 @@ Namespace FenlaRen
                     CopyDataSet.Tables.Add(copy)
                     copy.ImportRow(row)
                     CopyChildRows(source, row, copy)
-                    CBClipPrevious = 2
+                    ClipboardKind = 2
                 Else
-                    CBClipPreviousText = node.Text
-                    CBClipPreviousType = source.Columns(CInt(parts(2))).DataType.Name
-                    CBClipPrevious = 1
+                    ClipboardText = node.Text
+                    ClipboardType = source.Columns(CInt(parts(2))).DataType.Name
+                    ClipboardKind = 1
                 End If
             Catch ex As Exception
             End Try
@@ -933,8 +933,8 @@ Namespace FenlaRen
                 Dim parts() As String = TagParts(CStr(node.Tag))
                 Dim target As DataTable = MyDataSet.Tables(parts(0))
                 Dim row As DataRow = target.Rows(CInt(parts(1)))
-                If CBClipPrevious = 1 Then
-                    row(CInt(parts(2))) = CBClipPreviousText
+                If ClipboardKind = 1 Then
+                    row(CInt(parts(2))) = ClipboardText
                 Else
                     Dim source As DataRow = CopyDataSet.Tables(0).Rows(0)
                     If source.Table.TableName <> target.TableName Then Exit Sub

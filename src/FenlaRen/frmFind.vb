@@ -126,13 +126,13 @@ Public Class frmFind
     End Sub
 
     Private Function UpdateFindHistory(Optional ByVal sValue As String = "")
-        Dim sPrev As Boolean = False
+        Dim bListed As Boolean = False
 
         Try
             If sValue <> String.Empty Then
-                sPrev = InStr(Common.CFG.sSearch, sValue & " ^" & FenlaRen.Constants.msEvenMarker) > 0
+                bListed = InStr(Common.CFG.sSearch, sValue & " ^" & FenlaRen.Constants.msEvenMarker) > 0
 
-                If Not sPrev Then
+                If Not bListed Then
                     Common.CFG.sSearch = sValue & " ^" & FenlaRen.Constants.sRn & Common.CFG.sSearch
 
                     Dim nAnchorF As Integer = 1
@@ -167,13 +167,13 @@ Public Class frmFind
     End Function
 
     Private Function UpdateReplaceHistory(Optional ByVal sValue As String = "")
-        Dim sPrev As Boolean = False
+        Dim bListed As Boolean = False
 
         Try
             If sValue <> String.Empty Then
-                sPrev = InStr(Common.CFG.sReplc, sValue & " ^" & FenlaRen.Constants.msOddMarker) > 0
+                bListed = InStr(Common.CFG.sReplc, sValue & " ^" & FenlaRen.Constants.msOddMarker) > 0
 
-                If Not sPrev Then
+                If Not bListed Then
                     Common.CFG.sReplc = sValue & " ^" & FenlaRen.Constants.sRn & Common.CFG.sReplc
 
                     Dim nAnchorF As Integer = 1
