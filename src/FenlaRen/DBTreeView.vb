@@ -4,12 +4,12 @@ Namespace FenlaRen
         Public cSize As System.Drawing.Size
         Private MyDataSet As DataSet        'TreeView dataset
         Private TargetNodeTag As String
-        Private CBClipPrevious As Integer
-        Private CBClipPreviousType As String
+        Private ClipboardKind As Integer
+        Private ClipboardType As String
         Private CopyDataSet As DataSet
         Private MouseButtonClicked As Integer
-        Private CBClipPreviousText As String
-        Private CBClipPreviousIndex As Integer
+        Private ClipboardText As String
+        Private ClipboardIndex As Integer
         Public Modified As Boolean
         Public TreeHasFocus As Boolean
         Public TopStrings() As String
@@ -38,8 +38,7 @@ Namespace FenlaRen
         Private Const cFind As String = Constants.mlMnuSrcRepl
         Private Const cReplace As String = Constants.mlTitleReplace
         ' FontClick's argument for the tree font; any other argument selects the text font.
-        Private Const cFont As String = "Tree"
-        Private Const cTextBoxFont As String = cFont
+        Private Const cTreeFont As String = "Tree"
         Private Const cBold As String = "BOLD"
         Private Const cItalic As String = "ITALIC"
 
@@ -375,7 +374,7 @@ Namespace FenlaRen
             End If
         End Sub
 
-        Private Sub AddLeafNodesVer2(ByVal dtable As DataTable, _
+        Private Sub CopyChildRows(ByVal dtable As DataTable, _
             ByVal drC As DataRow, ByVal dtableCopy As DataTable)
             Dim dRowchild As DataTable
             Dim dRelation As DataRelation
@@ -404,7 +403,7 @@ Namespace FenlaRen
                         Next
                         CopyDataSet.Tables(r(i).Table.TableName).Rows.Add(c)
                         'Call this procedure recursively for child rows
-                        AddLeafNodesVer2(r(i).Table, r(i), CopyDataSet.Tables(r(i).Table.TableName))
+                        CopyChildRows(r(i).Table, r(i), CopyDataSet.Tables(r(i).Table.TableName))
                     Next
                 Next
             Catch ex As Exception
@@ -413,7 +412,7 @@ Namespace FenlaRen
         End Sub
 
         'Add child rows of the specified row to the dataset
-        Private Sub AddLeafNodes(ByVal dtable As DataTable, _
+        Private Sub PasteChildRows(ByVal dtable As DataTable, _
             ByVal drC As DataRow, ByVal drCP As DataRow)
             Dim dRowchild As DataTable
             Dim xtable As DataTable
@@ -447,7 +446,7 @@ Namespace FenlaRen
                         Next
                         MyDataSet.Tables(xtable.TableName).Rows.Add(c)
                         'Call this procedure recursively for child rows
-                        AddLeafNodes(xtable, r(i), c)
+                        PasteChildRows(xtable, r(i), c)
                     Next
                 Next
             Catch ex As Exception
@@ -496,15 +495,15 @@ Namespace FenlaRen
                         ' One line per LF plus one. Each line takes node height + 2, with 50 as
                         ' the minimum. Example: 3 lines at node height 16 give 54.
                         If InStr(eNode.Text, Chr(10)) > 0 Then
-                            Dim g As Integer = 1
+                            Dim lineCount As Integer = 1
                             Dim strSubp As String = eNode.Text
 
                             While InStr(strSubp, Chr(10)) > 0
                                 strSubp = Mid(strSubp, InStr(strSubp, Chr(10)) + 1)
-                                g = g + 1
+                                lineCount = lineCount + 1
                             End While
 
-                            TextBoxHeight = (eNode.Bounds.Height + 2) * g
+                            TextBoxHeight = (eNode.Bounds.Height + 2) * lineCount
                             If TextBoxHeight < 50 Then
                                 TextBoxHeight = 50
                             End If
@@ -549,8 +548,8 @@ Namespace FenlaRen
                     StartNodeEdit = True
                 Else 'Non-leaf node
                     If Mid(CStr(eNode.Tag), 1, 7) = cTable Then
-                        Dim MyNewNode As New frmTreeRowEdit
-                        With MyNewNode
+                        Dim frmRowEdit As New frmTreeRowEdit
+                        With frmRowEdit
                             ' The dialog is made at least as wide as this control.
                             .Width = IIf(Me.Width < .Width, .Width, Me.Width)
                             .eNode = eNode
@@ -669,7 +668,7 @@ Namespace FenlaRen
             FindForm.Dispose()
         End Sub
 
-        Private Sub AddLeafNodesVer2(ByVal dtable As DataTable, _
+        Private Sub FindInChildRows(ByVal dtable As DataTable, _
             ByVal drC As DataRow)
             Dim dRowchild As DataRow
             Dim dRelation As DataRelation
@@ -710,7 +709,7 @@ Namespace FenlaRen
                                 End If
                             End If
                         Next i
-                        AddLeafNodesVer2(dRelation.ChildTable, dRowchild)
+                        FindInChildRows(dRelation.ChildTable, dRowchild)
                     Next
                 Next
             Catch ex As Exception
@@ -720,7 +719,7 @@ Namespace FenlaRen
 
 
         Private Sub MenuEditFont_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditFont.Click
-            DBtrVw.Font = FontClick(cTextBoxFont)
+            DBtrVw.Font = FontClick(cTreeFont)
         End Sub
 
 #Region "Treeview and textbox events"
@@ -740,17 +739,17 @@ Namespace FenlaRen
             ' Zero means nothing is on the clipboard. A row node, whose tag has cMiddleMark,
             ' accepts only a value of 2. Other table or untagged nodes refuse. Any other node
             ' accepts only 1 with a non-empty type.
-            If CBClipPrevious = 0 Then
+            If ClipboardKind = 0 Then
                 CanPaste = False
             ElseIf Mid(CStr(currNode.Tag), 1, 7) = cTable Or currNode.Tag = "" Then
                 indx = InStr(CStr(currNode.Tag), cMiddleMark)
                 If indx > 0 Then
-                    CanPaste = CBClipPrevious = 2
+                    CanPaste = ClipboardKind = 2
                 Else
                     CanPaste = False
                 End If
             Else
-                CanPaste = (CBClipPrevious = 1 And CBClipPreviousType <> "")
+                CanPaste = (ClipboardKind = 1 And ClipboardType <> "")
             End If
         End Function
 
@@ -777,7 +776,7 @@ Namespace FenlaRen
         ''' This handles the bottom panel's resize and keeps each separator 2 pixels left of its
         ''' label.
         ''' </summary>
-        Private Sub DBtrVw_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomPanel.Resize
+        Private Sub BottomPanel_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomPanel.Resize
             Seprtr1.Left = lblRows.Left - 2
             Seprtr2.Left = lblRow.Left - 2
             Seprtr3.Left = lblField.Left - 2
@@ -786,9 +785,9 @@ Namespace FenlaRen
         Public Function FontClick(Optional ByVal TagName As String = "") As Drawing.Font
             Try
                 With dlgFont
-                    ' cFont selects the general font settings. Any other tag selects the XML font
+                    ' cTreeFont selects the general font settings. Any other tag selects the XML font
                     ' settings.
-                    If TagName = cFont Then
+                    If TagName = cTreeFont Then
                         .Font = New Font(FontName, CInt(FontSize), FontValue(FontStyle))
                         .ShowDialog()
                         FontName = .Font.Name
@@ -812,14 +811,14 @@ Namespace FenlaRen
             End Try
         End Function
 
-        Public Shared Function FontValue(ByVal FontName As String) As System.Drawing.FontStyle
+        Public Shared Function FontValue(ByVal StyleText As String) As System.Drawing.FontStyle
             ' The argument is a style string. It is matched by substring after upper-casing, so
             ' word order does not matter.
-            If InStr(UCase(FontName), cBold) > 0 And InStr(UCase(FontName), cItalic) > 0 Then
+            If InStr(UCase(StyleText), cBold) > 0 And InStr(UCase(StyleText), cItalic) > 0 Then
                 Return System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Italic
-            ElseIf InStr(UCase(FontName), cItalic) > 0 Then
+            ElseIf InStr(UCase(StyleText), cItalic) > 0 Then
                 Return System.Drawing.FontStyle.Italic
-            ElseIf InStr(UCase(FontName), cBold) > 0 Then
+            ElseIf InStr(UCase(StyleText), cBold) > 0 Then
                 Return System.Drawing.FontStyle.Bold
             Else
                 Return System.Drawing.FontStyle.Regular
@@ -912,12 +911,12 @@ Namespace FenlaRen
                     Dim copy As DataTable = source.Clone
                     CopyDataSet.Tables.Add(copy)
                     copy.ImportRow(row)
-                    AddLeafNodesVer2(source, row, copy)
-                    CBClipPrevious = 2
+                    CopyChildRows(source, row, copy)
+                    ClipboardKind = 2
                 Else
-                    CBClipPreviousText = node.Text
-                    CBClipPreviousType = source.Columns(CInt(parts(2))).DataType.Name
-                    CBClipPrevious = 1
+                    ClipboardText = node.Text
+                    ClipboardType = source.Columns(CInt(parts(2))).DataType.Name
+                    ClipboardKind = 1
                 End If
             Catch ex As Exception
             End Try
@@ -934,8 +933,8 @@ Namespace FenlaRen
                 Dim parts() As String = TagParts(CStr(node.Tag))
                 Dim target As DataTable = MyDataSet.Tables(parts(0))
                 Dim row As DataRow = target.Rows(CInt(parts(1)))
-                If CBClipPrevious = 1 Then
-                    row(CInt(parts(2))) = CBClipPreviousText
+                If ClipboardKind = 1 Then
+                    row(CInt(parts(2))) = ClipboardText
                 Else
                     Dim source As DataRow = CopyDataSet.Tables(0).Rows(0)
                     If source.Table.TableName <> target.TableName Then Exit Sub
@@ -954,7 +953,7 @@ Namespace FenlaRen
                         Next
                     Next
                     target.Rows.InsertAt(pasted, CInt(parts(1)) + ask.Result - 1)
-                    AddLeafNodes(source.Table, source, pasted)
+                    PasteChildRows(source.Table, source, pasted)
                 End If
                 Modified = True
                 Common.Modified = True
@@ -1010,7 +1009,7 @@ Namespace FenlaRen
                                     "^B!" & CStr(r) & "^C!" & CStr(c) & "^D!" & dtable.Columns(c).ColumnName
                             End If
                         Next
-                        AddLeafNodesVer2(dtable, dtable.Rows(r))
+                        FindInChildRows(dtable, dtable.Rows(r))
                     Next
                 End If
             Next

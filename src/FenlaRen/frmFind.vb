@@ -3,7 +3,6 @@ Public Class frmFind
     Inherits System.Windows.Forms.Form
 
 
-    Private FullValue As ImagingVariables = AppImages
     Public Result As Boolean
 
     Public Sub New()
@@ -13,8 +12,8 @@ Public Class frmFind
 
     Private Sub frmFind_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            AnchorIndexIF("")
-            AnchorIndexIR("")
+            UpdateFindHistory("")
+            UpdateReplaceHistory("")
             Me.cbxFind.Text = Common.CFG.sFind
             Me.cbxReplace.Text = Common.CFG.sReplace
             Me.chbMatch.Checked = Common.CFG.bMatchin
@@ -25,7 +24,7 @@ Public Class frmFind
                 Me.Height = Me.btnReplaceAll.Top + Me.btnReplaceAll.Height + 7 + SystemInformation.CaptionHeight + (SystemInformation.Border3DSize.Height * 2)
                 Me.Label2.Visible = False
                 Me.cbxReplace.Visible = False
-                Me.btnReplace.Image = FullValue.StringImage(FullValue.ReplGif)
+                Me.btnReplace.Image = AppImages.StringImage(AppImages.ReplGif)
                 Me.btnReplaceAll.Visible = False
                 Me.btnClose.Top = Me.btnReplace.Top + Me.btnReplace.Height + 7
             Else
@@ -52,9 +51,9 @@ Public Class frmFind
                 Me.btnClose.Top = Me.btnReplace.Top + (Me.btnReplace.Height + 7) * 2
             Else
                 Common.CFG.nCurItem = SearchReplace.wfOne
-                If Common.CFG.sFind <> Me.cbxFind.Text Then AnchorIndexIF(Common.CFG.sFind) : Common.CFG.bRegIsF = False
+                If Common.CFG.sFind <> Me.cbxFind.Text Then UpdateFindHistory(Common.CFG.sFind) : Common.CFG.bRegIsF = False
                 Common.CFG.sFind = Me.cbxFind.Text
-                If Common.CFG.sReplace <> Me.cbxReplace.Text Then AnchorIndexIR(Common.CFG.sReplace)
+                If Common.CFG.sReplace <> Me.cbxReplace.Text Then UpdateReplaceHistory(Common.CFG.sReplace)
                 Common.CFG.sReplace = Me.cbxReplace.Text
                 Common.CFG.nTop = Me.Top : Common.CFG.nLeft = Me.Left
                 Result = False
@@ -71,9 +70,9 @@ Public Class frmFind
     Private Sub btnReplaceAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReplaceAll.Click
         Try
             Common.CFG.nCurItem = SearchReplace.wfAll
-            If Common.CFG.sFind <> Me.cbxFind.Text Then AnchorIndexIF(Common.CFG.sFind) : Common.CFG.bRegIsF = False
+            If Common.CFG.sFind <> Me.cbxFind.Text Then UpdateFindHistory(Common.CFG.sFind) : Common.CFG.bRegIsF = False
             Common.CFG.sFind = Me.cbxFind.Text
-            If Common.CFG.sReplace <> Me.cbxReplace.Text Then AnchorIndexIR(Common.CFG.sReplace)
+            If Common.CFG.sReplace <> Me.cbxReplace.Text Then UpdateReplaceHistory(Common.CFG.sReplace)
             Common.CFG.sReplace = Me.cbxReplace.Text
             Common.CFG.nTop = Me.Top : Common.CFG.nLeft = Me.Left
             Result = False
@@ -89,7 +88,7 @@ Public Class frmFind
     Public Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
         Try
             Common.CFG.nCurItem = SearchReplace.wfFird
-            If Common.CFG.sFind <> Me.cbxFind.Text Then AnchorIndexIF(Common.CFG.sFind) : Common.CFG.bRegIsF = False
+            If Common.CFG.sFind <> Me.cbxFind.Text Then UpdateFindHistory(Common.CFG.sFind) : Common.CFG.bRegIsF = False
             Common.CFG.sFind = Me.cbxFind.Text
             Common.CFG.nTop = Me.Top : Common.CFG.nLeft = Me.Left
             Result = False
@@ -126,14 +125,14 @@ Public Class frmFind
         Common.CFG.bUp = Me.chbUp.Checked
     End Sub
 
-    Private Function AnchorIndexIF(Optional ByVal sValue As String = "")
-        Dim sPrev As Boolean = False
+    Private Function UpdateFindHistory(Optional ByVal sValue As String = "")
+        Dim bListed As Boolean = False
 
         Try
             If sValue <> String.Empty Then
-                sPrev = InStr(Common.CFG.sSearch, sValue & " ^" & FenlaRen.Constants.msEvenMarker) > 0
+                bListed = InStr(Common.CFG.sSearch, sValue & " ^" & FenlaRen.Constants.msEvenMarker) > 0
 
-                If Not sPrev Then
+                If Not bListed Then
                     Common.CFG.sSearch = sValue & " ^" & FenlaRen.Constants.sRn & Common.CFG.sSearch
 
                     Dim nAnchorF As Integer = 1
@@ -167,14 +166,14 @@ Public Class frmFind
         End Try
     End Function
 
-    Private Function AnchorIndexIR(Optional ByVal sValue As String = "")
-        Dim sPrev As Boolean = False
+    Private Function UpdateReplaceHistory(Optional ByVal sValue As String = "")
+        Dim bListed As Boolean = False
 
         Try
             If sValue <> String.Empty Then
-                sPrev = InStr(Common.CFG.sReplc, sValue & " ^" & FenlaRen.Constants.msOddMarker) > 0
+                bListed = InStr(Common.CFG.sReplc, sValue & " ^" & FenlaRen.Constants.msOddMarker) > 0
 
-                If Not sPrev Then
+                If Not bListed Then
                     Common.CFG.sReplc = sValue & " ^" & FenlaRen.Constants.sRn & Common.CFG.sReplc
 
                     Dim nAnchorF As Integer = 1

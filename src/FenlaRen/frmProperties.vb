@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports VB = Microsoft.VisualBasic
 
 Namespace FenlaRen
 Public Class frmProperties
@@ -36,7 +35,7 @@ Public Class frmProperties
         isDirty = True
     End Sub
 
-    Private Sub frmProperties_Activated_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub frmProperties_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
 
         SchemaChanged = isDirty
     End Sub

@@ -1,14 +1,7 @@
 Imports System.Xml
-Imports System.Data
-Imports System.Data.SqlClient
-Imports System.Reflection
-Imports Scripting
 Imports System.IO
 Imports System.Text
-Imports System.util
 Imports System.Xml.Schema
-Imports System.Xml.XPath
-Imports System.Xml.Xsl
 
 Namespace RenmeVex
 Partial Public Class XMLView
@@ -34,27 +27,27 @@ Partial Public Class XMLView
             ' written to TempFile.<FileExtn> in the temp folder, and filename then names that
             ' file, so its extension picks the branch below.
             If FileExtn <> "" Then
-                Dim e As String = Glob.TempFolder & "TempFile." & FileExtn
+                Dim tempFile As String = Glob.TempFolder & "TempFile." & FileExtn
                 Try
                     ' FileOpen in Binary mode does not truncate an existing file, so the old temp
                     ' file is deleted first. Otherwise a shorter new text would leave the tail of
                     ' the previous one behind. A failed delete is ignored.
-                    Kill(e)
+                    Kill(tempFile)
                 Catch ex As Exception
                 End Try
                 Try
                     Dim filenumber As Integer
                     filenumber = FreeFile()
-                    FileSystem.FileOpen(filenumber, e, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+                    FileSystem.FileOpen(filenumber, tempFile, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
                     FilePut(filenumber, filename, -1)
                     FileClose(filenumber)
-                    filename = e
+                    filename = tempFile
                 Catch ex As Exception
                     BottomPanelActivate(ex.Message, 0, 0)
                 End Try
             End If
             DocFile = filename
-            Modified = False : au = False : XMLMode = False : XMLTrVw.Modified = False
+            Modified = False : GridEdited = False : XMLMode = False : XMLTrVw.Modified = False
             OpenProgress.Value = 20
             Me.Refresh()
             XMLTrVw.Visible = False
@@ -66,11 +59,8 @@ Partial Public Class XMLView
                 XMLTrVw.DBtrVw.Nodes.Clear()
                 XMLTrVw.TopStrings = New String(0) {}
                 XMLTrVw.TopStringsEdit = New String(0, 3) {}
-                Dim sf1 As Font
-                sf1 = New Font(Glob.TextFontName, CInt(Glob.TextFontSize), XMLTrVw.FontValue(Glob.TextFontStyle))
-                rchTextBox.Font = sf1
-                sf1 = New Font(Glob.TreeFontName, CInt(Glob.TreeFontSize), XMLTrVw.FontValue(Glob.TreeFontStyle))
-                XMLTrVw.DBtrVw.Font = sf1
+                rchTextBox.Font = New Font(Glob.TextFontName, CInt(Glob.TextFontSize), XMLTrVw.FontValue(Glob.TextFontStyle))
+                XMLTrVw.DBtrVw.Font = New Font(Glob.TreeFontName, CInt(Glob.TreeFontSize), XMLTrVw.FontValue(Glob.TreeFontStyle))
             End If
 
             lblLineNumber.Text = "Ln 1"
@@ -105,7 +95,7 @@ Partial Public Class XMLView
                 btnAssignFrom.Visible = True
                 btnUtf.Visible = True
 
-                ValChars = 0
+                FileKind = 0
 
                 Try
                     ' The Else branch of this single-line If holds a nested If, so a hidden page
@@ -142,7 +132,7 @@ Partial Public Class XMLView
                         End Try
                     End If
                     btnValidate.Enabled = True
-                    ValidateLeft = True
+                    CanValidate = True
                     Panel1.Visible = True
                     ' Adding XMLTrVw to Panel1 moves it from any previous parent, since a control
                     ' has only one parent.
@@ -155,7 +145,7 @@ Partial Public Class XMLView
                 OpenProgress.Value = 40
                 Me.Refresh()
 
-                Dim sa(0) As Object
+                Dim prologNodes(0) As Object
                 Dim xmlReader As System.Xml.XmlTextReader = Nothing
                 Try
 
@@ -166,7 +156,7 @@ Partial Public Class XMLView
                     xmlDoc.Load(filename)
 
                     If xmlDoc.FirstChild.NodeType = XmlNodeType.XmlDeclaration Then
-                        Dim xnode As Object = DirectCast((xmlDoc.FirstChild), XmlDeclaration)
+                        Dim xnode As XmlDeclaration = DirectCast(xmlDoc.FirstChild, XmlDeclaration)
                         Glob.Encod = xnode.Encoding().ToString
                         ' XmlDeclaration gives an empty string for an omitted encoding or
                         ' standalone attribute, and these defaults fill them in. Without a
@@ -197,15 +187,15 @@ Partial Public Class XMLView
                             Case XmlNodeType.Whitespace
                                 Exit Select
                             Case Else
-                                ' sa starts with one empty slot and grows by one slot per stored
-                                ' node, so a file with no prolog nodes still yields a TopStrings
-                                ' array of length 1.
-                                ReDim Preserve sa(c)
+                                ' prologNodes starts with one empty slot and grows by one slot per
+                                ' stored node, so a file with no prolog nodes still yields a
+                                ' TopStrings array of length 1.
+                                ReDim Preserve prologNodes(c)
                                 ' Each node before the first element is stored as
                                 ' NodeType^1^Name^2^Value^3^; a comment " hi " gives Comment^1^^2^
                                 ' hi ^3^. Whitespace is skipped and the loop stops at the first
                                 ' element, so only the prolog is collected.
-                                sa(c) = xmlReader.NodeType.ToString & "^1^" & xmlReader.Name.ToString & "^2^" & xmlReader.Value & "^3^"
+                                prologNodes(c) = xmlReader.NodeType.ToString & "^1^" & xmlReader.Name.ToString & "^2^" & xmlReader.Value & "^3^"
                                 If xmlReader.NodeType = XmlNodeType.DocumentType _
                                And xmlReader.HasAttributes Then
 
@@ -216,14 +206,14 @@ Partial Public Class XMLView
                                         ' drops an empty quoted value. Example: PUBLIC "-//A"
                                         ' SYSTEM "a.dtd" appends PUBLIC "-//A", a line break, then
                                         ' "a.dtd".
-                                        sa(c) += "PUBLIC " & Replace("""" & xmlReader.GetAttribute("PUBLIC").ToString & """" & vbCrLf & """" & xmlReader.GetAttribute("SYSTEM").ToString & """", """""", "")
+                                        prologNodes(c) += "PUBLIC " & Replace("""" & xmlReader.GetAttribute("PUBLIC").ToString & """" & vbCrLf & """" & xmlReader.GetAttribute("SYSTEM").ToString & """", """""", "")
 
                                     Catch ex As Exception
                                         Try
-                                            sa(c) += "SYSTEM " & Replace("""" & xmlReader.GetAttribute("SYSTEM").ToString & """", """""", "")
+                                            prologNodes(c) += "SYSTEM " & Replace("""" & xmlReader.GetAttribute("SYSTEM").ToString & """", """""", "")
 
                                         Catch exc As Exception
-                                            sa(c) += "PUBLIC " & Replace("""" & xmlReader.GetAttribute("PUBLIC").ToString & """", """""", "")
+                                            prologNodes(c) += "PUBLIC " & Replace("""" & xmlReader.GetAttribute("PUBLIC").ToString & """", """""", "")
                                         End Try
 
                                     End Try
@@ -264,8 +254,8 @@ Partial Public Class XMLView
                                 c = c + 1
                         End Select
                     Loop
-                    XMLTrVw.TopStrings = New String(sa.Length() - 1) {}
-                    sa.CopyTo(XMLTrVw.TopStrings, 0)
+                    XMLTrVw.TopStrings = New String(prologNodes.Length() - 1) {}
+                    prologNodes.CopyTo(XMLTrVw.TopStrings, 0)
                 Catch exc As Exception
                     BottomPanelActivate(exc.Message, 0, 0)
                 Finally
@@ -379,7 +369,7 @@ Partial Public Class XMLView
 
                 OpenProgress.Value = 80
                 Me.Refresh()
-                Dim ds1 As DataSet = New DataSet()
+                Dim schemaDataSet As DataSet = New DataSet()
 
                 ' The schema derived by ReadXmlSchema is written to TempXSD.xsd and read back as
                 ' the XmlSchema shown in the schema tree.
@@ -388,9 +378,9 @@ Partial Public Class XMLView
                 myFileStream = New FileStream(filename, FileMode.Open, FileAccess.Read)
                 Try
                     Try
-                        ds1.ReadXmlSchema(myFileStream)
+                        schemaDataSet.ReadXmlSchema(myFileStream)
                     Catch ex As Exception
-                        ds1.ReadXmlSchema(filename)
+                        schemaDataSet.ReadXmlSchema(filename)
                     End Try
                 Catch exc As Exception
                     BottomPanelActivate(exc.Message, 0, 0)
@@ -402,8 +392,8 @@ Partial Public Class XMLView
                 End Try
                 Try : Kill(tempFileXSD) : Catch ex As Exception : End Try
 
-                ds1.WriteXmlSchema(tempFileXSD)
-                ds1.Dispose()
+                schemaDataSet.WriteXmlSchema(tempFileXSD)
+                schemaDataSet.Dispose()
 
                 OpenProgress.Value = 90
                 Me.Refresh()
@@ -412,7 +402,7 @@ Partial Public Class XMLView
                 Dim myValidationEventHandler As New ValidationEventHandler(AddressOf ValidationCallbackOne)
                 myCachedSchema = System.Xml.Schema.XmlSchema.Read(myfile, myValidationEventHandler)
 
-                ShowXSD2(False)
+                ShowSchemaRoot(False)
 
             ElseIf Strings.Right(UCase(Trim(filename)), 4) = ".XSD" Then
                 '---------------  BEGIN OF XSD ------------------------------------------
@@ -426,8 +416,8 @@ Partial Public Class XMLView
                 btnOpenTo.Image = AppImages.StringImage(AppImages.gifxsdxml)
                 BtnTips.SetToolTip(btnOpenTo, "Create an empty XML from the XSD")
                 btnOpenTo.Visible = True
-                ' ValChars marks the kind of file: 0 for XML, 1 for XSD, 2 for any other.
-                ValChars = 1
+                ' FileKind marks the kind of file: 0 for XML, 1 for XSD, 2 for any other.
+                FileKind = 1
 
                 Try
                     If Glob.HideBrowserPage Then TabXML.Controls.Remove(Tab1) Else If Not TabXML.Controls.Contains(Tab1) Then TabXML.Controls.Add(Tab1)
@@ -454,7 +444,7 @@ Partial Public Class XMLView
                 End If
                 Try
                     btnValidate.Enabled = True
-                    ValidateLeft = True
+                    CanValidate = True
                     If Not Glob.HideSchemaTree Then tvSchema.Visible = True
 
                     ' The name comes from the time of day with ':' and '.' removed:
@@ -513,7 +503,7 @@ Partial Public Class XMLView
                     Dim myValidationEventHandler As New ValidationEventHandler(AddressOf ValidationCallbackOne)
                     myCachedSchema = System.Xml.Schema.XmlSchema.Read(myfile, myValidationEventHandler)
 
-                    ShowXSD2(True)
+                    ShowSchemaRoot(True)
                     SchemaScreen(True)
 
                     ValidateXML(False)
@@ -553,7 +543,7 @@ Partial Public Class XMLView
                 Catch ex As Exception
                 End Try
                 btnAssignTo.Visible = False
-                ValChars = 2
+                FileKind = 2
 
                 If TabXML.Controls.Contains(Tab1) Then TabXML.Controls.Remove(Tab1)
                 If Not TabXML.Controls.Contains(Tab2) Then TabXML.Controls.Add(Tab2)
@@ -575,7 +565,7 @@ Partial Public Class XMLView
                 End If
                 OpenProgress.Value = 75
                 Me.Refresh()
-                ValidateLeft = False
+                CanValidate = False
                 pnlLWidth = 1
                 Me.Width += 1
                 ' Other files stop here. The progress bar is closed explicitly because Exit Sub
@@ -664,8 +654,8 @@ Partial Public Class XMLView
 
             lblRowsCount.Text = "Rows " & XMLTrVw.DataSetRecordsCount(ds)
             XMLTrVw.lblRows.Text = lblRowsCount.Text
-        Catch ey As Exception
-            BottomPanelActivate(ey.Message, 0, 0)
+        Catch ex As Exception
+            BottomPanelActivate(ex.Message, 0, 0)
         Finally
             ' Only the selected page shows. Under Mono a page that takes the place of the removed
             ' selected page, or is selected again, stays hidden, and one made visible stays over it.
@@ -675,7 +665,7 @@ Partial Public Class XMLView
             Try
                 myfile.Close()
                 myfile.Dispose()
-            Catch eyy As Exception
+            Catch ex As Exception
             End Try
         End Try
         OpenProgressDeactivate()
@@ -721,8 +711,8 @@ Partial Public Class XMLView
     ''' <summary>The schema of the document: the XSD itself, or the one derived from the XML.</summary>
     Dim myCachedSchema As XmlSchema
     ''' <summary>0 for an XML document, 1 for an XSD, 2 for any other file.</summary>
-    Dim ValChars As Integer
-    Dim ValidateLeft As Boolean
+    Dim FileKind As Integer
+    Dim CanValidate As Boolean
     Dim isUTF16 As Boolean
     ''' <summary>
     ''' UnmodifTxt is the text the schema tree was read from; ModifiedTxt the text after the last
@@ -730,10 +720,10 @@ Partial Public Class XMLView
     ''' </summary>
     Dim UnmodifTxt, ModifiedTxt As String
     Dim UnmodifTxtLine, ModifiedTxtLine As Integer
-    ''' <summary>bf and bg: the user hid the schema tree.</summary>
-    Dim bf, bg As Boolean
-    ''' <summary>au: a grid cell was edited, so the text must be written anew from the data.</summary>
-    Dim au As Boolean
+    ''' <summary>bSchemaTreeHidden and bSchemaTreeClosed: the user hid the schema tree.</summary>
+    Dim bSchemaTreeHidden, bSchemaTreeClosed As Boolean
+    ''' <summary>A grid cell was edited, so the text must be written anew from the data.</summary>
+    Dim GridEdited As Boolean
     Dim bOpenQuery As Boolean
     Dim sTablIndex As Integer
     ''' <summary>The open document's file, and the file its schema tree was read from.</summary>
@@ -755,7 +745,7 @@ Partial Public Class XMLView
             ' A value still being typed in the grid is ended, as when the grid loses the focus, and
             ' counted as an edit.
             If DGXML.ContainsFocus Then TabXML.Focus() : ChangeViewImages(DGXML, EventArgs.Empty) : DGXML.Focus()
-            If Modified Or au Or XMLTrVw.Modified Then
+            If Modified Or GridEdited Or XMLTrVw.Modified Then
                 Dim sw As New StringWriter
                 For i As Integer = 0 To XMLTrVw.TopStringsEdit.GetUpperBound(0)
                     If XMLTrVw.TopStringsEdit(i, 0) <> "" Then sw.WriteLine(XMLTrVw.TopStringsEdit(i, 0))
@@ -769,7 +759,7 @@ Partial Public Class XMLView
             Else
                 File.WriteAllText(FileName, rchTextBox.Text, If(decl.Success AndAlso UCase(decl.Groups(1).Value) <> "UTF-8", Encoding.GetEncoding(decl.Groups(1).Value), New UTF8Encoding(False)))
             End If
-            Modified = False : au = False : XMLMode = False : XMLTrVw.Modified = False
+            Modified = False : GridEdited = False : XMLMode = False : XMLTrVw.Modified = False
             rchTextBox.Modified = False
             glbFlSvd = False
         Catch ex As Exception
@@ -838,7 +828,7 @@ Partial Public Class XMLView
         ErrorListBox.Items.Clear()
         BottomPanel.Height = 0
         Try
-            If ValChars = 1 Then
+            If FileKind = 1 Then
                 HasXMLSchChanged(True)
                 Dim sc As New XmlSchemaSet
                 AddHandler sc.ValidationEventHandler, AddressOf ValidationCallbackOne
@@ -863,7 +853,7 @@ Partial Public Class XMLView
         Catch ex As Exception
             BottomPanelActivate(ex.Message, 0, 0)
         End Try
-        If showResult And ErrorListBox.Items.Count = 0 Then BottomPanelActivate(IIf(ValChars = 1, "The schema", "The document") & " is valid.", 0, 0)
+        If showResult And ErrorListBox.Items.Count = 0 Then BottomPanelActivate(IIf(FileKind = 1, "The schema", "The document") & " is valid.", 0, 0)
     End Sub
 
     Private Sub ValidationCallbackOne(ByVal sender As Object, ByVal e As ValidationEventArgs)
@@ -874,8 +864,8 @@ Partial Public Class XMLView
     ''' Puts a new root node for myCachedSchema in the schema tree. An XSD document (isXSD) may be
     ''' edited through the tree, and its text is the file the schema was read from.
     ''' </summary>
-    Private Sub ShowXSD2(ByVal isXSD As Boolean)
-        SchmGridButton = IIf(isXSD, 1, 0)
+    Private Sub ShowSchemaRoot(ByVal isXSD As Boolean)
+        SchemaMode = IIf(isXSD, 1, 0)
         mbSchemaLoaded = Not myCachedSchema Is Nothing
         tvSchema.Nodes.Clear()
         Dim root As New TreeNode("Schema")
@@ -918,10 +908,10 @@ Partial Public Class XMLView
 
     ''' <summary>
     ''' When the text differs from the one the schema tree was read from, reads the schema from the
-    ''' text again and, with b, rebuilds the tree. Text that is not a schema yet leaves both as they
+    ''' text again and, with rebuildTree, rebuilds the tree. Text that is not a schema yet leaves both as they
     ''' were.
     ''' </summary>
-    Private Sub HasXMLSchChanged(ByVal b As Boolean)
+    Private Sub HasXMLSchChanged(ByVal rebuildTree As Boolean)
         If rchTextBox.Text = UnmodifTxt Then Exit Sub
         UnmodifTxt = rchTextBox.Text
         Try
@@ -929,7 +919,7 @@ Partial Public Class XMLView
         Catch ex As Exception
             Exit Sub
         End Try
-        If b Then
+        If rebuildTree Then
             tvSchema.Nodes(0).Tag = myCachedSchema
             ShowNextNodes(myCachedSchema, tvSchema.Nodes(0))
             tvSchema.ExpandAll()
@@ -961,7 +951,7 @@ Partial Public Class XMLView
             Dim r As New StreamReader(xsdFile)
             myCachedSchema = XmlSchema.Read(r, AddressOf ValidationCallbackOne)
             r.Close()
-            ShowXSD2(False)
+            ShowSchemaRoot(False)
             ShowNextNodes(myCachedSchema, tvSchema.Nodes(0))
             tvSchema.ExpandAll()
             TabXML.SelectedTab = TabXML.TabPages(tabName)
@@ -979,7 +969,7 @@ Partial Public Class XMLView
         ' (none for other files, or once the user hid it) and the pages on the right.
         TopPanel.Height = ClientSize.Height - BottomPanel.Height
         Dim h As Integer = TopPanel.Height - 25
-        Dim w As Integer = IIf(bf Or ValChars = 2 Or Glob.HideSchemaTree, 0, IIf(pnlLWidth < 20, 208, pnlLWidth))
+        Dim w As Integer = IIf(bSchemaTreeHidden Or FileKind = 2 Or Glob.HideSchemaTree, 0, IIf(pnlLWidth < 20, 208, pnlLWidth))
         tvSchema.SetBounds(0, 25, w, h - pnlSchemaStat.Height)
         pnlSchemaStat.SetBounds(0, tvSchema.Bottom, w, pnlSchemaStat.Height)
         spltrCenter.SetBounds(w + 1, 25, 2, h)
@@ -1011,7 +1001,7 @@ Partial Public Class XMLView
             strUND = ModifiedTxt
             lngUNLength = rchTextBox.SelectionStart
             btnUndo.Tag = "1"
-            btnUndo.Image = Imaging.StringImage(Imaging.gifUndo)
+            btnUndo.Image = AppImages.StringImage(AppImages.gifUndo)
             glbFlSvd = True
         End If
         ModifiedTxt = rchTextBox.Text
@@ -1028,9 +1018,9 @@ Partial Public Class XMLView
             btnCut.Tag = IIf(.SelectionLength > 0, "1", "")
             btnCopy.Tag = btnCut.Tag
             btnPaste.Tag = "1"
-            btnCut.Image = Imaging.StringImage(IIf(.SelectionLength > 0, Imaging.gifCut, Imaging.gifCut0))
-            btnCopy.Image = Imaging.StringImage(IIf(.SelectionLength > 0, Imaging.gifCopy, Imaging.gifCopy0))
-            btnPaste.Image = Imaging.StringImage(Imaging.gifPaste)
+            btnCut.Image = AppImages.StringImage(IIf(.SelectionLength > 0, AppImages.gifCut, AppImages.gifCut0))
+            btnCopy.Image = AppImages.StringImage(IIf(.SelectionLength > 0, AppImages.gifCopy, AppImages.gifCopy0))
+            btnPaste.Image = AppImages.StringImage(AppImages.gifPaste)
         End With
     End Sub
 
@@ -1055,7 +1045,7 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub btnValidate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnValidate.Click, MenuEditValidate.Click
-        If ValidateLeft Then ValidateXML(True)
+        If CanValidate Then ValidateXML(True)
     End Sub
 
     ''' <summary>The find dialog for the text, as DBTreeView.FindClick is for the tree.</summary>
@@ -1155,7 +1145,7 @@ Partial Public Class XMLView
             tvSchema_KeyDown(tvSchema, New KeyEventArgs(Keys.Enter))
         ElseIf sender Is MenuSchmDelete Then
             DeleteFromStructure()
-        ElseIf SchmGridButton = 1 And Not tvSchema.SelectedNode Is Nothing Then
+        ElseIf SchemaMode = 1 And Not tvSchema.SelectedNode Is Nothing Then
             msSchemaClipboard = New XmlSchemaObjectAsString(tvSchema.SelectedNode.Tag, rchTextBox).Copy()
             If sender Is btnSchmCut Or sender Is MenuSchmCut Then DeleteFromStructure()
         End If

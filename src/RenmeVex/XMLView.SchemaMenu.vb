@@ -2,21 +2,7 @@
 
 Option Explicit On
 
-Imports System
-Imports System.Data
-Imports Microsoft.VisualBasic
-Imports System.Drawing.Printing
-Imports System.Drawing.Drawing2D
-Imports System.Windows.Forms.ToolTip
-Imports System.Security.Cryptography
-Imports SC = System.Collections
-Imports IO = System.IO
-Imports SD = System.Drawing
-Imports SWF = System.Windows.Forms
-Imports SX = System.Xml
 Imports SXS = System.Xml.Schema
-Imports SXX = System.Xml.Xsl
-Imports SXP = System.Xml.XPath
 
 #End Region
 
@@ -25,18 +11,12 @@ Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl
 
 #Region "Declarations"
-    ''' <summary>1 while the schema may be edited (an XSD document): SchmGridButton.</summary>
-    Private ReadOnly Property miSchemaMode() As Integer
-        Get
-            Return SchmGridButton
-        End Get
-    End Property
     Private mbSchemaLoaded As Boolean
     ''' <summary>Text of the schema object last copied or cut.</summary>
     Private msSchemaClipboard As String = ""
 
     ''' <summary>True when the object can take an annotation: it has none yet.</summary>
-    Private Function CanCutSchemaObject(ByVal o As SXS.XmlSchemaObject) As Boolean
+    Private Function CanAddAnnotation(ByVal o As SXS.XmlSchemaObject) As Boolean
         Return TypeOf o Is SXS.XmlSchemaAnnotated AndAlso CType(o, SXS.XmlSchemaAnnotated).Annotation Is Nothing
     End Function
 #End Region
@@ -45,7 +25,7 @@ Partial Public Class XMLView
 
     ''' <summary>
     ''' Refreshes the schema menu before it is shown. Top-level edit commands get Enabled from the
-    ''' selection, the sibling position and miSchemaMode. Items under Add get Visible from the kind
+    ''' selection, the sibling position and SchemaMode. Items under Add get Visible from the kind
     ''' of schema object in the selected node's Tag. The outer Try swallows every exception, so
     ''' opening the menu never fails, but an error part way through leaves later items as they were.
     ''' </summary>
@@ -79,24 +59,24 @@ Partial Public Class XMLView
                             'set properties for main menu
                             Select Case mnu.Text
                                 Case "Properties"
-                                    ' Every edit command requires a selected node and miSchemaMode
+                                    ' Every edit command requires a selected node and SchemaMode
                                     ' = 1.
-                                    mnu.Enabled = (.SelectedNode IsNot Nothing) And (miSchemaMode = 1)
+                                    mnu.Enabled = (.SelectedNode IsNot Nothing) And (SchemaMode = 1)
                                 Case "Cut"
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
-                                        (miSchemaMode = 1)
+                                        (SchemaMode = 1)
                                 Case "Copy"
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
-                                        (miSchemaMode = 1)
+                                        (SchemaMode = 1)
                                 Case "Paste"
                                     ' Paste also needs text in msSchemaClipboard; an empty string
                                     ' disables it.
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
-                                        (miSchemaMode = 1) And (msSchemaClipboard.Length > 0)
+                                        (SchemaMode = 1) And (msSchemaClipboard.Length > 0)
                                 Case "Delete"
                                     ' Delete is never enabled for the schema root.
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
-                                        (miSchemaMode = 1) And _
+                                        (SchemaMode = 1) And _
                                         Not .Nodes.Contains(.SelectedNode)
                                 Case "Move Up"
                                     ' This needs at least two siblings and a node that is not
@@ -106,17 +86,17 @@ Partial Public Class XMLView
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
                                         (iCount > 1) AndAlso _
                                         (.SelectedNode.Index > 0) And _
-                                        (miSchemaMode = 1) And _
+                                        (SchemaMode = 1) And _
                                         Not .Nodes.Contains(.SelectedNode)
                                 Case "Move Down"
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
                                         (iCount > 1) AndAlso _
                                         (.SelectedNode.Index < (iCount - 1)) And _
-                                        (miSchemaMode = 1) And _
+                                        (SchemaMode = 1) And _
                                         Not .Nodes.Contains(.SelectedNode)
                                 Case "Add"
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
-                                        (miSchemaMode = 1)
+                                        (SchemaMode = 1)
                                     If mnu.Enabled Then
                                         Dim sChild As String
                                         ' iChildType encodes the selected node's kind for the
@@ -127,12 +107,12 @@ Partial Public Class XMLView
                                         ' with simple content. It stays 0 when the type name
                                         ' matches none of the cases.
                                         Dim iChildType As Integer = 0
-                                        Dim iHasDescendants As Integer = 0
-                                        ' bCanCut only drives the Enabled state of the Annotation
+                                        Dim iHasAnyAttribute As Integer = 0
+                                        ' bCanAnnotate only drives the Enabled state of the Annotation
                                         ' item. It starts True, which covers the schema node and
                                         ' types not listed below.
-                                        Dim bCanCut As Boolean = True
-                                        Dim iAnnotationHelper As Integer = 0
+                                        Dim bCanAnnotate As Boolean = True
+                                        Dim iHasSelector As Integer = 0
                                         Try
                                             Dim oSchemaObj As SXS.XmlSchemaObject = _
                                                 CType(Me.tvSchema.SelectedNode.Tag, SXS.XmlSchemaObject)
@@ -149,7 +129,7 @@ Partial Public Class XMLView
                                                     iChildType = 2
                                                     Dim oElement As SXS.XmlSchemaElement = _
                                                         CType(oSchemaObj, SXS.XmlSchemaElement)
-                                                    bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                    bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     Dim s As SXS.XmlSchemaSimpleType = Nothing
                                                     Dim c As SXS.XmlSchemaComplexType = Nothing
                                                     Try
@@ -173,7 +153,7 @@ Partial Public Class XMLView
                                                     iChildType = 3
                                                     Dim a As SXS.XmlSchemaAttribute = _
                                                         CType(oSchemaObj, SXS.XmlSchemaAttribute)
-                                                    bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                    bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     Dim s As SXS.XmlSchemaSimpleType = Nothing
                                                     Try
                                                         ' Either the compiled AttributeSchemaType or the
@@ -192,9 +172,9 @@ Partial Public Class XMLView
                                                     iChildType = 4
                                                     Dim c As SXS.XmlSchemaComplexType = _
                                                         CType(oSchemaObj, SXS.XmlSchemaComplexType)
-                                                    bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                    bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     Dim a As SXS.XmlSchemaAnyAttribute = c.AnyAttribute
-                                                    If Not a Is Nothing Then iHasDescendants = 1
+                                                    If Not a Is Nothing Then iHasAnyAttribute = 1
                                                     Dim ss As SXS.XmlSchemaSequence = Nothing
                                                     Dim ch As SXS.XmlSchemaChoice = Nothing
                                                     Dim sa As SXS.XmlSchemaAll = Nothing
@@ -229,7 +209,7 @@ Partial Public Class XMLView
                                                     iChildType = 5
                                                     Dim s As SXS.XmlSchemaSimpleType = _
                                                         CType(oSchemaObj, SXS.XmlSchemaSimpleType)
-                                                    bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                    bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     Dim r As SXS.XmlSchemaSimpleTypeRestriction = Nothing
                                                     Try
                                                         r = CType(s.Content, _
@@ -258,7 +238,7 @@ Partial Public Class XMLView
                                                     iChildType = 6
                                                     Dim g As SXS.XmlSchemaGroup = _
                                                         CType(oSchemaObj, SXS.XmlSchemaGroup)
-                                                    bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                    bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     Dim ss As SXS.XmlSchemaSequence = Nothing
                                                     Dim ch As SXS.XmlSchemaChoice = Nothing
                                                     Dim sa As SXS.XmlSchemaAll = Nothing
@@ -281,111 +261,111 @@ Partial Public Class XMLView
                                                     Dim g As SXS.XmlSchemaAttributeGroup = _
                                                         CType(oSchemaObj, SXS.XmlSchemaAttributeGroup)
                                                     Dim a As SXS.XmlSchemaAnyAttribute = g.AnyAttribute
-                                                    If Not a Is Nothing Then iHasDescendants = 1
-                                                    bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                    If Not a Is Nothing Then iHasAnyAttribute = 1
+                                                    bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                 Case Else
                                                     ' Any type name containing "Facet" gets 8, and this
                                                     ' test runs before the exact comparisons below.
                                                     If InStr(sChild, "Facet") > 0 Then
                                                         iChildType = 8
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSequence" Then
                                                         iChildType = 9
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaChoice" Then
                                                         iChildType = 10
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaAll" Then
                                                         iChildType = 11
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleTypeRestriction" Then
                                                         iChildType = 12
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleTypeUnion" Then
                                                         iChildType = 13
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleTypeList" Then
                                                         iChildType = 14
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaAnnotation" Then
                                                         iChildType = 15
                                                         ' An annotation cannot take another annotation; this
                                                         ' False disables the Annotation item.
-                                                        bCanCut = False
+                                                        bCanAnnotate = False
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaDocumentation" Then
-                                                        ' Documentation and AppInfo keep the default bCanCut
+                                                        ' Documentation and AppInfo keep the default bCanAnnotate
                                                         ' of True, so Annotation stays enabled for them.
                                                         iChildType = 16
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaAppInfo" Then
                                                         iChildType = 17
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaAny" Then
                                                         iChildType = 18
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaAnyAttribute" Then
                                                         iChildType = 19
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleContent" Then
                                                         iChildType = 20
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaComplexContent" Then
                                                         iChildType = 21
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleContentExtension" Then
                                                         iChildType = 22
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaComplexContentExtension" Then
                                                         iChildType = 23
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleContentRestriction" Then
                                                         iChildType = 24
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaComplexContentRestriction" Then
                                                         iChildType = 25
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaGroupRef" Then
                                                         iChildType = 26
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaAttributeGroupRef" Then
                                                         iChildType = 27
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaUnique" Then
                                                         iChildType = 28
                                                         Dim u As SXS.XmlSchemaUnique = _
                                                             CType(oSchemaObj, SXS.XmlSchemaUnique)
                                                         Dim s As SXS.XmlSchemaXPath = u.Selector
-                                                        If Not s Is Nothing Then iAnnotationHelper = 1
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        If Not s Is Nothing Then iHasSelector = 1
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaKey" Then
                                                         iChildType = 29
                                                         Dim u As SXS.XmlSchemaKey = _
                                                             CType(oSchemaObj, SXS.XmlSchemaKey)
                                                         Dim s As SXS.XmlSchemaXPath = u.Selector
-                                                        If Not s Is Nothing Then iAnnotationHelper = 1
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        If Not s Is Nothing Then iHasSelector = 1
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaKeyref" Then
                                                         iChildType = 30
                                                         Dim u As SXS.XmlSchemaKeyref = _
                                                             CType(oSchemaObj, SXS.XmlSchemaKeyref)
                                                         Dim s As SXS.XmlSchemaXPath = u.Selector
-                                                        If Not s Is Nothing Then iAnnotationHelper = 1
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        If Not s Is Nothing Then iHasSelector = 1
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaXPath" Then
                                                         iChildType = 31
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaImport" Then
                                                         iChildType = 32
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaInclude" Then
                                                         iChildType = 33
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaNotation" Then
                                                         iChildType = 34
-                                                        bCanCut = CanCutSchemaObject(oSchemaObj)
+                                                        bCanAnnotate = CanAddAnnotation(oSchemaObj)
                                                     ElseIf sChild = "System.Xml.Schema.XmlSchemaRedefine" Then
                                                         iChildType = 35
                                                         ' Redefine sets True directly instead of asking
-                                                        ' CanCutSchemaObject.
-                                                        bCanCut = True
+                                                        ' CanAddAnnotation.
+                                                        bCanAnnotate = True
                                                     End If
                                             End Select
                                         Catch ex As Exception
@@ -450,11 +430,11 @@ Partial Public Class XMLView
                                                     mInner.Visible = (.SelectedNode IsNot Nothing) And _
                                                         (iChildType = 9 Or iChildType = 10)
                                                 Case "New AnyAttribute"
-                                                    ' iHasDescendants is 1 when the complex type or
+                                                    ' iHasAnyAttribute is 1 when the complex type or
                                                     ' attribute group already has an AnyAttribute. That
                                                     ' hides this item, so a second one is not offered.
                                                     mInner.Visible = (.SelectedNode IsNot Nothing) And _
-                                                        iHasDescendants = 0 And _
+                                                        iHasAnyAttribute = 0 And _
                                                         (iChildType = 7 Or iChildType = 4 Or _
                                                         (iChildType > 400 And iChildType < 500) Or _
                                                         iChildType = 22 Or _
@@ -544,17 +524,17 @@ Partial Public Class XMLView
                                                     mInner.Visible = (.SelectedNode IsNot Nothing) And _
                                                         (iChildType = 28 Or iChildType = 29 Or iChildType = 30)
                                                 Case "Selector"
-                                                    ' iAnnotationHelper is 1 once the unique, key or
+                                                    ' iHasSelector is 1 once the unique, key or
                                                     ' keyref has a Selector, so a second Selector is not
                                                     ' offered. New Field has no such limit.
                                                     mInner.Visible = (.SelectedNode IsNot Nothing) And _
-                                                        iAnnotationHelper = 0 And _
+                                                        iHasSelector = 0 And _
                                                         (iChildType = 28 Or iChildType = 29 Or iChildType = 30)
                                                 Case "Redefine"
                                                     mInner.Visible = (.SelectedNode IsNot Nothing) And _
                                                         (iChildType = 1)
                                                 Case "Annotation"
-                                                    mInner.Enabled = (.SelectedNode IsNot Nothing) And bCanCut
+                                                    mInner.Enabled = (.SelectedNode IsNot Nothing) And bCanAnnotate
                                                 Case "Documentation"
                                                     ' Documentation and AppInfo are offered only under
                                                     ' an annotation (15).

@@ -1,17 +1,6 @@
 #Region "Imports"
 Imports System.Xml.Schema
 Imports System.IO
-Imports PDFExport.PDFExport
-Imports System.Xml
-Imports RenmeVex.FileOps
-Imports System.EventArgs
-Imports System.text
-Imports System.Data.OleDb
-Imports System.Enum
-Imports System.Xml.XPath
-Imports System.Xml.Xsl
-Imports System.IO.File
-Imports System.Xml.Serialization
 #End Region
 
 Namespace RenmeVex
@@ -40,35 +29,29 @@ Partial Public Class XMLView
 #End Region
 
 #Region "Variables"
-    Private ReadOnly Property xsd() As XmlSchema
-        Get
-            Return myCachedSchema
-        End Get
-    End Property
     Public WithEvents XMLTrVw As DBTreeView
     Friend WithEvents tvSchema As System.Windows.Forms.TreeView
     ''' <summary>
     ''' A value of 1 allows schema edits through Enter and recompiles on selection. A value above 1
     ''' blocks deletion.
     ''' </summary>
-    Dim SchmGridButton As Integer
+    Dim SchemaMode As Integer
     ''' <summary>
-    ''' SchmRow, SchmColumn and SchmCellValue hold the grid cell, and its value, seen on the last
-    ''' ChangeViewImages call.
+    ''' LastCellRow, LastCellColumn and LastCellValue hold the grid cell, and its value, seen on
+    ''' the last ChangeViewImages call.
     ''' </summary>
-    Dim SchmRow As Integer
-    Dim SchmColumn As Integer
-    Dim SchmCellValue As String
+    Dim LastCellRow As Integer
+    Dim LastCellColumn As Integer
+    Dim LastCellValue As String
     Dim XMLMode As Boolean
     Public NameSpaceName As String
     Dim arrDataTypes As String()
     Dim MouseButton As Integer
     ''' <summary>
-    ''' Set by btnHideStructureTree_Click and cleared by btnTblDesign_Click. DeleteFromStructure
+    ''' Set by tvSchema_Click and cleared by btnTblDesign_Click. DeleteFromStructure
     ''' needs it to be set.
     ''' </summary>
-    Dim ClickOn As Boolean
-    Dim ImgVars As ImagingVariables = AppImages
+    Dim SchemaTreeClicked As Boolean
     Dim frmPrprty As New frmProperties
 
     Public bFiltered As Boolean
@@ -235,19 +218,19 @@ Partial Public Class XMLView
     Private Sub tvSchema_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvSchema.AfterSelect
         Dim o As XmlSchemaObject
         bSelectChanged = True
-        If SchmGridButton = 1 Then
-            btnSchmCut.Image = ImgVars.StringImage(ImgVars.gifCut)
-            btnSchmCopy.Image = ImgVars.StringImage(ImgVars.gifCopy)
-            btnSchmPaste.Image = ImgVars.StringImage(ImgVars.gifPaste)
+        If SchemaMode = 1 Then
+            btnSchmCut.Image = AppImages.StringImage(AppImages.gifCut)
+            btnSchmCopy.Image = AppImages.StringImage(AppImages.gifCopy)
+            btnSchmPaste.Image = AppImages.StringImage(AppImages.gifPaste)
             ' Pending edits from the property window are written back before the new selection is
             ' shown. The schema is recompiled, with errors going to ValidationCallbackOne, and its
             ' text is put in the editor. The flag is cleared even when compiling or writing fails,
             ' so a failed change is not retried on the next selection.
             If frmPrprty.SchemaChanged Then
                 Try
-                    xsd.Compile(AddressOf ValidationCallbackOne)
+                    myCachedSchema.Compile(AddressOf ValidationCallbackOne)
                     Dim writer As New StringWriter
-                    xsd.Write(writer)
+                    myCachedSchema.Write(writer)
                     rchTextBox.Text = writer.ToString
 
                     rchTextBox.Refresh()
@@ -271,7 +254,7 @@ Partial Public Class XMLView
 
     Private Sub tvSchema_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tvSchema.KeyDown
         Dim o As XmlSchemaObject
-        If e.KeyCode = Keys.Enter And SchmGridButton = 1 Then
+        If e.KeyCode = Keys.Enter And SchemaMode = 1 Then
             Try
                 Try
                     ' A missing selected node throws here, and the key is ignored.
@@ -388,7 +371,7 @@ Partial Public Class XMLView
             End Try
         Else
             If e.KeyCode = Keys.Delete Then
-                ' Delete reaches this call whatever SchmGridButton is, because DeleteFromStructure
+                ' Delete reaches this call whatever SchemaMode is, because DeleteFromStructure
                 ' does its own checks.
                 DeleteFromStructure()
             End If
@@ -396,19 +379,19 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub DeleteFromStructure()
-        ' Deletion runs only after a click in the schema tree (btnHideStructureTree_Click sets
-        ' ClickOn), only while SchmGridButton is at most 1, and never for the schema root.
-        If Not ClickOn Or SchmGridButton > 1 Or tvSchema.Nodes.Contains(tvSchema.SelectedNode) Then Exit Sub
+        ' Deletion runs only after a click in the schema tree (tvSchema_Click sets
+        ' SchemaTreeClicked), only while SchemaMode is at most 1, and never for the schema root.
+        If Not SchemaTreeClicked Or SchemaMode > 1 Or tvSchema.Nodes.Contains(tvSchema.SelectedNode) Then Exit Sub
         Try
             Dim o As XmlSchemaObject
-            Dim trnd As TreeNode
+            Dim prevNode As TreeNode
             Try
                 o = tvSchema.SelectedNode.Tag
             Catch wx As Exception
                 Exit Sub
             End Try
             Dim schmObj As New XmlSchemaObjectAsString(o, rchTextBox)
-            trnd = tvSchema.SelectedNode.PrevNode
+            prevNode = tvSchema.SelectedNode.PrevNode
             ' The tree is covered by the label before the delete and the revalidation, and it is
             ' uncovered only after both finish.
             SchemaScreen()
@@ -427,8 +410,8 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub SchemaScreen(Optional ByVal SwitchOn As Boolean = True)
-        ' While bf is set, the tree is never swapped with its cover label.
-        If bf Then Exit Sub
+        ' While bSchemaTreeHidden is set, the tree is never swapped with its cover label.
+        If bSchemaTreeHidden Then Exit Sub
         Try
             If SwitchOn Then
                 tvSchema.Visible = False
@@ -452,10 +435,10 @@ Partial Public Class XMLView
     End Sub
     Private Sub tvSchema_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvSchema.MouseUp
         Try
-            ' &H100000 is MouseButtons.Left. Releasing the left button sends Enter, so the
-            ' KeyDown handler opens the property window for the clicked node; the right button
-            ' opens the context menu, whose Properties item does the same.
-            If MouseButton = &H100000 Then SendKeys.Send("{ENTER}")
+            ' Releasing the left button sends Enter, so the KeyDown handler opens the property
+            ' window for the clicked node; the right button opens the context menu, whose
+            ' Properties item does the same.
+            If MouseButton = MouseButtons.Left Then SendKeys.Send("{ENTER}")
         Catch wx As Exception
         End Try
     End Sub
@@ -467,19 +450,19 @@ Partial Public Class XMLView
 
 #Region "Hide/Show Schema Treeview"
 
-    Private Sub btnHideStructureTree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tvSchema.Click
-        ClickOn = True
+    Private Sub tvSchema_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tvSchema.Click
+        SchemaTreeClicked = True
         XMLTrVw.TreeTextBox.Visible = False
         XMLTrVw.TextBoxLabel.Visible = False
     End Sub
 
 #End Region
 
-    Private Sub btnShowStructureTree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.Click
+    Private Sub btnHideStructureTree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.Click
         Try
-            ' Setting bf stops SchemaScreen from hiding or showing the schema tree from now on.
-            bf = True
-            bg = True
+            ' Setting bSchemaTreeHidden stops SchemaScreen from hiding or showing the schema tree from now on.
+            bSchemaTreeHidden = True
+            bSchemaTreeClosed = True
             ' Changing the width by one pixel makes the control go through a resize.
             Me.Width = Me.Width + 1
             Form1.pbSchemaTreeOpen.Visible = True
@@ -489,78 +472,76 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub btnHideStructureTree_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.MouseEnter
-        btnHideStructureTree.Image = ImgVars.StringImage(ImgVars.gifCloseTree1)
+        btnHideStructureTree.Image = AppImages.StringImage(AppImages.gifCloseTree1)
     End Sub
 
     Private Sub btnHideStructureTree_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.MouseLeave
-        btnHideStructureTree.Image = ImgVars.StringImage(ImgVars.gifCloseTree)
+        btnHideStructureTree.Image = AppImages.StringImage(AppImages.gifCloseTree)
     End Sub
 
 #Region "Views"
     Private Sub ChangeViewImages(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DGXML.CurrentCellChanged
         Try
-            Dim vwXML As Boolean
-            Dim dgx As DataGrid = DGXML
+            Dim bCellEdited As Boolean
             ' An empty DataMember means no table is shown in the grid, so each button gets its "0"
             ' image. The filter button also shows whether bFiltered is set.
-            btnTblDesign.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifTblDesign0, ImgVars.gifTblDesign))
-            btnPrintGrid.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifPrint0, ImgVars.gifPrint))
-            btnFilter.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifFilter0, IIf(bFiltered, ImgVars.gifFltDsc, ImgVars.gifFilter)))
-            btnFontGrid.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifFont0, ImgVars.gifFont))
-            btnConvert.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifConvert0, ImgVars.gifConvert))
-            btnDropdn.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifDropdn0, ImgVars.gifDropdn))
-            btnRship.Image = ImgVars.StringImage(ImgVars.gifRship)
-            btnBetterView.Image = ImgVars.StringImage(IIf(dgx.DataMember.ToString = String.Empty, ImgVars.gifEye0, ImgVars.gifEye))
-            vwXML = False
-            Dim d As String
-            Dim g As DataGridCell = dgx.CurrentCell
+            btnTblDesign.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, AppImages.gifTblDesign))
+            btnPrintGrid.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifPrint0, AppImages.gifPrint))
+            btnFilter.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifFilter0, IIf(bFiltered, AppImages.gifFltDsc, AppImages.gifFilter)))
+            btnFontGrid.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifFont0, AppImages.gifFont))
+            btnConvert.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifConvert0, AppImages.gifConvert))
+            btnDropdn.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifDropdn0, AppImages.gifDropdn))
+            btnRship.Image = AppImages.StringImage(AppImages.gifRship)
+            btnBetterView.Image = AppImages.StringImage(IIf(DGXML.DataMember.ToString = String.Empty, AppImages.gifEye0, AppImages.gifEye))
+            bCellEdited = False
+            Dim cellValue As String
+            Dim cell As DataGridCell = DGXML.CurrentCell
             Dim CurRow As Integer
             Dim CurColumn As Integer
 
-            CurRow = g.RowNumber
-            g = dgx.CurrentCell
-            CurColumn = g.ColumnNumber
+            CurRow = cell.RowNumber
+            cell = DGXML.CurrentCell
+            CurColumn = cell.ColumnNumber
 
             ' The cell recorded on the previous call is compared with its current content to
             ' detect an edit. DBNull, and a cell that can no longer be read, both count as
             ' Nothing.
             Try
-                If IsDBNull(dgx.Item(SchmRow, SchmColumn)) Then
-                    d = Nothing
+                If IsDBNull(DGXML.Item(LastCellRow, LastCellColumn)) Then
+                    cellValue = Nothing
                 Else
-                    d = dgx.Item(SchmRow, SchmColumn)
+                    cellValue = DGXML.Item(LastCellRow, LastCellColumn)
                 End If
             Catch ex As Exception
-                d = Nothing
+                cellValue = Nothing
             End Try
             ' Examples: "abc" then "abd" is a change; Nothing then "x" is a change; "x" then
             ' Nothing is a change; Nothing then Nothing is not.
-            If SchmCellValue Is Nothing Then
-                vwXML = Not d Is Nothing
+            If LastCellValue Is Nothing Then
+                bCellEdited = Not cellValue Is Nothing
             Else
-                If d Is Nothing Then
-                    vwXML = True
+                If cellValue Is Nothing Then
+                    bCellEdited = True
                 Else
-                    vwXML = SchmCellValue <> d
+                    bCellEdited = LastCellValue <> cellValue
                 End If
             End If
-            ' A detected edit only sets XMLMode, au and the host's unsaved flag. It never clears them.
-            If vwXML Then
+            ' A detected edit only sets XMLMode, GridEdited and the host's unsaved flag. It never clears them.
+            If bCellEdited Then
                 XMLMode = True
-                au = True
+                GridEdited = True
                 glbFlSvd = True
             End If
             ' The current cell and its value become the baseline for the next call.
-            SchmRow = CurRow
-            SchmColumn = CurColumn
-            dgx.CurrentCell = New DataGridCell(SchmRow, SchmColumn)
-            dgx.Refresh()
-            If IsDBNull(dgx.Item(SchmRow, SchmColumn)) Then
-                SchmCellValue = Nothing
+            LastCellRow = CurRow
+            LastCellColumn = CurColumn
+            DGXML.CurrentCell = New DataGridCell(LastCellRow, LastCellColumn)
+            DGXML.Refresh()
+            If IsDBNull(DGXML.Item(LastCellRow, LastCellColumn)) Then
+                LastCellValue = Nothing
             Else
-                SchmCellValue = dgx.Item(SchmRow, SchmColumn)
+                LastCellValue = DGXML.Item(LastCellRow, LastCellColumn)
             End If
-            dgx = Nothing
         Catch ew As Exception
         End Try
     End Sub

@@ -1,9 +1,4 @@
-Imports System.Reflection.Assembly
-Imports System.Windows.Forms.DockStyle
-Imports System.Windows.Forms.AnchorStyles
 Imports System.Xml.Schema
-Imports System.Xml.XPath
-Imports System.Data.OleDb
 Imports System.IO
 
 Namespace RenmeVex
@@ -11,27 +6,11 @@ Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl
 
 
-    Private ReadOnly Property schema() As XmlSchema
-        Get
-            Return myCachedSchema
-        End Get
-    End Property
-    Private ReadOnly Property imodel() As Integer
-        Get
-            Return SchmGridButton
-        End Get
-    End Property
     Private bMoved As Boolean
     Private pnlLastRight As Integer
     Public pnlLWidth As Integer
     Dim bSelectChanged As Boolean
     Dim bRchChanged As Boolean
-    Dim imgv As ImagingVariables = AppImages
-    Private ReadOnly Property gFrmProp() As frmProperties
-        Get
-            Return frmPrprty
-        End Get
-    End Property
 
     Friend WithEvents TabXML As System.Windows.Forms.TabControl
     Friend WithEvents pnlSchemaStat As System.Windows.Forms.Panel
@@ -41,7 +20,7 @@ Partial Public Class XMLView
     Friend WithEvents spltrCenter As System.Windows.Forms.PictureBox
     Friend WithEvents lstbxHints As System.Windows.Forms.ListBox
 
-    Private Sub splCManns(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles spltrCenter.MouseUp
+    Private Sub spltrCenter_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles spltrCenter.MouseUp
         bMoved = False
         ' Keeps the splitter at least 20 pixels from either edge.
         If spltrCenter.Left + 20 > Me.Width Then spltrCenter.Left = Me.Width - 20
@@ -63,12 +42,12 @@ Partial Public Class XMLView
 
 
     Private Sub toolbarover(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbToolBar.MouseEnter
-        Me.pcbToolBar.Image = imgv.StringImage(imgv.gifDTOtool4)
+        Me.pcbToolBar.Image = AppImages.StringImage(AppImages.gifDTOtool4)
 
     End Sub
 
     Private Sub toolbarout(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbToolBar.MouseLeave
-        Me.pcbToolBar.Image = imgv.StringImage(imgv.gifDTOtool2)
+        Me.pcbToolBar.Image = AppImages.StringImage(AppImages.gifDTOtool2)
 
     End Sub
 
@@ -77,18 +56,18 @@ Partial Public Class XMLView
         ' The toolbar tab and the panel are shown in turn, and the close click reverses this.
         pcbToolBar.Visible = False
 
-        pcbClose.Image = imgv.StringImage(imgv.gifDTOtool1)
+        pcbClose.Image = AppImages.StringImage(AppImages.gifDTOtool1)
         With DGXML
             ' Buttons show their "0" image while the grid has no DataMember. The relationship
             ' button always gets the same image.
-            btnTblDesign.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifTblDesign0, imgv.gifTblDesign))
-            btnPrintGrid.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifPrint0, imgv.gifPrint))
-            btnFilter.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifFilter0, IIf(bFiltered, imgv.gifFltDsc, imgv.gifFilter)))
-            btnFontGrid.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifFont0, imgv.gifFont))
-            btnConvert.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifConvert0, imgv.gifConvert))
-            btnDropdn.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifDropdn0, imgv.gifDropdn))
-            btnRship.Image = imgv.StringImage(imgv.gifRship)
-            btnBetterView.Image = imgv.StringImage(IIf(.DataMember.ToString = String.Empty, imgv.gifEye0, imgv.gifEye))
+            btnTblDesign.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifTblDesign0, AppImages.gifTblDesign))
+            btnPrintGrid.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifPrint0, AppImages.gifPrint))
+            btnFilter.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifFilter0, IIf(bFiltered, AppImages.gifFltDsc, AppImages.gifFilter)))
+            btnFontGrid.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifFont0, AppImages.gifFont))
+            btnConvert.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifConvert0, AppImages.gifConvert))
+            btnDropdn.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifDropdn0, AppImages.gifDropdn))
+            btnRship.Image = AppImages.StringImage(AppImages.gifRship)
+            btnBetterView.Image = AppImages.StringImage(IIf(.DataMember.ToString = String.Empty, AppImages.gifEye0, AppImages.gifEye))
         End With
         pnlToolBar.Top = 0
         ' Centres the close button; with a panel 200 wide and a button 16 wide, Left is 92.
@@ -99,12 +78,12 @@ Partial Public Class XMLView
 
     Private Sub pcbCloseOver(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbClose.MouseEnter
 
-        Me.pcbClose.Image = imgv.StringImage(imgv.gifDTOtool3)
+        Me.pcbClose.Image = AppImages.StringImage(AppImages.gifDTOtool3)
 
     End Sub
 
     Private Sub pcbCloseOut(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbClose.MouseLeave
-        Me.pcbClose.Image = imgv.StringImage(imgv.gifDTOtool1)
+        Me.pcbClose.Image = AppImages.StringImage(AppImages.gifDTOtool1)
     End Sub
 
     Private Sub pcbCloseClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbClose.Click
@@ -125,19 +104,19 @@ Partial Public Class XMLView
 
     Private Sub rchTxtBx_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rchTextBox.MouseClick
         lstbxHints.Visible = False
-        ' And does not short-circuit, so gFrmProp is read even when imodel is not 1.
-        If gFrmProp.SchemaChanged And imodel = 1 Then
+        ' And does not short-circuit, so frmPrprty is read even when SchemaMode is not 1.
+        If frmPrprty.SchemaChanged And SchemaMode = 1 Then
             Try
-                schema.Compile(AddressOf ValidationCallbackOne)
+                myCachedSchema.Compile(AddressOf ValidationCallbackOne)
                 Dim sw As New StringWriter
-                schema.Write(sw)
+                myCachedSchema.Write(sw)
                 rchTextBox.Text = sw.ToString
                 rchTextBox.Refresh()
-            Catch omhg As Exception
+            Catch ex As Exception
             End Try
             ' Cleared even when compiling or writing fails, so a bad schema is not recompiled on
             ' every click.
-            gFrmProp.SchemaChanged = False
+            frmPrprty.SchemaChanged = False
             SchemaScreen(True)
             ValidateXML(False)
             SchemaScreen(False)
@@ -145,43 +124,43 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub rchTxtBx_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.MouseLeave
-        If gFrmProp.SchemaChanged And imodel = 1 Then
+        If frmPrprty.SchemaChanged And SchemaMode = 1 Then
             Try
-                schema.Compile(AddressOf ValidationCallbackOne)
+                myCachedSchema.Compile(AddressOf ValidationCallbackOne)
                 Dim sw As New StringWriter
-                schema.Write(sw)
+                myCachedSchema.Write(sw)
                 rchTextBox.Text = sw.ToString
                 rchTextBox.Refresh()
-            Catch omhg As Exception
+            Catch ex As Exception
             End Try
-            gFrmProp.SchemaChanged = False
+            frmPrprty.SchemaChanged = False
             SchemaScreen(True)
             ValidateXML(False)
             SchemaScreen(False)
         End If
         ' Skipped while the selection is locked. With no selected node, or a tag that is not a
         ' schema object, the sub exits.
-        If imodel = 1 And Glob.bSyncTreeToText And bSelectChanged And Not Glob.bLockSelChanged Then
+        If SchemaMode = 1 And Glob.bSyncTreeToText And bSelectChanged And Not Glob.bLockSelChanged Then
             Try
-                Dim tmpAnnot As XmlSchemaObject
+                Dim tmpSchemaObject As XmlSchemaObject
                 Try
-                    tmpAnnot = DirectCast(tvSchema.SelectedNode.Tag, XmlSchemaObject)
-                Catch omhg As Exception
+                    tmpSchemaObject = DirectCast(tvSchema.SelectedNode.Tag, XmlSchemaObject)
+                Catch ex As Exception
                     Exit Sub
                 End Try
-                Dim tmpSchObjAsString As XmlSchemaObjectAsString = New XmlSchemaObjectAsString(tmpAnnot, rchTextBox)
+                Dim tmpSchObjAsString As XmlSchemaObjectAsString = New XmlSchemaObjectAsString(tmpSchemaObject, rchTextBox)
                 tmpSchObjAsString.Highlight(True)
-            Catch omhg As Exception
+            Catch ex As Exception
 
             End Try
         End If
     End Sub
 
     Private Sub rchTxtBx_MouseMove(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.MouseMove
-        If rchTextBox.Modified And imodel = 1 Then HasXMLSchChanged(True)
+        If rchTextBox.Modified And SchemaMode = 1 Then HasXMLSchChanged(True)
         ' bRchChanged is only true between the pointer entering and leaving the text box, so
         ' text-to-tree sync runs only while the pointer is over it.
-        If imodel = 1 And Glob.bSyncTextToTree And bRchChanged Then
+        If SchemaMode = 1 And Glob.bSyncTextToTree And bRchChanged Then
             Try
                 With tvSchema
                     Dim j As Integer = 0
@@ -206,32 +185,32 @@ Partial Public Class XMLView
                             ' selected before.
                             Dim tmpNode1 As TreeNode = .SelectedNode.NextVisibleNode
                             .SelectedNode = tmpNode1
-                            Dim tmpAnnot As XmlSchemaObject = Nothing
+                            Dim tmpSchemaObject As XmlSchemaObject = Nothing
                             Try
-                                tmpAnnot = DirectCast(tmpNode1.Tag, XmlSchemaObject)
-                            Catch omhg As Exception
+                                tmpSchemaObject = DirectCast(tmpNode1.Tag, XmlSchemaObject)
+                            Catch ex As Exception
 
                             End Try
                             ' Stops on an exact line match. On the first node whose line passes
                             ' the caret line, while the last line seen was still below it, steps
                             ' back one visible node.
-                            If tmpAnnot.LineNumber = iLine Then
+                            If tmpSchemaObject.LineNumber = iLine Then
                                 Exit Do
-                            ElseIf tmpAnnot.LineNumber > iLine And j < iLine Then
+                            ElseIf tmpSchemaObject.LineNumber > iLine And j < iLine Then
                                 tmpNode1 = .SelectedNode.PrevVisibleNode
                                 .SelectedNode = tmpNode1
                                 Exit Do
                             Else
-                                j = tmpAnnot.LineNumber
+                                j = tmpSchemaObject.LineNumber
                             End If
 
-                        Catch omhg As Exception
+                        Catch ex As Exception
                             .SelectedNode = tmpNode
                             Exit Do
                         End Try
                     Loop
                 End With
-            Catch omhg As Exception
+            Catch ex As Exception
 
             End Try
         End If
