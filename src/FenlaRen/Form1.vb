@@ -18,12 +18,12 @@ Public Class Form1
     ''' The one editor control hosted in Panel1; all opening, saving and printing of text goes
     ''' through it.
     ''' </summary>
-    Private WithEvents atn As New XMLView
+    Private WithEvents Editor As New XMLView
 
     ''' <summary>
     ''' Print offset into the editor text, reset at the start of each print job.
     ''' </summary>
-    Private ctm1 As Integer
+    Private printOffset As Integer
 
     Private frmWind As Integer
     Private frmTop As Integer
@@ -492,13 +492,13 @@ Public Class Form1
         glbXSLEvnFnt = Strvl
         Strvl = GetSetting("RenmeVex", "XSLSetup", "EvenFClr", "")
         If Strvl = "" Then
-            Strvl = CStr(glbXSLEvnFClr)
+            Strvl = glbXSLEvnFClr
             SaveSetting("RenmeVex", "XSLSetup", "EvenFClr", Strvl)
         End If
         glbXSLEvnFClr = Strvl
         Strvl = GetSetting("RenmeVex", "XSLSetup", "EvenBClr", "")
         If Strvl = "" Then
-            Strvl = CStr(glbXSLEvnBClr)
+            Strvl = glbXSLEvnBClr
             SaveSetting("RenmeVex", "XSLSetup", "EvenBClr", Strvl)
         End If
         glbXSLEvnBClr = Strvl
@@ -569,26 +569,26 @@ Public Class Form1
 
         Panel1.Visible = True
 
-        Panel1.Controls.Add(atn)
-        atn.Size = Panel1.Size
-        atn.Dock = DockStyle.Fill
+        Panel1.Controls.Add(Editor)
+        Editor.Size = Panel1.Size
+        Editor.Dock = DockStyle.Fill
 
         ' Each added menu is moved to Index 1, so later additions push earlier ones right.
         ' Starting from File, Help, the final bar is File, XSLT help, HTML colour help, Edit,
         ' Help: the reverse of the order added.
-        MainMenu1.MenuItems.AddRange(New MenuItem() {atn.XMLTrVw.MenuItemEdit})
+        MainMenu1.MenuItems.AddRange(New MenuItem() {Editor.XMLTrVw.MenuItemEdit})
         MainMenu1.MenuItems(MainMenu1.MenuItems.Count - 1).Index = 1
-        MainMenu1.MenuItems.AddRange(New MenuItem() {atn.MenuItemHlpHTMLColr})
+        MainMenu1.MenuItems.AddRange(New MenuItem() {Editor.MenuItemHlpHTMLColr})
         MainMenu1.MenuItems(MainMenu1.MenuItems.Count - 1).Index = 1
-        MainMenu1.MenuItems.AddRange(New MenuItem() {atn.MenuItemHlpXSLT})
+        MainMenu1.MenuItems.AddRange(New MenuItem() {Editor.MenuItemHlpXSLT})
         MainMenu1.MenuItems(MainMenu1.MenuItems.Count - 1).Index = 1
 
         ' The editor's own New, Open, Save and Print buttons do what the File menu does.
-        AddHandler atn.btnNewXML.Click, AddressOf MenuItem20_Click
-        AddHandler atn.btnNewXSD.Click, AddressOf MenuItem21_Click
-        AddHandler atn.btnOpen.Click, AddressOf MenuItem2_Click
-        AddHandler atn.btnSave.Click, AddressOf MenuItem3_Click
-        AddHandler atn.btnPrint.Click, AddressOf MenuItem10_Click
+        AddHandler Editor.btnNewXML.Click, AddressOf MenuItem20_Click
+        AddHandler Editor.btnNewXSD.Click, AddressOf MenuItem21_Click
+        AddHandler Editor.btnOpen.Click, AddressOf MenuItem2_Click
+        AddHandler Editor.btnSave.Click, AddressOf MenuItem3_Click
+        AddHandler Editor.btnPrint.Click, AddressOf MenuItem10_Click
 
         ' The stored integer is cast to FormWindowState, and the default "0" is Normal.
         Me.WindowState = frmWind
@@ -601,8 +601,8 @@ Public Class Form1
         ' last used in the Open dialog.
         If glb1stXMLFile.Length > 0 Then
             blnNewFrm = False
-            atn.XMLfileName = Dir(glb1stXMLFile)
-            atn.PopulateTabs(glb1stXMLFile, 0, "")
+            Editor.XMLfileName = Dir(glb1stXMLFile)
+            Editor.PopulateTabs(glb1stXMLFile, 0, "")
             strCurrentFile = glb1stXMLFile
             ' Freshly loaded content counts as unchanged, so the next open or close does not ask
             ' to save it.
@@ -617,15 +617,12 @@ Public Class Form1
     End Sub
 
     Public Sub OpenFile()
-        Dim xx As XMLView
         Dim response As DialogResult
 
         ' A False result means the user cancelled, so nothing is opened.
         If CheckFileModified() = False Then Exit Sub
 
-        xx = atn
-
-        With xx
+        With Editor
             .openDialog.DefaultExt = "xml"
             .openDialog.CheckFileExists = True
             .openDialog.FilterIndex = glbFiltInd
@@ -662,7 +659,7 @@ Public Class Form1
 
     Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
         dlgSave.Title = "Save As"
-        dlgSave.FileName = atn.XMLfileName
+        dlgSave.FileName = Editor.XMLfileName
         dlgSave.Filter = "XML Files (*.xml)|*.xml|XSD Files (*.xsd)|*.xsd|All Files (*.*)|*.*"
         ' Anything not ending in .XML, including files opened under All Files, gets the XSD
         ' filter. This also changes the stored global index.
@@ -675,7 +672,7 @@ Public Class Form1
     ''' Runs only when the user confirms a name; cancelling the dialog saves nothing.
     ''' </summary>
     Private Sub dlgSave_FileOk(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles dlgSave.FileOk
-        atn.Save(dlgSave.FileName)
+        Editor.Save(dlgSave.FileName)
         blnNewFrm = False
         SetCurrentFile(dlgSave.FileName)
     End Sub
@@ -687,7 +684,7 @@ Public Class Form1
         If blnNewFrm Then
             MenuItem7.PerformClick()
         Else
-            atn.Save(strCurrentFile)
+            Editor.Save(strCurrentFile)
         End If
     End Sub
 
@@ -723,7 +720,7 @@ Public Class Form1
         IO.File.WriteAllText(flNm, doc, System.Text.Encoding.GetEncoding(glbXMLEncd))
 
         SetCurrentFile(flNm)
-        atn.PopulateTabs(flNm, 0, "")
+        Editor.PopulateTabs(flNm, 0, "")
         blnNewFrm = True
         glbFlSvd = False
     End Sub
@@ -733,7 +730,7 @@ Public Class Form1
     ''' </summary>
     Private Sub SetCurrentFile(ByVal FlNm As String)
         strCurrentFile = FlNm
-        atn.XMLfileName = Dir(FlNm)
+        Editor.XMLfileName = Dir(FlNm)
         Me.Text = Dir(FlNm) & " - RenmeVex" & IIf(glbPrjctNm, " - " & IIf(glbDemo, "Demo", "Evaluation") & " version", "")
     End Sub
 
@@ -781,8 +778,8 @@ Public Class Form1
                 strCurrentFile = FlNm
                 Me.Text = IIf(strCurrentFile.Length > 0, Dir(strCurrentFile) & " - ", "") & "RenmeVex" & IIf(glbPrjctNm, " - " & IIf(glbDemo, "Demo", "Evaluation") & " version", "")
 
-                atn.XMLfileName = Dir(strCurrentFile)
-                atn.PopulateTabs(strCurrentFile, 0, "")
+                Editor.XMLfileName = Dir(strCurrentFile)
+                Editor.PopulateTabs(strCurrentFile, 0, "")
                 blnNewFrm = False
                 ' The filter index is taken from the extension: 1 for .xml, 2 for anything else.
                 glbFiltInd = IIf(Microsoft.VisualBasic.Right(UCase(Trim(strCurrentFile)), 4) = ".XML", 1, 2)
@@ -812,7 +809,6 @@ Public Class Form1
     ''' menu and returns True, and No returns True without saving.
     ''' </summary>
     Public Function CheckFileModified() As Boolean
-        Dim blnR As Boolean
         Dim Msg As Integer
 
         ' glbFlSvd being True means there are unsaved changes.
@@ -821,13 +817,11 @@ Public Class Form1
             If Msg = DialogResult.Yes Then
                 MenuItem3.PerformClick()
             ElseIf Msg = DialogResult.Cancel Then
-                blnR = False
-                Exit Function
+                Return False
             End If
         End If
-        blnR = True
 
-        Return blnR
+        Return True
 
     End Function
 
@@ -1190,15 +1184,15 @@ Public Class Form1
     Private Sub PrintDocument1_BeginPrint(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
         ' The offset is reset at the start of each job. Print and Print Preview share
         ' PrintDocument1, so a preview does not leave the next print starting mid-text.
-        ctm1 = 0
+        printOffset = 0
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
-        ' ctm1 is the character offset where the next page starts. Print is given that offset and
-        ' its result becomes the start of the following page, so pages continue until the offset
-        ' reaches TextLength.
-        ctm1 = atn.rchTextBox.Print(ctm1, atn.rchTextBox.TextLength, e)
-        If ctm1 < atn.rchTextBox.TextLength Then
+        ' printOffset is the character offset where the next page starts. Print is given that
+        ' offset and its result becomes the start of the following page, so pages continue until
+        ' the offset reaches TextLength.
+        printOffset = Editor.rchTextBox.Print(printOffset, Editor.rchTextBox.TextLength, e)
+        If printOffset < Editor.rchTextBox.TextLength Then
             e.HasMorePages = True
         Else
             e.HasMorePages = False
@@ -1290,7 +1284,7 @@ Public Class Form1
         pref.Dispose()
 
         Dim gf As New FenlaRen.GlobFunctions
-        With atn.DGXM_
+        With Editor.DGXM_
             .BackColor = gf.StringToColor(glbDGBackColor, False)
             .ForeColor = gf.StringToColor(glbDGForeColor, False)
             .HeaderBackColor = gf.StringToColor(glbDGTtlBackColor, False)
@@ -1301,11 +1295,11 @@ Public Class Form1
                 ' With alternating colours off, both row kinds share the back colour.
                 .AlternatingBackColor = .BackColor
             End If
-            .Font = New Font(glbXslGfont, CInt(glbXslGfontSize), atn.XMLTrVw.FontValue(glbXslGfontStyle))
+            .Font = New Font(glbXslGfont, CInt(glbXslGfontSize), Editor.XMLTrVw.FontValue(glbXslGfontStyle))
             .Refresh()
         End With
 
-        With atn.DGXML
+        With Editor.DGXML
             .BackColor = gf.StringToColor(glbDGBackColor, False)
             .ForeColor = gf.StringToColor(glbDGForeColor, False)
             .HeaderBackColor = gf.StringToColor(glbDGTtlBackColor, False)
@@ -1315,7 +1309,7 @@ Public Class Form1
             Else
                 .AlternatingBackColor = .BackColor
             End If
-            .Font = New Font(glbXslGfont, CInt(glbXslGfontSize), atn.XMLTrVw.FontValue(glbXslGfontStyle))
+            .Font = New Font(glbXslGfont, CInt(glbXslGfontSize), Editor.XMLTrVw.FontValue(glbXslGfontStyle))
             .Refresh()
         End With
     End Sub
