@@ -18,12 +18,12 @@ Public Class MainWindowTests
         Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(".xml\OpenWithList\RenmeVex")
         IO.Directory.CreateDirectory(dir)
         glb1stXMLFile = ""
-        glbFlSvd = False
+        glbFileChanged = False
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If frm IsNot Nothing Then
-            glbFlSvd = False
+            glbFileChanged = False
             frm.Dispose()
         End If
         RemoveHandler Application.Idle, pending

@@ -131,9 +131,9 @@ Public Class XMLViewTests
     <Fact>
     Public Sub SavingWritesTheEditedText()
         Load("order.xml", Order("2"))
-        glbFlSvd = False
+        glbFileChanged = False
         atn.rchTextBox.Text = atn.rchTextBox.Text.Replace("pen", "ink")
-        Assert.True(glbFlSvd)
+        Assert.True(glbFileChanged)
         atn.Save(dir & "out.xml")
         Assert.Contains("<item>ink</item>", File.ReadAllText(dir & "out.xml"))
     End Sub

@@ -606,7 +606,7 @@ Public Class Form1
             strCurrentFile = glb1stXMLFile
             ' Freshly loaded content counts as unchanged, so the next open or close does not ask
             ' to save it.
-            glbFlSvd = False
+            glbFileChanged = False
         Else
             createNewFile(glbFiltInd)
         End If
@@ -647,7 +647,7 @@ Public Class Form1
                     glbFiltInd = .openDialog.FilterIndex
                     SaveSetting("RenmeVex", "Positions", "OpenFiltIn", CStr(glbFiltInd))
                 End If
-                glbFlSvd = False
+                glbFileChanged = False
             End If
         End With
 
@@ -722,7 +722,7 @@ Public Class Form1
         SetCurrentFile(flNm)
         Editor.PopulateTabs(flNm, 0, "")
         blnNewFrm = True
-        glbFlSvd = False
+        glbFileChanged = False
     End Sub
 
     ''' <summary>
@@ -767,7 +767,7 @@ Public Class Form1
         Dim Nm As String
         Dim FlNm As String
         If CheckFileModified() = False Then Exit Sub
-        glbFlSvd = False
+        glbFileChanged = False
         Try
             ' Dir returns an empty string when the file no longer exists.
             Nm = Dir(Recents(Indx))
@@ -811,8 +811,8 @@ Public Class Form1
     Public Function CheckFileModified() As Boolean
         Dim Msg As Integer
 
-        ' glbFlSvd being True means there are unsaved changes.
-        If glbFlSvd = True Then
+        ' glbFileChanged being True means there are unsaved changes.
+        If glbFileChanged = True Then
             Msg = CInt(MessageBox.Show(glbSFil & Dir(strCurrentFile) & "?", glbQstn, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning))
             If Msg = DialogResult.Yes Then
                 MenuItem3.PerformClick()

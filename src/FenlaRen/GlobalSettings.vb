@@ -13,7 +13,7 @@ Public Module GlobalSettings
     Public glbPrjctNm As Boolean
     Public glbDemo As Boolean
     ''' <summary>True while the document has changes that are not saved.</summary>
-    Public glbFlSvd As Boolean
+    Public glbFileChanged As Boolean
     Public glbSFil As String = "Do you want to save the changes to "
     Public glbQstn As String = "RenmeVex"
     Public glbFiltInd As Integer = 1

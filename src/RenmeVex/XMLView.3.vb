@@ -548,7 +548,7 @@ Partial Public Class XMLView
             If vwXML Then
                 XMLMode = True
                 au = True
-                glbFlSvd = True
+                glbFileChanged = True
             End If
             ' The current cell and its value become the baseline for the next call.
             SchmRow = CurRow

@@ -771,7 +771,7 @@ Partial Public Class XMLView
             End If
             Modified = False : au = False : XMLMode = False : XMLTrVw.Modified = False
             rchTextBox.Modified = False
-            glbFlSvd = False
+            glbFileChanged = False
         Catch ex As Exception
             BottomPanelActivate(ex.Message, 0, 0)
         End Try
@@ -1012,7 +1012,7 @@ Partial Public Class XMLView
             lngUNLength = rchTextBox.SelectionStart
             btnUndo.Tag = "1"
             btnUndo.Image = Imaging.StringImage(Imaging.gifUndo)
-            glbFlSvd = True
+            glbFileChanged = True
         End If
         ModifiedTxt = rchTextBox.Text
         ShowTextStatus(sender, e)
