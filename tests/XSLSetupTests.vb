@@ -51,7 +51,7 @@ Public Class XSLSetupTests
 
     <Fact>
     Public Sub OkWritesAStylesheetThatListsTheRowsAndKeepsTheStyle()
-        Glob.NodeTyp = "orders"
+        Glob.RootElementName = "orders"
         Dim ds As DataSet = ExportTests.Orders()
         Dim saved As String = gTitleBClr
         Dim page As Xml.XmlDocument = SetupAndTransform(ds, Sub(oXSL) oXSL.txtbxTitleBClr.Text = "Navy")
@@ -65,7 +65,7 @@ Public Class XSLSetupTests
 
     <Fact>
     Public Sub MnemonicCodesAreWrittenAsTheirCharacters()
-        Glob.NodeTyp = "list"
+        Glob.RootElementName = "list"
         Dim ds As New DataSet
         ds.ReadXml(New StringReader("<list><item><First_x0020_Name>Ann_x0020_Lee</First_x0020_Name><Price_x0023_>No_x0023_5</Price_x0023_></item></list>"))
         Dim saved As Boolean = gBulkIns
@@ -81,7 +81,7 @@ Public Class XSLSetupTests
 
     <Fact>
     Public Sub EachRootTableHasItsHeaderAboveItsFirstRow()
-        Glob.NodeTyp = "shop"
+        Glob.RootElementName = "shop"
         Dim ds As New DataSet
         ds.ReadXml(New StringReader("<shop><order><id>1</id></order><order><id>2</id></order><supplier><name>Acme</name></supplier></shop>"))
         Assert.Equal({"id", "1", "2", "name", "Acme"}, Rows(SetupAndTransform(ds, Sub(oXSL) oXSL.Refresh())))

@@ -13,8 +13,8 @@ Public NotInheritable Class Glob
     Public Shared Encod As String = "UTF-8"
     Public Shared Standalone As String = "yes"
     ''' <summary>Name of the open document's root element.</summary>
-    Public Shared NodeTyp As String = ""
-    Public Shared Im1 As String = ""
+    Public Shared RootElementName As String = ""
+    Public Shared ByteOrderMark As String = ""
     Public Shared LevelDepth As Integer
     Public Shared bLockSelChanged As Boolean
     Public Shared bTreeMouseIn As Boolean
@@ -225,7 +225,7 @@ Public NotInheritable Class Glob
         End Get
     End Property
 
-    Public Shared Property ᡍ() As String
+    Public Shared Property XslTitleFont() As String
         Get
             Return glbXSLTtFnt
         End Get
@@ -234,7 +234,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property ᡏ() As String
+    Public Shared Property XslTitleSize() As String
         Get
             Return glbXSLTtSize
         End Get
@@ -243,7 +243,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property ᡉ() As String
+    Public Shared Property XslTitleBackColor() As String
         Get
             Return glbXSLTtBClr
         End Get
@@ -252,7 +252,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property ᡋ() As String
+    Public Shared Property XslTitleForeColor() As String
         Get
             Return glbXSLTtFClr
         End Get
@@ -261,7 +261,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property ᡑ() As String
+    Public Shared Property XslTitleStyle() As String
         Get
             Return glbXSLTtStyl
         End Get
@@ -270,7 +270,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property ᠡ() As String
+    Public Shared Property XslOddFont() As String
         Get
             Return glbXSLOddFnt
         End Get
@@ -279,7 +279,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property ᠣ() As String
+    Public Shared Property XslOddSize() As String
         Get
             Return glbXSLOddSize
         End Get
@@ -288,7 +288,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property bp() As String
+    Public Shared Property XslOddBackColor() As String
         Get
             Return glbXSLOddBClr
         End Get
@@ -297,7 +297,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property bo() As String
+    Public Shared Property XslOddForeColor() As String
         Get
             Return glbXSLOddFClr
         End Get
@@ -306,7 +306,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property ᠥ() As String
+    Public Shared Property XslOddStyle() As String
         Get
             Return glbXSLOddStyl
         End Get
@@ -315,7 +315,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property bq() As String
+    Public Shared Property XslEvenFont() As String
         Get
             Return glbXSLEvnFnt
         End Get
@@ -324,7 +324,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property bu() As String
+    Public Shared Property XslEvenSize() As String
         Get
             Return glbXSLEvnSize
         End Get
@@ -333,7 +333,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property bs() As String
+    Public Shared Property XslEvenBackColor() As String
         Get
             Return glbXSLEvnBClr
         End Get
@@ -342,7 +342,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property br() As String
+    Public Shared Property XslEvenForeColor() As String
         Get
             Return glbXSLEvnFClr
         End Get
@@ -351,7 +351,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property bt() As String
+    Public Shared Property XslEvenStyle() As String
         Get
             Return glbXSLEvnStyl
         End Get
@@ -360,7 +360,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property bv() As String
+    Public Shared Property XslBackColor() As String
         Get
             Return glbXSLBgClr
         End Get
@@ -369,7 +369,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property ᝧ() As String
+    Public Shared Property XslBorderWidth() As String
         Get
             Return glbXSLBdWdth
         End Get
@@ -378,7 +378,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property ᝡ() As String
+    Public Shared Property XslBorderColor() As String
         Get
             Return glbXSLBdClr
         End Get
@@ -387,7 +387,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property ᝥ() As String
+    Public Shared Property XslBorderLightColor() As String
         Get
             Return glbXSLBdClrLgt
         End Get
@@ -396,7 +396,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property ᝣ() As String
+    Public Shared Property XslBorderDarkColor() As String
         Get
             Return glbXSLBdClrDrk
         End Get
@@ -405,7 +405,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property ᝯ() As String
+    Public Shared Property XslCellPadding() As String
         Get
             Return glbXSLCellP
         End Get
@@ -414,7 +414,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property bw() As String
+    Public Shared Property XslCellSpacing() As String
         Get
             Return glbXSLCellS
         End Get
@@ -423,23 +423,7 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-    Public Shared Property bx() As Boolean
-        Get
-            Return glbbRplc
-        End Get
-        Set(ByVal Value As Boolean)
-            glbbRplc = Value
-        End Set
-    End Property
 
-    Public Shared Property ᡵ() As String
-        Get
-            Return NodeTyp
-        End Get
-        Set(ByVal Value As String)
-            NodeTyp = Value
-        End Set
-    End Property
 
 End Class
 

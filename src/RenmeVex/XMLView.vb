@@ -191,7 +191,7 @@ Partial Public Class XMLView
                             Case XmlNodeType.Element, _
                                  XmlNodeType.Attribute, _
                                  XmlNodeType.Entity
-                                Glob.NodeTyp = xmlReader.LocalName
+                                Glob.RootElementName = xmlReader.LocalName
                                 Exit Do
 
                             Case XmlNodeType.Whitespace
@@ -281,12 +281,12 @@ Partial Public Class XMLView
                 Me.Refresh()
                 ' UTF-16 text is read as it is on disk, since Mono's UnicodePlainText load drops the
                 ' byte order mark and the line breaks; its first character, the mark, is kept in
-                ' Glob.Im1 and removed from the editor text.
+                ' Glob.ByteOrderMark and removed from the editor text.
                 If Not isUTF16 Then
                     rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                 Else
                     rchTextBox.Text = Encoding.Unicode.GetString(File.ReadAllBytes(filename))
-                    Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
+                    Glob.ByteOrderMark = Strings.Mid(rchTextBox.Text, 1, 1)
                     rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
                 End If
                 rchTextBox.Modified = False
@@ -535,7 +535,7 @@ Partial Public Class XMLView
                         rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                     Else
                         rchTextBox.Text = Encoding.Unicode.GetString(File.ReadAllBytes(filename))
-                        Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
+                        Glob.ByteOrderMark = Strings.Mid(rchTextBox.Text, 1, 1)
                         rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
                     End If
                     BottomPanelActivate(err.Message, 0, 0)
@@ -570,7 +570,7 @@ Partial Public Class XMLView
                     rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                 Else
                     rchTextBox.Text = Encoding.Unicode.GetString(File.ReadAllBytes(filename))
-                    Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
+                    Glob.ByteOrderMark = Strings.Mid(rchTextBox.Text, 1, 1)
                     rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
                 End If
                 OpenProgress.Value = 75
@@ -765,7 +765,7 @@ Partial Public Class XMLView
             End If
             Dim decl As RegularExpressions.Match = RegularExpressions.Regex.Match(rchTextBox.Text, "^<\?xml[^>]*encoding\s*=\s*[""']([^""']+)")
             If isUTF16 Then
-                File.WriteAllText(FileName, Glob.Im1 & rchTextBox.Text, New UnicodeEncoding(False, False))
+                File.WriteAllText(FileName, Glob.ByteOrderMark & rchTextBox.Text, New UnicodeEncoding(False, False))
             Else
                 File.WriteAllText(FileName, rchTextBox.Text, If(decl.Success AndAlso UCase(decl.Groups(1).Value) <> "UTF-8", Encoding.GetEncoding(decl.Groups(1).Value), New UTF8Encoding(False)))
             End If
@@ -1122,7 +1122,7 @@ Partial Public Class XMLView
         End If
         Glob.Encod = f.newEncoding
         isUTF16 = (UCase(Glob.Encod) = "UTF-16")
-        If isUTF16 Then Glob.Im1 = ChrW(&HFEFF)
+        If isUTF16 Then Glob.ByteOrderMark = ChrW(&HFEFF)
     End Sub
 
     Private Sub MenuItemHlp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemHlpHTMLColr.Click, MenuItemHlpXSLT.Click

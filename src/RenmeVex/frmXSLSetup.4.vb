@@ -30,25 +30,25 @@ Partial Public Class frmXSLSetup
             value += "<head>" & vbNewLine
             value += "<title>DrareRen FenlaRen Report</title>" & vbNewLine
             value += "<style>" & vbNewLine
-            value += ".tableTitle{font-family: " & Glob.ᡍ & ";font-size: " & Glob.ᡏ & "pt;background-color: " & Glob.ᡉ & ";color: " & Glob.ᡋ & ";}" & vbNewLine
+            value += ".tableTitle{font-family: " & Glob.XslTitleFont & ";font-size: " & Glob.XslTitleSize & "pt;background-color: " & Glob.XslTitleBackColor & ";color: " & Glob.XslTitleForeColor & ";}" & vbNewLine
             ' td1 styles odd data rows and td0 even ones, because each cell's class is built as
             ' td{$RowPos} and RowPos is position() mod 2.
-            value += ".td1{font-family: " & Glob.ᠡ & ";font-size: " & Glob.ᠣ & "pt;background-color: " & Glob.bp & ";color: " & Glob.bo & ";}" & vbNewLine
-            value += ".td0{font-family: " + Glob.bq + ";font-size: " + Glob.bu + "pt;background-color: " + Glob.bs + ";color: " + Glob.br + ";}" + vbNewLine
+            value += ".td1{font-family: " & Glob.XslOddFont & ";font-size: " & Glob.XslOddSize & "pt;background-color: " & Glob.XslOddBackColor & ";color: " & Glob.XslOddForeColor & ";}" & vbNewLine
+            value += ".td0{font-family: " + Glob.XslEvenFont + ";font-size: " + Glob.XslEvenSize + "pt;background-color: " + Glob.XslEvenBackColor + ";color: " + Glob.XslEvenForeColor + ";}" + vbNewLine
             value += "</style>" & vbNewLine
             value += "</head>" & vbNewLine
             value += "<body>" & vbNewLine
             '------------------------------------------------------
             value += vbNewLine
             value += "<center>" & vbNewLine
-            value += "<table  bgcolor=""" & Glob.bv & """ border=""" & Glob.ᝧ & """ bordercolor=""" & Glob.ᝡ & """ bordercolorlight=""" & Glob.ᝥ & """ bordercolordark=""" & Glob.ᝣ & """ cellpadding=""" & Glob.ᝯ & """ cellspacing=""" & Glob.bw & """>" & vbNewLine
+            value += "<table  bgcolor=""" & Glob.XslBackColor & """ border=""" & Glob.XslBorderWidth & """ bordercolor=""" & Glob.XslBorderColor & """ bordercolorlight=""" & Glob.XslBorderLightColor & """ bordercolordark=""" & Glob.XslBorderDarkColor & """ cellpadding=""" & Glob.XslCellPadding & """ cellspacing=""" & Glob.XslCellSpacing & """>" & vbNewLine
             '------------------------------------------------------
             For Each dt As DataTable In DBDataSet.Tables
                 ' Only tables with no parent relation get their own row loop; e counts them, as
                 ' FillColumnNames does for arColNames and arColCount.
                 If dt.ParentRelations.Count = 0 Then
                     '------------------------------------------
-                    value += "<xsl:for-each select=""" + IIf(Not Glob.ᡵ = dt.TableName, Glob.ᡵ & "/", "") + dt.TableName + """>" + vbNewLine
+                    value += "<xsl:for-each select=""" + IIf(Not Glob.RootElementName = dt.TableName, Glob.RootElementName & "/", "") + dt.TableName + """>" + vbNewLine
                     value += vbTab & "<xsl:variable name=""RowPos"" select=""position() mod 2""/>" & vbNewLine
                     '------------------------------------------
                     value += vbTab & "<xsl:choose>" & vbNewLine
@@ -60,7 +60,7 @@ Partial Public Class frmXSLSetup
                     For i = 0 To arColCount(e) - 1
                         value += vbTab & vbTab & "<td class=""tableTitle""> " & vbNewLine
                         '------------------------------------------
-                        value += IIf(InStr(UCase(Glob.ᡑ), "BOLD") > 0, "<B>", "") + IIf(InStr(UCase(Glob.ᡑ), "ITALIC") > 0, "<I>", "") + arColNames(e, i) + IIf(InStr(UCase(Glob.ᡑ), "ITALIC") > 0, "</I>", "") + IIf(InStr(UCase(Glob.ᡑ), "BOLD") > 0, "</B>", "")
+                        value += IIf(InStr(UCase(Glob.XslTitleStyle), "BOLD") > 0, "<B>", "") + IIf(InStr(UCase(Glob.XslTitleStyle), "ITALIC") > 0, "<I>", "") + arColNames(e, i) + IIf(InStr(UCase(Glob.XslTitleStyle), "ITALIC") > 0, "</I>", "") + IIf(InStr(UCase(Glob.XslTitleStyle), "BOLD") > 0, "</B>", "")
                         '------------------------------------------
                         value += vbTab & vbTab & "</td>" & vbNewLine
                     Next
@@ -73,8 +73,8 @@ Partial Public Class frmXSLSetup
                     '------------------------------------------
                     nColOffset = 0
                     value += vbTab & "<xsl:choose>" & vbNewLine
-                    ' Pass j = 1 writes the cells for odd rows (RowPos 1) using Glob.ᠥ. Pass j = 2
-                    ' writes even rows (RowPos 0) using Glob.bt.
+                    ' Pass j = 1 writes the cells for odd rows (RowPos 1) using Glob.XslOddStyle. Pass
+                    ' j = 2 writes even rows (RowPos 0) using Glob.XslEvenStyle.
                     For j = 1 To 2
                         value += vbTab & "<xsl:when test=""$RowPos = " + IIf(j = 1, "1", "0") + """>" + vbNewLine
                         '------------------------------------------
@@ -89,9 +89,9 @@ Partial Public Class frmXSLSetup
                                 '------------------------------------------
                                 value += vbTab & vbTab & "<td vAlign=""top"" align=""left"" class=""td{$RowPos}""> " & vbNewLine
                                 '------------------------------------------
-                                value += IIf(InStr(UCase(IIf(j = 1, Glob.ᠥ, Glob.bt)), "ITALIC") > 0, "<I>", "") + IIf(InStr(UCase(IIf(j = 1, Glob.ᠥ, Glob.bt)), "BOLD") > 0, "<B>", "")
+                                value += IIf(InStr(UCase(IIf(j = 1, Glob.XslOddStyle, Glob.XslEvenStyle)), "ITALIC") > 0, "<I>", "") + IIf(InStr(UCase(IIf(j = 1, Glob.XslOddStyle, Glob.XslEvenStyle)), "BOLD") > 0, "<B>", "")
                                 '------------------------------------------
-                                If Glob.bx Then
+                                If Glob.ReplaceMnemonicCodes Then
                                     ' When decoding is on, only values containing "_x0" go through
                                     ' the template. The xsl:otherwise opened here is closed after
                                     ' the plain value-of below.
@@ -107,12 +107,12 @@ Partial Public Class frmXSLSetup
                                 '------------------------------------------
                                 value += vbTab & vbTab & "<xsl:value-of select=""" & colName & """/>" & vbNewLine
                                 '------------------------------------------
-                                If Glob.bx Then
+                                If Glob.ReplaceMnemonicCodes Then
                                     value += vbTab & vbTab & "</xsl:otherwise>" & vbNewLine
                                     value += vbTab & vbTab & "</xsl:choose>" & vbNewLine
                                 End If
                                 '------------------------------------------
-                                value += IIf(InStr(UCase(IIf(j = 1, Glob.ᠥ, Glob.bt)), "BOLD") > 0, "</B>", "") + IIf(InStr(UCase(IIf(j = 1, Glob.ᠥ, Glob.bt)), "ITALIC") > 0, "</I>", "")
+                                value += IIf(InStr(UCase(IIf(j = 1, Glob.XslOddStyle, Glob.XslEvenStyle)), "BOLD") > 0, "</B>", "") + IIf(InStr(UCase(IIf(j = 1, Glob.XslOddStyle, Glob.XslEvenStyle)), "ITALIC") > 0, "</I>", "")
                                 '------------------------------------------
                                 value += vbTab & vbTab & "</td>" & vbNewLine
                                 '------------------------------------------
@@ -140,7 +140,7 @@ Partial Public Class frmXSLSetup
             value += "</body>" & vbNewLine
             value += "</html>" & vbNewLine
             value += "</xsl:template>" & vbNewLine & vbNewLine
-            If Glob.bx Then
+            If Glob.ReplaceMnemonicCodes Then
                 ' This template is recursive and walks the string one character at a time. Str-1
                 ' carries the previous character forward so it is written before the next step.
                 value += "<xsl:template name=""ReplaceChrMnemCode"">"
