@@ -68,12 +68,12 @@ Public Class XSLSetupTests
         Glob.RootElementName = "list"
         Dim ds As New DataSet
         ds.ReadXml(New StringReader("<list><item><First_x0020_Name>Ann_x0020_Lee</First_x0020_Name><Price_x0023_>No_x0023_5</Price_x0023_></item></list>"))
-        Dim saved As Boolean = gBulkIns
+        Dim saved As Boolean = gReplaceMnemonicCodes
         Dim page As Xml.XmlDocument
         Try
             page = SetupAndTransform(ds, Sub(oXSL) oXSL.chbx.Checked = True)
         Finally
-            gBulkIns = saved
+            gReplaceMnemonicCodes = saved
             SaveSetting("RenmeVex", "XSLSetup", "bReplaceChrMnemCode", IIf(saved, "1", "0"))
         End Try
         Assert.Equal({"First NamePrice#", "Ann LeeNo#5"}, Rows(page))

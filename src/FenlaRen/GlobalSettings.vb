@@ -337,7 +337,7 @@ Public NotInheritable Class clsDisplay
             glbXSLCellS = Value
         End Set
     End Property
-    Public Shared Property ImgResize() As Boolean
+    Public Shared Property ReplaceMnemonicCodes() As Boolean
         Get
             Return glbbRplc
         End Get

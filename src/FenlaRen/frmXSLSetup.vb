@@ -103,7 +103,7 @@ Public Class frmXSLSetup
         txtbxBorder.Text = clsDisplay.BorderSize
         txtbxCellP.Text = clsDisplay.CellPadding
         txtbxCellS.Text = clsDisplay.CellSpacing
-        chbx.Checked = clsDisplay.ImgResize
+        chbx.Checked = clsDisplay.ReplaceMnemonicCodes
     End Sub
 
     'OK
@@ -147,7 +147,7 @@ Public Class frmXSLSetup
             gBorder = txtbxBorder.Text
             gCellP = txtbxCellP.Text
             gCellS = txtbxCellS.Text
-            gBulkIns = chbx.Checked
+            gReplaceMnemonicCodes = chbx.Checked
             ' Kept under the keys Form1_Load reads the style from at the next start.
             Dim SettingKeys() As String = {"TitleFont", "TitleFClr", "TitleBClr", "TitleStyle", "TitleSize", "OddFont", "OddFClr", "OddBClr", "OddStyle", "OddSize", "EvenFont", "EvenFClr", "EvenBClr", "EvenStyle", "EvenSize", "BgClr", "BorderClr", "BorderClrLgt", "BorderClrDrk", "BorderW", "CellP", "CellS"}
             Dim SettingBoxes() As TextBox = {txtbxTitleFont, txtbxTitleFClr, txtbxTitleBClr, txtbxTitleStyle, txtbxTitleSize, txtbxOddFont, txtbxOddFClr, txtbxOddBClr, txtbxOddStyle, txtbxOddSize, txtbxEvenFont, txtbxEvenFClr, txtbxEvenBClr, txtbxEvenStyle, txtbxEvenSize, txtbxBgClr, txtbxBorderClr, txtbxBorderClrLgt, txtbxBorderClrDrk, txtbxBorder, txtbxCellP, txtbxCellS}

@@ -665,7 +665,7 @@ Public Module EditorSettings
         End Set
     End Property
 
-    Public Property gBulkIns() As Boolean
+    Public Property gReplaceMnemonicCodes() As Boolean
         Get
             Return glbbRplc
         End Get
