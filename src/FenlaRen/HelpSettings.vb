@@ -3,19 +3,19 @@ Namespace FenlaRen
 ''' Help settings: the viewer program that HelpSystem starts (its process is named "hh"), the
 ''' help file, and the suffix that a topic name gets.
 ''' </summary>
-Public NotInheritable Class golbl
-    Public Shared ReadOnly Property helpce() As String
+Public NotInheritable Class HelpSettings
+    Public Shared ReadOnly Property ViewerPath() As String
         Get
             Return glbPath & "hh.exe"
         End Get
     End Property
-    Public Const hp2 As String = "RenmeVex.chm"
-    Public Const HT2 As String = ".htm"
+    Public Const HelpFile As String = "RenmeVex.chm"
+    Public Const TopicExtension As String = ".htm"
 End Class
 
 ''' <summary>The folder of the help file, with a trailing "\".</summary>
 Public NotInheritable Class AppPaths
-    Public Shared ReadOnly Property xmlf() As String
+    Public Shared ReadOnly Property HelpFolder() As String
         Get
             Return glbPath
         End Get

@@ -113,7 +113,7 @@ Public Class HelpSystem
             Close()
             ' An empty htm adds no "::" topic part, so the help file opens at its default page.
             ' The quotes keep a path with spaces or backslashes one argument.
-            Start(golbl.helpce, """" + AppPaths.xmlf + golbl.hp2 + IIf(htm = "", "", "::" + htm + golbl.HT2) + """")
+            Start(HelpSettings.ViewerPath, """" + AppPaths.HelpFolder + HelpSettings.HelpFile + IIf(htm = "", "", "::" + htm + HelpSettings.TopicExtension) + """")
         Catch ex As Exception
 
         End Try
