@@ -16,7 +16,7 @@ End Class
 Public Class FindSettings
     Public sFind As String = ""
     Public sReplace As String = ""
-    Public bMatchin As Boolean
+    Public bMatchCase As Boolean
     Public bUp As Boolean
     Public bRegIsF As Boolean
     Public bFindDlg As Boolean

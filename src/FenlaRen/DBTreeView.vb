@@ -1037,7 +1037,7 @@ Namespace FenlaRen
 
         Private ReadOnly Property FindCompare() As CompareMethod
             Get
-                Return IIf(Common.CFG.bMatchin, CompareMethod.Binary, CompareMethod.Text)
+                Return IIf(Common.CFG.bMatchCase, CompareMethod.Binary, CompareMethod.Text)
             End Get
         End Property
 

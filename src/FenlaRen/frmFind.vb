@@ -17,7 +17,7 @@ Public Class frmFind
             AnchorIndexIR("")
             Me.cbxFind.Text = Common.CFG.sFind
             Me.cbxReplace.Text = Common.CFG.sReplace
-            Me.chbMatch.Checked = Common.CFG.bMatchin
+            Me.chbMatch.Checked = Common.CFG.bMatchCase
             Me.chbUp.Checked = Common.CFG.bUp
             Me.Top = Common.CFG.nTop
             Me.Left = Common.CFG.nLeft
@@ -119,7 +119,7 @@ Public Class frmFind
     End Sub
 
     Private Sub chbMatch_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbMatch.CheckStateChanged
-        Common.CFG.bMatchin = Me.chbMatch.Checked
+        Common.CFG.bMatchCase = Me.chbMatch.Checked
     End Sub
 
     Private Sub chbUp_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbUp.CheckStateChanged

@@ -1073,7 +1073,7 @@ Partial Public Class XMLView
     Private Sub MenuEditFindNext_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuEditFindNext.Click
         With FenlaRen.Common.CFG
             If .sFind = "" Then Exit Sub
-            Dim cmp As CompareMethod = IIf(.bMatchin, CompareMethod.Binary, CompareMethod.Text)
+            Dim cmp As CompareMethod = IIf(.bMatchCase, CompareMethod.Binary, CompareMethod.Text)
             Dim t As String = rchTextBox.Text
             Dim p As Integer
             If .nCurItem = SearchReplace.wfAll Then
