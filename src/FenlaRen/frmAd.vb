@@ -2,10 +2,10 @@ Namespace FenlaRen
 Public Class frmAd
     Public Scnds As Integer
     ' The program's web site (as Form1 names it) and the message when no browser starts.
-    Private Const ChmURL As String = "http://www.drareren.example/"
+    Private Const SiteURL As String = "http://www.drareren.example/"
     Private Const CannotOpenInetBrowser As String = "Cannot open the Internet browser."
 #Region "CloseButtonClick"
-    Private Sub Form3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
+    Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
         Me.Close()
     End Sub
 
@@ -23,7 +23,7 @@ Public Class frmAd
 
     Private Sub NavigateBrowser(Optional ByVal inAddr As String = "")
         Try
-            System.Diagnostics.Process.Start(ChmURL + inAddr)
+            System.Diagnostics.Process.Start(SiteURL + inAddr)
         Catch ex As Exception
             MessageBox.Show(CannotOpenInetBrowser, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
