@@ -10,7 +10,6 @@ Partial Public Class ImagingVariables
     ''' </summary>
     Public Function StringImage(ByVal ImgByte() As Byte) As System.Drawing.Image
         Dim s As System.IO.MemoryStream
-        Dim t As System.Drawing.Image
         Try
             ' The stream is left open on purpose. Image.FromStream needs its stream for the whole
             ' life of the image, and closing it here can make later drawing or saving fail. A
@@ -22,8 +21,7 @@ Partial Public Class ImagingVariables
         Catch ex As Exception
             ' Every exception is handled the same way, so an unreadable image and a missing one
             ' both give Nothing.
-            t = Nothing
-            StringImage = t
+            StringImage = Nothing
 
         End Try
 
