@@ -432,20 +432,20 @@ Partial Public Class XMLView
 
         ' This runs whether or not the list was shown, except after the early exit above; acq sets
         ' the same image.
-        btnListMbrs.Image = zk.StringImage(zk.gif1)
+        btnListMbrs.Image = zk.StringImage(zk.gifListMbrs)
 
     End Sub
 
     Private Sub acp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseEnter
 
-        If btnListMbrs.Tag = "1" Then btnListMbrs.Image = zk.StringImage(zk.gif11)
+        If btnListMbrs.Tag = "1" Then btnListMbrs.Image = zk.StringImage(zk.gifListMbrs1)
         If Not zj Then rchTextBox.Focus()
 
     End Sub
 
     Private Sub acq(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseLeave
 
-        If btnListMbrs.Tag = "1" Then btnListMbrs.Image = zk.StringImage(zk.gif1)
+        If btnListMbrs.Tag = "1" Then btnListMbrs.Image = zk.StringImage(zk.gifListMbrs)
 
     End Sub
 

@@ -115,19 +115,19 @@ Partial Public Class XMLView
         Catch oEx
         End Try
         ' Runs after a failure too, so every click leaves the normal image showing.
-        btnComplTag.Image = Imaging.StringImage(Imaging.gif2)
+        btnComplTag.Image = Imaging.StringImage(Imaging.gifComplTag)
     End Sub
     Private Sub btnCplTg_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnComplTag.Enter
         If btnComplTag.Tag = "1" Then btnComplTag.Image = _
-        Imaging.StringImage(Imaging.gif21)
+        Imaging.StringImage(Imaging.gifComplTag1)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 
     Private Sub btnCplTg_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnComplTag.Leave
         If btnComplTag.Tag = "1" Then btnComplTag.Image = _
-            Imaging.StringImage(Imaging.gif2)
+            Imaging.StringImage(Imaging.gifComplTag)
     End Sub
 #End Region
 #End Region
@@ -211,12 +211,12 @@ Partial Public Class XMLView
             End If
         Catch oEx
         End Try
-        btnDecrIntd.Image = Imaging.StringImage(Imaging.gif3)
+        btnDecrIntd.Image = Imaging.StringImage(Imaging.gifDecrIntd)
     End Sub
     Private Sub btnDecrIntd_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnDecrIntd.Enter
         If btnDecrIntd.Tag = "1" Then btnDecrIntd.Image = _
-        Imaging.StringImage(Imaging.gif31)
+        Imaging.StringImage(Imaging.gifDecrIntd1)
         If Not FileOpen Then rchTextBox.Focus()
 
     End Sub
@@ -224,7 +224,7 @@ Partial Public Class XMLView
     Private Sub btnDecrIntd_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnDecrIntd.Leave
         If btnDecrIntd.Tag = "1" Then btnDecrIntd.Image = _
-        Imaging.StringImage(Imaging.gif3)
+        Imaging.StringImage(Imaging.gifDecrIntd)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 #End Region
@@ -305,14 +305,14 @@ Partial Public Class XMLView
     Private Sub btnIncrIntd_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnIncrIntd.Enter
         If btnIncrIntd.Tag = "1" Then btnIncrIntd.Image = _
-        Imaging.StringImage(Imaging.gif41)
+        Imaging.StringImage(Imaging.gifIncrIntd1)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 
     Private Sub btnIncrIntd_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnIncrIntd.Leave
         If btnIncrIntd.Tag = "1" Then btnIncrIntd.Image = _
-        Imaging.StringImage(Imaging.gif4)
+        Imaging.StringImage(Imaging.gifIncrIntd)
     End Sub
 #End Region
 

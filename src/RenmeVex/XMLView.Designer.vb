@@ -517,7 +517,7 @@ Partial Public Class XMLView
         Me.btnValidate.Name = "btnValidate"
         Me.btnValidate.Size = New System.Drawing.Size(90, 20)
         Me.btnValidate.TabIndex = 7
-        Me.btnValidate.Image = zk.StringImage(zk.gif0)
+        Me.btnValidate.Image = zk.StringImage(zk.gifValidate)
         Me.btnValidate.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btnValidate.ForeColor = System.Drawing.Color.Black
         Me.btnValidate.Text = "Validate"
@@ -531,7 +531,7 @@ Partial Public Class XMLView
         Me.btnListMbrs.Name = "btnListMbrs"
         Me.btnListMbrs.Size = New System.Drawing.Size(25, 25)
         Me.btnListMbrs.TabIndex = 6
-        Me.btnListMbrs.Image = zk.StringImage(zk.gif10)
+        Me.btnListMbrs.Image = zk.StringImage(zk.gifListMbrs0)
         Me.BtnTips.SetToolTip(Me.btnListMbrs, "List Members")
         '
         'btnComplTag
@@ -541,7 +541,7 @@ Partial Public Class XMLView
         Me.btnComplTag.Name = "btnComplTag"
         Me.btnComplTag.Size = New System.Drawing.Size(25, 25)
         Me.btnComplTag.TabIndex = 5
-        Me.btnComplTag.Image = zk.StringImage(zk.gif20)
+        Me.btnComplTag.Image = zk.StringImage(zk.gifComplTag0)
         Me.BtnTips.SetToolTip(Me.btnComplTag, "Complete Tag")
         '
         'btnDecrIntd
@@ -551,7 +551,7 @@ Partial Public Class XMLView
         Me.btnDecrIntd.Name = "btnDecrIntd"
         Me.btnDecrIntd.Size = New System.Drawing.Size(25, 25)
         Me.btnDecrIntd.TabIndex = 4
-        Me.btnDecrIntd.Image = zk.StringImage(zk.gif30)
+        Me.btnDecrIntd.Image = zk.StringImage(zk.gifDecrIntd0)
         Me.BtnTips.SetToolTip(Me.btnDecrIntd, "Decrease Line Indent")
         '
         'btnIncrIntd
@@ -561,7 +561,7 @@ Partial Public Class XMLView
         Me.btnIncrIntd.Name = "btnIncrIntd"
         Me.btnIncrIntd.Size = New System.Drawing.Size(25, 25)
         Me.btnIncrIntd.TabIndex = 3
-        Me.btnIncrIntd.Image = zk.StringImage(zk.gif40)
+        Me.btnIncrIntd.Image = zk.StringImage(zk.gifIncrIntd0)
         Me.BtnTips.SetToolTip(Me.btnIncrIntd, "Increase Line Indent")
         '
         'btnCut
@@ -1009,7 +1009,7 @@ Partial Public Class XMLView
         Me.MenuEditValidate.MergeIndex = 14
         Me.MenuEditValidate.ShortcutKeys = System.Windows.Forms.Keys.F7
         Me.MenuEditValidate.Text = "Validate XML"
-        Me.MenuEditValidate.Image = zk.StringImage(zk.gif0)
+        Me.MenuEditValidate.Image = zk.StringImage(zk.gifValidate)
         '
         'menuSchm
         '

@@ -610,13 +610,13 @@ Partial Public Class XMLView
             myfile.Close()
 
             OpenProgress.Value = 100
-            btnListMbrs.Image = AppImages.StringImage(AppImages.gif1)
+            btnListMbrs.Image = AppImages.StringImage(AppImages.gifListMbrs)
             btnListMbrs.Tag = "1"
-            btnComplTag.Image = AppImages.StringImage(AppImages.gif2)
+            btnComplTag.Image = AppImages.StringImage(AppImages.gifComplTag)
             btnComplTag.Tag = "1"
-            btnDecrIntd.Image = AppImages.StringImage(AppImages.gif3)
+            btnDecrIntd.Image = AppImages.StringImage(AppImages.gifDecrIntd)
             btnDecrIntd.Tag = "1"
-            btnIncrIntd.Image = AppImages.StringImage(AppImages.gif4)
+            btnIncrIntd.Image = AppImages.StringImage(AppImages.gifIncrIntd)
             btnIncrIntd.Tag = "1"
             btnCut.Image = AppImages.StringImage(AppImages.gifCut0)
             btnCut.Tag = ""
