@@ -68,7 +68,6 @@ Public Class GlobFunctions
         Dim c As Color
         If hexadecimal Then
             If Trim(str).Length = 6 Then
-                Dim myUri As New Uri("http://www.contoso.com/index.htm#FirstHeading")
                 Try
                     Dim r, g, b As Integer
                     r = Uri.FromHex(Trim(str).Substring(0, 1)) * 16 + Uri.FromHex(Trim(str).Substring(1, 1))
