@@ -61,7 +61,7 @@ Partial Class frmPreferences
     Friend WithEvents Label18 As System.Windows.Forms.Label
     Friend WithEvents btnReset As FenlaRen.XPButton
     Friend WithEvents btnFont As FenlaRen.XPButton
-    Friend WithEvents btnAltForeColor As System.Windows.Forms.Button
+    Friend WithEvents btnTtlForeColor As System.Windows.Forms.Button
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
     Friend WithEvents Label19 As System.Windows.Forms.Label
     Friend WithEvents btnAltBackColor As System.Windows.Forms.Button
@@ -120,7 +120,7 @@ Partial Class frmPreferences
         Me.Label21 = New System.Windows.Forms.Label()
         Me.btnTtlBackColor = New System.Windows.Forms.Button()
         Me.Label22 = New System.Windows.Forms.Label()
-        Me.btnAltForeColor = New System.Windows.Forms.Button()
+        Me.btnTtlForeColor = New System.Windows.Forms.Button()
         Me.chbAlter = New System.Windows.Forms.CheckBox()
         Me.Label10 = New System.Windows.Forms.Label()
         Me.btnAltBackColor = New System.Windows.Forms.Button()
@@ -241,7 +241,7 @@ Partial Class frmPreferences
         Me.TabPage4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel4, Me.btnFont, Me.btnReset})
         Me.TabPage4.Name = "TabPage4"
         Me.TabPage4.Text = "Data grid"
-        Me.Panel4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label18, Me.btnBackColor, Me.Label20, Me.btnForeColor, Me.Label21, Me.btnTtlBackColor, Me.Label22, Me.btnAltForeColor, Me.chbAlter, Me.Label10, Me.btnAltBackColor})
+        Me.Panel4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label18, Me.btnBackColor, Me.Label20, Me.btnForeColor, Me.Label21, Me.btnTtlBackColor, Me.Label22, Me.btnTtlForeColor, Me.chbAlter, Me.Label10, Me.btnAltBackColor})
         Me.Panel4.Location = New System.Drawing.Point(12, 12)
         Me.Panel4.Size = New System.Drawing.Size(370, 170)
         Me.Label18.Location = New System.Drawing.Point(0, 4)
@@ -265,9 +265,9 @@ Partial Class frmPreferences
         Me.Label22.Location = New System.Drawing.Point(0, 82)
         Me.Label22.Size = New System.Drawing.Size(150, 20)
         Me.Label22.Text = "Title fore colour:"
-        Me.btnAltForeColor.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnAltForeColor.Location = New System.Drawing.Point(160, 80)
-        Me.btnAltForeColor.Size = New System.Drawing.Size(40, 20)
+        Me.btnTtlForeColor.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnTtlForeColor.Location = New System.Drawing.Point(160, 80)
+        Me.btnTtlForeColor.Size = New System.Drawing.Size(40, 20)
         Me.chbAlter.Location = New System.Drawing.Point(0, 112)
         Me.chbAlter.Size = New System.Drawing.Size(250, 20)
         Me.chbAlter.Text = "Alternate the row colours"

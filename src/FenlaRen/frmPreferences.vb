@@ -5,8 +5,8 @@ Public Class frmPreferences
 
     ' The grid colours that Reset brings back: the defaults of Form1_Load.
     Private Const AltBckColor As String = "-2894893"
-    Private Const AltForColor As String = "-8689426"
-    Private Const FrmColor As String = "-12042869"
+    Private Const TtlForColor As String = "-8689426"
+    Private Const ForColor As String = "-12042869"
     Private Const TitleBckColor As String = "-1644806"
 
     Public Sub New()
@@ -35,7 +35,7 @@ Public Class frmPreferences
         btnBackColor.BackColor = GlobFunc.StringToColor(glbDGBackColor, False)
         btnForeColor.BackColor = GlobFunc.StringToColor(glbDGForeColor, False)
         btnTtlBackColor.BackColor = GlobFunc.StringToColor(glbDGTtlBackColor, False)
-        btnAltForeColor.BackColor = GlobFunc.StringToColor(glbDGTtlForeColor, False)
+        btnTtlForeColor.BackColor = GlobFunc.StringToColor(glbDGTtlForeColor, False)
         btnAltBackColor.BackColor = GlobFunc.StringToColor(glbDGAltBackColor, False)
         chbAlter.Checked = glbDGAlternColors
         chbAlter_CheckedChanged(chbAlter, e)
@@ -63,7 +63,7 @@ Public Class frmPreferences
         glbDGBackColor = GlobFunc.ColorToString(btnBackColor.BackColor)
         glbDGForeColor = GlobFunc.ColorToString(btnForeColor.BackColor)
         glbDGTtlBackColor = GlobFunc.ColorToString(btnTtlBackColor.BackColor)
-        glbDGTtlForeColor = GlobFunc.ColorToString(btnAltForeColor.BackColor)
+        glbDGTtlForeColor = GlobFunc.ColorToString(btnTtlForeColor.BackColor)
         glbDGAltBackColor = GlobFunc.ColorToString(btnAltBackColor.BackColor)
         glbDGAlternColors = chbAlter.Checked
 
@@ -122,7 +122,7 @@ Public Class frmPreferences
         End If
     End Sub
 
-    Private Sub btnTtlBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackColor.Click, btnTtlBackColor.Click, btnForeColor.Click, btnAltForeColor.Click, btnAltBackColor.Click
+    Private Sub btnColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackColor.Click, btnTtlBackColor.Click, btnForeColor.Click, btnTtlForeColor.Click, btnAltBackColor.Click
         ColorDialog1.Color = sender.BackColor
         If ColorDialog1.ShowDialog = DialogResult.OK Then
             sender.BackColor = ColorDialog1.Color
@@ -133,8 +133,8 @@ Public Class frmPreferences
     Private Sub btnReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReset.Click
         btnBackColor.BackColor = GlobFunc.StringToColor("-1", False)
         btnAltBackColor.BackColor = GlobFunc.StringToColor(AltBckColor, False)
-        btnAltForeColor.BackColor = GlobFunc.StringToColor(AltForColor, False)
-        btnForeColor.BackColor = GlobFunc.StringToColor(FrmColor, False)
+        btnTtlForeColor.BackColor = GlobFunc.StringToColor(TtlForColor, False)
+        btnForeColor.BackColor = GlobFunc.StringToColor(ForColor, False)
         btnTtlBackColor.BackColor = GlobFunc.StringToColor(TitleBckColor, False)
         chbAlter.Checked = True
     End Sub
