@@ -181,12 +181,12 @@ Public Class Form1
         '''</summary>
         Strvl = GetSetting("RenmeVex", "Tabs", "FirstTab", "")
         If Strvl = "" Then
-            Strvl = CStr(glbTabsCount)
+            Strvl = CStr(glbFirstTab)
             SaveSetting("RenmeVex", "Tabs", "FirstTab", Strvl)
         End If
         ' Only the last character of a longer stored value is kept, so "12" becomes 2.
         If Len(Strvl) > 1 Then Strvl = Mid(Strvl, Len(Strvl))
-        glbTabsCount = CInt(Strvl)
+        glbFirstTab = CInt(Strvl)
 
         Strvl = GetSetting("RenmeVex", "Positions", "frmHeight", "")
         If Strvl = "" Then

@@ -26,7 +26,7 @@ Public Module GlobalSettings
     Public glbTreeFontSize As String = "9"
     Public glbQckFnd As String = ""
     Public glbFndRplc As String = ""
-    Public glbTabsCount As Integer = 0
+    Public glbFirstTab As Integer = 0
 
     Public glbNmspcStr As String = "xs"
     Public glbLcSh As Boolean = True

@@ -32,10 +32,10 @@ Public NotInheritable Class Glob
 
     Public Shared Property StartTab() As Integer
         Get
-            Return glbTabsCount
+            Return glbFirstTab
         End Get
         Set(ByVal Value As Integer)
-            glbTabsCount = Value
+            glbFirstTab = Value
         End Set
     End Property
 
