@@ -48,7 +48,7 @@ Partial Public Class XPButton
     ''' A VB array bound is the upper index, so this array holds 8 rectangles and overlayRects holds
     ''' 2.
     ''' </summary>
-    Private bottomRects(7) As Rectangle
+    Private cornerRects(7) As Rectangle
 
     Private OverlayBrush As LinearGradientBrush
     Private overlayInnerBrush, ButtonBackGroundBrush1 As LinearGradientBrush
@@ -57,13 +57,13 @@ Partial Public Class XPButton
 
     Private _disabledInnerBrush As LinearGradientBrush
     Private textBrush As SolidBrush
-    Private dimmedTextBrush, _colorBrush, disabledBrush, _disabledtextbrush As SolidBrush
+    Private cornerBrush, _colorBrush, disabledBrush, _disabledCornerBrush As SolidBrush
 
     Private topPen, bottomPen, highInnerRightPen As Pen
     Private highTopPen, highBottomPen, highLeftPen, highRightPen As Pen
     Private _borderPen, _toppen, _bottompen, _disabledpeninner As Pen
-    Private _disabledpen, _DimmedTextpen As Pen
-    Private _DimmedTextPen2, bottomOverlayLeftHigh As Pen
+    Private _disabledpen, _cornerPen As Pen
+    Private _edgePen, bottomOverlayLeftHigh As Pen
     Private mouseOnBottomPen, mouseOnBottomOuterPen, _bottomOverlayLeft, clickedOverlayTopPen As Pen
     Private clickedOverlayLeftPen, clickedOverlayBottomPen, clickedOverlayLeftHighPen As Pen
     Private clickedOverlayInnerTopPen, clickedOverlayBottomOuterPen As Pen
@@ -91,17 +91,17 @@ Partial Public Class XPButton
         clickedOverlayInnerBrush = clickedOverlayBrush
         _disabledInnerBrush = New LinearGradientBrush(full, Color.FromArgb(245, 244, 234), Color.FromArgb(245, 244, 234), LinearGradientMode.Vertical)
         textBrush = New SolidBrush(Color.Black)
-        dimmedTextBrush = New SolidBrush(Color.FromArgb(122, 149, 168))
+        cornerBrush = New SolidBrush(Color.FromArgb(122, 149, 168))
         _colorBrush = New SolidBrush(Color.FromArgb(0, 60, 116))
         disabledBrush = New SolidBrush(Color.FromArgb(245, 244, 234))
-        _disabledtextbrush = New SolidBrush(Color.FromArgb(201, 199, 186))
+        _disabledCornerBrush = New SolidBrush(Color.FromArgb(201, 199, 186))
         topPen = New Pen(Color.FromArgb(206, 231, 255))
         _toppen = New Pen(Color.FromArgb(188, 212, 246))
         bottomPen = New Pen(Color.FromArgb(226, 223, 214))
         _bottompen = New Pen(Color.FromArgb(214, 208, 197))
         _borderPen = New Pen(Color.FromArgb(0, 60, 116))
-        _DimmedTextpen = New Pen(Color.FromArgb(122, 149, 168))
-        _DimmedTextPen2 = New Pen(Color.FromArgb(0, 60, 116))
+        _cornerPen = New Pen(Color.FromArgb(122, 149, 168))
+        _edgePen = New Pen(Color.FromArgb(0, 60, 116))
         _disabledpen = New Pen(Color.FromArgb(216, 213, 199))
         _disabledpeninner = New Pen(Color.FromArgb(201, 199, 186))
         highTopPen = New Pen(Color.FromArgb(255, 240, 207))
@@ -353,7 +353,7 @@ Partial Public Class XPButton
             e.Graphics.DrawLine(_disabledpen, w - 2, 2, w - 3, 1)
             e.Graphics.DrawLine(_disabledpen, w - 2, h - 3, w - 3, h - 2)
 
-            e.Graphics.FillRectangles(_disabledtextbrush, Me.bottomRects)
+            e.Graphics.FillRectangles(_disabledCornerBrush, Me.cornerRects)
 
             ' paint image
 
@@ -430,16 +430,16 @@ Partial Public Class XPButton
         e.Graphics.DrawLine(_borderPen, w - 2, 3, w - 4, 1)
         e.Graphics.DrawLine(_borderPen, 1, h - 4, 3, h - 2)
         e.Graphics.DrawLine(_borderPen, w - 2, h - 4, w - 4, h - 2)
-        e.Graphics.DrawLine(_DimmedTextpen, 1, 2, 2, 1)
-        e.Graphics.DrawLine(_DimmedTextpen, 1, h - 3, 2, h - 2)
-        e.Graphics.DrawLine(_DimmedTextpen, w - 2, 2, w - 3, 1)
-        e.Graphics.DrawLine(_DimmedTextpen, w - 2, h - 3, w - 3, h - 2)
-        e.Graphics.DrawLine(_DimmedTextPen2, 3, 1, w - 4, 1)
-        e.Graphics.DrawLine(_DimmedTextPen2, 3, h - 2, w - 4, h - 2)
-        e.Graphics.DrawLine(_DimmedTextPen2, 1, 3, 1, h - 4)
-        e.Graphics.DrawLine(_DimmedTextPen2, w - 2, 3, w - 2, h - 4)
+        e.Graphics.DrawLine(_cornerPen, 1, 2, 2, 1)
+        e.Graphics.DrawLine(_cornerPen, 1, h - 3, 2, h - 2)
+        e.Graphics.DrawLine(_cornerPen, w - 2, 2, w - 3, 1)
+        e.Graphics.DrawLine(_cornerPen, w - 2, h - 3, w - 3, h - 2)
+        e.Graphics.DrawLine(_edgePen, 3, 1, w - 4, 1)
+        e.Graphics.DrawLine(_edgePen, 3, h - 2, w - 4, h - 2)
+        e.Graphics.DrawLine(_edgePen, 1, 3, 1, h - 4)
+        e.Graphics.DrawLine(_edgePen, w - 2, 3, w - 2, h - 4)
 
-        e.Graphics.FillRectangles(dimmedTextBrush, Me.bottomRects)
+        e.Graphics.FillRectangles(cornerBrush, Me.cornerRects)
 
         ' paint image
 
@@ -497,14 +497,14 @@ Partial Public Class XPButton
 
         ' These are eight 2x2 squares, two per corner. They are filled after the border lines to
         ' soften the rounded corners.
-        Me.bottomRects(0) = New Rectangle(2, 1, 2, 2)
-        Me.bottomRects(1) = New Rectangle(1, 2, 2, 2)
-        Me.bottomRects(2) = New Rectangle(w - 4, 1, 2, 2)
-        Me.bottomRects(3) = New Rectangle(w - 3, 2, 2, 2)
-        Me.bottomRects(4) = New Rectangle(2, h - 3, 2, 2)
-        Me.bottomRects(5) = New Rectangle(1, h - 4, 2, 2)
-        Me.bottomRects(6) = New Rectangle(w - 4, h - 3, 2, 2)
-        Me.bottomRects(7) = New Rectangle(w - 3, h - 4, 2, 2)
+        Me.cornerRects(0) = New Rectangle(2, 1, 2, 2)
+        Me.cornerRects(1) = New Rectangle(1, 2, 2, 2)
+        Me.cornerRects(2) = New Rectangle(w - 4, 1, 2, 2)
+        Me.cornerRects(3) = New Rectangle(w - 3, 2, 2, 2)
+        Me.cornerRects(4) = New Rectangle(2, h - 3, 2, 2)
+        Me.cornerRects(5) = New Rectangle(1, h - 4, 2, 2)
+        Me.cornerRects(6) = New Rectangle(w - 4, h - 3, 2, 2)
+        Me.cornerRects(7) = New Rectangle(w - 3, h - 4, 2, 2)
 
         ' These twelve points trace the outline with each corner pixel cut off. With w = 75, the
         ' top edge runs from (1,0) to (74,0). The region clips both painting and mouse hit-testing
