@@ -134,7 +134,7 @@ Public Class FilterTests
                 driver.On(Of frmFilter)(Sub(f) DialogDriver.Click(f, "btnFilter"))
                 driver.On(Of frmAbout)(Sub(f)
                                            Assert.Equal(GridDialogTexts.Version, f.Text)
-                                           Assert.Equal(str077, DialogDriver.Find(Of Label)(f, "Label4").Text)
+                                           Assert.Equal(FilterDemoMessage, DialogDriver.Find(Of Label)(f, "Label4").Text)
                                            DialogDriver.Click(f, "Button1")
                                        End Sub)
                 Assert.False(Filter(t).Filtered)

@@ -39,9 +39,9 @@ End Class
 ''' <summary>
 ''' Texts of the relations dialog.
 ''' </summary>
-Public NotInheritable Class ln
+Public NotInheritable Class RelationsTexts
     Public Const Dataset As String = "DataSet"
-    Public Const HelpFileLn As String = "Relations"
+    Public Const HelpTopic As String = "Relations"
 End Class
 
 Public Module GridDialogTexts
@@ -49,7 +49,7 @@ Public Module GridDialogTexts
     Public Const TB_FILTER As String = "Filter"
     Public Const CreateNewTable As String = "CreateNewTable"
     ''' <summary>The message of the demo restriction box.</summary>
-    Public Const str077 As String = "Filtering records is not available in the demo version."
+    Public Const FilterDemoMessage As String = "Filtering records is not available in the demo version."
 
     ''' <summary>The program's name and version, the title of the restriction box.</summary>
     Public ReadOnly Property Version() As String

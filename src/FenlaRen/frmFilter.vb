@@ -125,7 +125,7 @@ Public Class frmFilter
       Dim fm As New frmAbout
       With fm
         .Title = Version
-        .txtMsg = str077
+        .txtMsg = FilterDemoMessage
         .Sound = 1024
         .ShowDialog()
         .Dispose()

@@ -13,7 +13,7 @@ Public Class frmRelations
         Try
             TreeView1.Nodes.Clear()
 
-            Dim MainNode As New TreeNode(ln.Dataset)
+            Dim MainNode As New TreeNode(RelationsTexts.Dataset)
             TreeView1.Nodes.Add(MainNode)
 
             Dim TableNode As TreeNode
@@ -57,7 +57,7 @@ Public Class frmRelations
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Dim hs As New HelpSystem
-        hs.Activate(ln.HelpFileLn)
+        hs.Activate(RelationsTexts.HelpTopic)
     End Sub
 
     Private Sub menuTreeDesign_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuTreeDesign.Click, TreeView1.DoubleClick
