@@ -24,7 +24,7 @@ Public Class FindSettings
     Public nLeft As Integer
     Public nCurItem As SearchReplace
 
-    Public Property sSearch() As String
+    Public Property sFindList() As String
         Get
             Return glbQckFnd
         End Get
@@ -33,7 +33,7 @@ Public Class FindSettings
         End Set
     End Property
 
-    Public Property sReplc() As String
+    Public Property sReplaceList() As String
         Get
             Return glbFndRplc
         End Get
@@ -53,11 +53,11 @@ End Enum
 ''' <summary>The find dialog's titles and the separator of its history lists.</summary>
 Public NotInheritable Class Constants
     ''' <summary>Title of the find dialog in find mode; its Replace button opens the replace mode.</summary>
-    Public Const mlMnuSrcRepl As String = "Find"
+    Public Const mlTitleFind As String = "Find"
     Public Const mlTitleReplace As String = "Replace"
     ''' <summary>Ends a history entry: a line feed and two characters that the list reader skips.</summary>
     Public Const sRn As String = vbLf & "  "
-    Public Const msEvenMarker As String = sRn
-    Public Const msOddMarker As String = sRn
+    Public Const msFindEntryEnd As String = sRn
+    Public Const msReplaceEntryEnd As String = sRn
 End Class
 End Namespace

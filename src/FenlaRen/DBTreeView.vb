@@ -35,7 +35,7 @@ Namespace FenlaRen
         Private Const cDocType As String = "DocumentType"
         Private Const cComment As String = "Comment"
         Private Const cCData As String = "CDATA"
-        Private Const cFind As String = Constants.mlMnuSrcRepl
+        Private Const cFind As String = Constants.mlTitleFind
         Private Const cReplace As String = Constants.mlTitleReplace
         ' FontClick's argument for the tree font; any other argument selects the text font.
         Private Const cFont As String = "Tree"

@@ -21,7 +21,7 @@ Public Class frmFind
             Me.chbUp.Checked = Common.CFG.bUp
             Me.Top = Common.CFG.nTop
             Me.Left = Common.CFG.nLeft
-            If Me.Text = FenlaRen.Constants.mlMnuSrcRepl Then
+            If Me.Text = FenlaRen.Constants.mlTitleFind Then
                 Me.Height = Me.btnReplaceAll.Top + Me.btnReplaceAll.Height + 7 + SystemInformation.CaptionHeight + (SystemInformation.Border3DSize.Height * 2)
                 Me.Label2.Visible = False
                 Me.cbxReplace.Visible = False
@@ -41,7 +41,7 @@ Public Class frmFind
 
     Private Sub btnReplace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReplace.Click
         Try
-            If Me.Text = FenlaRen.Constants.mlMnuSrcRepl Then
+            If Me.Text = FenlaRen.Constants.mlTitleFind Then
                 Me.Text = FenlaRen.Constants.mlTitleReplace
                 Me.Height = Me.btnClose.Top + Me.btnClose.Height * 2 + 14 + SystemInformation.CaptionHeight + (SystemInformation.Border3DSize.Height * 2)
                 Me.Label2.Visible = True
@@ -131,22 +131,22 @@ Public Class frmFind
 
         Try
             If sValue <> String.Empty Then
-                sPrev = InStr(Common.CFG.sSearch, sValue & " ^" & FenlaRen.Constants.msEvenMarker) > 0
+                sPrev = InStr(Common.CFG.sFindList, sValue & " ^" & FenlaRen.Constants.msFindEntryEnd) > 0
 
                 If Not sPrev Then
-                    Common.CFG.sSearch = sValue & " ^" & FenlaRen.Constants.sRn & Common.CFG.sSearch
+                    Common.CFG.sFindList = sValue & " ^" & FenlaRen.Constants.sRn & Common.CFG.sFindList
 
                     Dim nAnchorF As Integer = 1
                     Dim nAnchor As Integer = 1
 
                     While True
-                        nAnchorF = InStr(nAnchorF + 3, Common.CFG.sSearch, "^", CompareMethod.Binary)
+                        nAnchorF = InStr(nAnchorF + 3, Common.CFG.sFindList, "^", CompareMethod.Binary)
                         nAnchor = nAnchor + 1
                         If nAnchorF = 0 Or nAnchor > 15 Then Exit While
                     End While
 
                     If nAnchorF > 0 And nAnchor = 16 Then
-                        Common.CFG.sSearch = Mid(Common.CFG.sSearch, 1, nAnchorF + 3)
+                        Common.CFG.sFindList = Mid(Common.CFG.sFindList, 1, nAnchorF + 3)
                     End If
                 End If
             End If
@@ -157,9 +157,9 @@ Public Class frmFind
             Dim nAnchorG As Integer = 0
             Do
                 nAnchorG = nAnchorL + 3
-                nAnchorL = InStr(nAnchorG, Common.CFG.sSearch, vbLf, CompareMethod.Binary)
+                nAnchorL = InStr(nAnchorG, Common.CFG.sFindList, vbLf, CompareMethod.Binary)
                 If nAnchorL = 0 Then Exit Do
-                Me.cbxFind.Items.Add(Mid(Common.CFG.sSearch, nAnchorG, nAnchorL - nAnchorG - 2))
+                Me.cbxFind.Items.Add(Mid(Common.CFG.sFindList, nAnchorG, nAnchorL - nAnchorG - 2))
             Loop
             Me.cbxFind.EndUpdate()
 
@@ -172,22 +172,22 @@ Public Class frmFind
 
         Try
             If sValue <> String.Empty Then
-                sPrev = InStr(Common.CFG.sReplc, sValue & " ^" & FenlaRen.Constants.msOddMarker) > 0
+                sPrev = InStr(Common.CFG.sReplaceList, sValue & " ^" & FenlaRen.Constants.msReplaceEntryEnd) > 0
 
                 If Not sPrev Then
-                    Common.CFG.sReplc = sValue & " ^" & FenlaRen.Constants.sRn & Common.CFG.sReplc
+                    Common.CFG.sReplaceList = sValue & " ^" & FenlaRen.Constants.sRn & Common.CFG.sReplaceList
 
                     Dim nAnchorF As Integer = 1
                     Dim nAnchor As Integer = 1
 
                     While True
-                        nAnchorF = InStr(nAnchorF + 3, Common.CFG.sReplc, "^", CompareMethod.Binary)
+                        nAnchorF = InStr(nAnchorF + 3, Common.CFG.sReplaceList, "^", CompareMethod.Binary)
                         nAnchor = nAnchor + 1
                         If nAnchorF = 0 Or nAnchor > 15 Then Exit While
                     End While
 
                     If nAnchorF > 0 And nAnchor = 16 Then
-                        Common.CFG.sReplc = Mid(Common.CFG.sReplc, 1, nAnchorF + 3)
+                        Common.CFG.sReplaceList = Mid(Common.CFG.sReplaceList, 1, nAnchorF + 3)
                     End If
                 End If
             End If
@@ -198,9 +198,9 @@ Public Class frmFind
             Dim nAnchorG As Integer = 0
             Do
                 nAnchorG = nAnchorL + 3
-                nAnchorL = InStr(nAnchorG, Common.CFG.sReplc, vbLf, CompareMethod.Binary)
+                nAnchorL = InStr(nAnchorG, Common.CFG.sReplaceList, vbLf, CompareMethod.Binary)
                 If nAnchorL = 0 Then Exit Do
-                Me.cbxReplace.Items.Add(Mid(Common.CFG.sReplc, nAnchorG, nAnchorL - nAnchorG - 2))
+                Me.cbxReplace.Items.Add(Mid(Common.CFG.sReplaceList, nAnchorG, nAnchorL - nAnchorG - 2))
             Loop
             Me.cbxReplace.EndUpdate()
 
