@@ -100,7 +100,7 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Strvl As String
 
-        ReadExtensions()
+        RegisterFileAssociations()
 
         Try
             ' MkDir throws when the folder already exists, and this Catch ignores that and any
@@ -867,7 +867,7 @@ Public Class Form1
     ''' writable. Any failure, such as lacking rights to write under LocalMachine or ClassesRoot,
     ''' jumps to the outer Catch and silently skips every later step.
     ''' </summary>
-    Private Sub ReadExtensions()
+    Private Sub RegisterFileAssociations()
         Dim indx As Integer
         Dim oKey() As String
         Dim gotKey As Boolean
