@@ -13,7 +13,7 @@ Public Module GlobalSettings
     Public glbPrjctNm As Boolean
     Public glbDemo As Boolean
     ''' <summary>True while the document has changes that are not saved.</summary>
-    Public glbFlSvd As Boolean
+    Public glbFileChanged As Boolean
     Public glbSFil As String = "Do you want to save the changes to "
     Public glbQstn As String = "RenmeVex"
     Public glbFiltInd As Integer = 1
@@ -26,7 +26,7 @@ Public Module GlobalSettings
     Public glbTreeFontSize As String = "9"
     Public glbQckFnd As String = ""
     Public glbFndRplc As String = ""
-    Public glbTabsCount As Integer = 0
+    Public glbFirstTab As Integer = 0
 
     Public glbNmspcStr As String = "xs"
     Public glbLcSh As Boolean = True
@@ -337,7 +337,7 @@ Public NotInheritable Class clsDisplay
             glbXSLCellS = Value
         End Set
     End Property
-    Public Shared Property ImgResize() As Boolean
+    Public Shared Property ReplaceMnemonicCodes() As Boolean
         Get
             Return glbbRplc
         End Get

@@ -530,7 +530,7 @@ Partial Public Class XMLView
             If bCellEdited Then
                 XMLMode = True
                 GridEdited = True
-                glbFlSvd = True
+                glbFileChanged = True
             End If
             ' The current cell and its value become the baseline for the next call.
             LastCellRow = CurRow

@@ -101,19 +101,19 @@ Partial Public Class XMLView
         Catch oEx
         End Try
         ' Runs after a failure too, so every click leaves the normal image showing.
-        btnComplTag.Image = AppImages.StringImage(AppImages.gif2)
+        btnComplTag.Image = AppImages.StringImage(AppImages.gifComplTag)
     End Sub
     Private Sub btnComplTag_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnComplTag.Enter
         If btnComplTag.Tag = "1" Then btnComplTag.Image = _
-        AppImages.StringImage(AppImages.gif21)
+        AppImages.StringImage(AppImages.gifComplTag1)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 
     Private Sub btnComplTag_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnComplTag.Leave
         If btnComplTag.Tag = "1" Then btnComplTag.Image = _
-            AppImages.StringImage(AppImages.gif2)
+            AppImages.StringImage(AppImages.gifComplTag)
     End Sub
 #End Region
 #End Region
@@ -197,12 +197,12 @@ Partial Public Class XMLView
             End If
         Catch oEx
         End Try
-        btnDecrIntd.Image = AppImages.StringImage(AppImages.gif3)
+        btnDecrIntd.Image = AppImages.StringImage(AppImages.gifDecrIntd)
     End Sub
     Private Sub btnDecrIntd_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnDecrIntd.Enter
         If btnDecrIntd.Tag = "1" Then btnDecrIntd.Image = _
-        AppImages.StringImage(AppImages.gif31)
+        AppImages.StringImage(AppImages.gifDecrIntd1)
         If Not FileOpen Then rchTextBox.Focus()
 
     End Sub
@@ -210,7 +210,7 @@ Partial Public Class XMLView
     Private Sub btnDecrIntd_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnDecrIntd.Leave
         If btnDecrIntd.Tag = "1" Then btnDecrIntd.Image = _
-        AppImages.StringImage(AppImages.gif3)
+        AppImages.StringImage(AppImages.gifDecrIntd)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 #End Region
@@ -291,14 +291,14 @@ Partial Public Class XMLView
     Private Sub btnIncrIntd_Enter(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnIncrIntd.Enter
         If btnIncrIntd.Tag = "1" Then btnIncrIntd.Image = _
-        AppImages.StringImage(AppImages.gif41)
+        AppImages.StringImage(AppImages.gifIncrIntd1)
         If Not FileOpen Then rchTextBox.Focus()
     End Sub
 
     Private Sub btnIncrIntd_Leave(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnIncrIntd.Leave
         If btnIncrIntd.Tag = "1" Then btnIncrIntd.Image = _
-        AppImages.StringImage(AppImages.gif4)
+        AppImages.StringImage(AppImages.gifIncrIntd)
     End Sub
 #End Region
 

@@ -181,7 +181,7 @@ Partial Public Class XMLView
                             Case XmlNodeType.Element, _
                                  XmlNodeType.Attribute, _
                                  XmlNodeType.Entity
-                                Glob.NodeTyp = xmlReader.LocalName
+                                Glob.RootElementName = xmlReader.LocalName
                                 Exit Do
 
                             Case XmlNodeType.Whitespace
@@ -271,12 +271,12 @@ Partial Public Class XMLView
                 Me.Refresh()
                 ' UTF-16 text is read as it is on disk, since Mono's UnicodePlainText load drops the
                 ' byte order mark and the line breaks; its first character, the mark, is kept in
-                ' Glob.Im1 and removed from the editor text.
+                ' Glob.ByteOrderMark and removed from the editor text.
                 If Not isUTF16 Then
                     rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                 Else
                     rchTextBox.Text = Encoding.Unicode.GetString(File.ReadAllBytes(filename))
-                    Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
+                    Glob.ByteOrderMark = Strings.Mid(rchTextBox.Text, 1, 1)
                     rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
                 End If
                 rchTextBox.Modified = False
@@ -525,7 +525,7 @@ Partial Public Class XMLView
                         rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                     Else
                         rchTextBox.Text = Encoding.Unicode.GetString(File.ReadAllBytes(filename))
-                        Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
+                        Glob.ByteOrderMark = Strings.Mid(rchTextBox.Text, 1, 1)
                         rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
                     End If
                     BottomPanelActivate(err.Message, 0, 0)
@@ -560,7 +560,7 @@ Partial Public Class XMLView
                     rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                 Else
                     rchTextBox.Text = Encoding.Unicode.GetString(File.ReadAllBytes(filename))
-                    Glob.Im1 = Strings.Mid(rchTextBox.Text, 1, 1)
+                    Glob.ByteOrderMark = Strings.Mid(rchTextBox.Text, 1, 1)
                     rchTextBox.Text = Strings.Mid(rchTextBox.Text, 2)
                 End If
                 OpenProgress.Value = 75
@@ -600,13 +600,13 @@ Partial Public Class XMLView
             myfile.Close()
 
             OpenProgress.Value = 100
-            btnListMbrs.Image = AppImages.StringImage(AppImages.gif1)
+            btnListMbrs.Image = AppImages.StringImage(AppImages.gifListMbrs)
             btnListMbrs.Tag = "1"
-            btnComplTag.Image = AppImages.StringImage(AppImages.gif2)
+            btnComplTag.Image = AppImages.StringImage(AppImages.gifComplTag)
             btnComplTag.Tag = "1"
-            btnDecrIntd.Image = AppImages.StringImage(AppImages.gif3)
+            btnDecrIntd.Image = AppImages.StringImage(AppImages.gifDecrIntd)
             btnDecrIntd.Tag = "1"
-            btnIncrIntd.Image = AppImages.StringImage(AppImages.gif4)
+            btnIncrIntd.Image = AppImages.StringImage(AppImages.gifIncrIntd)
             btnIncrIntd.Tag = "1"
             btnCut.Image = AppImages.StringImage(AppImages.gifCut0)
             btnCut.Tag = ""
@@ -755,13 +755,13 @@ Partial Public Class XMLView
             End If
             Dim decl As RegularExpressions.Match = RegularExpressions.Regex.Match(rchTextBox.Text, "^<\?xml[^>]*encoding\s*=\s*[""']([^""']+)")
             If isUTF16 Then
-                File.WriteAllText(FileName, Glob.Im1 & rchTextBox.Text, New UnicodeEncoding(False, False))
+                File.WriteAllText(FileName, Glob.ByteOrderMark & rchTextBox.Text, New UnicodeEncoding(False, False))
             Else
                 File.WriteAllText(FileName, rchTextBox.Text, If(decl.Success AndAlso UCase(decl.Groups(1).Value) <> "UTF-8", Encoding.GetEncoding(decl.Groups(1).Value), New UTF8Encoding(False)))
             End If
             Modified = False : GridEdited = False : XMLMode = False : XMLTrVw.Modified = False
             rchTextBox.Modified = False
-            glbFlSvd = False
+            glbFileChanged = False
         Catch ex As Exception
             BottomPanelActivate(ex.Message, 0, 0)
         End Try
@@ -1002,7 +1002,7 @@ Partial Public Class XMLView
             lngUNLength = rchTextBox.SelectionStart
             btnUndo.Tag = "1"
             btnUndo.Image = AppImages.StringImage(AppImages.gifUndo)
-            glbFlSvd = True
+            glbFileChanged = True
         End If
         ModifiedTxt = rchTextBox.Text
         ShowTextStatus(sender, e)
@@ -1063,7 +1063,7 @@ Partial Public Class XMLView
     Private Sub MenuEditFindNext_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuEditFindNext.Click
         With FenlaRen.Common.CFG
             If .sFind = "" Then Exit Sub
-            Dim cmp As CompareMethod = IIf(.bMatchin, CompareMethod.Binary, CompareMethod.Text)
+            Dim cmp As CompareMethod = IIf(.bMatchCase, CompareMethod.Binary, CompareMethod.Text)
             Dim t As String = rchTextBox.Text
             Dim p As Integer
             If .nCurItem = SearchReplace.wfAll Then
@@ -1112,7 +1112,7 @@ Partial Public Class XMLView
         End If
         Glob.Encod = f.newEncoding
         isUTF16 = (UCase(Glob.Encod) = "UTF-16")
-        If isUTF16 Then Glob.Im1 = ChrW(&HFEFF)
+        If isUTF16 Then Glob.ByteOrderMark = ChrW(&HFEFF)
     End Sub
 
     Private Sub MenuItemHlp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemHlpHTMLColr.Click, MenuItemHlpXSLT.Click
