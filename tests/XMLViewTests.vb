@@ -6,7 +6,7 @@ Public Class XMLViewTests
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "xmlview" & Guid.NewGuid.ToString("N")) & "/"
     Private ReadOnly host As New Form
-    Private ReadOnly atn As XMLView
+    Private ReadOnly Editor As XMLView
     Private ReadOnly timers As New List(Of Timer)
 
     Private Const Xsd As String = "<?xml version=""1.0""?>" & vbLf &
@@ -24,8 +24,8 @@ Public Class XMLViewTests
     Public Sub New()
         glbPath = dir
         Directory.CreateDirectory(dir & "Temp")
-        atn = New XMLView
-        host.Controls.Add(atn)
+        Editor = New XMLView
+        host.Controls.Add(Editor)
         host.Size = New Size(800, 600)
         host.Show()
         Application.DoEvents()
@@ -42,8 +42,8 @@ Public Class XMLViewTests
 
     Private Function Load(ByVal name As String, ByVal text As String) As String
         File.WriteAllText(dir & name, text)
-        atn.XMLfileName = name
-        atn.PopulateTabs(dir & name, 0, "")
+        Editor.XMLfileName = name
+        Editor.PopulateTabs(dir & name, 0, "")
         Application.DoEvents()
         Return dir & name
     End Function
@@ -78,8 +78,8 @@ Public Class XMLViewTests
     ''' <summary>Opens the order document and shows its order table on the grid page.</summary>
     Private Sub OrderTableInGrid()
         Load("order.xml", Order("2"))
-        atn.TabXML.SelectedTab = atn.Tab4
-        atn.DGXML.DataMember = "order"
+        Editor.TabXML.SelectedTab = Editor.Tab4
+        Editor.DGXML.DataMember = "order"
     End Sub
 
     ''' <summary>
@@ -95,55 +95,55 @@ Public Class XMLViewTests
         Dim sw As New StringWriter
         ds.WriteXml(sw, XmlWriteMode.WriteSchema)
         Load(name, sw.ToString)
-        atn.TabXML.SelectedTab = atn.Tab4
-        atn.DGXML.DataMember = table
+        Editor.TabXML.SelectedTab = Editor.Tab4
+        Editor.DGXML.DataMember = table
     End Sub
 
     Private Function Errors() As String
-        Return String.Join(vbLf, atn.ErrorListBox.Items.Cast(Of Object).Select(Function(o) o.ToString))
+        Return String.Join(vbLf, Editor.ErrorListBox.Items.Cast(Of Object).Select(Function(o) o.ToString))
     End Function
 
     <Fact>
     Public Sub AnXmlFileFillsTextTreeGridAndSchemaTree()
         Load("order.xml", Order("2"))
-        Assert.Contains("<qty>2</qty>", atn.rchTextBox.Text)
-        Assert.True(atn.TabXML.TabPages.Contains(atn.Tab3) And atn.TabXML.TabPages.Contains(atn.Tab4))
-        Assert.Equal("2", atn.XMLTrVw.DataSet.Tables("order").Rows(0)("qty"))
-        Assert.Same(atn.XMLTrVw.DataSet, atn.DGXML.DataSource)
-        Assert.True(atn.tvSchema.Nodes(0).GetNodeCount(True) > 2)
+        Assert.Contains("<qty>2</qty>", Editor.rchTextBox.Text)
+        Assert.True(Editor.TabXML.TabPages.Contains(Editor.Tab3) And Editor.TabXML.TabPages.Contains(Editor.Tab4))
+        Assert.Equal("2", Editor.XMLTrVw.DataSet.Tables("order").Rows(0)("qty"))
+        Assert.Same(Editor.XMLTrVw.DataSet, Editor.DGXML.DataSource)
+        Assert.True(Editor.tvSchema.Nodes(0).GetNodeCount(True) > 2)
     End Sub
 
     <Fact>
     Public Sub AnXsdFileFillsTheSchemaTreeAndATextFileOnlyTheText()
         Load("order.xsd", Xsd)
-        Assert.Contains("name=""qty""", atn.rchTextBox.Text)
-        Assert.False(atn.TabXML.TabPages.Contains(atn.Tab4))
-        Assert.Equal("order", atn.tvSchema.Nodes(0).Nodes(0).Text)
+        Assert.Contains("name=""qty""", Editor.rchTextBox.Text)
+        Assert.False(Editor.TabXML.TabPages.Contains(Editor.Tab4))
+        Assert.Equal("order", Editor.tvSchema.Nodes(0).Nodes(0).Text)
         Load("notes.txt", "just text")
-        Assert.Equal("just text", atn.rchTextBox.Text)
-        Assert.Equal(1, atn.TabXML.TabPages.Count)
-        Assert.True(CType(atn.Tab2, Control).Visible)
+        Assert.Equal("just text", Editor.rchTextBox.Text)
+        Assert.Equal(1, Editor.TabXML.TabPages.Count)
+        Assert.True(CType(Editor.Tab2, Control).Visible)
         ' The next XML file shows its selected page alone.
         Load("order.xml", Order("2"))
-        Assert.Equal({atn.TabXML.SelectedTab}, atn.TabXML.TabPages.Cast(Of Control).Where(Function(p) p.Visible))
+        Assert.Equal({Editor.TabXML.SelectedTab}, Editor.TabXML.TabPages.Cast(Of Control).Where(Function(p) p.Visible))
     End Sub
 
     <Fact>
     Public Sub SavingWritesTheEditedText()
         Load("order.xml", Order("2"))
         glbFileChanged = False
-        atn.rchTextBox.Text = atn.rchTextBox.Text.Replace("pen", "ink")
+        Editor.rchTextBox.Text = Editor.rchTextBox.Text.Replace("pen", "ink")
         Assert.True(glbFileChanged)
-        atn.Save(dir & "out.xml")
+        Editor.Save(dir & "out.xml")
         Assert.Contains("<item>ink</item>", File.ReadAllText(dir & "out.xml"))
     End Sub
 
     <Fact>
     Public Sub SavingAfterAGridEditWritesTheData()
         OrderTableInGrid()
-        atn.DGXML(0, 1) = "7"
-        atn.DGXML.CurrentCell = New DataGridCell(0, 0)
-        atn.Save(dir & "out.xml")
+        Editor.DGXML(0, 1) = "7"
+        Editor.DGXML.CurrentCell = New DataGridCell(0, 0)
+        Editor.Save(dir & "out.xml")
         Dim saved As String = File.ReadAllText(dir & "out.xml")
         Assert.StartsWith("<?xml version=""1.0"" encoding=""UTF-8""?>", saved)
         Assert.Contains("<qty>7</qty>", saved)
@@ -152,13 +152,13 @@ Public Class XMLViewTests
     <Fact>
     Public Sub SavingAfterATreeEditKeepsThePrologComment()
         Load("order.xml", Order("2").Replace("?>", "?>" & vbLf & "<!-- my order -->"))
-        Dim tree As DBTreeView = atn.XMLTrVw
+        Dim tree As DBTreeView = Editor.XMLTrVw
         Dim qty As TreeNode = tree.DBtrVw.Nodes(0).Nodes(2).Nodes(1)
         tree.DBtrVw.SelectedNode = qty
         tree.StartNodeEdit(qty)
         tree.TreeTextBox.Text = "5"
         Raise(tree.TreeTextBox, "KeyDown", New KeyEventArgs(Keys.Enter))
-        atn.Save(dir & "out.xml")
+        Editor.Save(dir & "out.xml")
         Dim doc As New Xml.XmlDocument
         doc.Load(dir & "out.xml")
         Assert.Equal("my order", doc.SelectSingleNode("/comment()").Value.Trim)
@@ -168,94 +168,94 @@ Public Class XMLViewTests
     <Fact>
     Public Sub SavingDuringAGridCellEditWritesTheTypedValue()
         OrderTableInGrid()
-        atn.DGXML.Focus()
-        atn.DGXML.CurrentCell = New DataGridCell(0, 1)
+        Editor.DGXML.Focus()
+        Editor.DGXML.CurrentCell = New DataGridCell(0, 1)
         Application.DoEvents()
-        Dim cell As TextBox = atn.DGXML.Controls.OfType(Of TextBox).Single(Function(t) t.Visible)
+        Dim cell As TextBox = Editor.DGXML.Controls.OfType(Of TextBox).Single(Function(t) t.Visible)
         Raise(cell, "KeyPress", New KeyPressEventArgs("9"c))
         cell.Text = "9"
-        atn.Save(dir & "out.xml")
+        Editor.Save(dir & "out.xml")
         Assert.Contains("<qty>9</qty>", File.ReadAllText(dir & "out.xml"))
     End Sub
 
     <Fact>
     Public Sub AnInlineSchemaIsSavedWithTheData()
         IntegerTableInGrid("shop.xml", "item", "qty", 2)
-        atn.DGXML(0, 0) = 3
-        atn.DGXML.CurrentCell = New DataGridCell(1, 0)
-        atn.Save(dir & "shop.xml")
-        atn.PopulateTabs(dir & "shop.xml", 0, "")
-        Assert.Equal(GetType(Integer), atn.XMLTrVw.DataSet.Tables("item").Columns("qty").DataType)
-        Assert.Equal(3, atn.XMLTrVw.DataSet.Tables("item").Rows(0)("qty"))
+        Editor.DGXML(0, 0) = 3
+        Editor.DGXML.CurrentCell = New DataGridCell(1, 0)
+        Editor.Save(dir & "shop.xml")
+        Editor.PopulateTabs(dir & "shop.xml", 0, "")
+        Assert.Equal(GetType(Integer), Editor.XMLTrVw.DataSet.Tables("item").Columns("qty").DataType)
+        Assert.Equal(3, Editor.XMLTrVw.DataSet.Tables("item").Rows(0)("qty"))
     End Sub
 
     <Fact>
     Public Sub ValidationListsTheErrorsOfAnInvalidDocument()
         File.WriteAllText(dir & "order.xsd", Xsd)
         Load("good.xml", Order("2"))
-        atn.MenuEditValidate.PerformClick()
+        Editor.MenuEditValidate.PerformClick()
         Assert.Contains("is valid", Errors())
         Load("bad.xml", Order("2").Replace("<item>pen</item>", "").Replace("<order ", "<order a=""1"" "))
-        atn.MenuEditValidate.PerformClick()
+        Editor.MenuEditValidate.PerformClick()
         Assert.Contains("qty", Errors())
         Assert.Contains("'a'", Errors())
         Assert.DoesNotContain("is valid", Errors())
         ' Every message shows in the bottom panel.
         Application.DoEvents()
-        Assert.InRange(atn.ErrorListBox.GetItemRectangle(1).Bottom, 1, atn.ErrorListBox.ClientSize.Height)
+        Assert.InRange(Editor.ErrorListBox.GetItemRectangle(1).Bottom, 1, Editor.ErrorListBox.ClientSize.Height)
     End Sub
 
     <Fact>
     Public Sub ValidatingAgainstAMissingSchemaOnlyListsIt()
         Load("order.xml", Order("2", "missing.xsd"))
-        atn.MenuEditValidate.PerformClick()
+        Editor.MenuEditValidate.PerformClick()
         Assert.Contains("missing.xsd", Errors())
-        Assert.Contains("<qty>2</qty>", atn.rchTextBox.Text)
+        Assert.Contains("<qty>2</qty>", Editor.rchTextBox.Text)
     End Sub
 
     <Fact>
     Public Sub TextToolsEditTheText()
         Load("order.xml", Order("2"))
-        Dim box As RichTextBox = atn.rchTextBox
+        Dim box As RichTextBox = Editor.rchTextBox
         Dim start As Integer = box.Text.IndexOf("pen")
         box.Select(start, 3)
-        atn.MenuEditCut.PerformClick()
+        Editor.MenuEditCut.PerformClick()
         Assert.DoesNotContain("pen", box.Text)
-        atn.MenuEditUndo.PerformClick()
+        Editor.MenuEditUndo.PerformClick()
         Assert.Contains("<item>pen</item>", box.Text)
         box.Select(start, 3)
-        atn.MenuEditCopy.PerformClick()
+        Editor.MenuEditCopy.PerformClick()
         box.Select(box.Text.IndexOf("2</qty>"), 1)
-        atn.MenuEditPaste.PerformClick()
+        Editor.MenuEditPaste.PerformClick()
         Assert.Contains("<qty>pen</qty>", box.Text)
         ' Complete tag after an opening tag, then indent its line.
         box.Text = "<a>" & vbLf & "<item>"
         box.Select(box.TextLength, 0)
-        Raise(atn.btnComplTag, "Click", EventArgs.Empty)
+        Raise(Editor.btnComplTag, "Click", EventArgs.Empty)
         Assert.Equal("<a>" & vbLf & "<item></item>" & vbLf, box.Text)
         box.Select(0, 0)
-        Raise(atn.btnIncrIntd, "Click", EventArgs.Empty)
+        Raise(Editor.btnIncrIntd, "Click", EventArgs.Empty)
         Assert.StartsWith("    <a>", box.Text)
-        Assert.Equal("Ln 1", atn.lblLineNumber.Text)
+        Assert.Equal("Ln 1", Editor.lblLineNumber.Text)
         ' The tag's name ends at its ">", whatever its content holds after it.
         box.Text = "<a>some text"
         box.Select(box.TextLength, 0)
-        Raise(atn.btnComplTag, "Click", EventArgs.Empty)
+        Raise(Editor.btnComplTag, "Click", EventArgs.Empty)
         Assert.Equal("<a>some text</a>" & vbLf, box.Text)
     End Sub
 
     <Fact>
     Public Sub EachLineNumberStandsBesideTheFirstRowOfItsLine()
         Load("long.xml", "<a>" & vbLf & "<b>" & String.Join(" ", Enumerable.Repeat("word", 200)) & "</b>" & vbLf & "</a>")
-        atn.TabXML.SelectedTab = atn.Tab2
+        Editor.TabXML.SelectedTab = Editor.Tab2
         Application.DoEvents()
-        Dim box As RichTextBox = atn.rchTextBox
+        Dim box As RichTextBox = Editor.rchTextBox
         Dim h As Integer = box.Font.Height
         Dim second As Integer = box.GetPositionFromCharIndex(box.Text.IndexOf("<b>")).Y
         Dim last As Integer = box.GetPositionFromCharIndex(box.Text.IndexOf("</a>")).Y
         Assert.True(last - second > 2 * h)
-        Using shot As New Bitmap(atn.lineNumbersForRichText1.Width, atn.lineNumbersForRichText1.Height)
-            atn.lineNumbersForRichText1.DrawToBitmap(shot, New Rectangle(Point.Empty, shot.Size))
+        Using shot As New Bitmap(Editor.lineNumbersForRichText1.Width, Editor.lineNumbersForRichText1.Height)
+            Editor.lineNumbersForRichText1.DrawToBitmap(shot, New Rectangle(Point.Empty, shot.Size))
             Dim inked = Function(top As Integer, bottom As Integer) Enumerable.Range(top, bottom - top).Any(Function(y) Enumerable.Range(0, shot.Width).Any(Function(x) shot.GetPixel(x, y).GetBrightness < 0.5))
             ' Number 2 beside the long line's first row, none beside its wrapped rows, 3 beside the last line.
             Assert.True(inked(second, second + h))
@@ -267,42 +267,42 @@ Public Class XMLViewTests
     <Fact>
     Public Sub ToolbarCutCopyAndPasteEditTheSelection()
         Load("order.xml", Order("2"))
-        Dim box As RichTextBox = atn.rchTextBox
+        Dim box As RichTextBox = Editor.rchTextBox
         ' The user selects with the mouse; releasing it enables the buttons.
         Dim pick As Action(Of String, Integer) = Sub(text, length)
                                                      box.Select(box.Text.IndexOf(text), length)
                                                      Raise(box, "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
                                                  End Sub
         pick("pen", 3)
-        Raise(atn.btnCopy, "Click", EventArgs.Empty)
+        Raise(Editor.btnCopy, "Click", EventArgs.Empty)
         pick("2</qty>", 1)
-        Raise(atn.btnPaste, "Click", EventArgs.Empty)
+        Raise(Editor.btnPaste, "Click", EventArgs.Empty)
         Assert.Contains("<qty>pen</qty>", box.Text)
         pick("pen", 3)
-        Raise(atn.btnCut, "Click", EventArgs.Empty)
+        Raise(Editor.btnCut, "Click", EventArgs.Empty)
         Assert.Contains("<item></item>", box.Text)
     End Sub
 
     ''' <summary>Types typed before the end tag on the text page and opens List Members.</summary>
     Private Function ListMembersAfter(ByVal typed As String) As RichTextBox
         Load("order.xml", Order("2"))
-        atn.TabXML.SelectedTab = atn.Tab2
-        Dim box As RichTextBox = atn.rchTextBox
+        Editor.TabXML.SelectedTab = Editor.Tab2
+        Dim box As RichTextBox = Editor.rchTextBox
         box.Focus()
         box.Select(box.Text.IndexOf("</order>"), 0)
         box.SelectedText = typed
-        Raise(atn.btnListMbrs, "Click", EventArgs.Empty)
+        Raise(Editor.btnListMbrs, "Click", EventArgs.Empty)
         Application.DoEvents()
-        Assert.True(atn.lstbxHints.Visible)
+        Assert.True(Editor.lstbxHints.Visible)
         Return box
     End Function
 
     <Fact>
     Public Sub ListMembersStaysUpUntilAnEntryIsPicked()
         Dim box As RichTextBox = ListMembersAfter("<xsl:te")
-        Assert.Equal("<xsl:template match="""" name="""" priority="""" mode=""""></xsl:template>", atn.lstbxHints.SelectedItem)
-        Raise(atn.lstbxHints, "DoubleClick", EventArgs.Empty)
-        Assert.False(atn.lstbxHints.Visible)
+        Assert.Equal("<xsl:template match="""" name="""" priority="""" mode=""""></xsl:template>", Editor.lstbxHints.SelectedItem)
+        Raise(Editor.lstbxHints, "DoubleClick", EventArgs.Empty)
+        Assert.False(Editor.lstbxHints.Visible)
         Assert.Contains("  <qty>2</qty>" & vbLf & "<xsl:template match", box.Text)
     End Sub
 
@@ -310,22 +310,22 @@ Public Class XMLViewTests
     Public Sub EnterOnListMembersWithNoEntrySelectedInsertsNothing()
         Dim box As RichTextBox = ListMembersAfter("<Item")
         Dim before As String = box.Text
-        Assert.Equal(-1, atn.lstbxHints.SelectedIndex)
-        Raise(atn.lstbxHints, "KeyDown", New KeyEventArgs(Keys.Enter))
+        Assert.Equal(-1, Editor.lstbxHints.SelectedIndex)
+        Raise(Editor.lstbxHints, "KeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Equal(before, box.Text)
     End Sub
 
     <Fact>
     Public Sub ThePointerOverAnXsdsTextMovesTheTreeSelectionAndLeavesTheFocus()
         Load("order.xsd", Xsd)
-        atn.TabXML.SelectedTab = atn.Tab2
-        Dim box As RichTextBox = atn.rchTextBox
+        Editor.TabXML.SelectedTab = Editor.Tab2
+        Dim box As RichTextBox = Editor.rchTextBox
         box.Focus()
         box.Select(box.Text.IndexOf("name=""qty"""), 0)
         Raise(box, "MouseEnter", EventArgs.Empty)
         Raise(box, "MouseMove", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
         Assert.True(box.Focused)
-        Assert.Equal("qty", atn.tvSchema.SelectedNode.Text)
+        Assert.Equal("qty", Editor.tvSchema.SelectedNode.Text)
     End Sub
 
     ''' <summary>Answers the find dialog that button opens with the texts, then presses go.</summary>
@@ -342,11 +342,11 @@ Public Class XMLViewTests
     <Fact>
     Public Sub FindAndReplaceWorkOnTheText()
         Load("order.xml", Order("2"))
-        atn.rchTextBox.Select(0, 0)
-        FindWith(atn.btnFind, "item", Function(f) f.btnFind)
-        Assert.Equal("item", atn.rchTextBox.SelectedText)
-        FindWith(atn.btnReplace, "pen", Function(f) f.btnReplaceAll, "ink")
-        Assert.Contains("<item>ink</item>", atn.rchTextBox.Text)
+        Editor.rchTextBox.Select(0, 0)
+        FindWith(Editor.btnFind, "item", Function(f) f.btnFind)
+        Assert.Equal("item", Editor.rchTextBox.SelectedText)
+        FindWith(Editor.btnReplace, "pen", Function(f) f.btnReplaceAll, "ink")
+        Assert.Contains("<item>ink</item>", Editor.rchTextBox.Text)
     End Sub
 
     <Fact>
@@ -357,9 +357,9 @@ Public Class XMLViewTests
                      u.ComboBox1.Text = "UTF-16"
                      u.btnOk.PerformClick()
                  End Sub)
-        Raise(atn.btnUtf, "Click", EventArgs.Empty)
-        Assert.StartsWith("<?xml version=""1.0"" encoding=""UTF-16""?>", atn.rchTextBox.Text)
-        atn.Save(dir & "out.xml")
+        Raise(Editor.btnUtf, "Click", EventArgs.Empty)
+        Assert.StartsWith("<?xml version=""1.0"" encoding=""UTF-16""?>", Editor.rchTextBox.Text)
+        Editor.Save(dir & "out.xml")
         Dim bytes As Byte() = File.ReadAllBytes(dir & "out.xml")
         Assert.Equal(&HFF, bytes(0))
         Assert.Equal(&HFE, bytes(1))
@@ -367,77 +367,77 @@ Public Class XMLViewTests
         doc.Load(dir & "out.xml")
         Assert.Equal("2", doc.SelectSingleNode("/order/qty").InnerText)
         ' Opened again, the UTF-16 text shows as it is on disk and is saved unchanged byte for byte.
-        atn.PopulateTabs(dir & "out.xml", 0, "")
-        Assert.StartsWith("<?xml version=""1.0"" encoding=""UTF-16""?>" & vbLf & "<order", atn.rchTextBox.Text)
-        atn.Save(dir & "again.xml")
+        Editor.PopulateTabs(dir & "out.xml", 0, "")
+        Assert.StartsWith("<?xml version=""1.0"" encoding=""UTF-16""?>" & vbLf & "<order", Editor.rchTextBox.Text)
+        Editor.Save(dir & "again.xml")
         Assert.Equal(bytes, File.ReadAllBytes(dir & "again.xml"))
         ' A file without declaration opened after the UTF-16 one, or a text file, shows as it is.
         Load("plain.xml", "<a>b</a>")
-        Assert.Equal("<a>b</a>", atn.rchTextBox.Text)
-        atn.PopulateTabs(dir & "out.xml", 0, "")
+        Assert.Equal("<a>b</a>", Editor.rchTextBox.Text)
+        Editor.PopulateTabs(dir & "out.xml", 0, "")
         Load("notes.txt", "just text")
-        Assert.Equal("just text", atn.rchTextBox.Text)
+        Assert.Equal("just text", Editor.rchTextBox.Text)
     End Sub
 
     <Fact>
     Public Sub ASchemaObjectIsSelectedRetypedAndDeleted()
         Load("order.xsd", Xsd)
-        Dim qty As TreeNode = atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(1)
+        Dim qty As TreeNode = Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(1)
         Assert.Equal("qty", qty.Text)
         ' The text follows the selection.
-        Raise(atn.tvSchema, "Click", EventArgs.Empty)
-        atn.tvSchema.SelectedNode = qty
-        Raise(atn.rchTextBox, "MouseLeave", EventArgs.Empty)
-        Assert.StartsWith("xs:element name=""qty""", atn.rchTextBox.SelectedText)
+        Raise(Editor.tvSchema, "Click", EventArgs.Empty)
+        Editor.tvSchema.SelectedNode = qty
+        Raise(Editor.rchTextBox, "MouseLeave", EventArgs.Empty)
+        Assert.StartsWith("xs:element name=""qty""", Editor.rchTextBox.SelectedText)
         ' The context menu offers Move Up, not Move Down, to the last of two.
-        Raise(atn.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
-        Assert.True(atn.MenuSchmMoveUp.Enabled And atn.MenuSchmDelete.Enabled)
-        Assert.False(atn.MenuSchmMoveDn.Enabled)
+        Raise(Editor.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
+        Assert.True(Editor.MenuSchmMoveUp.Enabled And Editor.MenuSchmDelete.Enabled)
+        Assert.False(Editor.MenuSchmMoveDn.Enabled)
         ' The properties window changes its type; the next selection writes it into the text.
-        atn.MenuSchmPrpt.PerformClick()
+        Editor.MenuSchmPrpt.PerformClick()
         Dim props As frmProperties = Application.OpenForms.OfType(Of frmProperties).Single
         Assert.Contains("xs:int", props.cbTypes.Items.Cast(Of String))
         props.cbTypes.SelectedItem = "xs:int"
-        atn.tvSchema.SelectedNode = atn.tvSchema.Nodes(0)
-        Assert.Contains("name=""qty"" type=""xs:int""", atn.rchTextBox.Text)
+        Editor.tvSchema.SelectedNode = Editor.tvSchema.Nodes(0)
+        Assert.Contains("name=""qty"" type=""xs:int""", Editor.rchTextBox.Text)
         ' Delete removes the object from the text and the tree.
-        qty = atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(1)
-        atn.tvSchema.SelectedNode = qty
-        atn.MenuSchmDelete.PerformClick()
-        Assert.DoesNotContain("qty", atn.rchTextBox.Text)
-        Assert.Equal(1, atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes.Count)
+        qty = Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(1)
+        Editor.tvSchema.SelectedNode = qty
+        Editor.MenuSchmDelete.PerformClick()
+        Assert.DoesNotContain("qty", Editor.rchTextBox.Text)
+        Assert.Equal(1, Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes.Count)
     End Sub
 
     <Fact>
     Public Sub AnUnprefixedSchemaAndAChoiceShowInTheSchemaTree()
         Load("plain.xsd", Xsd.Replace("xs:", "").Replace("xmlns:xs", "xmlns"))
-        Assert.Equal("order", atn.tvSchema.Nodes(0).Nodes(0).Text)
+        Assert.Equal("order", Editor.tvSchema.Nodes(0).Nodes(0).Text)
         Load("choice.xsd", Xsd.Replace("<xs:element name=""qty"" type=""xs:string""/>", "<xs:choice><xs:element name=""cash""/><xs:element name=""card""/></xs:choice>"))
-        Dim sequence As TreeNode = atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0)
+        Dim sequence As TreeNode = Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0)
         Assert.Equal({"item", "cash", "card"}, sequence.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
     End Sub
 
     <Fact>
     Public Sub TheSchemaMenuFollowsTheSelectionWhereverTheTreeIsScrolled()
         Load("order.xsd", Xsd)
-        Dim qty As TreeNode = atn.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(1)
-        Raise(atn.tvSchema, "Click", EventArgs.Empty)
-        atn.tvSchema.SelectedNode = qty
-        Raise(atn.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
+        Dim qty As TreeNode = Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(1)
+        Raise(Editor.tvSchema, "Click", EventArgs.Empty)
+        Editor.tvSchema.SelectedNode = qty
+        Raise(Editor.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
         ' With nothing selected, no edit is offered.
-        atn.tvSchema.SelectedNode = Nothing
-        Raise(atn.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
-        Assert.False(atn.MenuSchmMoveUp.Enabled Or atn.MenuSchmAdd.Enabled)
+        Editor.tvSchema.SelectedNode = Nothing
+        Raise(Editor.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
+        Assert.False(Editor.MenuSchmMoveUp.Enabled Or Editor.MenuSchmAdd.Enabled)
         ' Scrolled to the top of the tree, an object is still moved and deleted.
         host.Height = 130
         Application.DoEvents()
-        atn.tvSchema.SelectedNode = qty.PrevNode
-        atn.tvSchema.TopNode = qty.PrevNode
-        Assert.Same(qty.PrevNode, atn.tvSchema.TopNode)
-        Raise(atn.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
-        Assert.True(atn.MenuSchmMoveDn.Enabled And atn.MenuSchmDelete.Enabled)
-        atn.MenuSchmDelete.PerformClick()
-        Assert.DoesNotContain("item", atn.rchTextBox.Text)
+        Editor.tvSchema.SelectedNode = qty.PrevNode
+        Editor.tvSchema.TopNode = qty.PrevNode
+        Assert.Same(qty.PrevNode, Editor.tvSchema.TopNode)
+        Raise(Editor.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
+        Assert.True(Editor.MenuSchmMoveDn.Enabled And Editor.MenuSchmDelete.Enabled)
+        Editor.MenuSchmDelete.PerformClick()
+        Assert.DoesNotContain("item", Editor.rchTextBox.Text)
     End Sub
 
     <Fact>
@@ -449,30 +449,30 @@ Public Class XMLViewTests
                                         DialogDriver.Click(f, "btnFilter")
                                     End Sub)
             driver.On(Of frmFilterNumeric)(Sub(f) FilterTests.SetConditions(f, ">", "abc", "", ""))
-            Raise(atn.btnFilter, "Click", EventArgs.Empty)
+            Raise(Editor.btnFilter, "Click", EventArgs.Empty)
         End Using
-        Assert.Equal(2, CType(atn.DGXML.BindingContext(atn.DGXML.DataSource, "part"), CurrencyManager).Count)
+        Assert.Equal(2, CType(Editor.DGXML.BindingContext(Editor.DGXML.DataSource, "part"), CurrencyManager).Count)
         Assert.Contains("abc", Errors())
     End Sub
 
     <Fact>
     Public Sub GoingBackInTheGridNeverReachesAnEarlierFile()
         Load("books.xml", "<Library><book><title>A</title></book><book><title>B</title></book></Library>")
-        atn.TabXML.SelectedTab = atn.Tab4
-        atn.DGXML.NavigateTo(0, "book")
+        Editor.TabXML.SelectedTab = Editor.Tab4
+        Editor.DGXML.NavigateTo(0, "book")
         Load("plants.xml", "<Garden><plant><name>Fern</name></plant><plant><name>Moss</name></plant></Garden>")
-        atn.DGXML.NavigateTo(0, "plant")
-        atn.DGXML.NavigateBack()
-        atn.DGXML.NavigateBack()
-        Assert.Same(atn.XMLTrVw.DataSet, atn.DGXML.DataSource)
-        Assert.Equal("", atn.DGXML.DataMember)
+        Editor.DGXML.NavigateTo(0, "plant")
+        Editor.DGXML.NavigateBack()
+        Editor.DGXML.NavigateBack()
+        Assert.Same(Editor.XMLTrVw.DataSet, Editor.DGXML.DataSource)
+        Assert.Equal("", Editor.DGXML.DataMember)
     End Sub
 
     <Fact>
     Public Sub GridButtonsOpenTheGridDialogsTheExportAndTheXslSetup()
         OrderTableInGrid()
         Dim opened As New List(Of String)
-        For Each button As PictureBox In {atn.btnNewTbl, atn.btnTblDesign, atn.btnRship, atn.btnFilter, atn.btnPrintGrid, atn.btnConvert, atn.btnTreeXSL}
+        For Each button As PictureBox In {Editor.btnNewTbl, Editor.btnTblDesign, Editor.btnRship, Editor.btnFilter, Editor.btnPrintGrid, Editor.btnConvert, Editor.btnTreeXSL}
             OnDialog(Sub(f)
                          opened.Add(f.GetType.Name)
                          f.Close()
@@ -483,7 +483,7 @@ Public Class XMLViewTests
         ' The print dialog's document draws the grid.
         Using page As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(page)
             Dim e As New Drawing.Printing.PrintPageEventArgs(g, New Rectangle(50, 50, 750, 1000), New Rectangle(0, 0, 850, 1100), Nothing)
-            Raise(atn.PrintDialog1.Document, "PrintPage", e)
+            Raise(Editor.PrintDialog1.Document, "PrintPage", e)
             Assert.False(e.HasMorePages)
         End Using
     End Sub

@@ -423,8 +423,6 @@ Public NotInheritable Class Glob
         End Set
     End Property
 
-
-
 End Class
 
 ''' <summary>
