@@ -182,11 +182,11 @@ Public Class NumericTextBox
     ''' </summary>
     Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
 
-        ControlLostFocus(Me, e)
+        CheckLimits(Me, e)
         MyBase.OnKeyUp(e)
     End Sub
 
-    Private Sub ControlLostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CheckLimits(ByVal sender As Object, ByVal e As EventArgs)
         Try
             ' The warning waits until the text is at least as long as the minimum. With MinValue
             ' 100, "50" gives no warning, but "050" does.
@@ -228,8 +228,8 @@ Public Class NumericTextBox
         Public iStartSelection As Integer
         Public iLastEnd As Integer
         Public bLastCTRLPressed As Boolean
-        Public Sub New(ByVal String1 As Integer)
-            iLast = String1
+        Public Sub New(ByVal Value As Integer)
+            iLast = Value
         End Sub
 
     End Structure
