@@ -30,15 +30,15 @@ Public Class DateTimeTextBox
         End Sub
     End Structure
     Private Structure BlockString
-        Dim String1 As String
+        Dim Text As String
         Dim BackColor As Color
         Dim ForeColor As Color
         Dim ColorBool As Boolean
         Dim Width As Integer
         Dim Height As Integer
         Dim font As Boolean
-        Public Sub New(ByVal String1 As String)
-            Me.String1 = String1
+        Public Sub New(ByVal Text As String)
+            Me.Text = Text
         End Sub
 
     End Structure
@@ -368,10 +368,10 @@ Public Class DateTimeTextBox
         End Try
     End Sub
     Private Function DefineBlock(ByVal [String] As String) As BlockString
-        ' Callers read only String1.
+        ' Callers read only Text.
         Dim myBlock As New BlockString([String])
         With myBlock
-            .String1 = [String]
+            .Text = [String]
             .BackColor = Me.BackColor
             .ForeColor = Me.ForeColor
             .ColorBool = True
@@ -426,8 +426,8 @@ Public Class DateTimeTextBox
             Me.Text = ""
             textLen = 0
         End If
-        If Char.IsDigit(e.KeyChar) Or e.KeyChar.ToString = _DelimiterChar Or e.KeyChar = ChrW(8) Then
-            If e.KeyChar <> ChrW(8) Then
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar.ToString = _DelimiterChar Or e.KeyChar = ControlChars.Back Then
+            If e.KeyChar <> ControlChars.Back Then
                 If e.KeyChar.ToString <> _DelimiterChar Then
                     If textLen >= MinLength And Me.SelectedText <> Me.Text Then
                         ' On an already full 12-hour entry, a digit typed one character after a
@@ -490,11 +490,11 @@ Public Class DateTimeTextBox
                                         ' becomes "02:5". 12-hour: "17" becomes "01:07" and "13"
                                         ' becomes "01:3".
                                         If CInt(Me.Text) > (IIf(_Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMM24, 25, 15)) And secondDigitHigh Then
-                                            Me.Text = mytb.String1.Insert(2, _DelimiterChar & "0")
+                                            Me.Text = mytb.Text.Insert(2, _DelimiterChar & "0")
                                             SegmentIndex.Value = SegmentIndex.Value + 1
                                             If _Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMMSS12 Then Me.AppendText(_DelimiterChar)
                                         Else
-                                            Me.Text = mytb.String1.Insert(2, _DelimiterChar)
+                                            Me.Text = mytb.Text.Insert(2, _DelimiterChar)
                                             Me.AppendText("")
                                         End If
                                         SegmentIndex.Value = SegmentIndex.Value + 1
@@ -510,9 +510,9 @@ Public Class DateTimeTextBox
                                         If CInt(strNew) > 59 Then
                                             Dim mytb As BlockString = DefineBlock(Me.Text.Insert(3, "0"))
                                             If _Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMMSS12 Then
-                                                Me.Text = mytb.String1.Insert(5, _DelimiterChar)
+                                                Me.Text = mytb.Text.Insert(5, _DelimiterChar)
                                             ElseIf _Stencil = Stencils.HHMM24 Or _Stencil = Stencils.HHMM12 Then
-                                                Me.Text = mytb.String1.Insert(5, "")
+                                                Me.Text = mytb.Text.Insert(5, "")
                                             End If
                                             Me.AppendText("")
                                         ElseIf _Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMMSS12 Then
@@ -547,7 +547,7 @@ Public Class DateTimeTextBox
                     ' whole text.
                     Dim mytb As BlockString = DefineBlock(IIf(LastDel = -1, Me.Text.Substring(LastDel + 1), Me.Text))
                     If CaretInSegment.Value = 1 Then
-                        Me.Text = mytb.String1.Insert(LastDel + 1, "0")
+                        Me.Text = mytb.Text.Insert(LastDel + 1, "0")
                         Me.AppendText(_DelimiterChar)
                         SegmentIndex.Value = SegmentIndex.Value + 1
                         e.Handled = True
@@ -618,8 +618,8 @@ Public Class DateTimeTextBox
             Me.Text = ""
             textLen = 0
         End If
-        If Char.IsDigit(e.KeyChar) Or e.KeyChar.ToString = _DelimiterChar Or e.KeyChar = ChrW(8) Then
-            If e.KeyChar <> ChrW(8) Then
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar.ToString = _DelimiterChar Or e.KeyChar = ControlChars.Back Then
+            If e.KeyChar <> ControlChars.Back Then
                 If textLen >= MinLength And Me.SelectedText <> Me.Text Then
                     e.Handled = True
                 Else
@@ -662,11 +662,11 @@ Public Class DateTimeTextBox
                                         Dim mytb As BlockString = DefineBlock(Me.Text.Insert(5, "0"))
 
                                         If CInt(strNew.Substring(1, 1)) > 3 Then
-                                            Me.Text = mytb.String1.Insert(7, _DelimiterChar & "0")
+                                            Me.Text = mytb.Text.Insert(7, _DelimiterChar & "0")
                                             SegmentIndex.Value = SegmentIndex.Value + 1
                                             Me.AppendText("")
                                         Else
-                                            Me.Text = mytb.String1.Insert(7, _DelimiterChar)
+                                            Me.Text = mytb.Text.Insert(7, _DelimiterChar)
                                             SegmentIndex.Value = SegmentIndex.Value + 1
                                             Me.AppendText("")
                                         End If
@@ -684,7 +684,7 @@ Public Class DateTimeTextBox
                                         ' tooltip, and the digits stay.
                                         If (CInt(Microsoft.VisualBasic.Mid(strNew, 1, 1))) > 3 Then
                                             Dim mytb As BlockString = DefineBlock(Me.Text.Insert(8, "0"))
-                                            Me.Text = mytb.String1.Insert(8, "")
+                                            Me.Text = mytb.Text.Insert(8, "")
                                             SegmentIndex.Value = SegmentIndex.Value + 1
                                         End If
                                         Dim temp As String
@@ -730,11 +730,11 @@ Public Class DateTimeTextBox
                                 If CaretInSegment.Value > 1 And CaretInSegment.Value < 5 Then
                                     Dim mytb As BlockString = DefineBlock(IIf(LastDel = -1, Me.Text.Substring(LastDel + 1), Me.Text))
                                     If CaretInSegment.Value = 2 Then
-                                        Me.Text = mytb.String1.Insert(LastDel + 1, "200")
+                                        Me.Text = mytb.Text.Insert(LastDel + 1, "200")
                                     ElseIf CaretInSegment.Value = 3 Then
-                                        Me.Text = mytb.String1.Insert(LastDel + 1, IIf(CInt(mytb.String1) > 29, "19", "20"))
+                                        Me.Text = mytb.Text.Insert(LastDel + 1, IIf(CInt(mytb.Text) > 29, "19", "20"))
                                     ElseIf CaretInSegment.Value = 4 Then
-                                        Me.Text = mytb.String1.Insert(LastDel + 1, IIf(CInt(mytb.String1) > 300, "1", "2"))
+                                        Me.Text = mytb.Text.Insert(LastDel + 1, IIf(CInt(mytb.Text) > 300, "1", "2"))
                                     End If
                                     Me.AppendText(_DelimiterChar)
                                     SegmentIndex.Value = SegmentIndex.Value + 1
@@ -786,8 +786,8 @@ Public Class DateTimeTextBox
             Me.Text = ""
             textLen = 0
         End If
-        If Char.IsDigit(e.KeyChar) Or e.KeyChar.ToString = _DelimiterChar Or e.KeyChar = ChrW(8) Then
-            If e.KeyChar <> ChrW(8) Then
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar.ToString = _DelimiterChar Or e.KeyChar = ControlChars.Back Then
+            If e.KeyChar <> ControlChars.Back Then
                 If textLen >= MinLength And Me.SelectedText <> Me.Text Then
                     e.Handled = True
                 Else
@@ -832,11 +832,11 @@ Public Class DateTimeTextBox
                                                     secondDigitHigh = False
                                                 End Try
                                                 If CInt(Me.Text) > 13 And secondDigitHigh Then
-                                                    Me.Text = mytb.String1.Insert(2, _DelimiterChar & "0")
+                                                    Me.Text = mytb.Text.Insert(2, _DelimiterChar & "0")
                                                     SegmentIndex.Value = SegmentIndex.Value + 1
                                                     Me.AppendText(_DelimiterChar)
                                                 Else
-                                                    Me.Text = mytb.String1.Insert(2, _DelimiterChar)
+                                                    Me.Text = mytb.Text.Insert(2, _DelimiterChar)
                                                     Me.AppendText("")
                                                 End If
                                                 SegmentIndex.Value = SegmentIndex.Value + 1
@@ -849,7 +849,7 @@ Public Class DateTimeTextBox
                                             ' 3 was already padded before reaching here.
                                             If CInt(Me.Text) > 31 Or ((CInt(Me.Text.Substring(0, 1))) > 3) Then
                                                 Dim mytb As BlockString = DefineBlock(Me.Text.Insert(0, "0"))
-                                                Me.Text = mytb.String1.Insert(2, _DelimiterChar)
+                                                Me.Text = mytb.Text.Insert(2, _DelimiterChar)
                                                 Me.AppendText("")
                                                 SegmentIndex.Value = SegmentIndex.Value + 1
                                             Else
@@ -877,7 +877,7 @@ Public Class DateTimeTextBox
                                                 ' starts the year.
                                                 If (CInt(strNew)) > 12 Then
                                                     Dim mytb As BlockString = DefineBlock(Me.Text.Insert(3, "0"))
-                                                    Me.Text = mytb.String1.Insert(5, _DelimiterChar)
+                                                    Me.Text = mytb.Text.Insert(5, _DelimiterChar)
                                                     Me.AppendText("")
                                                     SegmentIndex.Value = SegmentIndex.Value + 1
                                                 Else
@@ -933,7 +933,7 @@ Public Class DateTimeTextBox
                             ' A delimiter typed with an empty segment before the caret puts a 0
                             ' just after the last delimiter and appends another delimiter.
                             If CaretInSegment.Value = 1 Then
-                                Me.Text = mytb.String1.Insert(LastDel + 1, "0")
+                                Me.Text = mytb.Text.Insert(LastDel + 1, "0")
                                 Me.AppendText(_DelimiterChar)
                                 SegmentIndex.Value = SegmentIndex.Value + 1
                                 e.Handled = True
