@@ -24,18 +24,18 @@ Public Class frmFilterDate
         ComboBox2.Items.Add("<>")
         If Xpresn <> "" Then
             'processa expressão passada para o form
-            Dim xtmp As String
-            If InStr(Xpresn, AppText.Literals.JoinCheckFirst) > 0 Then
-                xtmp = Mid(Xpresn, 1, InStr(Xpresn, AppText.Literals.JoinCutFirst) - 1)
+            Dim condition As String
+            If InStr(Xpresn, AppText.Literals.ConditionJoiner) > 0 Then
+                condition = Mid(Xpresn, 1, InStr(Xpresn, AppText.Literals.ConditionJoiner) - 1)
             Else
-                xtmp = Xpresn
+                condition = Xpresn
             End If
-            ComboBox1.Text = Mid(xtmp, 1, InStr(xtmp, "^|^") - 1)
-            TextBox1.Text = Replace(Mid(xtmp, InStr(xtmp, "^|^") + 3), "'", "")
-            If InStr(Xpresn, AppText.Literals.JoinCheckSecond) > 0 Then
-                xtmp = Mid(Xpresn, InStr(Xpresn, AppText.Literals.JoinSkipSecond) + 5)
-                ComboBox2.Text = Mid(xtmp, 1, InStr(xtmp, "^|^") - 1)
-                TextBox2.Text = Replace(Mid(xtmp, InStr(xtmp, "^|^") + 3), "'", "")
+            ComboBox1.Text = Mid(condition, 1, InStr(condition, "^|^") - 1)
+            TextBox1.Text = Replace(Mid(condition, InStr(condition, "^|^") + 3), "'", "")
+            If InStr(Xpresn, AppText.Literals.ConditionJoiner) > 0 Then
+                condition = Mid(Xpresn, InStr(Xpresn, AppText.Literals.ConditionJoiner) + 5)
+                ComboBox2.Text = Mid(condition, 1, InStr(condition, "^|^") - 1)
+                TextBox2.Text = Replace(Mid(condition, InStr(condition, "^|^") + 3), "'", "")
             End If
         End If
     End Sub

@@ -5,7 +5,7 @@ Public Class frmFilterNumeric
 
     Private Sub frmFilterNumeric_Load(ByVal sender As System.Object, _
       ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim fld As String
+        Dim condition As String
 
         ComboBox1.Items.Add("=")
         ComboBox1.Items.Add("<")
@@ -23,19 +23,19 @@ Public Class frmFilterNumeric
 
         If Xpresn <> "" Then
 
-            If InStr(Xpresn, AppText.Literals.JoinCheckFirst) > 0 Then
-                fld = Mid(Xpresn, 1, InStr(Xpresn, AppText.Literals.JoinCutFirst) - 1)
+            If InStr(Xpresn, AppText.Literals.ConditionJoiner) > 0 Then
+                condition = Mid(Xpresn, 1, InStr(Xpresn, AppText.Literals.ConditionJoiner) - 1)
             Else
-                fld = Xpresn
+                condition = Xpresn
             End If
 
-            ComboBox1.Text = Mid(fld, 1, InStr(fld, "^|^") - 1)
-            TextBox1.Text = Mid(fld, InStr(fld, "^|^") + 3)
+            ComboBox1.Text = Mid(condition, 1, InStr(condition, "^|^") - 1)
+            TextBox1.Text = Mid(condition, InStr(condition, "^|^") + 3)
 
-            If InStr(Xpresn, AppText.Literals.JoinCheckSecond) > 0 Then
-                fld = Mid(Xpresn, InStr(Xpresn, AppText.Literals.JoinSkipSecond) + 5)
-                ComboBox2.Text = Mid(fld, 1, InStr(fld, "^|^") - 1)
-                TextBox2.Text = Mid(fld, InStr(fld, "^|^") + 3)
+            If InStr(Xpresn, AppText.Literals.ConditionJoiner) > 0 Then
+                condition = Mid(Xpresn, InStr(Xpresn, AppText.Literals.ConditionJoiner) + 5)
+                ComboBox2.Text = Mid(condition, 1, InStr(condition, "^|^") - 1)
+                TextBox2.Text = Mid(condition, InStr(condition, "^|^") + 3)
             End If
 
         End If
