@@ -76,15 +76,15 @@ Public Class DataGridComboBox
 #End Region
 
     Private Structure DataGridComboBoxPropertyStruct
-        Public String1 As String
+        Public Text As String
         Public DisplayMemberColor As Color
         Public ValueMemberColor As Color
         Public SearchComplete As Boolean
         Public counter1 As Integer
         Public StringLengthCounter As Integer
         Public DictionaryOpened As Boolean
-        Public Sub New(ByVal String1 As String)
-            Me.String1 = String1
+        Public Sub New(ByVal Text As String)
+            Me.Text = Text
         End Sub
     End Structure
     Private Structure DataGridComboBoxPropertyStructCount
@@ -135,12 +135,12 @@ Public Class DataGridComboBox
             Try
                 cb = CType(sender, ComboBox)
                 With cb
-                    property1.String1 = .Text
+                    property1.Text = .Text
                     CursorPos = .SelectionStart
                     If CursorPos <> 0 Then
                         SearchComplete = False
-                        For SearchCounter.Value = 0 To CInt(TblLoaded.Rows.Count - 1)
-                            If CBool(IIf(CaseSensitiveSearch = True, Mid(TblLoaded.Rows(SearchCounter.Value).Item(.DisplayMember).ToString, 1, CursorPos) = Mid(property1.String1, 1, CursorPos), UCase(Mid(TblLoaded.Rows(SearchCounter.Value).Item(.DisplayMember).ToString, 1, CursorPos)) = UCase(Mid(property1.String1, 1, CursorPos)))) Then
+                        For SearchCounter.Value = 0 To TblLoaded.Rows.Count - 1
+                            If CBool(IIf(CaseSensitiveSearch = True, Mid(TblLoaded.Rows(SearchCounter.Value).Item(.DisplayMember).ToString, 1, CursorPos) = Mid(property1.Text, 1, CursorPos), UCase(Mid(TblLoaded.Rows(SearchCounter.Value).Item(.DisplayMember).ToString, 1, CursorPos)) = UCase(Mid(property1.Text, 1, CursorPos)))) Then
                                 .Text = TblLoaded.Rows(SearchCounter.Value).Item(.DisplayMember).ToString
                                 .SelectionStart = CursorPos
                                 SearchComplete = True
@@ -148,7 +148,7 @@ Public Class DataGridComboBox
                             End If
                         Next
                         If SearchComplete = False Then
-                            .Text = Mid(property1.String1, 1, CursorPos - 1) & Mid(property1.String1, CursorPos + 1)
+                            .Text = Mid(property1.Text, 1, CursorPos - 1) & Mid(property1.Text, CursorPos + 1)
                             .SelectionStart = CursorPos - 1
                         End If
                     End If
