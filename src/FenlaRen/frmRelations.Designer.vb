@@ -15,7 +15,7 @@ Partial Class frmRelations
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents menuTreeAdd As System.Windows.Forms.MenuItem
-    Friend WithEvents menuTreeItem As System.Windows.Forms.MenuItem
+    Friend WithEvents menuTreeSeparator As System.Windows.Forms.MenuItem
     Friend WithEvents menuTreeDesign As System.Windows.Forms.MenuItem
     Friend WithEvents menuTreeDelete As System.Windows.Forms.MenuItem
     Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
@@ -34,7 +34,7 @@ Partial Class frmRelations
         Me.menuTree = New System.Windows.Forms.ContextMenu()
         Me.menuTreeDesign = New System.Windows.Forms.MenuItem()
         Me.menuTreeAdd = New System.Windows.Forms.MenuItem()
-        Me.menuTreeItem = New System.Windows.Forms.MenuItem()
+        Me.menuTreeSeparator = New System.Windows.Forms.MenuItem()
         Me.menuTreeDelete = New System.Windows.Forms.MenuItem()
         Me.TreeView1 = New System.Windows.Forms.TreeView()
         Me.Panel1 = New System.Windows.Forms.Panel()
@@ -45,13 +45,13 @@ Partial Class frmRelations
         '
         'menuTree
         '
-        Me.menuTree.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.menuTreeDesign, Me.menuTreeAdd, Me.menuTreeItem, Me.menuTreeDelete})
+        Me.menuTree.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.menuTreeDesign, Me.menuTreeAdd, Me.menuTreeSeparator, Me.menuTreeDelete})
         Me.menuTreeDesign.Index = 0
         Me.menuTreeDesign.Text = "Design table"
         Me.menuTreeAdd.Index = 1
         Me.menuTreeAdd.Text = "Add child table"
-        Me.menuTreeItem.Index = 2
-        Me.menuTreeItem.Text = "-"
+        Me.menuTreeSeparator.Index = 2
+        Me.menuTreeSeparator.Text = "-"
         Me.menuTreeDelete.Index = 3
         Me.menuTreeDelete.Text = "Delete table"
         '
