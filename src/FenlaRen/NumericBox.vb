@@ -32,12 +32,12 @@ Public Class NumericBox
                     Case Keys.Enter
                         Me.Finalize()
 
-                        Dim d As DataGrid
-                        d = Parent
+                        Dim grid As DataGrid
+                        grid = Parent
                         Dim cel As DataGridCell
 
-                        cel = d.CurrentCell
-                        If cel.ColumnNumber + 1 <> d.VisibleColumnCount Then
+                        cel = grid.CurrentCell
+                        If cel.ColumnNumber + 1 <> grid.VisibleColumnCount Then
                             Me.strNextCellKey = "+Tab"
                         Else
                             Me.strNextCellKey = "Tab"
@@ -47,10 +47,10 @@ Public Class NumericBox
                         Me.Finalize()
                         Me.strNextCellKey = ""
                     Case Keys.PageUp
-                        Dim d As DataGrid
-                        d = Parent
+                        Dim grid As DataGrid
+                        grid = Parent
                         ' Up and PageUp move only when the current row is not the first row.
-                        If d.CurrentRowIndex > 0 Then
+                        If grid.CurrentRowIndex > 0 Then
                             Me.Finalize()
                             Me.strNextCellKey = "PageUP"
                         End If
@@ -59,13 +59,13 @@ Public Class NumericBox
                         Me.strNextCellKey = "PageDown"
                     Case Keys.End
                         If Me.bEdgeArmed Then
-                            Dim d As DataGrid
-                            d = Parent
+                            Dim grid As DataGrid
+                            grid = Parent
                             Dim cel As DataGridCell
-                            cel = d.CurrentCell
+                            cel = grid.CurrentCell
                             ' End leaves the cell only if it is not in the last visible column and
                             ' the caret is at the end of the text.
-                            If Not cel.ColumnNumber + 1 = d.VisibleColumnCount And _
+                            If Not cel.ColumnNumber + 1 = grid.VisibleColumnCount And _
                                     Me.box.SelectionStart >= Me.box.TextLength Then
                                 Me.Finalize()
                                 Me.strNextCellKey = "END"
@@ -76,10 +76,10 @@ Public Class NumericBox
 
                     Case Keys.Home
                         If Me.bEdgeArmed Then
-                            Dim d As DataGrid
-                            d = Me.Parent
+                            Dim grid As DataGrid
+                            grid = Me.Parent
                             Dim cel As DataGridCell
-                            cel = d.CurrentCell
+                            cel = grid.CurrentCell
                             If cel.ColumnNumber > 0 And Me.box.SelectionStart = 0 Then
                                 Me.Finalize()
                                 Me.strNextCellKey = "-Tab"
@@ -89,10 +89,10 @@ Public Class NumericBox
                         End If
                     Case Keys.Left
                         If Me.bEdgeArmed Then
-                            Dim d As DataGrid
-                            d = Parent
+                            Dim grid As DataGrid
+                            grid = Parent
                             Dim cel As DataGridCell
-                            cel = d.CurrentCell
+                            cel = grid.CurrentCell
                             If cel.ColumnNumber > 0 And Me.box.SelectionStart = 0 Then
                                 Me.Finalize()
                                 Me.strNextCellKey = "-Tab"
@@ -105,9 +105,9 @@ Public Class NumericBox
                         End If
 
                     Case Keys.Up
-                        Dim d As DataGrid
-                        d = Parent
-                        If d.CurrentRowIndex > 0 Then
+                        Dim grid As DataGrid
+                        grid = Parent
+                        If grid.CurrentRowIndex > 0 Then
                             Me.Finalize()
                             Me.strNextCellKey = "UP"
                         End If
@@ -145,11 +145,11 @@ Public Class NumericBox
         Try
 
             If Me.strNextCellKey <> "" Then
-                Dim d As DataGrid
-                d = Parent
-                Dim row As Integer = d.CurrentRowIndex
+                Dim grid As DataGrid
+                grid = Parent
+                Dim row As Integer = grid.CurrentRowIndex
                 Dim cel As DataGridCell
-                cel = d.CurrentCell
+                cel = grid.CurrentCell
                 Dim col As Integer = cel.ColumnNumber
                 Select Case Me.strNextCellKey
                     Case "+Tab"
@@ -158,11 +158,11 @@ Public Class NumericBox
                         col = col - 1
                     Case "PageUP"
                         ' Moves by one visible page of rows.
-                        row = row - d.VisibleRowCount
+                        row = row - grid.VisibleRowCount
                     Case "PageDown"
-                        row = row + d.VisibleRowCount
+                        row = row + grid.VisibleRowCount
                     Case "END"
-                        col = d.VisibleColumnCount - 1
+                        col = grid.VisibleColumnCount - 1
                     Case "+ShiftTab"
                         col = 0
                     Case "ShiftTab"
@@ -179,8 +179,8 @@ Public Class NumericBox
                         row = row + 1
                 End Select
                 ' If this throws, the catch skips the reset below and the move stays pending.
-                d.CurrentCell = New DataGridCell(row, col)
-                d.Refresh()
+                grid.CurrentCell = New DataGridCell(row, col)
+                grid.Refresh()
                 Me.strNextCellKey = ""
             End If
         Catch ex As Exception
