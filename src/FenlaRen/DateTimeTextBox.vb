@@ -128,7 +128,7 @@ Public Class DateTimeTextBox
     Private SegmentIndex As BlockTB
     Public Sub New()
         MyBase.New()
-        DateTimeTextBox_MyToolTip()
+        InitializeToolTip()
     End Sub
     Private Sub DateTimeTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.TextChanged
         Try
@@ -343,7 +343,7 @@ Public Class DateTimeTextBox
     ''' ToolTipDate must exist before the key handlers run, since they call SetToolTip inside Try
     ''' blocks.
     ''' </summary>
-    Private Sub DateTimeTextBox_MyToolTip()
+    Private Sub InitializeToolTip()
         'Tooltips
         Me.components = New System.ComponentModel.Container()
         Me.ToolTipDate = New System.Windows.Forms.ToolTip(Me.components)
