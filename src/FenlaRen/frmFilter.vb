@@ -79,10 +79,10 @@ Public Class frmFilter
   End Sub
 
   Private Sub DateColumn_Click(ByVal sender As DataGridXPButtonColumn, ByVal colName As String, ByVal cellValue As String)
-    Dim dt As frmFilterDate
+    Dim nf As frmFilterDate
     Try
-      dt = New frmFilterDate
-      With dt
+      nf = New frmFilterDate
+      With nf
         .Text = "Фильтр по столбцу " & colName & " (Дата)"
         .Xpresn = tblXtra.Rows.Item(0).Item(colName).ToString
         .ShowDialog()
