@@ -15,7 +15,7 @@ Partial Public Class frmConvert
         Dim sCT As String
         Try
             Dim DbCommand As OleDb.OleDbCommand
-            Dim bpActive As Boolean = False
+            Dim bKey As Boolean = False
             Dim DR As DataRelation
             For Each DR In dt.ChildRelations
                 Dim dbt As DataTable = DR.ChildTable
@@ -39,11 +39,11 @@ Partial Public Class frmConvert
                     If lDataType < 2 Then sCulType = IIf(Glob.nDatabaseType = 0, "Memo", "varchar(255)") Else If lDataType = 2 Then sCulType = "DateTime" Else If lDataType = 5 Then sCulType = IIf(Glob.nDatabaseType = 0, "Logical", "numeric") Else sCulType = IIf(Glob.nDatabaseType = 0, "Double", "numeric")
 
                     ' A hidden column other than the relation's first child column gets PRIMARY
-                    ' KEY; with nDatabaseType 0, bpActive then limits this to the first such
+                    ' KEY; with nDatabaseType 0, bKey then limits this to the first such
                     ' column.
-                    sCT += sCulName + " " + sCulType + IIf(dc.ColumnMapping = MappingType.Hidden And dc.ColumnName <> DR.ChildColumns(0).ColumnName And bpActive = False, " CONSTRAINT " + ValidDbName(dbt.TableName, True) + "_" + sCulName + " PRIMARY KEY", "") + ", "
-                    If Glob.nDatabaseType = 0 And dc.ColumnMapping = MappingType.Hidden And dc.ColumnName <> DR.ChildColumns(0).ColumnName And bpActive = False Then
-                        bpActive = True
+                    sCT += sCulName + " " + sCulType + IIf(dc.ColumnMapping = MappingType.Hidden And dc.ColumnName <> DR.ChildColumns(0).ColumnName And bKey = False, " CONSTRAINT " + ValidDbName(dbt.TableName, True) + "_" + sCulName + " PRIMARY KEY", "") + ", "
+                    If Glob.nDatabaseType = 0 And dc.ColumnMapping = MappingType.Hidden And dc.ColumnName <> DR.ChildColumns(0).ColumnName And bKey = False Then
+                        bKey = True
                     End If
 
                     sCS += sCulName + ", "
@@ -57,7 +57,7 @@ Partial Public Class frmConvert
                     DbCommand.ExecuteNonQuery()
                     DbCommand.Cancel()
                 Catch eCT As OleDbException
-                    ' Rebuilds both statements without the bpActive limit, so every qualifying
+                    ' Rebuilds both statements without the bKey limit, so every qualifying
                     ' hidden column is marked PRIMARY KEY.
                     Try 'Try again giving a primary key
 
@@ -161,7 +161,7 @@ Partial Public Class frmConvert
         End Try
     End Sub
 
-    Private Sub WriteExcelFile(Optional ByVal bTitles As Boolean = False)
+    Private Sub WriteExcelFile(Optional ByVal bAllTables As Boolean = False)
         Dim oExcel As XLSCreate.XLS_Create
         Dim cellType As XLSCreate.XLS_Create.ValueTypes
         Dim xFile As System.IO.FileInfo
@@ -214,10 +214,10 @@ Partial Public Class frmConvert
                 ' Headings below are written with xlsFont1 and data cells with xlsFont0.
                 .SetFont("Arial", 10, XLSCreate.XLS_Create.FontFormatting.xlsBold)
 
-                ' bTitles writes all tables hierarchically; otherwise only the view's table is
+                ' bAllTables writes all tables hierarchically; otherwise only the view's table is
                 ' written as a flat grid.
-                If bTitles Then
-                    WriteExcelFileSetTitle(oExcel)
+                If bAllTables Then
+                    WriteExcelAllTables(oExcel)
                 Else
                     ' j is the 1-based sheet row and i the 1-based column; hidden columns are
                     ' skipped, so i counts only visible columns.
@@ -270,7 +270,7 @@ Partial Public Class frmConvert
 
     End Sub
 
-    Private Sub WriteExcelFileSetTitle(ByVal oExcel As XLSCreate.XLS_Create)
+    Private Sub WriteExcelAllTables(ByVal oExcel As XLSCreate.XLS_Create)
         Dim cellType As XLSCreate.XLS_Create.ValueTypes
         Try
             Dim j As Integer = 1
@@ -294,7 +294,7 @@ Partial Public Class frmConvert
                 End If
                 For Each DT As DataTable In DBDataSet.Tables
                     ' Only tables with no parent relation start a block; their descendants are
-                    ' written beneath each row by WriteSubExcelFile.
+                    ' written beneath each row by WriteExcelChildRows.
                     If DT.ParentRelations.Count = 0 Then ' Principal Table.
                         If Glob.ShowConvertFields And Not Glob.ShowConvertFieldsFirstRow Then
 
@@ -323,7 +323,7 @@ Partial Public Class frmConvert
                             Next
                             j = j + 1
                             ' Continues at the row returned after all descendants of this row.
-                            j = WriteSubExcelFile(DT, DRt, oExcel, j, 1)
+                            j = WriteExcelChildRows(DT, DRt, oExcel, j, 1)
                         Next
                     End If
                 Next
@@ -337,7 +337,7 @@ Partial Public Class frmConvert
     ''' nRowNum is the next free sheet row and nLevel the first column used; the top call passes 1,
     ''' so direct children line up with root rows and each deeper level shifts one column right.
     ''' </summary>
-    Private Function WriteSubExcelFile(ByVal DataTbl As DataTable, ByVal DataRw As DataRow, ByVal oExcel As XLSCreate.XLS_Create, ByVal nRowNum As Integer, ByVal nLevel As Integer) As Integer
+    Private Function WriteExcelChildRows(ByVal DataTbl As DataTable, ByVal DataRw As DataRow, ByVal oExcel As XLSCreate.XLS_Create, ByVal nRowNum As Integer, ByVal nLevel As Integer) As Integer
         Dim cellType As XLSCreate.XLS_Create.ValueTypes
         Try
             Dim j As Integer
@@ -385,7 +385,7 @@ Partial Public Class frmConvert
                             End If
                         Next
                         nRowNum = nRowNum + 1
-                        nRowNum = WriteSubExcelFile(DR.ChildTable, DRt2, oExcel, nRowNum, nLevel + 1)
+                        nRowNum = WriteExcelChildRows(DR.ChildTable, DRt2, oExcel, nRowNum, nLevel + 1)
                     Next
 
                 Next
