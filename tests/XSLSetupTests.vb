@@ -95,7 +95,7 @@ Public Class XSLSetupTests
         oXSL.txtbxTitleSize.Text = "10"
         Using d As New DialogDriver
             d.On(Of Form)(Sub(f) f.Close())
-            GetType(frmXSLSetup).GetMethod("Button1_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oXSL, {oXSL.Button1, EventArgs.Empty})
+            GetType(frmXSLSetup).GetMethod("btnTitleFont_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oXSL, {oXSL.btnTitleFont, EventArgs.Empty})
             Assert.True(d.Done)
         End Using
         Assert.Equal({"Arial", "Bold, Italic"}, {oXSL.txtbxTitleFont.Text, oXSL.txtbxTitleStyle.Text})

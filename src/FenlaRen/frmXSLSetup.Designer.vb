@@ -42,8 +42,8 @@ Partial Class frmXSLSetup
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents dlgSave As System.Windows.Forms.SaveFileDialog
     Friend WithEvents btnHelp As XPButton
-    Friend WithEvents Button1 As XPButton
-    Friend WithEvents Button2 As XPButton
+    Friend WithEvents btnTitleFont As XPButton
+    Friend WithEvents btnTitleFClr As XPButton
     Friend WithEvents chbx As System.Windows.Forms.CheckBox
     Friend WithEvents btnOk As XPButton
     Public WithEvents btnCancel As XPButton
@@ -55,34 +55,34 @@ Partial Class frmXSLSetup
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents txtbxTitleStyle As System.Windows.Forms.TextBox
     Friend WithEvents txtbxTitleSize As System.Windows.Forms.TextBox
-    Friend WithEvents Button3 As XPButton
+    Friend WithEvents btnTitleBClr As XPButton
     Friend WithEvents txtbxCellS As System.Windows.Forms.TextBox
     Friend WithEvents txtbxTitleBClr As System.Windows.Forms.TextBox
     Friend WithEvents pnlOddBClr As System.Windows.Forms.Panel
-    Friend WithEvents ButtonO3 As XPButton
+    Friend WithEvents btnOddBClr As XPButton
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents txtbxOddBClr As System.Windows.Forms.TextBox
     Friend WithEvents pnlOddFClr As System.Windows.Forms.Panel
     Friend WithEvents txtbxOddStyle As System.Windows.Forms.TextBox
     Friend WithEvents txtbxCellP As System.Windows.Forms.TextBox
     Friend WithEvents txtbxOddSize As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonO2 As XPButton
+    Friend WithEvents btnOddFClr As XPButton
     Friend WithEvents txtbxOddFClr As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents ButtonO1 As XPButton
+    Friend WithEvents btnOddFont As XPButton
     Friend WithEvents txtbxOddFont As System.Windows.Forms.TextBox
     Friend WithEvents pnlEvenBClr As System.Windows.Forms.Panel
     Friend WithEvents txtbxBorder As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonE3 As XPButton
+    Friend WithEvents btnEvenBClr As XPButton
     Friend WithEvents txtbxEvenBClr As System.Windows.Forms.TextBox
     Friend WithEvents pnlEvenFClr As System.Windows.Forms.Panel
     Friend WithEvents txtbxBorderClrLgt As System.Windows.Forms.TextBox
     Friend WithEvents txtbxEvenStyle As System.Windows.Forms.TextBox
     Friend WithEvents txtbxEvenSize As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonE2 As XPButton
-    Friend WithEvents ButtonT3 As XPButton
+    Friend WithEvents btnEvenFClr As XPButton
+    Friend WithEvents btnBorderClrLgt As XPButton
     Friend WithEvents txtbxEvenFClr As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonE1 As XPButton
+    Friend WithEvents btnEvenFont As XPButton
     Friend WithEvents txtbxEvenFont As System.Windows.Forms.TextBox
     Friend WithEvents pnlBorderClrLgt As System.Windows.Forms.Panel
     Friend WithEvents pnlTitleBClr As System.Windows.Forms.Panel
@@ -93,13 +93,13 @@ Partial Class frmXSLSetup
     Friend WithEvents Label25 As System.Windows.Forms.Label
     Friend WithEvents Label26 As System.Windows.Forms.Label
     Friend WithEvents pnlBorderClr As System.Windows.Forms.Panel
-    Friend WithEvents ButtonT4 As XPButton
-    Friend WithEvents ButtonT2 As XPButton
+    Friend WithEvents btnBorderClrDrk As XPButton
+    Friend WithEvents btnBorderClr As XPButton
     Friend WithEvents txtbxBorderClr As System.Windows.Forms.TextBox
     Friend WithEvents pnlBorderClrDrk As System.Windows.Forms.Panel
     Friend WithEvents pnlBgClr As System.Windows.Forms.Panel
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents ButtonT1 As XPButton
+    Friend WithEvents btnBgClr As XPButton
     Friend WithEvents txtbxBgClr As System.Windows.Forms.TextBox
 End Class
 End Namespace

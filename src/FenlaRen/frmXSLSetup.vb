@@ -282,26 +282,26 @@ Public Class frmXSLSetup
     ''' </summary>
     Private Sub txtbxEnter(ByVal txtbxName As String)
         'show only a single button - not multiple ones - for each text field
-        Button1.Visible = (txtbxName = "txtbxTitleFont")
-        Button2.Visible = (txtbxName = "txtbxTitleFClr")
-        Button3.Visible = (txtbxName = "txtbxTitleBClr")
-        ButtonO1.Visible = (txtbxName = "txtbxOddFont")
-        ButtonO2.Visible = (txtbxName = "txtbxOddFClr")
-        ButtonO3.Visible = (txtbxName = "txtbxOddBClr")
-        ButtonE1.Visible = (txtbxName = "txtbxEvenFont")
-        ButtonE2.Visible = (txtbxName = "txtbxEvenFClr")
-        ButtonE3.Visible = (txtbxName = "txtbxEvenBClr")
-        ButtonT1.Visible = (txtbxName = "txtbxBgClr")
-        ButtonT2.Visible = (txtbxName = "txtbxBorderClr")
-        ButtonT3.Visible = (txtbxName = "txtbxBorderClrLgt")
-        ButtonT4.Visible = (txtbxName = "txtbxBorderClrDrk")
+        btnTitleFont.Visible = (txtbxName = "txtbxTitleFont")
+        btnTitleFClr.Visible = (txtbxName = "txtbxTitleFClr")
+        btnTitleBClr.Visible = (txtbxName = "txtbxTitleBClr")
+        btnOddFont.Visible = (txtbxName = "txtbxOddFont")
+        btnOddFClr.Visible = (txtbxName = "txtbxOddFClr")
+        btnOddBClr.Visible = (txtbxName = "txtbxOddBClr")
+        btnEvenFont.Visible = (txtbxName = "txtbxEvenFont")
+        btnEvenFClr.Visible = (txtbxName = "txtbxEvenFClr")
+        btnEvenBClr.Visible = (txtbxName = "txtbxEvenBClr")
+        btnBgClr.Visible = (txtbxName = "txtbxBgClr")
+        btnBorderClr.Visible = (txtbxName = "txtbxBorderClr")
+        btnBorderClrLgt.Visible = (txtbxName = "txtbxBorderClrLgt")
+        btnBorderClrDrk.Visible = (txtbxName = "txtbxBorderClrDrk")
     End Sub
 
     Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button1.Click
+    Private Sub btnTitleFont_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnTitleFont.Click
         ' The size box must hold a number. An empty or non-numeric text throws from CInt before
         ' the dialog opens. The current box values seed the dialog, so it opens on the present
         ' choice.
@@ -318,7 +318,7 @@ Public Class frmXSLSetup
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button2.Click, pnlTitleFClr.Click
+    Private Sub btnTitleFClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnTitleFClr.Click, pnlTitleFClr.Click
         ' This handler serves both the button and the colour swatch, so clicking the swatch opens
         ' the same picker. On Cancel, both the text and the swatch stay unchanged.
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -331,14 +331,14 @@ Public Class frmXSLSetup
         End If
     End Sub
 
-    Private Sub Button3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button3.Click, pnlTitleBClr.Click
+    Private Sub btnTitleBClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnTitleBClr.Click, pnlTitleBClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxTitleBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlTitleBClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonO1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO1.Click
+    Private Sub btnOddFont_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOddFont.Click
         dlgFont.Font = New System.Drawing.Font(txtbxOddFont.Text, CInt(txtbxOddSize.Text), DBTreeView.FontValue(txtbxOddStyle.Text))
         If dlgFont.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxOddFont.Text = dlgFont.Font.Name
@@ -347,21 +347,21 @@ Public Class frmXSLSetup
         End If
     End Sub
 
-    Private Sub ButtonO2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO2.Click, pnlOddFClr.Click
+    Private Sub btnOddFClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOddFClr.Click, pnlOddFClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxOddFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlOddFClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonO3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO3.Click, pnlOddBClr.Click
+    Private Sub btnOddBClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOddBClr.Click, pnlOddBClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxOddBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlOddBClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonE1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE1.Click
+    Private Sub btnEvenFont_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnEvenFont.Click
         dlgFont.Font = New System.Drawing.Font(txtbxEvenFont.Text, CInt(txtbxEvenSize.Text), DBTreeView.FontValue(txtbxEvenStyle.Text))
         If dlgFont.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxEvenFont.Text = dlgFont.Font.Name
@@ -370,42 +370,42 @@ Public Class frmXSLSetup
         End If
     End Sub
 
-    Private Sub ButtonE2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE2.Click, pnlEvenFClr.Click
+    Private Sub btnEvenFClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnEvenFClr.Click, pnlEvenFClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxEvenFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlEvenFClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonE3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE3.Click, pnlEvenBClr.Click
+    Private Sub btnEvenBClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnEvenBClr.Click, pnlEvenBClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxEvenBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlEvenBClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonT1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT1.Click, pnlBgClr.Click
+    Private Sub btnBgClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnBgClr.Click, pnlBgClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxBgClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlBgClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonT2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT2.Click, pnlBorderClr.Click
+    Private Sub btnBorderClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnBorderClr.Click, pnlBorderClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxBorderClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlBorderClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonT3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT3.Click, pnlBorderClrLgt.Click
+    Private Sub btnBorderClrLgt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnBorderClrLgt.Click, pnlBorderClrLgt.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxBorderClrLgt.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlBorderClrLgt.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonT4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT4.Click, pnlBorderClrDrk.Click
+    Private Sub btnBorderClrDrk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnBorderClrDrk.Click, pnlBorderClrDrk.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxBorderClrDrk.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlBorderClrDrk.BackColor = dlgColor.Color

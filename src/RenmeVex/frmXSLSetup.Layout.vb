@@ -16,18 +16,18 @@ Partial Public Class frmXSLSetup
         Me.txtbxBorder = New System.Windows.Forms.TextBox
         Me.Label24 = New System.Windows.Forms.Label
         Me.pnlBorderClrDrk = New System.Windows.Forms.Panel
-        Me.ButtonT4 = New XPButton
+        Me.btnBorderClrDrk = New XPButton
         Me.txtbxBorderClrDrk = New System.Windows.Forms.TextBox
         Me.pnlBorderClrLgt = New System.Windows.Forms.Panel
-        Me.ButtonT3 = New XPButton
+        Me.btnBorderClrLgt = New XPButton
         Me.txtbxBorderClrLgt = New System.Windows.Forms.TextBox
         Me.Label22 = New System.Windows.Forms.Label
         Me.Label23 = New System.Windows.Forms.Label
         Me.pnlBorderClr = New System.Windows.Forms.Panel
-        Me.ButtonT2 = New XPButton
+        Me.btnBorderClr = New XPButton
         Me.txtbxBorderClr = New System.Windows.Forms.TextBox
         Me.pnlBgClr = New System.Windows.Forms.Panel
-        Me.ButtonT1 = New XPButton
+        Me.btnBgClr = New XPButton
         Me.txtbxBgClr = New System.Windows.Forms.TextBox
         Me.Label20 = New System.Windows.Forms.Label
         Me.Label21 = New System.Windows.Forms.Label
@@ -35,15 +35,15 @@ Partial Public Class frmXSLSetup
         Me.Label19 = New System.Windows.Forms.Label
         Me.pnlSeparator3 = New System.Windows.Forms.Panel
         Me.pnlEvenBClr = New System.Windows.Forms.Panel
-        Me.ButtonE3 = New XPButton
+        Me.btnEvenBClr = New XPButton
         Me.txtbxEvenBClr = New System.Windows.Forms.TextBox
         Me.pnlEvenFClr = New System.Windows.Forms.Panel
         Me.txtbxEvenStyle = New System.Windows.Forms.TextBox
         Me.txtbxEvenSize = New System.Windows.Forms.TextBox
         Me.Label13 = New System.Windows.Forms.Label
-        Me.ButtonE2 = New XPButton
+        Me.btnEvenFClr = New XPButton
         Me.txtbxEvenFClr = New System.Windows.Forms.TextBox
-        Me.ButtonE1 = New XPButton
+        Me.btnEvenFont = New XPButton
         Me.txtbxEvenFont = New System.Windows.Forms.TextBox
         Me.Label14 = New System.Windows.Forms.Label
         Me.Label15 = New System.Windows.Forms.Label
@@ -51,15 +51,15 @@ Partial Public Class frmXSLSetup
         Me.Label17 = New System.Windows.Forms.Label
         Me.Label18 = New System.Windows.Forms.Label
         Me.pnlOddBClr = New System.Windows.Forms.Panel
-        Me.ButtonO3 = New XPButton
+        Me.btnOddBClr = New XPButton
         Me.txtbxOddBClr = New System.Windows.Forms.TextBox
         Me.pnlOddFClr = New System.Windows.Forms.Panel
         Me.txtbxOddStyle = New System.Windows.Forms.TextBox
         Me.txtbxOddSize = New System.Windows.Forms.TextBox
         Me.Label7 = New System.Windows.Forms.Label
-        Me.ButtonO2 = New XPButton
+        Me.btnOddFClr = New XPButton
         Me.txtbxOddFClr = New System.Windows.Forms.TextBox
-        Me.ButtonO1 = New XPButton
+        Me.btnOddFont = New XPButton
         Me.txtbxOddFont = New System.Windows.Forms.TextBox
         Me.Label8 = New System.Windows.Forms.Label
         Me.Label9 = New System.Windows.Forms.Label
@@ -68,15 +68,15 @@ Partial Public Class frmXSLSetup
         Me.pnlSeparator2 = New System.Windows.Forms.Panel
         Me.Label12 = New System.Windows.Forms.Label
         Me.pnlTitleBClr = New System.Windows.Forms.Panel
-        Me.Button3 = New XPButton
+        Me.btnTitleBClr = New XPButton
         Me.txtbxTitleBClr = New System.Windows.Forms.TextBox
         Me.pnlTitleFClr = New System.Windows.Forms.Panel
         Me.txtbxTitleStyle = New System.Windows.Forms.TextBox
         Me.txtbxTitleSize = New System.Windows.Forms.TextBox
         Me.Label6 = New System.Windows.Forms.Label
-        Me.Button2 = New XPButton
+        Me.btnTitleFClr = New XPButton
         Me.txtbxTitleFClr = New System.Windows.Forms.TextBox
-        Me.Button1 = New XPButton
+        Me.btnTitleFont = New XPButton
         Me.txtbxTitleFont = New System.Windows.Forms.TextBox
         Me.Label5 = New System.Windows.Forms.Label
         Me.Label4 = New System.Windows.Forms.Label
@@ -97,7 +97,7 @@ Partial Public Class frmXSLSetup
         'Panel1
         '
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.chbx, Me.pnlSeparator6, Me.btnView, Me.txtbxCellS, Me.Label26, Me.txtbxCellP, Me.Label25, Me.txtbxBorder, Me.Label24, Me.pnlBorderClrDrk, Me.ButtonT4, Me.txtbxBorderClrDrk, Me.pnlBorderClrLgt, Me.ButtonT3, Me.txtbxBorderClrLgt, Me.Label22, Me.Label23, Me.pnlBorderClr, Me.ButtonT2, Me.txtbxBorderClr, Me.pnlBgClr, Me.ButtonT1, Me.txtbxBgClr, Me.Label20, Me.Label21, Me.pnlSeparator5, Me.Label19, Me.pnlSeparator3, Me.pnlEvenBClr, Me.ButtonE3, Me.txtbxEvenBClr, Me.pnlEvenFClr, Me.txtbxEvenStyle, Me.txtbxEvenSize, Me.Label13, Me.ButtonE2, Me.txtbxEvenFClr, Me.ButtonE1, Me.txtbxEvenFont, Me.Label14, Me.Label15, Me.Label16, Me.Label17, Me.Label18, Me.pnlOddBClr, Me.ButtonO3, Me.txtbxOddBClr, Me.pnlOddFClr, Me.txtbxOddStyle, Me.txtbxOddSize, Me.Label7, Me.ButtonO2, Me.txtbxOddFClr, Me.ButtonO1, Me.txtbxOddFont, Me.Label8, Me.Label9, Me.Label10, Me.Label11, Me.pnlSeparator2, Me.Label12, Me.pnlTitleBClr, Me.Button3, Me.txtbxTitleBClr, Me.pnlTitleFClr, Me.txtbxTitleStyle, Me.txtbxTitleSize, Me.Label6, Me.Button2, Me.txtbxTitleFClr, Me.Button1, Me.txtbxTitleFont, Me.Label5, Me.Label4, Me.Label3, Me.Label2, Me.pnlSeparator1, Me.Label1, Me.btnHelp, Me.btnCancel, Me.btnOk, Me.pnlSeparator4})
+        Me.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.chbx, Me.pnlSeparator6, Me.btnView, Me.txtbxCellS, Me.Label26, Me.txtbxCellP, Me.Label25, Me.txtbxBorder, Me.Label24, Me.pnlBorderClrDrk, Me.btnBorderClrDrk, Me.txtbxBorderClrDrk, Me.pnlBorderClrLgt, Me.btnBorderClrLgt, Me.txtbxBorderClrLgt, Me.Label22, Me.Label23, Me.pnlBorderClr, Me.btnBorderClr, Me.txtbxBorderClr, Me.pnlBgClr, Me.btnBgClr, Me.txtbxBgClr, Me.Label20, Me.Label21, Me.pnlSeparator5, Me.Label19, Me.pnlSeparator3, Me.pnlEvenBClr, Me.btnEvenBClr, Me.txtbxEvenBClr, Me.pnlEvenFClr, Me.txtbxEvenStyle, Me.txtbxEvenSize, Me.Label13, Me.btnEvenFClr, Me.txtbxEvenFClr, Me.btnEvenFont, Me.txtbxEvenFont, Me.Label14, Me.Label15, Me.Label16, Me.Label17, Me.Label18, Me.pnlOddBClr, Me.btnOddBClr, Me.txtbxOddBClr, Me.pnlOddFClr, Me.txtbxOddStyle, Me.txtbxOddSize, Me.Label7, Me.btnOddFClr, Me.txtbxOddFClr, Me.btnOddFont, Me.txtbxOddFont, Me.Label8, Me.Label9, Me.Label10, Me.Label11, Me.pnlSeparator2, Me.Label12, Me.pnlTitleBClr, Me.btnTitleBClr, Me.txtbxTitleBClr, Me.pnlTitleFClr, Me.txtbxTitleStyle, Me.txtbxTitleSize, Me.Label6, Me.btnTitleFClr, Me.txtbxTitleFClr, Me.btnTitleFont, Me.txtbxTitleFont, Me.Label5, Me.Label4, Me.Label3, Me.Label2, Me.pnlSeparator1, Me.Label1, Me.btnHelp, Me.btnCancel, Me.btnOk, Me.pnlSeparator4})
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(370, 359)
@@ -188,19 +188,19 @@ Partial Public Class frmXSLSetup
         Me.pnlBorderClrDrk.Size = New System.Drawing.Size(16, 15)
         Me.pnlBorderClrDrk.TabIndex = 85
         '
-        'ButtonT4
+        'btnBorderClrDrk
         '
-        Me.ButtonT4.BackColor = System.Drawing.SystemColors.Window
-        Me.ButtonT4.ButtonTipText = ""
-        Me.ButtonT4.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ButtonT4.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ButtonT4.Image = Nothing
-        Me.ButtonT4.ImageAlign = XPButton.ImageAligns.Left
-        Me.ButtonT4.Location = New System.Drawing.Point(331, 269)
-        Me.ButtonT4.Name = "ButtonT4"
-        Me.ButtonT4.Size = New System.Drawing.Size(16, 17)
-        Me.ButtonT4.TabIndex = 84
-        Me.ButtonT4.Visible = False
+        Me.btnBorderClrDrk.BackColor = System.Drawing.SystemColors.Window
+        Me.btnBorderClrDrk.ButtonTipText = ""
+        Me.btnBorderClrDrk.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnBorderClrDrk.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnBorderClrDrk.Image = Nothing
+        Me.btnBorderClrDrk.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnBorderClrDrk.Location = New System.Drawing.Point(331, 269)
+        Me.btnBorderClrDrk.Name = "btnBorderClrDrk"
+        Me.btnBorderClrDrk.Size = New System.Drawing.Size(16, 17)
+        Me.btnBorderClrDrk.TabIndex = 84
+        Me.btnBorderClrDrk.Visible = False
         '
         'txtbxBorderClrDrk
         '
@@ -218,19 +218,19 @@ Partial Public Class frmXSLSetup
         Me.pnlBorderClrLgt.Size = New System.Drawing.Size(16, 15)
         Me.pnlBorderClrLgt.TabIndex = 82
         '
-        'ButtonT3
+        'btnBorderClrLgt
         '
-        Me.ButtonT3.BackColor = System.Drawing.SystemColors.Window
-        Me.ButtonT3.ButtonTipText = ""
-        Me.ButtonT3.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ButtonT3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ButtonT3.Image = Nothing
-        Me.ButtonT3.ImageAlign = XPButton.ImageAligns.Left
-        Me.ButtonT3.Location = New System.Drawing.Point(331, 246)
-        Me.ButtonT3.Name = "ButtonT3"
-        Me.ButtonT3.Size = New System.Drawing.Size(16, 17)
-        Me.ButtonT3.TabIndex = 81
-        Me.ButtonT3.Visible = False
+        Me.btnBorderClrLgt.BackColor = System.Drawing.SystemColors.Window
+        Me.btnBorderClrLgt.ButtonTipText = ""
+        Me.btnBorderClrLgt.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnBorderClrLgt.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnBorderClrLgt.Image = Nothing
+        Me.btnBorderClrLgt.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnBorderClrLgt.Location = New System.Drawing.Point(331, 246)
+        Me.btnBorderClrLgt.Name = "btnBorderClrLgt"
+        Me.btnBorderClrLgt.Size = New System.Drawing.Size(16, 17)
+        Me.btnBorderClrLgt.TabIndex = 81
+        Me.btnBorderClrLgt.Visible = False
         '
         'txtbxBorderClrLgt
         '
@@ -264,19 +264,19 @@ Partial Public Class frmXSLSetup
         Me.pnlBorderClr.Size = New System.Drawing.Size(16, 15)
         Me.pnlBorderClr.TabIndex = 77
         '
-        'ButtonT2
+        'btnBorderClr
         '
-        Me.ButtonT2.BackColor = System.Drawing.SystemColors.Window
-        Me.ButtonT2.ButtonTipText = ""
-        Me.ButtonT2.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ButtonT2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ButtonT2.Image = Nothing
-        Me.ButtonT2.ImageAlign = XPButton.ImageAligns.Left
-        Me.ButtonT2.Location = New System.Drawing.Point(331, 223)
-        Me.ButtonT2.Name = "ButtonT2"
-        Me.ButtonT2.Size = New System.Drawing.Size(16, 17)
-        Me.ButtonT2.TabIndex = 76
-        Me.ButtonT2.Visible = False
+        Me.btnBorderClr.BackColor = System.Drawing.SystemColors.Window
+        Me.btnBorderClr.ButtonTipText = ""
+        Me.btnBorderClr.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnBorderClr.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnBorderClr.Image = Nothing
+        Me.btnBorderClr.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnBorderClr.Location = New System.Drawing.Point(331, 223)
+        Me.btnBorderClr.Name = "btnBorderClr"
+        Me.btnBorderClr.Size = New System.Drawing.Size(16, 17)
+        Me.btnBorderClr.TabIndex = 76
+        Me.btnBorderClr.Visible = False
         '
         'txtbxBorderClr
         '
@@ -294,19 +294,19 @@ Partial Public Class frmXSLSetup
         Me.pnlBgClr.Size = New System.Drawing.Size(16, 15)
         Me.pnlBgClr.TabIndex = 74
         '
-        'ButtonT1
+        'btnBgClr
         '
-        Me.ButtonT1.BackColor = System.Drawing.SystemColors.Window
-        Me.ButtonT1.ButtonTipText = ""
-        Me.ButtonT1.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ButtonT1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ButtonT1.Image = Nothing
-        Me.ButtonT1.ImageAlign = XPButton.ImageAligns.Left
-        Me.ButtonT1.Location = New System.Drawing.Point(331, 200)
-        Me.ButtonT1.Name = "ButtonT1"
-        Me.ButtonT1.Size = New System.Drawing.Size(16, 17)
-        Me.ButtonT1.TabIndex = 73
-        Me.ButtonT1.Visible = False
+        Me.btnBgClr.BackColor = System.Drawing.SystemColors.Window
+        Me.btnBgClr.ButtonTipText = ""
+        Me.btnBgClr.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnBgClr.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnBgClr.Image = Nothing
+        Me.btnBgClr.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnBgClr.Location = New System.Drawing.Point(331, 200)
+        Me.btnBgClr.Name = "btnBgClr"
+        Me.btnBgClr.Size = New System.Drawing.Size(16, 17)
+        Me.btnBgClr.TabIndex = 73
+        Me.btnBgClr.Visible = False
         '
         'txtbxBgClr
         '
@@ -367,19 +367,19 @@ Partial Public Class frmXSLSetup
         Me.pnlEvenBClr.Size = New System.Drawing.Size(16, 15)
         Me.pnlEvenBClr.TabIndex = 66
         '
-        'ButtonE3
+        'btnEvenBClr
         '
-        Me.ButtonE3.BackColor = System.Drawing.SystemColors.Window
-        Me.ButtonE3.ButtonTipText = ""
-        Me.ButtonE3.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ButtonE3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ButtonE3.Image = Nothing
-        Me.ButtonE3.ImageAlign = XPButton.ImageAligns.Left
-        Me.ButtonE3.Location = New System.Drawing.Point(331, 163)
-        Me.ButtonE3.Name = "ButtonE3"
-        Me.ButtonE3.Size = New System.Drawing.Size(16, 17)
-        Me.ButtonE3.TabIndex = 65
-        Me.ButtonE3.Visible = False
+        Me.btnEvenBClr.BackColor = System.Drawing.SystemColors.Window
+        Me.btnEvenBClr.ButtonTipText = ""
+        Me.btnEvenBClr.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnEvenBClr.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnEvenBClr.Image = Nothing
+        Me.btnEvenBClr.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnEvenBClr.Location = New System.Drawing.Point(331, 163)
+        Me.btnEvenBClr.Name = "btnEvenBClr"
+        Me.btnEvenBClr.Size = New System.Drawing.Size(16, 17)
+        Me.btnEvenBClr.TabIndex = 65
+        Me.btnEvenBClr.Visible = False
         '
         'txtbxEvenBClr
         '
@@ -421,19 +421,19 @@ Partial Public Class frmXSLSetup
         Me.Label13.TabIndex = 60
         Me.Label13.Text = "Style"
         '
-        'ButtonE2
+        'btnEvenFClr
         '
-        Me.ButtonE2.BackColor = System.Drawing.SystemColors.Window
-        Me.ButtonE2.ButtonTipText = ""
-        Me.ButtonE2.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ButtonE2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ButtonE2.Image = Nothing
-        Me.ButtonE2.ImageAlign = XPButton.ImageAligns.Left
-        Me.ButtonE2.Location = New System.Drawing.Point(331, 140)
-        Me.ButtonE2.Name = "ButtonE2"
-        Me.ButtonE2.Size = New System.Drawing.Size(16, 17)
-        Me.ButtonE2.TabIndex = 59
-        Me.ButtonE2.Visible = False
+        Me.btnEvenFClr.BackColor = System.Drawing.SystemColors.Window
+        Me.btnEvenFClr.ButtonTipText = ""
+        Me.btnEvenFClr.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnEvenFClr.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnEvenFClr.Image = Nothing
+        Me.btnEvenFClr.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnEvenFClr.Location = New System.Drawing.Point(331, 140)
+        Me.btnEvenFClr.Name = "btnEvenFClr"
+        Me.btnEvenFClr.Size = New System.Drawing.Size(16, 17)
+        Me.btnEvenFClr.TabIndex = 59
+        Me.btnEvenFClr.Visible = False
         '
         'txtbxEvenFClr
         '
@@ -443,19 +443,19 @@ Partial Public Class frmXSLSetup
         Me.txtbxEvenFClr.TabIndex = 13
         Me.txtbxEvenFClr.Text = ""
         '
-        'ButtonE1
+        'btnEvenFont
         '
-        Me.ButtonE1.BackColor = System.Drawing.SystemColors.Window
-        Me.ButtonE1.ButtonTipText = ""
-        Me.ButtonE1.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ButtonE1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ButtonE1.Image = Nothing
-        Me.ButtonE1.ImageAlign = XPButton.ImageAligns.Left
-        Me.ButtonE1.Location = New System.Drawing.Point(133, 141)
-        Me.ButtonE1.Name = "ButtonE1"
-        Me.ButtonE1.Size = New System.Drawing.Size(16, 17)
-        Me.ButtonE1.TabIndex = 57
-        Me.ButtonE1.Visible = False
+        Me.btnEvenFont.BackColor = System.Drawing.SystemColors.Window
+        Me.btnEvenFont.ButtonTipText = ""
+        Me.btnEvenFont.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnEvenFont.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnEvenFont.Image = Nothing
+        Me.btnEvenFont.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnEvenFont.Location = New System.Drawing.Point(133, 141)
+        Me.btnEvenFont.Name = "btnEvenFont"
+        Me.btnEvenFont.Size = New System.Drawing.Size(16, 17)
+        Me.btnEvenFont.TabIndex = 57
+        Me.btnEvenFont.Visible = False
         '
         'txtbxEvenFont
         '
@@ -516,19 +516,19 @@ Partial Public Class frmXSLSetup
         Me.pnlOddBClr.Size = New System.Drawing.Size(16, 15)
         Me.pnlOddBClr.TabIndex = 49
         '
-        'ButtonO3
+        'btnOddBClr
         '
-        Me.ButtonO3.BackColor = System.Drawing.SystemColors.Window
-        Me.ButtonO3.ButtonTipText = ""
-        Me.ButtonO3.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ButtonO3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ButtonO3.Image = Nothing
-        Me.ButtonO3.ImageAlign = XPButton.ImageAligns.Left
-        Me.ButtonO3.Location = New System.Drawing.Point(330, 102)
-        Me.ButtonO3.Name = "ButtonO3"
-        Me.ButtonO3.Size = New System.Drawing.Size(16, 17)
-        Me.ButtonO3.TabIndex = 48
-        Me.ButtonO3.Visible = False
+        Me.btnOddBClr.BackColor = System.Drawing.SystemColors.Window
+        Me.btnOddBClr.ButtonTipText = ""
+        Me.btnOddBClr.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnOddBClr.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnOddBClr.Image = Nothing
+        Me.btnOddBClr.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnOddBClr.Location = New System.Drawing.Point(330, 102)
+        Me.btnOddBClr.Name = "btnOddBClr"
+        Me.btnOddBClr.Size = New System.Drawing.Size(16, 17)
+        Me.btnOddBClr.TabIndex = 48
+        Me.btnOddBClr.Visible = False
         '
         'txtbxOddBClr
         '
@@ -570,19 +570,19 @@ Partial Public Class frmXSLSetup
         Me.Label7.TabIndex = 43
         Me.Label7.Text = "Style"
         '
-        'ButtonO2
+        'btnOddFClr
         '
-        Me.ButtonO2.BackColor = System.Drawing.SystemColors.Window
-        Me.ButtonO2.ButtonTipText = ""
-        Me.ButtonO2.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ButtonO2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ButtonO2.Image = Nothing
-        Me.ButtonO2.ImageAlign = XPButton.ImageAligns.Left
-        Me.ButtonO2.Location = New System.Drawing.Point(330, 79)
-        Me.ButtonO2.Name = "ButtonO2"
-        Me.ButtonO2.Size = New System.Drawing.Size(16, 17)
-        Me.ButtonO2.TabIndex = 42
-        Me.ButtonO2.Visible = False
+        Me.btnOddFClr.BackColor = System.Drawing.SystemColors.Window
+        Me.btnOddFClr.ButtonTipText = ""
+        Me.btnOddFClr.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnOddFClr.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnOddFClr.Image = Nothing
+        Me.btnOddFClr.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnOddFClr.Location = New System.Drawing.Point(330, 79)
+        Me.btnOddFClr.Name = "btnOddFClr"
+        Me.btnOddFClr.Size = New System.Drawing.Size(16, 17)
+        Me.btnOddFClr.TabIndex = 42
+        Me.btnOddFClr.Visible = False
         '
         'txtbxOddFClr
         '
@@ -592,19 +592,19 @@ Partial Public Class frmXSLSetup
         Me.txtbxOddFClr.TabIndex = 8
         Me.txtbxOddFClr.Text = ""
         '
-        'ButtonO1
+        'btnOddFont
         '
-        Me.ButtonO1.BackColor = System.Drawing.SystemColors.Window
-        Me.ButtonO1.ButtonTipText = ""
-        Me.ButtonO1.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ButtonO1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ButtonO1.Image = Nothing
-        Me.ButtonO1.ImageAlign = XPButton.ImageAligns.Left
-        Me.ButtonO1.Location = New System.Drawing.Point(134, 80)
-        Me.ButtonO1.Name = "ButtonO1"
-        Me.ButtonO1.Size = New System.Drawing.Size(16, 17)
-        Me.ButtonO1.TabIndex = 40
-        Me.ButtonO1.Visible = False
+        Me.btnOddFont.BackColor = System.Drawing.SystemColors.Window
+        Me.btnOddFont.ButtonTipText = ""
+        Me.btnOddFont.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnOddFont.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnOddFont.Image = Nothing
+        Me.btnOddFont.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnOddFont.Location = New System.Drawing.Point(134, 80)
+        Me.btnOddFont.Name = "btnOddFont"
+        Me.btnOddFont.Size = New System.Drawing.Size(16, 17)
+        Me.btnOddFont.TabIndex = 40
+        Me.btnOddFont.Visible = False
         '
         'txtbxOddFont
         '
@@ -673,19 +673,19 @@ Partial Public Class frmXSLSetup
         Me.pnlTitleBClr.Size = New System.Drawing.Size(16, 15)
         Me.pnlTitleBClr.TabIndex = 32
         '
-        'Button3
+        'btnTitleBClr
         '
-        Me.Button3.BackColor = System.Drawing.SystemColors.Window
-        Me.Button3.ButtonTipText = ""
-        Me.Button3.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.Button3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button3.Image = Nothing
-        Me.Button3.ImageAlign = XPButton.ImageAligns.Left
-        Me.Button3.Location = New System.Drawing.Point(329, 42)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(16, 17)
-        Me.Button3.TabIndex = 31
-        Me.Button3.Visible = False
+        Me.btnTitleBClr.BackColor = System.Drawing.SystemColors.Window
+        Me.btnTitleBClr.ButtonTipText = ""
+        Me.btnTitleBClr.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnTitleBClr.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnTitleBClr.Image = Nothing
+        Me.btnTitleBClr.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnTitleBClr.Location = New System.Drawing.Point(329, 42)
+        Me.btnTitleBClr.Name = "btnTitleBClr"
+        Me.btnTitleBClr.Size = New System.Drawing.Size(16, 17)
+        Me.btnTitleBClr.TabIndex = 31
+        Me.btnTitleBClr.Visible = False
         '
         'txtbxTitleBClr
         '
@@ -727,19 +727,19 @@ Partial Public Class frmXSLSetup
         Me.Label6.TabIndex = 26
         Me.Label6.Text = "Style"
         '
-        'Button2
+        'btnTitleFClr
         '
-        Me.Button2.BackColor = System.Drawing.SystemColors.Window
-        Me.Button2.ButtonTipText = ""
-        Me.Button2.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.Button2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button2.Image = Nothing
-        Me.Button2.ImageAlign = XPButton.ImageAligns.Left
-        Me.Button2.Location = New System.Drawing.Point(329, 19)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(16, 17)
-        Me.Button2.TabIndex = 25
-        Me.Button2.Visible = False
+        Me.btnTitleFClr.BackColor = System.Drawing.SystemColors.Window
+        Me.btnTitleFClr.ButtonTipText = ""
+        Me.btnTitleFClr.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnTitleFClr.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnTitleFClr.Image = Nothing
+        Me.btnTitleFClr.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnTitleFClr.Location = New System.Drawing.Point(329, 19)
+        Me.btnTitleFClr.Name = "btnTitleFClr"
+        Me.btnTitleFClr.Size = New System.Drawing.Size(16, 17)
+        Me.btnTitleFClr.TabIndex = 25
+        Me.btnTitleFClr.Visible = False
         '
         'txtbxTitleFClr
         '
@@ -749,19 +749,19 @@ Partial Public Class frmXSLSetup
         Me.txtbxTitleFClr.TabIndex = 3
         Me.txtbxTitleFClr.Text = ""
         '
-        'Button1
+        'btnTitleFont
         '
-        Me.Button1.BackColor = System.Drawing.SystemColors.Window
-        Me.Button1.ButtonTipText = ""
-        Me.Button1.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.Button1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button1.Image = Nothing
-        Me.Button1.ImageAlign = XPButton.ImageAligns.Left
-        Me.Button1.Location = New System.Drawing.Point(134, 20)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(16, 17)
-        Me.Button1.TabIndex = 23
-        Me.Button1.Visible = False
+        Me.btnTitleFont.BackColor = System.Drawing.SystemColors.Window
+        Me.btnTitleFont.ButtonTipText = ""
+        Me.btnTitleFont.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnTitleFont.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnTitleFont.Image = Nothing
+        Me.btnTitleFont.ImageAlign = XPButton.ImageAligns.Left
+        Me.btnTitleFont.Location = New System.Drawing.Point(134, 20)
+        Me.btnTitleFont.Name = "btnTitleFont"
+        Me.btnTitleFont.Size = New System.Drawing.Size(16, 17)
+        Me.btnTitleFont.TabIndex = 23
+        Me.btnTitleFont.Visible = False
         '
         'txtbxTitleFont
         '

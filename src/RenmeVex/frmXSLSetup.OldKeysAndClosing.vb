@@ -10,31 +10,31 @@ Partial Public Class frmXSLSetup
 
     Friend WithEvents btnHelp As System.Windows.Forms.Button
     Friend WithEvents btnOk As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnTitleFont As System.Windows.Forms.Button
     Friend WithEvents txtbxTitleFont As System.Windows.Forms.TextBox
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btnTitleFClr As System.Windows.Forms.Button
     Friend WithEvents txtbxTitleFClr As System.Windows.Forms.TextBox
-    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents btnTitleBClr As System.Windows.Forms.Button
     Friend WithEvents txtbxTitleBClr As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonO3 As System.Windows.Forms.Button
+    Friend WithEvents btnOddBClr As System.Windows.Forms.Button
     Friend WithEvents txtbxOddBClr As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonO2 As System.Windows.Forms.Button
+    Friend WithEvents btnOddFClr As System.Windows.Forms.Button
     Friend WithEvents txtbxOddFClr As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonO1 As System.Windows.Forms.Button
+    Friend WithEvents btnOddFont As System.Windows.Forms.Button
     Friend WithEvents txtbxOddFont As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonE3 As System.Windows.Forms.Button
+    Friend WithEvents btnEvenBClr As System.Windows.Forms.Button
     Friend WithEvents txtbxEvenBClr As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonE2 As System.Windows.Forms.Button
+    Friend WithEvents btnEvenFClr As System.Windows.Forms.Button
     Friend WithEvents txtbxEvenFClr As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonE1 As System.Windows.Forms.Button
+    Friend WithEvents btnEvenFont As System.Windows.Forms.Button
     Friend WithEvents txtbxEvenFont As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonT2 As System.Windows.Forms.Button
+    Friend WithEvents btnBorderClr As System.Windows.Forms.Button
     Friend WithEvents txtbxBorderClr As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonT1 As System.Windows.Forms.Button
+    Friend WithEvents btnBgClr As System.Windows.Forms.Button
     Friend WithEvents txtbxBgClr As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonT4 As System.Windows.Forms.Button
+    Friend WithEvents btnBorderClrDrk As System.Windows.Forms.Button
     Friend WithEvents txtbxBorderClrDrk As System.Windows.Forms.TextBox
-    Friend WithEvents ButtonT3 As System.Windows.Forms.Button
+    Friend WithEvents btnBorderClrLgt As System.Windows.Forms.Button
     Friend WithEvents txtbxBorderClrLgt As System.Windows.Forms.TextBox
     Friend WithEvents dlgSave As System.Windows.Forms.SaveFileDialog
 
@@ -202,77 +202,77 @@ Partial Public Class frmXSLSetup
     ''' The picker buttons get the same F1, Escape and Enter keys as the textboxes, so the shortcuts
     ''' keep working after focus moves onto a button.
     ''' </summary>
-    Private Sub Button1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btnTitleFont_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then btnHelp.PerformClick()
         If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.Enter Then btnOk.PerformClick()
     End Sub
 
 
-    Private Sub Button2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btnTitleFClr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then btnHelp.PerformClick()
         If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.Enter Then btnOk.PerformClick()
     End Sub
 
 
-    Private Sub Button3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btnTitleBClr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then btnHelp.PerformClick()
         If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.Enter Then btnOk.PerformClick()
     End Sub
 
 
-    Private Sub ButtonO1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btnOddFont_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then btnHelp.PerformClick()
         If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.Enter Then btnOk.PerformClick()
     End Sub
 
 
-    Private Sub ButtonO2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btnOddFClr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then btnHelp.PerformClick()
         If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.Enter Then btnOk.PerformClick()
     End Sub
 
 
-    Private Sub ButtonO3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btnOddBClr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then btnHelp.PerformClick()
         If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.Enter Then btnOk.PerformClick()
     End Sub
 
 
-    Private Sub ButtonE1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btnEvenFont_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then btnHelp.PerformClick()
         If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.Enter Then btnOk.PerformClick()
     End Sub
 
 
-    Private Sub ButtonE2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btnEvenFClr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then btnHelp.PerformClick()
         If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.Enter Then btnOk.PerformClick()
     End Sub
 
 
-    Private Sub ButtonE3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btnEvenBClr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then btnHelp.PerformClick()
         If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.Enter Then btnOk.PerformClick()
     End Sub
 
 
-    Private Sub ButtonT1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btnBgClr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then btnHelp.PerformClick()
         If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.Enter Then btnOk.PerformClick()
     End Sub
 
 
-    Private Sub ButtonT2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btnBorderClr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then btnHelp.PerformClick()
         If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.Enter Then btnOk.PerformClick()
