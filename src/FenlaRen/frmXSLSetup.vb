@@ -22,8 +22,8 @@ Public Class frmXSLSetup
     Public XMLfileName As String
     Public XSLfileName As String
     Private GlobF As New GlobFunctions
-    Private FldrPaths As String(,)
-    Private FldrCnts As Integer()
+    Private RootColumnNames As String(,)
+    Private RootColumnCounts As Integer()
     Private FNavFurther As Integer
 
     Private Sub frmXSLSetup_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -805,22 +805,22 @@ Public Class frmXSLSetup
     End Sub
 
     ''' <summary>
-    ''' Builds one row of FldrPaths for each root table, meaning a table with no parent relation.
-    ''' The row holds the root's visible column names followed by those of its child tables, depth
-    ''' first. FldrCnts gets the column count for that row. Example: a root "order" with columns id
-    ''' and date, and a child "item" with name and qty, gives the row id, date, name, qty and a
-    ''' count of 4.
+    ''' Builds one row of RootColumnNames for each root table, meaning a table with no parent
+    ''' relation. The row holds the root's visible column names followed by those of its child
+    ''' tables, depth first. RootColumnCounts gets the column count for that row. Example: a root
+    ''' "order" with columns id and date, and a child "item" with name and qty, gives the row id,
+    ''' date, name, qty and a count of 4.
     ''' </summary>
     Private Sub ProvideDrillArray()
         Dim dtTbl As Data.DataTable
         Dim dcCol As Data.DataColumn
-        Dim FldrCntr, ColCntr As Integer
+        Dim RootCntr, ColCntr As Integer
         Dim excp As Exception
         Try
-            FldrCntr = 0
-            ' FldrPaths and FldrCnts must already be sized for the number of root tables and the
-            ' widest flattened row. An index out of range throws. The Catch then ends the whole
-            ' walk and leaves earlier rows filled and later rows untouched.
+            RootCntr = 0
+            ' RootColumnNames and RootColumnCounts must already be sized for the number of root
+            ' tables and the widest flattened row. An index out of range throws. The Catch then
+            ' ends the whole walk and leaves earlier rows filled and later rows untouched.
             For Each dtTbl In DBDataSet.Tables
                 If dtTbl.ParentRelations.Count = 0 Then
                     ColCntr = 0
@@ -828,14 +828,14 @@ Public Class frmXSLSetup
                         ' Hidden columns are skipped and take no slot, so the row only lists
                         ' columns whose mapping is not Hidden.
                         If dcCol.ColumnMapping <> System.Data.MappingType.Hidden Then
-                            FldrPaths(FldrCntr, ColCntr) = dcCol.ColumnName
+                            RootColumnNames(RootCntr, ColCntr) = dcCol.ColumnName
                             ColCntr += 1
                         End If
                     Next dcCol
-                    ' Only roots advance FldrCntr. Child tables are folded into their root's row
+                    ' Only roots advance RootCntr. Child tables are folded into their root's row
                     ' by GetDrillArray and never get a row of their own.
-                    FldrCnts(FldrCntr) = GetDrillArray(dtTbl, ColCntr, FldrCntr)
-                    FldrCntr += 1
+                    RootColumnCounts(RootCntr) = GetDrillArray(dtTbl, ColCntr, RootCntr)
+                    RootCntr += 1
                 End If
             Next dtTbl
         Catch excp
@@ -843,11 +843,11 @@ Public Class frmXSLSetup
         End Try
     End Sub
     ''' <summary>
-    ''' Appends the visible columns of every child table of parTbl to row fldrCntr, starting at slot
+    ''' Appends the visible columns of every child table of parTbl to row rootCntr, starting at slot
     ''' colCntr. It returns the next free slot. colCntr is passed ByVal, so the caller only sees the
     ''' advance through the return value.
     ''' </summary>
-    Private Function GetDrillArray(ByVal parTbl As Data.DataTable, ByVal colCntr As Integer, ByVal fldrCntr As Integer) As Integer
+    Private Function GetDrillArray(ByVal parTbl As Data.DataTable, ByVal colCntr As Integer, ByVal rootCntr As Integer) As Integer
         Dim dtRel As DataRelation
         Dim dcCol As Data.DataColumn
         Dim excp As Exception
@@ -855,14 +855,14 @@ Public Class frmXSLSetup
             For Each dtRel In parTbl.ChildRelations
                 For Each dcCol In dtRel.ChildTable.Columns
                     If dcCol.ColumnMapping <> System.Data.MappingType.Hidden Then
-                        FldrPaths(fldrCntr, colCntr) = dcCol.ColumnName
+                        RootColumnNames(rootCntr, colCntr) = dcCol.ColumnName
                         colCntr += 1
                     End If
                 Next dcCol
                 ' The recursion runs before the next sibling relation, so grandchild columns sit
                 ' directly after their parent child table's columns. For example, order → item →
                 ' part gives item's columns, then part's columns, then any second child of order.
-                colCntr = GetDrillArray(dtRel.ChildTable, colCntr, fldrCntr)
+                colCntr = GetDrillArray(dtRel.ChildTable, colCntr, rootCntr)
             Next dtRel
             ' If an exception is caught before this line, the function returns its default value
             ' of 0.
