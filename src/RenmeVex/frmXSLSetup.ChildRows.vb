@@ -20,7 +20,7 @@ Partial Public Class frmXSLSetup
             Dim nColCount As Integer
             Dim drChild As DataRelation
             Dim col As DataColumn
-            Dim nRowCount As Integer
+            Dim nEmptyCell As Integer
             Dim sPosVar As String
             Dim sRowTD As String
             For Each drChild In tbParent.ChildRelations
@@ -31,7 +31,7 @@ Partial Public Class frmXSLSetup
                 sXML = sXML & vbCrLf & vbTab & "<xsl:for-each select=""" & drChild.ChildTable.TableName & """>" & vbCrLf
                 sXML = sXML & vbTab & "<tr vAlign=""top"" align=""left"">" & vbCrLf
                 sXML = sXML & vbTab & "<xsl:variable name=""" & sPosVar & """ select=""position() mod 2""/>" & vbCrLf
-                For nRowCount = 1 To nColOffset
+                For nEmptyCell = 1 To nColOffset
                     sXML = sXML & vbTab & vbTab & sRowTD & vbCrLf
                     ' Italic opens before bold and closes after it, so the tags nest properly.
                     sXML = sXML & IIf(InStr(UCase(IIf(nHeader = 1, Glob.HeaderFontStyle, Glob.DataFontStyle)), "ITALIC") > 0, "<I>", "") & IIf(InStr(UCase(IIf(nHeader = 1, Glob.HeaderFontStyle, Glob.DataFontStyle)), "BOLD") > 0, "<B>", "")
@@ -72,7 +72,7 @@ Partial Public Class frmXSLSetup
                 Next
                 ' Trailing padding, for example 10 total, 3 offset and 4 own columns give 3 empty
                 ' cells. The loop does not run when the result is zero or negative.
-                For nRowCount = 1 To arColCount(nIndex) - nColOffset - nColCount
+                For nEmptyCell = 1 To arColCount(nIndex) - nColOffset - nColCount
                     sXML = sXML & vbTab & vbTab & sRowTD & vbCrLf
                     sXML = sXML & IIf(InStr(UCase(IIf(nHeader = 1, Glob.HeaderFontStyle, Glob.DataFontStyle)), "ITALIC") > 0, "<I>", "") & IIf(InStr(UCase(IIf(nHeader = 1, Glob.HeaderFontStyle, Glob.DataFontStyle)), "BOLD") > 0, "<B>", "")
                     sXML = sXML & IIf(InStr(UCase(IIf(nHeader = 1, Glob.HeaderFontStyle, Glob.DataFontStyle)), "BOLD") > 0, "</B>", "") & IIf(InStr(UCase(IIf(nHeader = 1, Glob.HeaderFontStyle, Glob.DataFontStyle)), "ITALIC") > 0, "</I>", "")

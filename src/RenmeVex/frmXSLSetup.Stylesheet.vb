@@ -15,7 +15,7 @@ Partial Public Class frmXSLSetup
         Dim e As Integer
         Dim value As String
         Try
-            ' One row of column names a root table, as wide as all the columns of the data set.
+            ' One row of column names per root table, as wide as all the columns of the data set.
             Dim nCols As Integer = 0
             For Each dt As DataTable In DBDataSet.Tables
                 nCols += dt.Columns.Count
