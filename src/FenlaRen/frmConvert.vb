@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 Namespace RenmeVex
 Public Class frmConvert
 

@@ -1,8 +1,3 @@
-Imports System, System.Collections, System.Math
-Imports System.IO
-Imports System.Drawing.Imaging, System.Drawing
-
-
 Namespace PDFexport
 Public Class ImageData
     Private ReadOnly sFileName As String

@@ -1,4 +1,3 @@
-Imports System, System.Collections, System.Math, System.Text
 Namespace PDFexport
 Public Class PdfPage
     Friend iObjId As Int32

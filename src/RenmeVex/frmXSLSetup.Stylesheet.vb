@@ -1,5 +1,4 @@
 Imports System.Xml
-Imports System.Text
 
 Namespace RenmeVex
 Partial Public Class frmXSLSetup
