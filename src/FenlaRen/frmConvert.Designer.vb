@@ -10,8 +10,8 @@ Partial Class frmConvert
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Friend WithEvents rb1 As System.Windows.Forms.RadioButton
-    Friend WithEvents rb2 As System.Windows.Forms.RadioButton
+    Friend WithEvents rbAllTables As System.Windows.Forms.RadioButton
+    Friend WithEvents rbCurrentTable As System.Windows.Forms.RadioButton
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents btnHelp As FenlaRen.XPButton
     Public WithEvents lbl As System.Windows.Forms.Label
@@ -33,8 +33,8 @@ Partial Class frmConvert
         Me.ListView1 = New System.Windows.Forms.ListView()
         Me.lbl = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.rb1 = New System.Windows.Forms.RadioButton()
-        Me.rb2 = New System.Windows.Forms.RadioButton()
+        Me.rbAllTables = New System.Windows.Forms.RadioButton()
+        Me.rbCurrentTable = New System.Windows.Forms.RadioButton()
         Me.btnOk = New FenlaRen.XPButton()
         Me.btnCancel = New FenlaRen.XPButton()
         Me.btnHelp = New FenlaRen.XPButton()
@@ -85,25 +85,25 @@ Partial Class frmConvert
         '
         'GroupBox1
         '
-        Me.GroupBox1.Controls.Add(Me.rb1)
-        Me.GroupBox1.Controls.Add(Me.rb2)
+        Me.GroupBox1.Controls.Add(Me.rbAllTables)
+        Me.GroupBox1.Controls.Add(Me.rbCurrentTable)
         Me.GroupBox1.Enabled = False
         Me.GroupBox1.Location = New System.Drawing.Point(222, 28)
         Me.GroupBox1.Size = New System.Drawing.Size(110, 70)
         Me.GroupBox1.Text = "Excel"
         '
-        'rb1
+        'rbAllTables
         '
-        Me.rb1.Checked = True
-        Me.rb1.Location = New System.Drawing.Point(8, 18)
-        Me.rb1.Size = New System.Drawing.Size(98, 20)
-        Me.rb1.Text = "All tables"
+        Me.rbAllTables.Checked = True
+        Me.rbAllTables.Location = New System.Drawing.Point(8, 18)
+        Me.rbAllTables.Size = New System.Drawing.Size(98, 20)
+        Me.rbAllTables.Text = "All tables"
         '
-        'rb2
+        'rbCurrentTable
         '
-        Me.rb2.Location = New System.Drawing.Point(8, 42)
-        Me.rb2.Size = New System.Drawing.Size(98, 20)
-        Me.rb2.Text = "Current table"
+        Me.rbCurrentTable.Location = New System.Drawing.Point(8, 42)
+        Me.rbCurrentTable.Size = New System.Drawing.Size(98, 20)
+        Me.rbCurrentTable.Text = "Current table"
         '
         'btnOk
         '

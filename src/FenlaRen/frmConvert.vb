@@ -19,8 +19,8 @@ Public Class frmConvert
     End Sub
 
 
-    Private Sub rb2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        rb1.Select()
+    Private Sub rbCurrentTable_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        rbAllTables.Select()
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
@@ -92,7 +92,7 @@ Public Class frmConvert
         Try
             Select Case ext
                 Case "xls"
-                    WriteExcelFile(rb1.Checked)
+                    WriteExcelFile(rbAllTables.Checked)
                 Case "mdb"
                     ' Access 95 and 97 files are Jet 3 databases (engine type 4), 2000 and 2003
                     ' files Jet 4 ones (engine type 5).
