@@ -65,10 +65,10 @@ Partial Public Class frmConvert
                 End If
 
                 ' This is the 1-based position of the top-level table being written, compared with
-                ' tnumber to place the JSON commas.
+                ' nRootTables to place the JSON commas.
                 Dim cTable As Integer = 1
 
-                Dim tnumber As Integer = 0
+                Dim nRootTables As Integer = 0
                 Dim cont As Integer
                 Dim firsttime As Boolean = True
 
@@ -140,10 +140,10 @@ Partial Public Class frmConvert
                 End If
 
                 ' This counts the top-level tables so the last JSON array can be written without a
-                ' trailing comma (cTable < tnumber).
+                ' trailing comma (cTable < nRootTables).
                 For Each MyTable As DataTable In DBDataSet.Tables
                     If MyTable.ParentRelations.Count = 0 Then
-                        tnumber += 1
+                        nRootTables += 1
                     End If
                 Next
 
@@ -322,7 +322,7 @@ Partial Public Class frmConvert
                         If ext = "doc" Then
                             objWriter.WriteLine("</w:p><w:p w:rsidR='00B1463D' w:rsidRDefault='00B1463D'>")
                         End If
-                        If ext = "jso" Then objWriter.WriteLine("    ]" + IIf(cTable < tnumber, ",", ""))
+                        If ext = "jso" Then objWriter.WriteLine("    ]" + IIf(cTable < nRootTables, ",", ""))
                         cTable += 1
                     End If
                 Next
