@@ -71,7 +71,7 @@ Public Class XSLSetupTests
         Dim saved As Boolean = gReplaceMnemonicCodes
         Dim page As Xml.XmlDocument
         Try
-            page = SetupAndTransform(ds, Sub(oXSL) oXSL.chbx.Checked = True)
+            page = SetupAndTransform(ds, Sub(oXSL) oXSL.chbxMnemonicCodes.Checked = True)
         Finally
             gReplaceMnemonicCodes = saved
             SaveSetting("RenmeVex", "XSLSetup", "bReplaceChrMnemCode", IIf(saved, "1", "0"))

@@ -44,7 +44,7 @@ Partial Class frmXSLSetup
     Friend WithEvents btnHelp As XPButton
     Friend WithEvents btnTitleFont As XPButton
     Friend WithEvents btnTitleFClr As XPButton
-    Friend WithEvents chbx As System.Windows.Forms.CheckBox
+    Friend WithEvents chbxMnemonicCodes As System.Windows.Forms.CheckBox
     Friend WithEvents btnOk As XPButton
     Public WithEvents btnCancel As XPButton
     Friend WithEvents pnlSeparator6 As System.Windows.Forms.Panel

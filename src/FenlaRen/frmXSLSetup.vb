@@ -103,7 +103,7 @@ Public Class frmXSLSetup
         txtbxBorder.Text = clsDisplay.BorderSize
         txtbxCellP.Text = clsDisplay.CellPadding
         txtbxCellS.Text = clsDisplay.CellSpacing
-        chbx.Checked = clsDisplay.ReplaceMnemonicCodes
+        chbxMnemonicCodes.Checked = clsDisplay.ReplaceMnemonicCodes
     End Sub
 
     'OK
@@ -147,14 +147,14 @@ Public Class frmXSLSetup
             gBorder = txtbxBorder.Text
             gCellP = txtbxCellP.Text
             gCellS = txtbxCellS.Text
-            gReplaceMnemonicCodes = chbx.Checked
+            gReplaceMnemonicCodes = chbxMnemonicCodes.Checked
             ' Kept under the keys Form1_Load reads the style from at the next start.
             Dim SettingKeys() As String = {"TitleFont", "TitleFClr", "TitleBClr", "TitleStyle", "TitleSize", "OddFont", "OddFClr", "OddBClr", "OddStyle", "OddSize", "EvenFont", "EvenFClr", "EvenBClr", "EvenStyle", "EvenSize", "BgClr", "BorderClr", "BorderClrLgt", "BorderClrDrk", "BorderW", "CellP", "CellS"}
             Dim SettingBoxes() As TextBox = {txtbxTitleFont, txtbxTitleFClr, txtbxTitleBClr, txtbxTitleStyle, txtbxTitleSize, txtbxOddFont, txtbxOddFClr, txtbxOddBClr, txtbxOddStyle, txtbxOddSize, txtbxEvenFont, txtbxEvenFClr, txtbxEvenBClr, txtbxEvenStyle, txtbxEvenSize, txtbxBgClr, txtbxBorderClr, txtbxBorderClrLgt, txtbxBorderClrDrk, txtbxBorder, txtbxCellP, txtbxCellS}
             For i As Integer = 0 To SettingKeys.Length - 1
                 SaveSetting("RenmeVex", "XSLSetup", SettingKeys(i), SettingBoxes(i).Text)
             Next
-            SaveSetting("RenmeVex", "XSLSetup", "bReplaceChrMnemCode", IIf(chbx.Checked, "1", "0"))
+            SaveSetting("RenmeVex", "XSLSetup", "bReplaceChrMnemCode", IIf(chbxMnemonicCodes.Checked, "1", "0"))
             ' Any exception from building the file name or showing the dialog is swallowed, and
             ' the form still closes.
             Try
@@ -745,7 +745,7 @@ Public Class frmXSLSetup
         End If
     End Sub
 
-    Private Sub chbx_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles chbx.KeyDown
+    Private Sub chbxMnemonicCodes_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles chbxMnemonicCodes.KeyDown
         If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
             btnHelp.PerformClick()
         End If

@@ -6,7 +6,7 @@ Partial Public Class frmXSLSetup
 #Region "Windows Form Designer generated code"
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.chbx = New System.Windows.Forms.CheckBox
+        Me.chbxMnemonicCodes = New System.Windows.Forms.CheckBox
         Me.pnlSeparator6 = New System.Windows.Forms.Panel
         Me.btnView = New XPButton
         Me.txtbxCellS = New System.Windows.Forms.TextBox
@@ -97,19 +97,19 @@ Partial Public Class frmXSLSetup
         'Panel1
         '
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.chbx, Me.pnlSeparator6, Me.btnView, Me.txtbxCellS, Me.Label26, Me.txtbxCellP, Me.Label25, Me.txtbxBorder, Me.Label24, Me.pnlBorderClrDrk, Me.btnBorderClrDrk, Me.txtbxBorderClrDrk, Me.pnlBorderClrLgt, Me.btnBorderClrLgt, Me.txtbxBorderClrLgt, Me.Label22, Me.Label23, Me.pnlBorderClr, Me.btnBorderClr, Me.txtbxBorderClr, Me.pnlBgClr, Me.btnBgClr, Me.txtbxBgClr, Me.Label20, Me.Label21, Me.pnlSeparator5, Me.Label19, Me.pnlSeparator3, Me.pnlEvenBClr, Me.btnEvenBClr, Me.txtbxEvenBClr, Me.pnlEvenFClr, Me.txtbxEvenStyle, Me.txtbxEvenSize, Me.Label13, Me.btnEvenFClr, Me.txtbxEvenFClr, Me.btnEvenFont, Me.txtbxEvenFont, Me.Label14, Me.Label15, Me.Label16, Me.Label17, Me.Label18, Me.pnlOddBClr, Me.btnOddBClr, Me.txtbxOddBClr, Me.pnlOddFClr, Me.txtbxOddStyle, Me.txtbxOddSize, Me.Label7, Me.btnOddFClr, Me.txtbxOddFClr, Me.btnOddFont, Me.txtbxOddFont, Me.Label8, Me.Label9, Me.Label10, Me.Label11, Me.pnlSeparator2, Me.Label12, Me.pnlTitleBClr, Me.btnTitleBClr, Me.txtbxTitleBClr, Me.pnlTitleFClr, Me.txtbxTitleStyle, Me.txtbxTitleSize, Me.Label6, Me.btnTitleFClr, Me.txtbxTitleFClr, Me.btnTitleFont, Me.txtbxTitleFont, Me.Label5, Me.Label4, Me.Label3, Me.Label2, Me.pnlSeparator1, Me.Label1, Me.btnHelp, Me.btnCancel, Me.btnOk, Me.pnlSeparator4})
+        Me.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.chbxMnemonicCodes, Me.pnlSeparator6, Me.btnView, Me.txtbxCellS, Me.Label26, Me.txtbxCellP, Me.Label25, Me.txtbxBorder, Me.Label24, Me.pnlBorderClrDrk, Me.btnBorderClrDrk, Me.txtbxBorderClrDrk, Me.pnlBorderClrLgt, Me.btnBorderClrLgt, Me.txtbxBorderClrLgt, Me.Label22, Me.Label23, Me.pnlBorderClr, Me.btnBorderClr, Me.txtbxBorderClr, Me.pnlBgClr, Me.btnBgClr, Me.txtbxBgClr, Me.Label20, Me.Label21, Me.pnlSeparator5, Me.Label19, Me.pnlSeparator3, Me.pnlEvenBClr, Me.btnEvenBClr, Me.txtbxEvenBClr, Me.pnlEvenFClr, Me.txtbxEvenStyle, Me.txtbxEvenSize, Me.Label13, Me.btnEvenFClr, Me.txtbxEvenFClr, Me.btnEvenFont, Me.txtbxEvenFont, Me.Label14, Me.Label15, Me.Label16, Me.Label17, Me.Label18, Me.pnlOddBClr, Me.btnOddBClr, Me.txtbxOddBClr, Me.pnlOddFClr, Me.txtbxOddStyle, Me.txtbxOddSize, Me.Label7, Me.btnOddFClr, Me.txtbxOddFClr, Me.btnOddFont, Me.txtbxOddFont, Me.Label8, Me.Label9, Me.Label10, Me.Label11, Me.pnlSeparator2, Me.Label12, Me.pnlTitleBClr, Me.btnTitleBClr, Me.txtbxTitleBClr, Me.pnlTitleFClr, Me.txtbxTitleStyle, Me.txtbxTitleSize, Me.Label6, Me.btnTitleFClr, Me.txtbxTitleFClr, Me.btnTitleFont, Me.txtbxTitleFont, Me.Label5, Me.Label4, Me.Label3, Me.Label2, Me.pnlSeparator1, Me.Label1, Me.btnHelp, Me.btnCancel, Me.btnOk, Me.pnlSeparator4})
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(370, 359)
         Me.Panel1.TabIndex = 0
         '
-        'chbx
+        'chbxMnemonicCodes
         '
-        Me.chbx.Location = New System.Drawing.Point(12, 302)
-        Me.chbx.Name = "chbx"
-        Me.chbx.Size = New System.Drawing.Size(344, 16)
-        Me.chbx.TabIndex = 23
-        Me.chbx.Text = "Transform Character Mnemonic Codes (x00N based)"
+        Me.chbxMnemonicCodes.Location = New System.Drawing.Point(12, 302)
+        Me.chbxMnemonicCodes.Name = "chbxMnemonicCodes"
+        Me.chbxMnemonicCodes.Size = New System.Drawing.Size(344, 16)
+        Me.chbxMnemonicCodes.TabIndex = 23
+        Me.chbxMnemonicCodes.Text = "Transform Character Mnemonic Codes (x00N based)"
         '
         'pnlSeparator6
         '

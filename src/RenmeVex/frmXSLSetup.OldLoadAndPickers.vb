@@ -83,7 +83,7 @@ Partial Public Class frmXSLSetup
         txtbxBorder.Text = gBorder
         txtbxCellP.Text = gCellP
         txtbxCellS.Text = gCellS
-        chbx.Checked = gReplaceMnemonicCodes
+        chbxMnemonicCodes.Checked = gReplaceMnemonicCodes
 
     End Sub
     'Cancel
