@@ -71,7 +71,7 @@ Public Class XSLSetupTests
         Dim saved As Boolean = gReplaceMnemonicCodes
         Dim page As Xml.XmlDocument
         Try
-            page = SetupAndTransform(ds, Sub(oXSL) oXSL.chbx.Checked = True)
+            page = SetupAndTransform(ds, Sub(oXSL) oXSL.chbxMnemonicCodes.Checked = True)
         Finally
             gReplaceMnemonicCodes = saved
             SaveSetting("RenmeVex", "XSLSetup", "bReplaceChrMnemCode", IIf(saved, "1", "0"))
@@ -95,7 +95,7 @@ Public Class XSLSetupTests
         oXSL.txtbxTitleSize.Text = "10"
         Using d As New DialogDriver
             d.On(Of Form)(Sub(f) f.Close())
-            GetType(frmXSLSetup).GetMethod("Button1_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oXSL, {oXSL.Button1, EventArgs.Empty})
+            GetType(frmXSLSetup).GetMethod("btnTitleFont_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oXSL, {oXSL.btnTitleFont, EventArgs.Empty})
             Assert.True(d.Done)
         End Using
         Assert.Equal({"Arial", "Bold, Italic"}, {oXSL.txtbxTitleFont.Text, oXSL.txtbxTitleStyle.Text})

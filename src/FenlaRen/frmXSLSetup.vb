@@ -22,8 +22,8 @@ Public Class frmXSLSetup
     Public XMLfileName As String
     Public XSLfileName As String
     Private GlobF As New GlobFunctions
-    Private FldrPaths As String(,)
-    Private FldrCnts As Integer()
+    Private RootColumnNames As String(,)
+    Private RootColumnCounts As Integer()
     Private FNavFurther As Integer
 
     Private Sub frmXSLSetup_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -103,7 +103,7 @@ Public Class frmXSLSetup
         txtbxBorder.Text = clsDisplay.BorderSize
         txtbxCellP.Text = clsDisplay.CellPadding
         txtbxCellS.Text = clsDisplay.CellSpacing
-        chbx.Checked = clsDisplay.ReplaceMnemonicCodes
+        chbxMnemonicCodes.Checked = clsDisplay.ReplaceMnemonicCodes
     End Sub
 
     'OK
@@ -147,14 +147,14 @@ Public Class frmXSLSetup
             gBorder = txtbxBorder.Text
             gCellP = txtbxCellP.Text
             gCellS = txtbxCellS.Text
-            gReplaceMnemonicCodes = chbx.Checked
+            gReplaceMnemonicCodes = chbxMnemonicCodes.Checked
             ' Kept under the keys Form1_Load reads the style from at the next start.
             Dim SettingKeys() As String = {"TitleFont", "TitleFClr", "TitleBClr", "TitleStyle", "TitleSize", "OddFont", "OddFClr", "OddBClr", "OddStyle", "OddSize", "EvenFont", "EvenFClr", "EvenBClr", "EvenStyle", "EvenSize", "BgClr", "BorderClr", "BorderClrLgt", "BorderClrDrk", "BorderW", "CellP", "CellS"}
             Dim SettingBoxes() As TextBox = {txtbxTitleFont, txtbxTitleFClr, txtbxTitleBClr, txtbxTitleStyle, txtbxTitleSize, txtbxOddFont, txtbxOddFClr, txtbxOddBClr, txtbxOddStyle, txtbxOddSize, txtbxEvenFont, txtbxEvenFClr, txtbxEvenBClr, txtbxEvenStyle, txtbxEvenSize, txtbxBgClr, txtbxBorderClr, txtbxBorderClrLgt, txtbxBorderClrDrk, txtbxBorder, txtbxCellP, txtbxCellS}
             For i As Integer = 0 To SettingKeys.Length - 1
                 SaveSetting("RenmeVex", "XSLSetup", SettingKeys(i), SettingBoxes(i).Text)
             Next
-            SaveSetting("RenmeVex", "XSLSetup", "bReplaceChrMnemCode", IIf(chbx.Checked, "1", "0"))
+            SaveSetting("RenmeVex", "XSLSetup", "bReplaceChrMnemCode", IIf(chbxMnemonicCodes.Checked, "1", "0"))
             ' Any exception from building the file name or showing the dialog is swallowed, and
             ' the form still closes.
             Try
@@ -282,26 +282,26 @@ Public Class frmXSLSetup
     ''' </summary>
     Private Sub txtbxEnter(ByVal txtbxName As String)
         'show only a single button - not multiple ones - for each text field
-        Button1.Visible = (txtbxName = "txtbxTitleFont")
-        Button2.Visible = (txtbxName = "txtbxTitleFClr")
-        Button3.Visible = (txtbxName = "txtbxTitleBClr")
-        ButtonO1.Visible = (txtbxName = "txtbxOddFont")
-        ButtonO2.Visible = (txtbxName = "txtbxOddFClr")
-        ButtonO3.Visible = (txtbxName = "txtbxOddBClr")
-        ButtonE1.Visible = (txtbxName = "txtbxEvenFont")
-        ButtonE2.Visible = (txtbxName = "txtbxEvenFClr")
-        ButtonE3.Visible = (txtbxName = "txtbxEvenBClr")
-        ButtonT1.Visible = (txtbxName = "txtbxBgClr")
-        ButtonT2.Visible = (txtbxName = "txtbxBorderClr")
-        ButtonT3.Visible = (txtbxName = "txtbxBorderClrLgt")
-        ButtonT4.Visible = (txtbxName = "txtbxBorderClrDrk")
+        btnTitleFont.Visible = (txtbxName = "txtbxTitleFont")
+        btnTitleFClr.Visible = (txtbxName = "txtbxTitleFClr")
+        btnTitleBClr.Visible = (txtbxName = "txtbxTitleBClr")
+        btnOddFont.Visible = (txtbxName = "txtbxOddFont")
+        btnOddFClr.Visible = (txtbxName = "txtbxOddFClr")
+        btnOddBClr.Visible = (txtbxName = "txtbxOddBClr")
+        btnEvenFont.Visible = (txtbxName = "txtbxEvenFont")
+        btnEvenFClr.Visible = (txtbxName = "txtbxEvenFClr")
+        btnEvenBClr.Visible = (txtbxName = "txtbxEvenBClr")
+        btnBgClr.Visible = (txtbxName = "txtbxBgClr")
+        btnBorderClr.Visible = (txtbxName = "txtbxBorderClr")
+        btnBorderClrLgt.Visible = (txtbxName = "txtbxBorderClrLgt")
+        btnBorderClrDrk.Visible = (txtbxName = "txtbxBorderClrDrk")
     End Sub
 
     Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button1.Click
+    Private Sub btnTitleFont_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnTitleFont.Click
         ' The size box must hold a number. An empty or non-numeric text throws from CInt before
         ' the dialog opens. The current box values seed the dialog, so it opens on the present
         ' choice.
@@ -318,7 +318,7 @@ Public Class frmXSLSetup
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button2.Click, pnlTitleFClr.Click
+    Private Sub btnTitleFClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnTitleFClr.Click, pnlTitleFClr.Click
         ' This handler serves both the button and the colour swatch, so clicking the swatch opens
         ' the same picker. On Cancel, both the text and the swatch stay unchanged.
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -331,14 +331,14 @@ Public Class frmXSLSetup
         End If
     End Sub
 
-    Private Sub Button3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button3.Click, pnlTitleBClr.Click
+    Private Sub btnTitleBClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnTitleBClr.Click, pnlTitleBClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxTitleBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlTitleBClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonO1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO1.Click
+    Private Sub btnOddFont_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOddFont.Click
         dlgFont.Font = New System.Drawing.Font(txtbxOddFont.Text, CInt(txtbxOddSize.Text), DBTreeView.FontValue(txtbxOddStyle.Text))
         If dlgFont.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxOddFont.Text = dlgFont.Font.Name
@@ -347,21 +347,21 @@ Public Class frmXSLSetup
         End If
     End Sub
 
-    Private Sub ButtonO2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO2.Click, pnlOddFClr.Click
+    Private Sub btnOddFClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOddFClr.Click, pnlOddFClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxOddFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlOddFClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonO3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonO3.Click, pnlOddBClr.Click
+    Private Sub btnOddBClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOddBClr.Click, pnlOddBClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxOddBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlOddBClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonE1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE1.Click
+    Private Sub btnEvenFont_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnEvenFont.Click
         dlgFont.Font = New System.Drawing.Font(txtbxEvenFont.Text, CInt(txtbxEvenSize.Text), DBTreeView.FontValue(txtbxEvenStyle.Text))
         If dlgFont.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxEvenFont.Text = dlgFont.Font.Name
@@ -370,42 +370,42 @@ Public Class frmXSLSetup
         End If
     End Sub
 
-    Private Sub ButtonE2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE2.Click, pnlEvenFClr.Click
+    Private Sub btnEvenFClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnEvenFClr.Click, pnlEvenFClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxEvenFClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlEvenFClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonE3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonE3.Click, pnlEvenBClr.Click
+    Private Sub btnEvenBClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnEvenBClr.Click, pnlEvenBClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxEvenBClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlEvenBClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonT1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT1.Click, pnlBgClr.Click
+    Private Sub btnBgClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnBgClr.Click, pnlBgClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxBgClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlBgClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonT2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT2.Click, pnlBorderClr.Click
+    Private Sub btnBorderClr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnBorderClr.Click, pnlBorderClr.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxBorderClr.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlBorderClr.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonT3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT3.Click, pnlBorderClrLgt.Click
+    Private Sub btnBorderClrLgt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnBorderClrLgt.Click, pnlBorderClrLgt.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxBorderClrLgt.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlBorderClrLgt.BackColor = dlgColor.Color
         End If
     End Sub
 
-    Private Sub ButtonT4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonT4.Click, pnlBorderClrDrk.Click
+    Private Sub btnBorderClrDrk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnBorderClrDrk.Click, pnlBorderClrDrk.Click
         If dlgColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtbxBorderClrDrk.Text = CStr(IIf(VB.Mid(dlgColor.Color.Name, 1, 2) = "ff", VB.Mid(dlgColor.Color.Name, 3), dlgColor.Color.Name))
             pnlBorderClrDrk.BackColor = dlgColor.Color
@@ -745,7 +745,7 @@ Public Class frmXSLSetup
         End If
     End Sub
 
-    Private Sub chbx_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles chbx.KeyDown
+    Private Sub chbxMnemonicCodes_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles chbxMnemonicCodes.KeyDown
         If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
             btnHelp.PerformClick()
         End If
@@ -805,22 +805,22 @@ Public Class frmXSLSetup
     End Sub
 
     ''' <summary>
-    ''' Builds one row of FldrPaths for each root table, meaning a table with no parent relation.
-    ''' The row holds the root's visible column names followed by those of its child tables, depth
-    ''' first. FldrCnts gets the column count for that row. Example: a root "order" with columns id
-    ''' and date, and a child "item" with name and qty, gives the row id, date, name, qty and a
-    ''' count of 4.
+    ''' Builds one row of RootColumnNames for each root table, meaning a table with no parent
+    ''' relation. The row holds the root's visible column names followed by those of its child
+    ''' tables, depth first. RootColumnCounts gets the column count for that row. Example: a root
+    ''' "order" with columns id and date, and a child "item" with name and qty, gives the row id,
+    ''' date, name, qty and a count of 4.
     ''' </summary>
     Private Sub ProvideDrillArray()
         Dim dtTbl As Data.DataTable
         Dim dcCol As Data.DataColumn
-        Dim FldrCntr, ColCntr As Integer
+        Dim RootCntr, ColCntr As Integer
         Dim excp As Exception
         Try
-            FldrCntr = 0
-            ' FldrPaths and FldrCnts must already be sized for the number of root tables and the
-            ' widest flattened row. An index out of range throws. The Catch then ends the whole
-            ' walk and leaves earlier rows filled and later rows untouched.
+            RootCntr = 0
+            ' RootColumnNames and RootColumnCounts must already be sized for the number of root
+            ' tables and the widest flattened row. An index out of range throws. The Catch then
+            ' ends the whole walk and leaves earlier rows filled and later rows untouched.
             For Each dtTbl In DBDataSet.Tables
                 If dtTbl.ParentRelations.Count = 0 Then
                     ColCntr = 0
@@ -828,14 +828,14 @@ Public Class frmXSLSetup
                         ' Hidden columns are skipped and take no slot, so the row only lists
                         ' columns whose mapping is not Hidden.
                         If dcCol.ColumnMapping <> System.Data.MappingType.Hidden Then
-                            FldrPaths(FldrCntr, ColCntr) = dcCol.ColumnName
+                            RootColumnNames(RootCntr, ColCntr) = dcCol.ColumnName
                             ColCntr += 1
                         End If
                     Next dcCol
-                    ' Only roots advance FldrCntr. Child tables are folded into their root's row
+                    ' Only roots advance RootCntr. Child tables are folded into their root's row
                     ' by GetDrillArray and never get a row of their own.
-                    FldrCnts(FldrCntr) = GetDrillArray(dtTbl, ColCntr, FldrCntr)
-                    FldrCntr += 1
+                    RootColumnCounts(RootCntr) = GetDrillArray(dtTbl, ColCntr, RootCntr)
+                    RootCntr += 1
                 End If
             Next dtTbl
         Catch excp
@@ -843,11 +843,11 @@ Public Class frmXSLSetup
         End Try
     End Sub
     ''' <summary>
-    ''' Appends the visible columns of every child table of parTbl to row fldrCntr, starting at slot
+    ''' Appends the visible columns of every child table of parTbl to row rootCntr, starting at slot
     ''' colCntr. It returns the next free slot. colCntr is passed ByVal, so the caller only sees the
     ''' advance through the return value.
     ''' </summary>
-    Private Function GetDrillArray(ByVal parTbl As Data.DataTable, ByVal colCntr As Integer, ByVal fldrCntr As Integer) As Integer
+    Private Function GetDrillArray(ByVal parTbl As Data.DataTable, ByVal colCntr As Integer, ByVal rootCntr As Integer) As Integer
         Dim dtRel As DataRelation
         Dim dcCol As Data.DataColumn
         Dim excp As Exception
@@ -855,14 +855,14 @@ Public Class frmXSLSetup
             For Each dtRel In parTbl.ChildRelations
                 For Each dcCol In dtRel.ChildTable.Columns
                     If dcCol.ColumnMapping <> System.Data.MappingType.Hidden Then
-                        FldrPaths(fldrCntr, colCntr) = dcCol.ColumnName
+                        RootColumnNames(rootCntr, colCntr) = dcCol.ColumnName
                         colCntr += 1
                     End If
                 Next dcCol
                 ' The recursion runs before the next sibling relation, so grandchild columns sit
                 ' directly after their parent child table's columns. For example, order → item →
                 ' part gives item's columns, then part's columns, then any second child of order.
-                colCntr = GetDrillArray(dtRel.ChildTable, colCntr, fldrCntr)
+                colCntr = GetDrillArray(dtRel.ChildTable, colCntr, rootCntr)
             Next dtRel
             ' If an exception is caught before this line, the function returns its default value
             ' of 0.
