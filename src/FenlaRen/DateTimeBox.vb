@@ -1,3 +1,5 @@
+Imports System.Windows.Forms
+
 Namespace FenlaRen
 Partial Public Class DateTimeBox
     Private strNextCellKey As String = ""

@@ -1,3 +1,6 @@
+Imports System.Windows.Forms
+Imports system.Reflection
+
 Namespace FenlaRen
 ''' <summary>
 ''' A user control hosting a NumericTextBox inside a DataGrid. Key previews record a pending cell

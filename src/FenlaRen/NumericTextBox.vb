@@ -1,3 +1,7 @@
+Imports System.ComponentModel
+Imports System.Windows.Forms
+Imports system.Reflection
+
 Namespace FenlaRen
 ''' <summary>
 ''' TextBox that warns through a tooltip while typing and restores the earlier text on leaving if a

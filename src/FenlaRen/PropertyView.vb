@@ -1,3 +1,12 @@
+Imports System.Windows.Forms.PropertyGrid
+Imports System.Windows.Forms
+Imports System.ComponentModel.TypeDescriptor
+Imports System.ComponentModel.PropertyDescriptor
+Imports System.ComponentModel.Design
+Imports System.Runtime.Serialization.Formatters.Soap
+Imports System.Runtime.Serialization.Formatters.Binary
+Imports Microsoft.Win32
+
 Namespace FenlaRen
     ''' <summary>
     ''' Property grid holding the edited control, modified flag and project.

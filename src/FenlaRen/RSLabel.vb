@@ -1,6 +1,8 @@
 Option Strict Off
 Option Explicit On
 
+Imports System.Windows.Forms
+
 Namespace FenlaRen
 Public Class RSLabel
     Inherits Label

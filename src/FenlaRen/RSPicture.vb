@@ -1,3 +1,6 @@
+Imports System
+Imports System.Windows.Forms
+
 Namespace FenlaRen
     Public Class RSPicture
         Inherits System.Windows.Forms.PictureBox

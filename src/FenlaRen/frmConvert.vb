@@ -1,3 +1,5 @@
+Imports System.Data.SqlClient
+
 Namespace RenmeVex
 Public Class frmConvert
 

@@ -1,3 +1,5 @@
+Imports System.ComponentModel
+
 Namespace FenlaRen
 Partial Class frmFilter
   Inherits System.Windows.Forms.Form

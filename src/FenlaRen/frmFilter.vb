@@ -1,3 +1,7 @@
+Imports System.Runtime.InteropServices.Marshal
+Imports System.Runtime.InteropServices
+Imports Microsoft.VisualBasic
+
 Namespace FenlaRen
 Public Class frmFilter
 

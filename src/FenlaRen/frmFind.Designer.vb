@@ -1,3 +1,5 @@
+Imports System.ComponentModel
+Imports System.Windows.Forms
 Namespace FenlaRen
 Partial Class frmFind
     Inherits System.Windows.Forms.Form

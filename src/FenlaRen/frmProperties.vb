@@ -1,5 +1,6 @@
 Option Strict Off
 Option Explicit On
+Imports VB = Microsoft.VisualBasic
 
 Namespace FenlaRen
 Public Class frmProperties

@@ -1,3 +1,6 @@
+Imports System.Windows.Forms
+Imports FenlaRen
+
 Namespace FenlaRen
 Partial Class frmTableDesign
     Inherits System.Windows.Forms.Form

@@ -1,3 +1,5 @@
+Imports System.Resources
+
 Namespace FenlaRen
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmUTFConvert

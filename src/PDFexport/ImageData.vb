@@ -1,3 +1,8 @@
+Imports System, System.Collections, System.Math
+Imports System.IO
+Imports System.Drawing.Imaging, System.Drawing
+
+
 Namespace PDFexport
 Public Class ImageData
     Private ReadOnly sFileName As String

@@ -1,3 +1,4 @@
+Imports System, System.Collections, System.Math, System.Text
 Namespace PDFexport
 Public Class PdfPage
     Friend iObjId As Int32

@@ -1,6 +1,15 @@
 Option Strict Off
 Option Explicit On
 
+Imports System
+Imports System.Data
+Imports System.Windows.Forms
+Imports System.Drawing
+Imports System.ComponentModel
+Imports Microsoft.VisualBasic
+Imports System.Xml.XPath
+Imports System.Data.OleDb
+
 Namespace RenmeVex
 Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl

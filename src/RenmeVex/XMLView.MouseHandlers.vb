@@ -1,4 +1,9 @@
+Imports System.Reflection.Assembly
+Imports System.Windows.Forms.DockStyle
+Imports System.Windows.Forms.AnchorStyles
 Imports System.Xml.Schema
+Imports System.Xml.XPath
+Imports System.Data.OleDb
 Imports System.IO
 
 Namespace RenmeVex

@@ -1,5 +1,9 @@
 Option Strict Off
 Option Explicit On
+Imports System.Xml
+Imports RenmeVex.Config
+Imports RenmeVex.RTFSyntax
+Imports System.Reflection
 Imports System.Xml.Schema
 
 Namespace RenmeVex

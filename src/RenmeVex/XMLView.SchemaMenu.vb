@@ -2,7 +2,21 @@
 
 Option Explicit On
 
+Imports System
+Imports System.Data
+Imports Microsoft.VisualBasic
+Imports System.Drawing.Printing
+Imports System.Drawing.Drawing2D
+Imports System.Windows.Forms.ToolTip
+Imports System.Security.Cryptography
+Imports SC = System.Collections
+Imports IO = System.IO
+Imports SD = System.Drawing
+Imports SWF = System.Windows.Forms
+Imports SX = System.Xml
 Imports SXS = System.Xml.Schema
+Imports SXX = System.Xml.Xsl
+Imports SXP = System.Xml.XPath
 
 #End Region
 

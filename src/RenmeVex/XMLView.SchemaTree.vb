@@ -1,6 +1,17 @@
 #Region "Imports"
 Imports System.Xml.Schema
 Imports System.IO
+Imports PDFExport.PDFExport
+Imports System.Xml
+Imports RenmeVex.FileOps
+Imports System.EventArgs
+Imports System.text
+Imports System.Data.OleDb
+Imports System.Enum
+Imports System.Xml.XPath
+Imports System.Xml.Xsl
+Imports System.IO.File
+Imports System.Xml.Serialization
 #End Region
 
 Namespace RenmeVex

@@ -1,3 +1,16 @@
+Imports Microsoft.Win32
+Imports System.Xml
+Imports System.Xml.Xsl
+Imports System.IO
+Imports System.Drawing.Printing
+Imports PDFExport
+Imports VB = Microsoft.VisualBasic
+Imports System.Drawing.Drawing2D
+Imports System.Drawing.Imaging
+Imports System.Runtime.InteropServices.Marshal
+Imports System.Runtime.InteropServices
+Imports System.Runtime.CompilerServices
+
 Namespace RenmeVex
 Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl

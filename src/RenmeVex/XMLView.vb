@@ -1,7 +1,14 @@
 Imports System.Xml
+Imports System.Data
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports Scripting
 Imports System.IO
 Imports System.Text
+Imports System.util
 Imports System.Xml.Schema
+Imports System.Xml.XPath
+Imports System.Xml.Xsl
 
 Namespace RenmeVex
 Partial Public Class XMLView

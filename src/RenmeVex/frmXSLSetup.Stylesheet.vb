@@ -1,4 +1,5 @@
 Imports System.Xml
+Imports System.Text
 
 Namespace RenmeVex
 Partial Public Class frmXSLSetup
