@@ -376,7 +376,7 @@ Partial Public Class XMLView
     Private Sub ShowListMembers(Optional ByVal prefix As String = "")
 
         Dim lpos As Point
-        Dim iLeft, intHeight As Integer
+        Dim intWidth, intHeight As Integer
 
         ' Nothing is shown for empty text, or unless btnListMbrs.Tag equals "1". And evaluates
         ' both sides.
@@ -392,7 +392,7 @@ Partial Public Class XMLView
                 ' This is the room from the list's left edge to the text box's right edge, less
                 ' the vertical scroll bar and one pixel. Example: width 500, Left 300 and a scroll
                 ' bar of 17 give 182.
-                iLeft = rchTextBox.Width - .Left - _
+                intWidth = rchTextBox.Width - .Left - _
                         SystemInformation.VerticalScrollBarWidth - 1
 
                 ' This fixed height also drives the below-or-above test. Example: a text box
@@ -400,20 +400,20 @@ Partial Public Class XMLView
                 ' so Top becomes 200 - 122 = 78.
                 intHeight = 120
                 'Not enough horizontal space
-                If iLeft < 40 Then
+                If intWidth < 40 Then
                     .Visible = False
                     ' Leaving here also skips the button image reset at the end and leaves Tag
                     ' unchanged.
                     Exit Sub
                 Else
                     'Too much horizontal space
-                    If iLeft > 600 Then iLeft = 600
+                    If intWidth > 600 Then intWidth = 600
                 End If
                 'Not enough vertical room below the cursor, draw above
                 If rchTextBox.Height - .Top - _
                     SystemInformation.HorizontalScrollBarHeight < intHeight Then _
                     .Top -= (intHeight + 2)
-                .Width = iLeft
+                .Width = intWidth
                 .Height = intHeight
                 ' InsertListMember reads this Tag to know how many typed characters to replace. It is
                 ' set on every call, including to "" when no tag is being typed.

@@ -10,7 +10,7 @@ Partial Public Class XMLView
     Private pnlLastRight As Integer
     Public pnlLWidth As Integer
     Dim bSelectChanged As Boolean
-    Dim bRchChanged As Boolean
+    Dim bRchMouseIn As Boolean
 
     Friend WithEvents TabXML As System.Windows.Forms.TabControl
     Friend WithEvents pnlSchemaStat As System.Windows.Forms.Panel
@@ -158,9 +158,9 @@ Partial Public Class XMLView
 
     Private Sub rchTxtBx_MouseMove(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.MouseMove
         If rchTextBox.Modified And SchemaMode = 1 Then HasXMLSchChanged(True)
-        ' bRchChanged is only true between the pointer entering and leaving the text box, so
+        ' bRchMouseIn is only true between the pointer entering and leaving the text box, so
         ' text-to-tree sync runs only while the pointer is over it.
-        If SchemaMode = 1 And Glob.bSyncTextToTree And bRchChanged Then
+        If SchemaMode = 1 And Glob.bSyncTextToTree And bRchMouseIn Then
             Try
                 With tvSchema
                     Dim j As Integer = 0
@@ -222,11 +222,11 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub rchTxtBx_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.MouseEnter
-        bRchChanged = True
+        bRchMouseIn = True
     End Sub
 
     Private Sub rchTxtBx_MouseLeave1(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.MouseLeave
-        bRchChanged = False
+        bRchMouseIn = False
     End Sub
 
 End Class

@@ -8,7 +8,7 @@ Partial Public Class XMLView
     ''' Undo snapshot: the text and caret position that btnUndo_Execute writes back into rchTextBox.
     ''' </summary>
     Dim strUND As String
-    Dim lngUNLength As Integer
+    Dim lngUNPosition As Integer
     ''' <summary>
     ''' When FileOpen is false, Enter on several buttons hands focus back to rchTextBox, and
     ''' complete tag and decrease indent do nothing.
@@ -380,7 +380,7 @@ Partial Public Class XMLView
 
 #Region "Edit: Undo"
     'Undo the last text editing in the XML TextBox stored in 
-    'the next variables: strUND AS STRING, lngUNLength AS INTEGER
+    'the next variables: strUND AS STRING, lngUNPosition AS INTEGER
     Private Sub btnUndo_Click(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles btnUndo.Click
         If (sender.Tag = "1") Then
@@ -393,7 +393,7 @@ Partial Public Class XMLView
     Private Sub btnUndo_Execute()
         With rchTextBox
             .Text = strUND
-            .SelectionStart = lngUNLength
+            .SelectionStart = lngUNPosition
         End With
         btnUndo.Image = AppImages.StringImage(AppImages.gifUndo0)
         ' Clearing Tag disables the button, so one snapshot is restored once. Click, Enter and

@@ -999,7 +999,7 @@ Partial Public Class XMLView
     Private Sub rchTextBox_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rchTextBox.TextChanged
         If FileOpen And rchTextBox.Text <> ModifiedTxt Then
             strUND = ModifiedTxt
-            lngUNLength = rchTextBox.SelectionStart
+            lngUNPosition = rchTextBox.SelectionStart
             btnUndo.Tag = "1"
             btnUndo.Image = AppImages.StringImage(AppImages.gifUndo)
             glbFileChanged = True
