@@ -12,10 +12,10 @@ Partial Public Class XMLView
     ''' and returns the node it created. When node matches none of the branches (a choice, sequence,
     ''' group ref or XmlSchema root), no node is made and ParentNode itself is returned, so children
     ''' and any relabelling by the caller apply to ParentNode. node must not be Nothing: every cast
-    ''' would yield Nothing and node.GetType in the reflection pass would throw. sQN only sets the
-    ''' label of an XPath node.
+    ''' would yield Nothing and node.GetType in the reflection pass would throw. sXPathLabel only
+    ''' sets the label of an XPath node.
     ''' </summary>
-    Private Function ReadXMLSchema(ByVal node As System.Xml.Schema.XmlSchemaObject, ByVal ParentNode As System.Windows.Forms.TreeNode, Optional ByVal sQN As String = "") As System.Windows.Forms.TreeNode
+    Private Function ReadXMLSchema(ByVal node As System.Xml.Schema.XmlSchemaObject, ByVal ParentNode As System.Windows.Forms.TreeNode, Optional ByVal sXPathLabel As String = "") As System.Windows.Forms.TreeNode
         Dim oAnnotation As System.Xml.Schema.XmlSchemaAnnotation = Nothing
         Dim oAttribute As System.Xml.Schema.XmlSchemaAttribute = Nothing
         Dim oFacet As System.Xml.Schema.XmlSchemaFacet = Nothing
@@ -34,7 +34,7 @@ Partial Public Class XMLView
         Dim oUnique As System.Xml.Schema.XmlSchemaUnique = Nothing
         Dim oKey As System.Xml.Schema.XmlSchemaKey = Nothing
         Dim oKeyRef As System.Xml.Schema.XmlSchemaKeyref = Nothing
-        Dim oField As System.Xml.Schema.XmlSchemaXPath = Nothing
+        Dim oXPath As System.Xml.Schema.XmlSchemaXPath = Nothing
         Dim oNotation As System.Xml.Schema.XmlSchemaNotation = Nothing
         Dim oRedefine As System.Xml.Schema.XmlSchemaRedefine = Nothing
         ' Each CType is a downcast that throws InvalidCastException unless node is of that type or
@@ -114,7 +114,7 @@ Partial Public Class XMLView
         Catch ex As Exception
         End Try
         Try
-            oField = CType(node, System.Xml.Schema.XmlSchemaXPath)
+            oXPath = CType(node, System.Xml.Schema.XmlSchemaXPath)
         Catch ex As Exception
         End Try
         Try
@@ -239,14 +239,14 @@ Partial Public Class XMLView
             Dim oChildAnnotation As System.Xml.Schema.XmlSchemaAnnotation = oSimpleType.Annotation
             If Not oChildAnnotation Is Nothing Then ReadXMLSchema(oChildAnnotation, oTreeNode)
 
-            Dim oChildContentModel As System.Xml.Schema.XmlSchemaSimpleTypeRestriction = Nothing
+            Dim oChildContentRestriction As System.Xml.Schema.XmlSchemaSimpleTypeRestriction = Nothing
             Dim oChildContentUnion As System.Xml.Schema.XmlSchemaSimpleTypeUnion = Nothing
             Dim oChildContentList As System.Xml.Schema.XmlSchemaSimpleTypeList = Nothing
 
             ' Content holds one of restriction, union or list, so at most one of these three casts
             ' succeeds.
             Try
-                oChildContentModel = CType(oSimpleType.Content, System.Xml.Schema.XmlSchemaSimpleTypeRestriction)
+                oChildContentRestriction = CType(oSimpleType.Content, System.Xml.Schema.XmlSchemaSimpleTypeRestriction)
             Catch ex As Exception
             End Try
 
@@ -260,30 +260,30 @@ Partial Public Class XMLView
             Catch ex As Exception
             End Try
 
-            If Not oChildContentModel Is Nothing Then
+            If Not oChildContentRestriction Is Nothing Then
                 Dim oRestriction As New System.Windows.Forms.TreeNode("Restriction")
-                oRestriction.Tag = oChildContentModel
+                oRestriction.Tag = oChildContentRestriction
                 oRestriction.ImageIndex = ImageType.Restriction
                 oRestriction.SelectedImageIndex = ImageType.Restriction
                 oTreeNode.Nodes.Add(oRestriction)
 
 
-                oChildAnnotation = oChildContentModel.Annotation
+                oChildAnnotation = oChildContentRestriction.Annotation
                 If Not oChildAnnotation Is Nothing Then ReadXMLSchema(oChildAnnotation, oRestriction)
 
                 ' Facets are walked explicitly because the reflection pass only sees collection
                 ' properties of the simple type itself, not of its restriction.
-                Dim oFacetEnum As System.Collections.IEnumerator = oChildContentModel.Facets.GetEnumerator
+                Dim oFacetEnum As System.Collections.IEnumerator = oChildContentRestriction.Facets.GetEnumerator
                 While oFacetEnum.MoveNext
                     oFacet = CType(oFacetEnum.Current, System.Xml.Schema.XmlSchemaFacet)
-                    Dim oChildNewNode As System.Windows.Forms.TreeNode = ReadXMLSchema(oFacet, oRestriction)
+                    ReadXMLSchema(oFacet, oRestriction)
                 End While
 
                 Dim oBaseSimpletype As System.Xml.Schema.XmlSchemaSimpleType = Nothing
                 Try
                     ' BaseType holds only an inline base simpleType. A base given by BaseTypeName
                     ' leaves it Nothing, and no node is added.
-                    oBaseSimpletype = oChildContentModel.BaseType
+                    oBaseSimpletype = oChildContentRestriction.BaseType
                 Catch ex As Exception
                 End Try
                 If Not oBaseSimpletype Is Nothing Then
@@ -459,7 +459,7 @@ Partial Public Class XMLView
                     Dim oFacetEnum As System.Collections.IEnumerator = oContentSimpleRestriction.Facets.GetEnumerator
                     While oFacetEnum.MoveNext
                         oFacet = CType(oFacetEnum.Current, System.Xml.Schema.XmlSchemaFacet)
-                        Dim oChildNewNode As System.Windows.Forms.TreeNode = ReadXMLSchema(oFacet, oSimpleContentRestriction)
+                        ReadXMLSchema(oFacet, oSimpleContentRestriction)
                     End While
 
                     Dim oAttributeEnumRestriction As System.Collections.IEnumerator = oContentSimpleRestriction.Attributes.GetEnumerator
@@ -689,11 +689,11 @@ Partial Public Class XMLView
 
             ParentNode.Nodes.Add(oTreeNode)
 
-            Dim oChildField As System.Xml.Schema.XmlSchemaXPath = oUnique.Selector
+            Dim oChildSelector As System.Xml.Schema.XmlSchemaXPath = oUnique.Selector
             ' The selector is passed the label "Selector". The Fields collection has no explicit
             ' walk; each field reaches the XPath branch through the reflection pass and gets the
             ' default "Field" label.
-            If Not oChildField Is Nothing Then ReadXMLSchema(oChildField, oTreeNode, "Selector")
+            If Not oChildSelector Is Nothing Then ReadXMLSchema(oChildSelector, oTreeNode, "Selector")
 
             Dim oChildAnnotation As System.Xml.Schema.XmlSchemaAnnotation = oUnique.Annotation
             If Not oChildAnnotation Is Nothing Then ReadXMLSchema(oChildAnnotation, oTreeNode)
@@ -707,8 +707,8 @@ Partial Public Class XMLView
 
             ParentNode.Nodes.Add(oTreeNode)
 
-            Dim oChildField As System.Xml.Schema.XmlSchemaXPath = oKey.Selector
-            If Not oChildField Is Nothing Then ReadXMLSchema(oChildField, oTreeNode, "Selector")
+            Dim oChildSelector As System.Xml.Schema.XmlSchemaXPath = oKey.Selector
+            If Not oChildSelector Is Nothing Then ReadXMLSchema(oChildSelector, oTreeNode, "Selector")
 
             Dim oChildAnnotation As System.Xml.Schema.XmlSchemaAnnotation = oKey.Annotation
             If Not oChildAnnotation Is Nothing Then ReadXMLSchema(oChildAnnotation, oTreeNode)
@@ -722,25 +722,26 @@ Partial Public Class XMLView
 
             ParentNode.Nodes.Add(oTreeNode)
 
-            Dim oChildField As System.Xml.Schema.XmlSchemaXPath = oKeyRef.Selector
-            If Not oChildField Is Nothing Then ReadXMLSchema(oChildField, oTreeNode, "Selector")
+            Dim oChildSelector As System.Xml.Schema.XmlSchemaXPath = oKeyRef.Selector
+            If Not oChildSelector Is Nothing Then ReadXMLSchema(oChildSelector, oTreeNode, "Selector")
 
             Dim oChildAnnotation As System.Xml.Schema.XmlSchemaAnnotation = oKeyRef.Annotation
             If Not oChildAnnotation Is Nothing Then ReadXMLSchema(oChildAnnotation, oTreeNode)
 
-        ElseIf Not oField Is Nothing Then
+        ElseIf Not oXPath Is Nothing Then
 
 
-            ' sQN is empty except when a key, unique or keyref passes "Selector"; IIf evaluates
-            ' both arguments and returns Object, converted to String under Option Strict Off.
-            oTreeNode = New System.Windows.Forms.TreeNode(IIf(sQN = "", "Field", sQN))
-            oTreeNode.Tag = oField
+            ' sXPathLabel is empty except when a key, unique or keyref passes "Selector"; IIf
+            ' evaluates both arguments and returns Object, converted to String under Option Strict
+            ' Off.
+            oTreeNode = New System.Windows.Forms.TreeNode(IIf(sXPathLabel = "", "Field", sXPathLabel))
+            oTreeNode.Tag = oXPath
             oTreeNode.ImageIndex = ImageType.Function
             oTreeNode.SelectedImageIndex = ImageType.Function
 
             ParentNode.Nodes.Add(oTreeNode)
 
-            Dim oChildAnnotation As System.Xml.Schema.XmlSchemaAnnotation = oField.Annotation
+            Dim oChildAnnotation As System.Xml.Schema.XmlSchemaAnnotation = oXPath.Annotation
             If Not oChildAnnotation Is Nothing Then ReadXMLSchema(oChildAnnotation, oTreeNode)
 
         ElseIf Not oNotation Is Nothing Then

@@ -98,7 +98,7 @@ Partial Public Class XMLView
                                     mnu.Enabled = (.SelectedNode IsNot Nothing) And _
                                         (SchemaMode = 1)
                                     If mnu.Enabled Then
-                                        Dim sChild As String
+                                        Dim sTypeName As String
                                         ' iChildType encodes the selected node's kind for the
                                         ' visibility rules below. Codes 1 to 35 name the schema
                                         ' object type. Three-digit codes refine a few kinds by
@@ -121,8 +121,8 @@ Partial Public Class XMLView
                                             ' derived from one of these schema types falls through
                                             ' to Case Else and gets no code unless its name
                                             ' contains "Facet".
-                                            sChild = oSchemaObj.GetType.ToString
-                                            Select Case sChild
+                                            sTypeName = oSchemaObj.GetType.ToString
+                                            Select Case sTypeName
                                                 Case "System.Xml.Schema.XmlSchema"
                                                     iChildType = 1
                                                 Case "System.Xml.Schema.XmlSchemaElement"
@@ -266,102 +266,102 @@ Partial Public Class XMLView
                                                 Case Else
                                                     ' Any type name containing "Facet" gets 8, and this
                                                     ' test runs before the exact comparisons below.
-                                                    If InStr(sChild, "Facet") > 0 Then
+                                                    If InStr(sTypeName, "Facet") > 0 Then
                                                         iChildType = 8
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaSequence" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaSequence" Then
                                                         iChildType = 9
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaChoice" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaChoice" Then
                                                         iChildType = 10
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaAll" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaAll" Then
                                                         iChildType = 11
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleTypeRestriction" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaSimpleTypeRestriction" Then
                                                         iChildType = 12
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleTypeUnion" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaSimpleTypeUnion" Then
                                                         iChildType = 13
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleTypeList" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaSimpleTypeList" Then
                                                         iChildType = 14
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaAnnotation" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaAnnotation" Then
                                                         iChildType = 15
                                                         ' An annotation cannot take another annotation; this
                                                         ' False disables the Annotation item.
                                                         bCanAnnotate = False
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaDocumentation" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaDocumentation" Then
                                                         ' Documentation and AppInfo keep the default bCanAnnotate
                                                         ' of True, so Annotation stays enabled for them.
                                                         iChildType = 16
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaAppInfo" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaAppInfo" Then
                                                         iChildType = 17
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaAny" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaAny" Then
                                                         iChildType = 18
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaAnyAttribute" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaAnyAttribute" Then
                                                         iChildType = 19
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleContent" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaSimpleContent" Then
                                                         iChildType = 20
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaComplexContent" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaComplexContent" Then
                                                         iChildType = 21
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleContentExtension" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaSimpleContentExtension" Then
                                                         iChildType = 22
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaComplexContentExtension" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaComplexContentExtension" Then
                                                         iChildType = 23
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaSimpleContentRestriction" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaSimpleContentRestriction" Then
                                                         iChildType = 24
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaComplexContentRestriction" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaComplexContentRestriction" Then
                                                         iChildType = 25
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaGroupRef" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaGroupRef" Then
                                                         iChildType = 26
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaAttributeGroupRef" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaAttributeGroupRef" Then
                                                         iChildType = 27
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaUnique" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaUnique" Then
                                                         iChildType = 28
                                                         Dim u As SXS.XmlSchemaUnique = _
                                                             CType(oSchemaObj, SXS.XmlSchemaUnique)
                                                         Dim s As SXS.XmlSchemaXPath = u.Selector
                                                         If Not s Is Nothing Then iHasSelector = 1
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaKey" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaKey" Then
                                                         iChildType = 29
                                                         Dim u As SXS.XmlSchemaKey = _
                                                             CType(oSchemaObj, SXS.XmlSchemaKey)
                                                         Dim s As SXS.XmlSchemaXPath = u.Selector
                                                         If Not s Is Nothing Then iHasSelector = 1
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaKeyref" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaKeyref" Then
                                                         iChildType = 30
                                                         Dim u As SXS.XmlSchemaKeyref = _
                                                             CType(oSchemaObj, SXS.XmlSchemaKeyref)
                                                         Dim s As SXS.XmlSchemaXPath = u.Selector
                                                         If Not s Is Nothing Then iHasSelector = 1
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaXPath" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaXPath" Then
                                                         iChildType = 31
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaImport" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaImport" Then
                                                         iChildType = 32
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaInclude" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaInclude" Then
                                                         iChildType = 33
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaNotation" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaNotation" Then
                                                         iChildType = 34
                                                         bCanAnnotate = CanAddAnnotation(oSchemaObj)
-                                                    ElseIf sChild = "System.Xml.Schema.XmlSchemaRedefine" Then
+                                                    ElseIf sTypeName = "System.Xml.Schema.XmlSchemaRedefine" Then
                                                         iChildType = 35
                                                         ' Redefine sets True directly instead of asking
                                                         ' CanAddAnnotation.

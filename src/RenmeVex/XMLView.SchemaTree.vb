@@ -60,13 +60,13 @@ Partial Public Class XMLView
 
     Private Sub ReadXMLSchemaAttributeList(ByVal parentXsdObject As Object, ByVal parentNode As TreeNode)
         Try
-            Dim ImportAnnotation, Annotation As XmlSchemaAnnotation
+            Dim ParentAnnotation, Annotation As XmlSchemaAnnotation
             ' Annotation and Particle are read late-bound from an Object. If the object has no
             ' Annotation member, this read throws and the outer handler ends the whole fill
             ' silently, leaving the node without children.
-            ImportAnnotation = parentXsdObject.Annotation
-            If Not ImportAnnotation Is Nothing Then
-                ReadXMLSchema(ImportAnnotation, parentNode, "")
+            ParentAnnotation = parentXsdObject.Annotation
+            If Not ParentAnnotation Is Nothing Then
+                ReadXMLSchema(ParentAnnotation, parentNode, "")
             End If
 
             ' AnyAttribute has its own handler because many schema objects lack that member, and
@@ -119,13 +119,13 @@ Partial Public Class XMLView
                 End If
 
                 For Each item As XmlSchemaObject In Parentsequence.Items
-                    ' A group reference gets its own node (image 12) and shows only its
-                    ' annotation. Every other item is passed on to ReadXMLSchema.
+                    ' A group reference gets its own node (the Documentation image) and shows
+                    ' only its annotation. Every other item is passed on to ReadXMLSchema.
                     If InStr(item.GetType.ToString, "XmlSchemaGroupRef") > 0 Then
                         Dim parentGroupREFnode As New TreeNode("GroupRef")
                         parentGroupREFnode.Tag = item
-                        parentGroupREFnode.ImageIndex = 12
-                        parentGroupREFnode.SelectedImageIndex = 12
+                        parentGroupREFnode.ImageIndex = ImageType.Documentation
+                        parentGroupREFnode.SelectedImageIndex = ImageType.Documentation
                         parentSequencenode.Nodes.Add(parentGroupREFnode)
 
                         Annotation = CObj(item).Annotation
@@ -157,8 +157,8 @@ Partial Public Class XMLView
 
                             Dim parentGroupREFnode As New TreeNode("GroupRef")
                             parentGroupREFnode.Tag = item
-                            parentGroupREFnode.ImageIndex = 12
-                            parentGroupREFnode.SelectedImageIndex = 12
+                            parentGroupREFnode.ImageIndex = ImageType.Documentation
+                            parentGroupREFnode.SelectedImageIndex = ImageType.Documentation
                             parentChoicenode.Nodes.Add(parentGroupREFnode)
 
                             Annotation = CObj(item).Annotation
@@ -195,8 +195,8 @@ Partial Public Class XMLView
                         If Not ParentgroupRef Is Nothing Then
                             Dim parentGroupREFnode As New TreeNode("GroupRef")
                             parentGroupREFnode.Tag = ParentgroupRef
-                            parentGroupREFnode.ImageIndex = 12
-                            parentGroupREFnode.SelectedImageIndex = 12
+                            parentGroupREFnode.ImageIndex = ImageType.Documentation
+                            parentGroupREFnode.SelectedImageIndex = ImageType.Documentation
                             parentNode.Nodes.Add(parentGroupREFnode)
 
                             Annotation = CObj(ParentgroupRef).Annotation
@@ -293,23 +293,23 @@ Partial Public Class XMLView
                             Dim bEnableDataTypeCombo As Boolean
                             bEnableDataTypeCombo = True
                             Try
-                                Dim strt As XmlSchemaSimpleType = Nothing
-                                Dim cmplxtype As XmlSchemaComplexType = Nothing
+                                Dim simpleType As XmlSchemaSimpleType = Nothing
+                                Dim complexType As XmlSchemaComplexType = Nothing
                                 Try
-                                    strt = frmPrprty.PrprtGrid.SelectedObject.SchemaType
+                                    simpleType = frmPrprty.PrprtGrid.SelectedObject.SchemaType
 
                                 Catch ltt As Exception
 
                                 End Try
                                 Try
-                                    cmplxtype = frmPrprty.PrprtGrid.SelectedObject.SchemaType
+                                    complexType = frmPrprty.PrprtGrid.SelectedObject.SchemaType
                                 Catch abt As Exception
 
                                 End Try
                                 ' An inline simple or complex type on the object hides the type
                                 ' combo. The inline type is assigned to both typed variables, so
                                 ' the one of the wrong type throws and stays Nothing.
-                                bEnableDataTypeCombo = (strt Is Nothing And cmplxtype Is Nothing)
+                                bEnableDataTypeCombo = (simpleType Is Nothing And complexType Is Nothing)
 
                             Catch pty As Exception
 
