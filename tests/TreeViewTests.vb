@@ -165,7 +165,7 @@ Public Class TreeViewTests
                          End Sub)
         tree.FindClick("Find")
         Assert.True(stayed)
-        Assert.False(tree.ResultFounded)
+        Assert.False(tree.ResultFound)
 
         WhenOpen(isFind, Sub(f)
                              dialog = CType(f, frmFind)

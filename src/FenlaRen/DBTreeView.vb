@@ -17,7 +17,7 @@ Namespace FenlaRen
         Public FindStrings() As String
         ''' <summary>The string that Find Next looks for, and whether its last run found it.</summary>
         Public FindText As String
-        Public ResultFounded As Boolean
+        Public ResultFound As Boolean
 
         ' A row node's tag is cStartMark & table & cMiddleMark & row index, and cTable is the first 7
         ' characters of cStartMark. A field's tag is table^A!table^B!row^C!column^D!column name.
@@ -299,12 +299,12 @@ Namespace FenlaRen
                     ' intColumn counts hidden columns too, so the ^C! number is the index in the
                     ' full column list.
                     If dRow.Table.Columns(intColumn).ColumnMapping <> MappingType.Hidden Then
-                        Dim MyNodeComment As New TreeNode(dRow(intColumn).ToString)
+                        Dim MyFieldNode As New TreeNode(dRow(intColumn).ToString)
                         ' Leaf tag: table ^A! table ^B! row ^C! column ^D! column name. The text
                         ' after ^D! becomes the editor label.
-                        MyNodeComment.Tag = dRow.Table.TableName & "^A!" & dRow.Table.TableName & "^B!" & _
+                        MyFieldNode.Tag = dRow.Table.TableName & "^A!" & dRow.Table.TableName & "^B!" & _
                             CStr(intRow) & "^C!" & CStr(intColumn) & "^D!" & dRow.Table.Columns(intColumn).ColumnName
-                        MyNewNode.Nodes.Add(MyNodeComment)
+                        MyNewNode.Nodes.Add(MyFieldNode)
                     End If
                 Next intColumn
 
@@ -342,13 +342,13 @@ Namespace FenlaRen
 
                         For col = 0 To drC.ItemArray.Length - 1
                             If drC.Table.Columns(col).ColumnMapping <> MappingType.Hidden Then
-                                Dim MyNodeComment As New TreeNode(drC(col).ToString)
+                                Dim MyFieldNode As New TreeNode(drC(col).ToString)
                                 ' The first tag part is the relation name, which
                                 ' DataRelation.ToString returns. Top-level rows use the table name
                                 ' there instead.
-                                MyNodeComment.Tag = dRelation.ToString & "^A!" & dRelation.ChildTable.TableName & _
+                                MyFieldNode.Tag = dRelation.ToString & "^A!" & dRelation.ChildTable.TableName & _
                                     "^B!" & CStr(n) & "^C!" & CStr(col) & "^D!" & dRelation.ChildTable.Columns(col).ColumnName
-                                MyNewNode.Nodes.Add(MyNodeComment)
+                                MyNewNode.Nodes.Add(MyFieldNode)
                             End If
 
                         Next col
@@ -376,7 +376,7 @@ Namespace FenlaRen
 
         Private Sub CopyChildRows(ByVal dtable As DataTable, _
             ByVal drC As DataRow, ByVal dtableCopy As DataTable)
-            Dim dRowchild As DataTable
+            Dim dTableChild As DataTable
             Dim dRelation As DataRelation
             Dim r() As DataRow
             Dim c As DataRow
@@ -390,10 +390,10 @@ Namespace FenlaRen
                         If Not CopyDataSet.Tables.Contains(r(i).Table.TableName) Then
                             ' Clone copies the schema only. The table and its "_Id" relation are
                             ' created the first time that table is met.
-                            dRowchild = r(i).Table.Clone
-                            CopyDataSet.Tables.Add(dRowchild)
+                            dTableChild = r(i).Table.Clone
+                            CopyDataSet.Tables.Add(dTableChild)
                             Dim DRel As New DataRelation(dRelation.RelationName, dtableCopy.Columns(dtableCopy.TableName & "_Id"), _
-                                dRowchild.Columns(dtableCopy.TableName & "_Id"))
+                                dTableChild.Columns(dtableCopy.TableName & "_Id"))
                             CopyDataSet.Relations.Add(DRel)
                         End If
                         'Copy over source row fields
@@ -414,7 +414,7 @@ Namespace FenlaRen
         'Add child rows of the specified row to the dataset
         Private Sub PasteChildRows(ByVal dtable As DataTable, _
             ByVal drC As DataRow, ByVal drCP As DataRow)
-            Dim dRowchild As DataTable
+            Dim dTableChild As DataTable
             Dim xtable As DataTable
             Dim dRelation As DataRelation
             Dim r() As DataRow
@@ -427,8 +427,8 @@ Namespace FenlaRen
                     For i = 0 To r.GetUpperBound(0)
                         xtable = r(i).Table
                         If Not MyDataSet.Tables.Contains(xtable.TableName) Then
-                            dRowchild = xtable.Clone
-                            MyDataSet.Tables.Add(dRowchild)
+                            dTableChild = xtable.Clone
+                            MyDataSet.Tables.Add(dTableChild)
                         End If
                         c = MyDataSet.Tables(xtable.TableName).NewRow()
                         'Copy over all row column values
@@ -697,7 +697,7 @@ Namespace FenlaRen
                                 ' node tags.
                                 ix = InStr(1, dRowchild(i).ToString, FindText, FindCompare)
                                 If ix > 0 Then
-                                    ResultFounded = True
+                                    ResultFound = True
                                     ' FindStrings must already be allocated before this runs.
                                     ' Otherwise GetUpperBound throws and the catch ends the whole
                                     ' search.
@@ -785,7 +785,7 @@ Namespace FenlaRen
         Public Function FontClick(Optional ByVal TagName As String = "") As Drawing.Font
             Try
                 With dlgFont
-                    ' cTreeFont selects the general font settings. Any other tag selects the XML font
+                    ' cTreeFont selects the tree font settings. Any other tag selects the text font
                     ' settings.
                     If TagName = cTreeFont Then
                         .Font = New Font(FontName, CInt(FontSize), FontValue(FontStyle))
@@ -994,7 +994,7 @@ Namespace FenlaRen
         ''' </summary>
         Private Sub MenuEditFindNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditFindNext.Click
             FindText = Common.CFG.sFind
-            ResultFounded = False
+            ResultFound = False
             If FindText = "" Or MyDataSet Is Nothing Then Exit Sub
             FindStrings = New String() {}
             For Each dtable As DataTable In MyDataSet.Tables
@@ -1003,7 +1003,7 @@ Namespace FenlaRen
                         For c As Integer = 0 To dtable.Columns.Count - 1
                             If dtable.Columns(c).ColumnMapping <> MappingType.Hidden AndAlso _
                                     InStr(1, dtable.Rows(r)(c).ToString, FindText, FindCompare) > 0 Then
-                                ResultFounded = True
+                                ResultFound = True
                                 ReDim Preserve FindStrings(FindStrings.Length)
                                 FindStrings(FindStrings.Length - 1) = dtable.TableName & "^A!" & dtable.TableName & _
                                     "^B!" & CStr(r) & "^C!" & CStr(c) & "^D!" & dtable.Columns(c).ColumnName
@@ -1013,7 +1013,7 @@ Namespace FenlaRen
                     Next
                 End If
             Next
-            If Not ResultFounded Then Exit Sub
+            If Not ResultFound Then Exit Sub
             If Common.CFG.nCurItem = SearchReplace.wfAll Then
                 For Each tag As String In FindStrings
                     ReplaceInField(tag)
