@@ -135,30 +135,30 @@ Public Class frmFind
                 If Not bListed Then
                     Common.CFG.sFindList = sValue & " ^" & FenlaRen.Constants.sRn & Common.CFG.sFindList
 
-                    Dim nAnchorF As Integer = 1
-                    Dim nAnchor As Integer = 1
+                    Dim nMarkPos As Integer = 1
+                    Dim nEntries As Integer = 1
 
                     While True
-                        nAnchorF = InStr(nAnchorF + 3, Common.CFG.sFindList, "^", CompareMethod.Binary)
-                        nAnchor = nAnchor + 1
-                        If nAnchorF = 0 Or nAnchor > 15 Then Exit While
+                        nMarkPos = InStr(nMarkPos + 3, Common.CFG.sFindList, "^", CompareMethod.Binary)
+                        nEntries = nEntries + 1
+                        If nMarkPos = 0 Or nEntries > 15 Then Exit While
                     End While
 
-                    If nAnchorF > 0 And nAnchor = 16 Then
-                        Common.CFG.sFindList = Mid(Common.CFG.sFindList, 1, nAnchorF + 3)
+                    If nMarkPos > 0 And nEntries = 16 Then
+                        Common.CFG.sFindList = Mid(Common.CFG.sFindList, 1, nMarkPos + 3)
                     End If
                 End If
             End If
             'Update combo box
             Me.cbxFind.Items.Clear()
             Me.cbxFind.BeginUpdate()
-            Dim nAnchorL As Integer = -2
-            Dim nAnchorG As Integer = 0
+            Dim nLineEnd As Integer = -2
+            Dim nEntryStart As Integer = 0
             Do
-                nAnchorG = nAnchorL + 3
-                nAnchorL = InStr(nAnchorG, Common.CFG.sFindList, vbLf, CompareMethod.Binary)
-                If nAnchorL = 0 Then Exit Do
-                Me.cbxFind.Items.Add(Mid(Common.CFG.sFindList, nAnchorG, nAnchorL - nAnchorG - 2))
+                nEntryStart = nLineEnd + 3
+                nLineEnd = InStr(nEntryStart, Common.CFG.sFindList, vbLf, CompareMethod.Binary)
+                If nLineEnd = 0 Then Exit Do
+                Me.cbxFind.Items.Add(Mid(Common.CFG.sFindList, nEntryStart, nLineEnd - nEntryStart - 2))
             Loop
             Me.cbxFind.EndUpdate()
 
@@ -176,30 +176,30 @@ Public Class frmFind
                 If Not bListed Then
                     Common.CFG.sReplaceList = sValue & " ^" & FenlaRen.Constants.sRn & Common.CFG.sReplaceList
 
-                    Dim nAnchorF As Integer = 1
-                    Dim nAnchor As Integer = 1
+                    Dim nMarkPos As Integer = 1
+                    Dim nEntries As Integer = 1
 
                     While True
-                        nAnchorF = InStr(nAnchorF + 3, Common.CFG.sReplaceList, "^", CompareMethod.Binary)
-                        nAnchor = nAnchor + 1
-                        If nAnchorF = 0 Or nAnchor > 15 Then Exit While
+                        nMarkPos = InStr(nMarkPos + 3, Common.CFG.sReplaceList, "^", CompareMethod.Binary)
+                        nEntries = nEntries + 1
+                        If nMarkPos = 0 Or nEntries > 15 Then Exit While
                     End While
 
-                    If nAnchorF > 0 And nAnchor = 16 Then
-                        Common.CFG.sReplaceList = Mid(Common.CFG.sReplaceList, 1, nAnchorF + 3)
+                    If nMarkPos > 0 And nEntries = 16 Then
+                        Common.CFG.sReplaceList = Mid(Common.CFG.sReplaceList, 1, nMarkPos + 3)
                     End If
                 End If
             End If
             'Update combo box
             Me.cbxReplace.Items.Clear()
             Me.cbxReplace.BeginUpdate()
-            Dim nAnchorL As Integer = -2
-            Dim nAnchorG As Integer = 0
+            Dim nLineEnd As Integer = -2
+            Dim nEntryStart As Integer = 0
             Do
-                nAnchorG = nAnchorL + 3
-                nAnchorL = InStr(nAnchorG, Common.CFG.sReplaceList, vbLf, CompareMethod.Binary)
-                If nAnchorL = 0 Then Exit Do
-                Me.cbxReplace.Items.Add(Mid(Common.CFG.sReplaceList, nAnchorG, nAnchorL - nAnchorG - 2))
+                nEntryStart = nLineEnd + 3
+                nLineEnd = InStr(nEntryStart, Common.CFG.sReplaceList, vbLf, CompareMethod.Binary)
+                If nLineEnd = 0 Then Exit Do
+                Me.cbxReplace.Items.Add(Mid(Common.CFG.sReplaceList, nEntryStart, nLineEnd - nEntryStart - 2))
             Loop
             Me.cbxReplace.EndUpdate()
 

@@ -52,8 +52,7 @@ Namespace FenlaRen
 						pointX = 0
 						pointY = 0
 					End If
-					Dim Ploc As New Point(pointX, pointY)
-					.Locatn = Ploc
+					.Locatn = New Point(pointX, pointY)
 					.ShowDialog()
 					Modified = .Modified
 				End With
