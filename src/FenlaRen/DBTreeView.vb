@@ -182,7 +182,7 @@ Namespace FenlaRen
                         cPart = Trim(Mid(TopStrings(ia), iy + 3, iz - iy - 3))
 
                         'Correct contiguous line feeds
-                        While InStr(cPart, Chr(10)) = 1 Or InStr(cPart, Chr(13)) = 1
+                        While InStr(cPart, vbLf) = 1 Or InStr(cPart, vbCr) = 1
                             Try
                                 cPart = Mid(cPart, 2)
                             Catch eL As Exception
@@ -494,12 +494,12 @@ Namespace FenlaRen
 
                         ' One line per LF plus one. Each line takes node height + 2, with 50 as
                         ' the minimum. Example: 3 lines at node height 16 give 54.
-                        If InStr(eNode.Text, Chr(10)) > 0 Then
+                        If InStr(eNode.Text, vbLf) > 0 Then
                             Dim lineCount As Integer = 1
                             Dim strSubp As String = eNode.Text
 
-                            While InStr(strSubp, Chr(10)) > 0
-                                strSubp = Mid(strSubp, InStr(strSubp, Chr(10)) + 1)
+                            While InStr(strSubp, vbLf) > 0
+                                strSubp = Mid(strSubp, InStr(strSubp, vbLf) + 1)
                                 lineCount = lineCount + 1
                             End While
 

@@ -475,8 +475,8 @@ Partial Public Class XMLView
                                 ' "<!-- note -->" becomes "<xs:annotation>",
                                 ' "<xs:documentation>note</xs:documentation>" and
                                 ' "</xs:annotation>" on separate lines.
-                                xsdText = Replace(Replace(xsdText, "<!-- ", "<" & NameSpaceName & ":annotation>" & Chr(10) & "<" & NameSpaceName & ":documentation>"), " -->", "</" & NameSpaceName & ":documentation>" & Chr(10) & "</" & NameSpaceName & ":annotation>")
-                                xsdText = Replace(Replace(xsdText, "<!--", "<" & NameSpaceName & ":annotation>" & Chr(10) & "<" & NameSpaceName & ":documentation>"), "-->", "</" & NameSpaceName & ":documentation>" & Chr(10) & "</" & NameSpaceName & ":annotation>")
+                                xsdText = Replace(Replace(xsdText, "<!-- ", "<" & NameSpaceName & ":annotation>" & vbLf & "<" & NameSpaceName & ":documentation>"), " -->", "</" & NameSpaceName & ":documentation>" & vbLf & "</" & NameSpaceName & ":annotation>")
+                                xsdText = Replace(Replace(xsdText, "<!--", "<" & NameSpaceName & ":annotation>" & vbLf & "<" & NameSpaceName & ":documentation>"), "-->", "</" & NameSpaceName & ":documentation>" & vbLf & "</" & NameSpaceName & ":annotation>")
                                 FileSystem.FileOpen(fn, tempFileXSD, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
                                 FilePut(fn, xsdText, -1)
                                 FileClose(fn)
