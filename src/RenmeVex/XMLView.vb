@@ -482,8 +482,8 @@ Partial Public Class XMLView
                                 ' "<!-- note -->" becomes "<xs:annotation>",
                                 ' "<xs:documentation>note</xs:documentation>" and
                                 ' "</xs:annotation>" on separate lines.
-                                xsdText = Replace(Replace(xsdText, "<!-- ", "<" & NameSpaceName & ":annotation>" & Chr(10) & "<" & NameSpaceName & ":documentation>"), " -->", "</" & NameSpaceName & ":documentation>" & Chr(10) & "</" & NameSpaceName & ":annotation>")
-                                xsdText = Replace(Replace(xsdText, "<!--", "<" & NameSpaceName & ":annotation>" & Chr(10) & "<" & NameSpaceName & ":documentation>"), "-->", "</" & NameSpaceName & ":documentation>" & Chr(10) & "</" & NameSpaceName & ":annotation>")
+                                xsdText = Replace(Replace(xsdText, "<!-- ", "<" & NameSpaceName & ":annotation>" & vbLf & "<" & NameSpaceName & ":documentation>"), " -->", "</" & NameSpaceName & ":documentation>" & vbLf & "</" & NameSpaceName & ":annotation>")
+                                xsdText = Replace(Replace(xsdText, "<!--", "<" & NameSpaceName & ":annotation>" & vbLf & "<" & NameSpaceName & ":documentation>"), "-->", "</" & NameSpaceName & ":documentation>" & vbLf & "</" & NameSpaceName & ":annotation>")
                                 FileSystem.FileOpen(fn, tempFileXSD, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
                                 FilePut(fn, xsdText, -1)
                                 FileClose(fn)
@@ -1006,7 +1006,7 @@ Partial Public Class XMLView
     Private Sub rchTextBox_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rchTextBox.TextChanged
         If FileOpen And rchTextBox.Text <> ModifiedTxt Then
             strUND = ModifiedTxt
-            lngUNLength = rchTextBox.SelectionStart
+            lngUNPosition = rchTextBox.SelectionStart
             btnUndo.Tag = "1"
             btnUndo.Image = AppImages.StringImage(AppImages.gifUndo)
             glbFileChanged = True
