@@ -88,7 +88,7 @@ Public Module GlobalSettings
     End Property
 
     ''' <summary>The grid font that the preferences dialog edits.</summary>
-    Public Property DTDFont() As String
+    Public Property GridFontName() As String
         Get
             Return glbXslGfont
         End Get
@@ -97,7 +97,7 @@ Public Module GlobalSettings
         End Set
     End Property
 
-    Public Property DTDFntStyl() As String
+    Public Property GridFontStyle() As String
         Get
             Return glbXslGfontStyle
         End Get
@@ -106,7 +106,7 @@ Public Module GlobalSettings
         End Set
     End Property
 
-    Public Property DTDFntSz() As String
+    Public Property GridFontSize() As String
         Get
             Return glbXslGfontSize
         End Get
@@ -115,7 +115,7 @@ Public Module GlobalSettings
         End Set
     End Property
 
-    Public Property DTDErrMsg() As Boolean
+    Public Property FormatErrMsg() As Boolean
         Get
             Return glbFrmtVMsg
         End Get

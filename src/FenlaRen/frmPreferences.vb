@@ -57,7 +57,7 @@ Public Class frmPreferences
         glbXMLFldMp = ComboBox2.Text
         glbXMLFldV = txbxValue.Text
         glbFrmtVld = chbFormat.Checked
-        If chbFormat.Checked Then DTDErrMsg = chbErrMsg.Checked
+        If chbFormat.Checked Then FormatErrMsg = chbErrMsg.Checked
         glbDTDelim = txbxDTDlmt.Text
         glbDTFrmt = lstbDateTime.SelectedIndex
         glbDGBackColor = GlobFunc.ColorToString(btnBackColor.BackColor)
@@ -88,9 +88,9 @@ Public Class frmPreferences
         SaveSetting("RenmeVex", "Options", "DataGridTtlForeColor", glbDGTtlForeColor)
         SaveSetting("RenmeVex", "Options", "DataGridAltBackColor", glbDGAltBackColor)
         SaveSetting("RenmeVex", "Options", "AlternateColors", IIf(glbDGAlternColors, "1", "0"))
-        SaveSetting("RenmeVex", "XSLSetup", "GridFont", DTDFont)
-        SaveSetting("RenmeVex", "XSLSetup", "GridFontStyle", DTDFntStyl)
-        SaveSetting("RenmeVex", "XSLSetup", "GridFontSize", DTDFntSz)
+        SaveSetting("RenmeVex", "XSLSetup", "GridFont", GridFontName)
+        SaveSetting("RenmeVex", "XSLSetup", "GridFontStyle", GridFontStyle)
+        SaveSetting("RenmeVex", "XSLSetup", "GridFontSize", GridFontSize)
         Me.Close()
     End Sub
 
@@ -118,7 +118,7 @@ Public Class frmPreferences
             chbErrMsg.Checked = False
         Else
             chbErrMsg.Enabled = True
-            chbErrMsg.Checked = DTDErrMsg
+            chbErrMsg.Checked = FormatErrMsg
         End If
     End Sub
 
@@ -151,11 +151,11 @@ Public Class frmPreferences
             ttvSettings = New FenlaRen.DBTreeView
 
             With Me.FontDialog1
-                .Font = New Font(DTDFont, CInt(DTDFntSz), ttvSettings.FontValue(DTDFntStyl))
+                .Font = New Font(GridFontName, CInt(GridFontSize), ttvSettings.FontValue(GridFontStyle))
                 .ShowDialog()
-                DTDFont = .Font.Name
-                DTDFntStyl = .Font.Style.ToString
-                DTDFntSz = CStr(CInt(.Font.Size))
+                GridFontName = .Font.Name
+                GridFontStyle = .Font.Style.ToString
+                GridFontSize = CStr(CInt(.Font.Size))
             End With
         Catch ex As Exception
             Exit Sub
