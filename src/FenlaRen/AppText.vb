@@ -25,11 +25,11 @@ End Class
 ''' </summary>
 Public NotInheritable Class msg
     Public Const oRoot As String = "Tables"
-    Public Const Lang As String = "The new table becomes a child of the table "
-    Public Const Lang2 As String = "."
-    Public Const Lang3 As String = " Each of its rows holds"
-    Public Const Lang5 As String = " one row of the new table."
-    Public Const MS As String = " many rows of the new table."
+    Public Const ChildOfTable As String = "The new table becomes a child of the table "
+    Public Const SentenceEnd As String = "."
+    Public Const EachRowHolds As String = " Each of its rows holds"
+    Public Const OneRow As String = " one row of the new table."
+    Public Const ManyRows As String = " many rows of the new table."
     Public Const One2One As String = "One to one"
     Public Const OneMany As String = "One to many"
     Public Const TableExists As String = "A table of this name already exists: "

@@ -29,9 +29,9 @@ Public Class frmNewTable
             TreeView1.Visible = False
             Label2.ForeColor = Color.DarkBlue
             Label2.Height = 40
-            Label2.Text = msg.Lang + fromRelations + msg.Lang2 + _
-                IIf(fromRelations = msg.One2One, "", msg.Lang3) + msg.MS + _
-                IIf(fromRelations = msg.OneMany, msg.Lang5, "")
+            Label2.Text = msg.ChildOfTable + fromRelations + msg.SentenceEnd + _
+                IIf(fromRelations = msg.One2One, "", msg.EachRowHolds) + msg.ManyRows + _
+                IIf(fromRelations = msg.OneMany, msg.OneRow, "")
             With Label2
                 .Top -= 10
             End With
