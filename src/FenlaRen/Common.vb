@@ -45,7 +45,7 @@ End Class
 
 ''' <summary>What the find dialog's confirmed button asks for: find, replace one, replace all.</summary>
 Public Enum SearchReplace
-    wfFird
+    wfFind
     wfOne
     wfAll
 End Enum

@@ -1050,7 +1050,7 @@ Namespace FenlaRen
             row(CInt(parts(2))) = Replace(row(CInt(parts(2))).ToString, FindText, Common.CFG.sReplace, 1, -1, FindCompare)
             Modified = True
             Common.Modified = True
-            Common.CFG.nCurItem = SearchReplace.wfFird
+            Common.CFG.nCurItem = SearchReplace.wfFind
             Return row(CInt(parts(2))).ToString
         End Function
 

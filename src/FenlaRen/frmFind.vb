@@ -87,7 +87,7 @@ Public Class frmFind
 
     Public Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
         Try
-            Common.CFG.nCurItem = SearchReplace.wfFird
+            Common.CFG.nCurItem = SearchReplace.wfFind
             If Common.CFG.sFind <> Me.cbxFind.Text Then UpdateFindHistory(Common.CFG.sFind) : Common.CFG.bRegIsF = False
             Common.CFG.sFind = Me.cbxFind.Text
             Common.CFG.nTop = Me.Top : Common.CFG.nLeft = Me.Left
