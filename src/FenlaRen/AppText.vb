@@ -13,10 +13,6 @@ Public NotInheritable Class AppText
         Public Const ClearButtonName As String = "btnClear"
         Public Const FilterButtonName As String = "btnFilter"
         Public Const ConditionJoiner As String = "^and^"
-        Public Const JoinCheckFirst As String = ConditionJoiner
-        Public Const JoinCutFirst As String = ConditionJoiner
-        Public Const JoinCheckSecond As String = ConditionJoiner
-        Public Const JoinSkipSecond As String = ConditionJoiner
     End Class
 End Class
 
