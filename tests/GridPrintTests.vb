@@ -13,14 +13,17 @@ Public Class GridPrintTests
             form.Controls.Add(DGXML)
             form.Show()
             DGXML.DataSource = ds
-            DGXML.DataMember = "item"
-            CType(CType(DGXML.BindingContext(ds, "item"), CurrencyManager).List, DataView).RowFilter = "count > 40"
+            DGXML.NavigateTo(0, "item")
+            CType(CType(DGXML.BindingContext(DGXML.DataSource, DGXML.DataMember), CurrencyManager).List, DataView).RowFilter = "count > 40"
 
             ' As the grid page's print button would: the grid of the shown rows on PrintDocument1.
             Dim grid As New Grid(DGXML)
             Assert.Equal(60, grid.Rows)
             Assert.Equal("p41", grid(0, 0).Text)
             Assert.Equal("count", grid(1).Text)
+            ' After the print copy, the grid shows the table again as before.
+            DGXML.NavigateBack()
+            DGXML.NavigateTo(0, "item")
             Dim PrintDocument1 As New PrintDocument
             Dim preview As New PreviewPrintController
             PrintDocument1.PrintController = preview
@@ -62,10 +65,10 @@ Public Class GridPrintTests
                 Assert.Equal("count", grid(1).Text)
                 ' With no row the headers stand at the origin, with one at its first cell.
                 Assert.Equal(If(rows = 0, 0, grid(0).Width), grid(1).Location.X)
-                ' A column added after a print (table design) leaves the grid its style.
+                ' A column added after a print (table design) is printed too.
                 ds.Tables(0).Columns.Add("note")
                 grid = New Grid(DGXML)
-                Assert.Equal(1, DGXML.TableStyles.Count)
+                Assert.Equal(3, grid.Columns)
             End Using
         Next
     End Sub

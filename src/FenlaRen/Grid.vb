@@ -16,6 +16,7 @@ Public Class Grid
     Public CaptionText As String
     Private prvt_Rows, prvt_Columns As Integer
     Public BlackWhite As Boolean
+    Private TableStyle As DataGridTableStyle
 
 #Region "Default Properties"
 
@@ -79,15 +80,16 @@ Public Class Grid
 
 
     ''' <summary>
-    ''' Takes the rows that the grid shows (with its filter and sort), gives the grid a column style
-    ''' from the shared grid settings and takes its colours; BlackWhite prints in plain colours.
+    ''' Takes the rows that the grid shows (with its filter and sort), makes a column style from the
+    ''' shared grid settings, leaving the grid's own style as it is, and takes its colours; BlackWhite
+    ''' prints in plain colours.
     ''' </summary>
     Public Sub New(ByVal DtGd As DataGrid, Optional ByVal BlackWhite As Boolean = False)
         Me.BlackWhite = BlackWhite
         Dim cm As CurrencyManager = CType(DtGd.BindingContext(DtGd.DataSource, DtGd.DataMember), CurrencyManager)
         Dim DtTbl As DataTable = CType(cm.List, DataView).Table
         fill_grid_table_style(DtGd, DtTbl)
-        Dim Styles As GridColumnStylesCollection = DtGd.TableStyles(0).GridColumnStyles
+        Dim Styles As GridColumnStylesCollection = TableStyle.GridColumnStyles
         prvt_Rows = cm.Count
         prvt_Columns = Styles.Count
         Font = DtGd.Font
@@ -152,10 +154,7 @@ Public Class Grid
                         GrdTblStyl.GridColumnStyles.Add(txtclmnstyle)
                     End If
                 Next
-                ' Cleared only now, so the new style is the only one, which applylayout reads as
-                ' TableStyles(0); on any error above the grid keeps the style it had.
-                DtGd.TableStyles.Clear()
-                DtGd.TableStyles.Add(GrdTblStyl)
+                TableStyle = GrdTblStyl
             Catch ex As Exception
 
             End Try
@@ -170,13 +169,13 @@ Public Class Grid
             Me.CaptionFont = DtGd.CaptionFont
             Me.CaptionText = DtGd.CaptionText
 
-            If DtGd.TableStyles.Count > 0 AndAlso DtGd.TableStyles(DtTbl.TableName).GridColumnStyles.Count > 0 Then
+            If TableStyle.GridColumnStyles.Count > 0 Then
                 Dim i As Integer
                 ' The last element of Headers is never filled here.
                 For i = 0 To Me.Headers.Length - 2  'fill header array
 
                     Dim CllTblStle As DataGridColumnStyle = _
-                        DtGd.TableStyles(DtTbl.TableName).GridColumnStyles.Item(i)
+                        TableStyle.GridColumnStyles.Item(i)
                     ' With at least one row, the header takes the first-row cell's position;
                     ' otherwise it is placed at the origin.
                     If Me.Cells.GetLength(0) > 0 Then  'cells available
@@ -199,7 +198,7 @@ Public Class Grid
     End Sub
 
     ''' <summary>
-    ''' Requires at least one table style on the grid; this method has no error handling.
+    ''' Requires the column style made above; this method has no error handling.
     ''' </summary>
     Private Sub applylayout(ByVal DtGd As DataGrid)
 
@@ -214,20 +213,20 @@ Public Class Grid
 
             ' Equal colours mean alternating rows are off, so the black-and-white scheme uses
             ' plain white.
-            If DtGd.TableStyles(0).AlternatingBackColor.Equals(DtGd.TableStyles(0).BackColor) Then
+            If TableStyle.AlternatingBackColor.Equals(TableStyle.BackColor) Then
                 Me.AlternatingBackColor = Color.White
             Else : Me.AlternatingBackColor = Color.LightGray
             End If
 
         Else
-            Me.HeaderBackColor = DtGd.TableStyles(0).HeaderBackColor
-            Me.HeaderForeColor = DtGd.TableStyles(0).HeaderForeColor
-            Me.LineColor = DtGd.TableStyles(0).GridLineColor
-            Me.ForeColor = DtGd.TableStyles(0).ForeColor
-            Me.BackColor = DtGd.TableStyles(0).BackColor
+            Me.HeaderBackColor = TableStyle.HeaderBackColor
+            Me.HeaderForeColor = TableStyle.HeaderForeColor
+            Me.LineColor = TableStyle.GridLineColor
+            Me.ForeColor = TableStyle.ForeColor
+            Me.BackColor = TableStyle.BackColor
             Me.CaptionBackColor = DtGd.CaptionBackColor
             Me.CaptionForeColor = DtGd.CaptionForeColor
-            Me.AlternatingBackColor = DtGd.TableStyles(0).AlternatingBackColor
+            Me.AlternatingBackColor = TableStyle.AlternatingBackColor
         End If
 
     End Sub
