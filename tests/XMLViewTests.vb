@@ -377,6 +377,15 @@ Public Class XMLViewTests
         Editor.PopulateTabs(dir & "out.xml", 0, "")
         Load("notes.txt", "just text")
         Assert.Equal("just text", Editor.rchTextBox.Text)
+        ' A file declared in a one-byte encoding shows its letters, and saved unchanged keeps them.
+        For Each name As String In {"latin.xml"}
+            Dim latin As Byte() = Encoding.GetEncoding("ISO-8859-1").GetBytes(Xsd.Replace("?>", " encoding=""ISO-8859-1""?>").Replace("item", "Köln"))
+            File.WriteAllBytes(dir & name, latin)
+            Editor.PopulateTabs(dir & name, 0, "")
+            Assert.Contains("Köln", Editor.rchTextBox.Text)
+            Editor.Save(dir & "again.xml")
+            Assert.Equal(latin, File.ReadAllBytes(dir & "again.xml"))
+        Next
     End Sub
 
     <Fact>

@@ -278,9 +278,10 @@ Partial Public Class XMLView
                 Me.Refresh()
                 ' UTF-16 text is read as it is on disk, since Mono's UnicodePlainText load drops the
                 ' byte order mark and the line breaks; its first character, the mark, is kept in
-                ' Glob.ByteOrderMark and removed from the editor text.
+                ' Glob.ByteOrderMark and removed from the editor text. Other text is read in the
+                ' encoding its declaration names, as Save writes it.
                 If Not isUTF16 Then
-                    rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
+                    rchTextBox.Text = File.ReadAllText(filename, Encoding.GetEncoding(Glob.Encod))
                 Else
                     rchTextBox.Text = Encoding.Unicode.GetString(File.ReadAllBytes(filename))
                     Glob.ByteOrderMark = Strings.Mid(rchTextBox.Text, 1, 1)
