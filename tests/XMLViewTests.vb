@@ -378,8 +378,8 @@ Public Class XMLViewTests
         Load("notes.txt", "just text")
         Assert.Equal("just text", Editor.rchTextBox.Text)
         ' A file declared in a one-byte encoding shows its letters, and saved unchanged keeps them.
-        For Each name As String In {"latin.xml"}
-            Dim latin As Byte() = Encoding.GetEncoding("ISO-8859-1").GetBytes(Xsd.Replace("?>", " encoding=""ISO-8859-1""?>").Replace("item", "Köln"))
+        For Each name As String In {"latin.xml", "latin.xsd", "broken.xsd"}
+            Dim latin As Byte() = Encoding.GetEncoding("ISO-8859-1").GetBytes(Xsd.Replace("?>", " encoding=""ISO-8859-1""?>").Replace("item", "Köln").Replace("</xs:schema>", If(name = "broken.xsd", "", "</xs:schema>")))
             File.WriteAllBytes(dir & name, latin)
             Editor.PopulateTabs(dir & name, 0, "")
             Assert.Contains("Köln", Editor.rchTextBox.Text)

@@ -526,11 +526,12 @@ Partial Public Class XMLView
                         tvSchema.Nodes().Clear()
                         tvSchema.Refresh()
                     End If
-                    ' As when the schema loads, the text is read as plain text, whatever the last XML
-                    ' file opened was.
+                    ' As when the schema loads, the text is read in the encoding its declaration
+                    ' names, whatever the last XML file opened was.
                     isUTF16 = False
                     If Not isUTF16 Then
-                        rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
+                        Dim decl As RegularExpressions.Match = RegularExpressions.Regex.Match(File.ReadAllText(filename), "^<\?xml[^>]*encoding\s*=\s*[""']([^""']+)")
+                        rchTextBox.Text = File.ReadAllText(filename, If(decl.Success, Encoding.GetEncoding(decl.Groups(1).Value), Encoding.UTF8))
                     Else
                         rchTextBox.Text = Encoding.Unicode.GetString(File.ReadAllBytes(filename))
                         Glob.ByteOrderMark = Strings.Mid(rchTextBox.Text, 1, 1)
@@ -880,9 +881,10 @@ Partial Public Class XMLView
         root.Tag = myCachedSchema
         tvSchema.Nodes.Add(root)
         If isXSD Then
-            ' The text is read in the encoding its byte order mark names, and saved in the one
-            ' its declaration names.
-            rchTextBox.Text = File.ReadAllText(SchemaFile)
+            ' The text is read, as it is saved, in the encoding its declaration names, else in
+            ' UTF-8 or in the one its byte order mark names.
+            Dim decl As RegularExpressions.Match = RegularExpressions.Regex.Match(File.ReadAllText(SchemaFile), "^<\?xml[^>]*encoding\s*=\s*[""']([^""']+)")
+            rchTextBox.Text = File.ReadAllText(SchemaFile, If(decl.Success, Encoding.GetEncoding(decl.Groups(1).Value), Encoding.UTF8))
             isUTF16 = False
             rchTextBox.Modified = False
             UnmodifTxt = rchTextBox.Text
