@@ -393,19 +393,29 @@ Public Class XMLViewTests
         Raise(Editor.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
         Assert.True(Editor.MenuSchmMoveUp.Enabled And Editor.MenuSchmDelete.Enabled)
         Assert.False(Editor.MenuSchmMoveDn.Enabled)
+        ' The properties window opened with no change leaves the text as it is.
+        Editor.MenuSchmPrpt.PerformClick()
+        Editor.tvSchema.SelectedNode = qty.PrevNode
+        Assert.Equal(Xsd, Editor.rchTextBox.Text)
         ' The properties window changes its type; the next selection writes it into the text.
+        Editor.tvSchema.SelectedNode = qty
         Editor.MenuSchmPrpt.PerformClick()
         Dim props As frmProperties = Application.OpenForms.OfType(Of frmProperties).Single
         Assert.Contains("xs:int", props.cbTypes.Items.Cast(Of String))
         props.cbTypes.SelectedItem = "xs:int"
+        Raise(props.cbTypes, "SelectionChangeCommitted", EventArgs.Empty)
         Editor.tvSchema.SelectedNode = Editor.tvSchema.Nodes(0)
         Assert.Contains("name=""qty"" type=""xs:int""", Editor.rchTextBox.Text)
         ' Delete removes the object from the text and the tree.
-        qty = Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(1)
-        Editor.tvSchema.SelectedNode = qty
+        Editor.tvSchema.SelectedNode = Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(0)
+        Editor.MenuSchmDelete.PerformClick()
+        Assert.DoesNotContain("item", Editor.rchTextBox.Text)
+        Assert.Equal(1, Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes.Count)
+        ' Back in the properties window nothing is written again, so Delete still finds the object.
+        Raise(props, "Activated", EventArgs.Empty)
+        Editor.tvSchema.SelectedNode = Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(0)
         Editor.MenuSchmDelete.PerformClick()
         Assert.DoesNotContain("qty", Editor.rchTextBox.Text)
-        Assert.Equal(1, Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes.Count)
     End Sub
 
     <Fact>

@@ -38,10 +38,9 @@ Public Class frmProperties
 
     Private Sub frmProperties_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
 
-        SchemaChanged = isDirty
     End Sub
 
-    Private Sub cbTypes_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbTypes.SelectedValueChanged
+    Private Sub cbTypes_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbTypes.SelectionChangeCommitted
         Dim ex As Exception
 
         Try
