@@ -393,10 +393,12 @@ Public Class XMLViewTests
         Raise(Editor.menuSchm, "Opening", New ComponentModel.CancelEventArgs)
         Assert.True(Editor.MenuSchmMoveUp.Enabled And Editor.MenuSchmDelete.Enabled)
         Assert.False(Editor.MenuSchmMoveDn.Enabled)
-        ' The properties window opened with no change leaves the text as it is.
+        ' The properties window opened with no change leaves the text as it is; closed with its X,
+        ' it opens again.
         Editor.MenuSchmPrpt.PerformClick()
         Editor.tvSchema.SelectedNode = qty.PrevNode
         Assert.Equal(Xsd, Editor.rchTextBox.Text)
+        Application.OpenForms.OfType(Of frmProperties).Single.Close()
         ' The properties window changes its type; the next selection writes it into the text.
         Editor.tvSchema.SelectedNode = qty
         Editor.MenuSchmPrpt.PerformClick()

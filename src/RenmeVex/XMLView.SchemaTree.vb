@@ -274,6 +274,9 @@ Partial Public Class XMLView
                     Exit Sub
                 End Try
                 If Not o Is Nothing Then
+                    ' A window closed with its X is disposed, and assigning to its grid need not
+                    ' throw (under Mono it does not), so it is replaced here.
+                    If frmPrprty.IsDisposed Then frmPrprty = New frmProperties
                     Try
                         frmPrprty.PrprtGrid.SelectedObject = o
                     Catch en As Exception
