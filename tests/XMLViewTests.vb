@@ -390,7 +390,9 @@ Public Class XMLViewTests
 
     <Fact>
     Public Sub ASchemaObjectIsSelectedRetypedAndDeleted()
-        Load("order.xsd", Xsd)
+        ' A blank line, which the program does not write, moves the objects' lines in its text.
+        Dim text As String = Xsd.Replace("<xs:sequence>", "<xs:sequence>" & vbLf)
+        Load("order.xsd", text)
         Dim qty As TreeNode = Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(1)
         Assert.Equal("qty", qty.Text)
         ' The text follows the selection.
@@ -406,7 +408,7 @@ Public Class XMLViewTests
         ' it opens again.
         Editor.MenuSchmPrpt.PerformClick()
         Editor.tvSchema.SelectedNode = qty.PrevNode
-        Assert.Equal(Xsd, Editor.rchTextBox.Text)
+        Assert.Equal(text, Editor.rchTextBox.Text)
         Application.OpenForms.OfType(Of frmProperties).Single.Close()
         ' The properties window changes its type; the next selection writes it into the text.
         Editor.tvSchema.SelectedNode = qty
@@ -415,10 +417,9 @@ Public Class XMLViewTests
         Assert.Contains("xs:int", props.cbTypes.Items.Cast(Of String))
         props.cbTypes.SelectedItem = "xs:int"
         Raise(props.cbTypes, "SelectionChangeCommitted", EventArgs.Empty)
-        Editor.tvSchema.SelectedNode = Editor.tvSchema.Nodes(0)
+        Editor.tvSchema.SelectedNode = qty.PrevNode
         Assert.Contains("name=""qty"" type=""xs:int""", Editor.rchTextBox.Text)
-        ' Delete removes the object from the text and the tree.
-        Editor.tvSchema.SelectedNode = Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes(0)
+        ' Delete removes the object selected, in the tree read anew, from the text and the tree.
         Editor.MenuSchmDelete.PerformClick()
         Assert.DoesNotContain("item", Editor.rchTextBox.Text)
         Assert.Equal(1, Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0).Nodes.Count)

@@ -930,10 +930,21 @@ Partial Public Class XMLView
             Exit Sub
         End Try
         If rebuildTree Then
+            ' The node at the selected node's place in the new tree is selected, so that the tree's
+            ' menu acts on an object read from the new text.
+            Dim place As New ArrayList, n As TreeNode = tvSchema.SelectedNode
+            Do While n IsNot Nothing AndAlso n.Parent IsNot Nothing
+                place.Insert(0, n.Index) : n = n.Parent
+            Loop
             tvSchema.Nodes(0).Tag = myCachedSchema
             ShowNextNodes(myCachedSchema, tvSchema.Nodes(0))
             tvSchema.ExpandAll()
             ProcTypes()
+            n = tvSchema.Nodes(0)
+            For Each i As Integer In place
+                If i < n.Nodes.Count Then n = n.Nodes(i)
+            Next
+            If place.Count > 0 Then tvSchema.SelectedNode = n
         End If
     End Sub
 
