@@ -530,8 +530,7 @@ Partial Public Class XMLView
                     ' names, whatever the last XML file opened was.
                     isUTF16 = False
                     If Not isUTF16 Then
-                        Dim decl As RegularExpressions.Match = RegularExpressions.Regex.Match(File.ReadAllText(filename), "^<\?xml[^>]*encoding\s*=\s*[""']([^""']+)")
-                        rchTextBox.Text = File.ReadAllText(filename, If(decl.Success, Encoding.GetEncoding(decl.Groups(1).Value), Encoding.UTF8))
+                        rchTextBox.Text = ReadDeclared(filename)
                     Else
                         rchTextBox.Text = Encoding.Unicode.GetString(File.ReadAllBytes(filename))
                         Glob.ByteOrderMark = Strings.Mid(rchTextBox.Text, 1, 1)
@@ -743,6 +742,20 @@ Partial Public Class XMLView
     Friend WithEvents MenuItemHlpHTMLColr As New MenuItem("HTML &Colors")
     Friend WithEvents MenuItemHlpXSLT As New MenuItem("&XSLT")
 
+    ''' <summary>The encoding attribute of the text's XML declaration; its value is group 1.</summary>
+    Private Shared Function Declaration(ByVal text As String) As RegularExpressions.Match
+        Return RegularExpressions.Regex.Match(text, "^<\?xml[^>]*encoding\s*=\s*[""']([^""']+)")
+    End Function
+
+    ''' <summary>
+    ''' A file's text, read in the encoding its declaration names, else in UTF-8 or in the one its
+    ''' byte order mark names.
+    ''' </summary>
+    Private Shared Function ReadDeclared(ByVal fileName As String) As String
+        Dim decl As RegularExpressions.Match = Declaration(File.ReadAllText(fileName))
+        Return File.ReadAllText(fileName, If(decl.Success, Encoding.GetEncoding(decl.Groups(1).Value), Encoding.UTF8))
+    End Function
+
     ''' <summary>
     ''' Writes the document to FileName. After an edit in the grid or the tree, the text is first
     ''' written anew from the data, after the prolog kept at load. UTF-16 text gets back the first
@@ -762,7 +775,7 @@ Partial Public Class XMLView
                 XMLTrVw.DataSet.WriteXml(sw, If(InlineSchema, XmlWriteMode.WriteSchema, XmlWriteMode.IgnoreSchema))
                 rchTextBox.Text = sw.ToString
             End If
-            Dim decl As RegularExpressions.Match = RegularExpressions.Regex.Match(rchTextBox.Text, "^<\?xml[^>]*encoding\s*=\s*[""']([^""']+)")
+            Dim decl As RegularExpressions.Match = Declaration(rchTextBox.Text)
             If isUTF16 Then
                 File.WriteAllText(FileName, Glob.ByteOrderMark & rchTextBox.Text, New UnicodeEncoding(False, False))
             Else
@@ -881,10 +894,8 @@ Partial Public Class XMLView
         root.Tag = myCachedSchema
         tvSchema.Nodes.Add(root)
         If isXSD Then
-            ' The text is read, as it is saved, in the encoding its declaration names, else in
-            ' UTF-8 or in the one its byte order mark names.
-            Dim decl As RegularExpressions.Match = RegularExpressions.Regex.Match(File.ReadAllText(SchemaFile), "^<\?xml[^>]*encoding\s*=\s*[""']([^""']+)")
-            rchTextBox.Text = File.ReadAllText(SchemaFile, If(decl.Success, Encoding.GetEncoding(decl.Groups(1).Value), Encoding.UTF8))
+            ' The text is read, as it is saved, in the encoding its declaration names.
+            rchTextBox.Text = ReadDeclared(SchemaFile)
             isUTF16 = False
             rchTextBox.Modified = False
             UnmodifTxt = rchTextBox.Text
