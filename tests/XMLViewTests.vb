@@ -431,12 +431,23 @@ Public Class XMLViewTests
     End Sub
 
     <Fact>
-    Public Sub AnUnprefixedSchemaAndAChoiceShowInTheSchemaTree()
+    Public Sub AnUnprefixedSchemaAChoiceCommentsAndOneByteLettersShowInTheSchemaTree()
         Load("plain.xsd", Xsd.Replace("xs:", "").Replace("xmlns:xs", "xmlns"))
         Assert.Equal("order", Editor.tvSchema.Nodes(0).Nodes(0).Text)
         Load("choice.xsd", Xsd.Replace("<xs:element name=""qty"" type=""xs:string""/>", "<xs:choice><xs:element name=""cash""/><xs:element name=""card""/></xs:choice>"))
         Dim sequence As TreeNode = Editor.tvSchema.Nodes(0).Nodes(0).Nodes(0).Nodes(0)
         Assert.Equal({"item", "cash", "card"}, sequence.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        ' Comments before and after the schema stay in the text as written; one inside it becomes
+        ' an annotation.
+        Load("commented.xsd", Xsd.Replace("?>", "?>" & vbLf & "<!-- shelf -->").Replace("""order"">", """order""><!-- items -->") & "<!-- end -->" & vbLf)
+        Assert.Equal("order", Editor.tvSchema.Nodes(0).Nodes(0).Text)
+        Assert.Contains("<!-- shelf -->", Editor.rchTextBox.Text)
+        Assert.EndsWith("</xs:schema>" & vbLf & "<!-- end -->" & vbLf, Editor.rchTextBox.Text)
+        Assert.Contains("<xs:documentation>items</xs:documentation>", Editor.rchTextBox.Text)
+        ' A schema declared in a one-byte encoding, with a comment, shows its names with their letters.
+        File.WriteAllBytes(dir & "latin.xsd", Encoding.GetEncoding("ISO-8859-1").GetBytes(Xsd.Replace("?>", " encoding=""ISO-8859-1""?>").Replace("order", "Köln").Replace("<xs:sequence>", "<xs:sequence><!-- Genève -->")))
+        Editor.PopulateTabs(dir & "latin.xsd", 0, "")
+        Assert.Equal("Köln", Editor.tvSchema.Nodes(0).Nodes(0).Text)
     End Sub
 
     <Fact>

@@ -16,7 +16,7 @@ Partial Public Class XMLView
 
     ''' <summary>
     ''' Fills the views for one file. XML gets every page, the data grid and a derived schema. XSD
-    ''' gets the browser, text and schema tree, with its comments turned into annotations. Any other
+    ''' gets the browser, text and schema tree, with the comments inside its schema turned into annotations. Any other
     ''' file gets the text page only. Errors go to BottomPanelActivate and are not rethrown.
     ''' </summary>
     Public Sub PopulateTabs(ByVal filename As String, Optional ByVal Except As Integer = 0, Optional ByVal FileExtn As String = "")
@@ -483,8 +483,14 @@ Partial Public Class XMLView
                                 ' "<!-- note -->" becomes "<xs:annotation>",
                                 ' "<xs:documentation>note</xs:documentation>" and
                                 ' "</xs:annotation>" on separate lines.
+                                ' Only those inside the schema element: one before or after it, where
+                                ' no element may stand, stays in the text as written.
+                                Dim schemaEnd As Integer = InStrRev(xsdText, "</" & NameSpaceName & ":schema")
+                                Dim head As String = Strings.Left(xsdText, w - 1), tail As String = Strings.Mid(xsdText, schemaEnd)
+                                xsdText = Strings.Mid(xsdText, w, schemaEnd - w)
                                 xsdText = Replace(Replace(xsdText, "<!-- ", "<" & NameSpaceName & ":annotation>" & vbLf & "<" & NameSpaceName & ":documentation>"), " -->", "</" & NameSpaceName & ":documentation>" & vbLf & "</" & NameSpaceName & ":annotation>")
                                 xsdText = Replace(Replace(xsdText, "<!--", "<" & NameSpaceName & ":annotation>" & vbLf & "<" & NameSpaceName & ":documentation>"), "-->", "</" & NameSpaceName & ":documentation>" & vbLf & "</" & NameSpaceName & ":annotation>")
+                                xsdText = head & xsdText & tail
                                 FileSystem.FileOpen(fn, tempFileXSD, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
                                 FilePut(fn, xsdText, -1)
                                 FileClose(fn)
@@ -505,7 +511,7 @@ Partial Public Class XMLView
 
                     ' Load the XSD file into an XmlSchema instance.
                     SchemaFile = tempFileXSD
-                    myfile = New StreamReader(tempFileXSD, System.Text.Encoding.UTF8)
+                    myfile = New StreamReader(tempFileXSD, DeclaredEncoding(tempFileXSD))
                     OpenProgress.Value = 75
                     Me.Refresh()
                     Dim myValidationEventHandler As New ValidationEventHandler(AddressOf ValidationCallbackOne)
@@ -752,8 +758,13 @@ Partial Public Class XMLView
     ''' byte order mark names.
     ''' </summary>
     Private Shared Function ReadDeclared(ByVal fileName As String) As String
+        Return File.ReadAllText(fileName, DeclaredEncoding(fileName))
+    End Function
+
+    ''' <summary>The encoding a file's declaration names, else UTF-8.</summary>
+    Private Shared Function DeclaredEncoding(ByVal fileName As String) As Encoding
         Dim decl As RegularExpressions.Match = Declaration(File.ReadAllText(fileName))
-        Return File.ReadAllText(fileName, If(decl.Success, Encoding.GetEncoding(decl.Groups(1).Value), Encoding.UTF8))
+        Return If(decl.Success, Encoding.GetEncoding(decl.Groups(1).Value), Encoding.UTF8)
     End Function
 
     ''' <summary>
